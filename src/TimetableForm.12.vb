@@ -1,0 +1,560 @@
+Partial Friend Class TimetableForm
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents Label3 As System.Windows.Forms.Label
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Public WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents Label10 As System.Windows.Forms.Label
+
+    ''' <summary>
+    ''' Rebuilds the entry list with 1-based row numbers. The list is cleared first so that
+    ''' Items(index) is the row just added for Entries(index).
+    ''' </summary>
+    Public Sub RefreshSlotList()
+        Dim index As Int16
+        FileListView.Items.Clear()
+        For index = 0 To Plan.EntryCount - 1
+            FileListView.Items.Add(index + 1)
+            FileListView.Items.Item(index).SubItems.Add(Plan.Entries(index).Name)
+            FileListView.Items.Item(index).SubItems.Add(Plan.Entries(index).Description)
+        Next
+        LanguageComboBox.SelectedItem = Plan.Language
+    End Sub
+    ''' <summary>
+    ''' Reads every active section record from the random-access file, each 5000 bytes long, into
+    ''' LessonDays. It then counts sections per grade level and totals weekly lessons and lesson
+    ''' blocks. Nothing is loaded unless IsLoaded is set, but the section count label is still
+    ''' written.
+    ''' </summary>
+    Public Sub LoadRecords(section As String)
+        '&_hesaplarımdaki toplam ders sayılarını hesaplama
+        Dim i, count As Int16
+        Dim j, k, total As Int32
+        Dim weekly As String
+        Dim slot As Int32
+        Dim kindText As String
+        If IsLoaded Then
+            Plan.TypeCounts(0) = 0
+            Plan.TypeCounts(1) = 0
+            Plan.TypeCounts(2) = 0
+            Plan.TypeCounts(3) = 0
+            BranchListView.Items.Clear()
+
+            FileOpen(1, FilePath, OpenMode.Random, , , 5000)
+            ' Record 1 holds the section count in Names(2). LessonDays is sized from it, so the
+            ' file must not hold more active sections than this number. Record 1 is also scanned
+            ' again by the loop.
+            FileGet(1, Record, 1)
+            Plan.BranchCount = Record.Names(2)
+            If (Plan.BranchCount <> 0) Then ReDim LessonDays(Plan.BranchCount - 1)
+            FilterCombo.Items.Add("Tümü")
+            i = 1
+            count = 0
+            Do While Not EOF(1) 'subeler 
+                FileGet(1, Record, i)
+                ' Names(41) holds the record type and Names(42) marks the record as active. The
+                ' position among active section records becomes the LessonDays index, and the
+                ' Update and Save methods below rely on that same order.
+                If Record.Names(41) = "Şube" And Record.Names(42) = "True" Then
+                    count = count + 1
+                    LessonDays(count - 1).Initialize()
+                    LessonDays(count - 1).Index = count - 1
+                    ' Per-slot fields live in blocks of 50 in Names, starting at offsets 50, 100,
+                    ' 150 and so on. TotalHours must stay at or below 50, or one block runs into
+                    ' the next.
+                    ReDim LessonDays(count - 1).Ids(RoomInfo.TotalHours - 1)
+                    ReDim LessonDays(count - 1).Flags(RoomInfo.TotalHours - 1)
+                    ReDim LessonDays(count - 1).Rows(RoomInfo.TotalHours - 1)
+                    ReDim LessonDays(count - 1).Names(RoomInfo.TotalHours - 1)
+                    ReDim LessonDays(count - 1).Codes(RoomInfo.TotalHours - 1)
+                    ReDim LessonDays(count - 1).Labels(RoomInfo.TotalHours - 1)
+                    ReDim LessonDays(count - 1).Texts(RoomInfo.TotalHours - 1)
+                    ReDim LessonDays(count - 1).Hours(RoomInfo.TotalHours - 1)
+                    ReDim LessonDays(count - 1).Counts(RoomInfo.TotalHours - 1)
+                    ReDim LessonDays(count - 1).Weights(RoomInfo.TotalHours - 1)
+                    ReDim LessonDays(count - 1).Marks(RoomInfo.TotalHours - 1)
+                    ReDim LessonDays(count - 1).Locks(RoomInfo.TotalHours - 1)
+                    For j = 0 To RoomInfo.TotalHours - 1
+                        LessonDays(count - 1).Locks(j) = False
+                    Next
+                    ReDim LessonDays(count - 1).Offsets(RoomInfo.TotalHours - 1)
+                    ReDim LessonDays(count - 1).Visible(RoomInfo.TotalHours - 1)
+                    ReDim LessonDays(count - 1).Active(RoomInfo.TotalHours - 1)
+                    ReDim LessonDays(count - 1).Keys(RoomInfo.TotalHours - 1)
+                    For j = 0 To RoomInfo.TotalHours - 1
+                        LessonDays(count - 1).Keys(j) = 0
+                    Next
+                    ReDim LessonDays(count - 1).Aliases(RoomInfo.TotalHours - 1)
+                    For j = 0 To RoomInfo.TotalHours - 1
+                        LessonDays(count - 1).Aliases(j) = ""
+                    Next
+                    ReDim LessonDays(count - 1).Bytes(RoomInfo.TotalHours - 1)
+                    For j = 0 To RoomInfo.TotalHours - 1
+                        LessonDays(count - 1).Bytes(j) = 0
+                    Next
+                    ReDim LessonDays(count - 1).Steps(RoomInfo.TotalHours - 1)
+                    ReDim LessonDays(count - 1).Limits(RoomInfo.TotalHours - 1)
+                    ReDim LessonDays(count - 1).Enabled(RoomInfo.TotalHours - 1)
+                    ' Plan.Colors needs at least as many entries as there are active sections.
+                    LessonDays(count - 1).Tint = Plan.Colors(count - 1).Value
+                    BranchListView.Items.Add(count)
+                    BranchListView.Items.Item(count - 1).SubItems.Add(Record.Names(0))
+                    BranchListView.Items.Item(count - 1).SubItems.Add(Record.Names(1))
+                    BranchListView.Items.Item(count - 1).SubItems.Add(Record.Names(2))
+                    BranchListView.Items.Item(count - 1).SubItems.Add(Record.Names(3))
+                    LessonDays(count - 1).Title = Record.Names(0)
+                    For k = 0 To 49
+                        ' Only the exact text "True" or "False" changes availability. Any other
+                        ' text leaves the slot at its default of False.
+                        If Record.Names(50 + k) = "True" Then
+                            LessonDays(count - 1).Active(k) = True
+                        End If
+                        If Record.Names(50 + k) = "False" Then
+                            LessonDays(count - 1).Active(k) = False
+                        End If
+                    Next
+
+                    For k = 0 To RoomInfo.TotalHours - 1
+                        If Record.Names(50 + k) = "True" Then
+                            LessonDays(count - 1).Active(k) = True
+                        End If
+                        If Record.Names(50 + k) = "False" Then
+                            LessonDays(count - 1).Active(k) = False
+                        End If
+                    Next
+                    LessonDays(count - 1).Subject = Record.Names(1)
+                    LessonDays(count - 1).Kind = Record.Names(2)
+                    LessonDays(count - 1).Remark = Record.Names(3)
+                    kindText = Record.Names(2)
+
+                    ' Kind is numeric text, and grade levels 5 to 8 map to TypeCounts(0) to
+                    ' TypeCounts(3). For example, a kind of "7" adds to TypeCounts(2). Other kinds
+                    ' are counted in none of them.
+                    Select Case kindText
+                        Case 5
+                            Plan.TypeCounts(0) = Plan.TypeCounts(0) + 1
+                        Case 6
+                            Plan.TypeCounts(1) = Plan.TypeCounts(1) + 1
+
+                        Case 7
+                            Plan.TypeCounts(2) = Plan.TypeCounts(2) + 1
+
+                        Case 8
+                            Plan.TypeCounts(3) = Plan.TypeCounts(3) + 1
+
+                    End Select
+                    k = LessonDays(count - 1).Kind - Plan.LevelBase
+
+                    LessonDays(count - 1).Span = 0
+
+                    For j = 0 To RoomInfo.TotalHours - 1
+
+                        If Record.Names(300 + j) = "True" Then
+                            LessonDays(count - 1).Marks(j) = True
+                        Else
+                            LessonDays(count - 1).Marks(j) = False
+                        End If
+                        LessonDays(count - 1).Labels(j) = Record.Names(100 + j)
+                        LessonDays(count - 1).Texts(j) = Record.Names(150 + j)
+                        LessonDays(count - 1).Names(j) = Record.Names(200 + j)
+                        LessonDays(count - 1).Codes(j) = Record.Names(250 + j)
+                        ' Field 350 serves either as a lock flag or as a count. "True" or "False"
+                        ' sets Locks, and any other text is read as a count with Locks left False.
+                        If Record.Names(350 + j) = "True" Then
+                            LessonDays(count - 1).Locks(j) = True
+                        Else
+                            LessonDays(count - 1).Locks(j) = False
+                        End If
+                        If Record.Names(350 + j) <> "True" And Record.Names(350 + j) <> "False" Then
+                            LessonDays(count - 1).Counts(j) = Record.Names(350 + j)
+                        End If
+                        ' Weights and Hours take only non-boolean text. A "True" or "False" here
+                        ' leaves the default of 0.
+                        If Record.Names(400 + j) <> "True" And Record.Names(400 + j) <> "False" Then
+                            LessonDays(count - 1).Weights(j) = Record.Names(400 + j)
+                        End If
+                        If Record.Names(450 + j) <> "True" And Record.Names(450 + j) <> "False" Then
+                            LessonDays(count - 1).Hours(j) = Record.Names(450 + j)
+                        End If
+
+                    Next
+                End If
+                i = i + 1
+            Loop
+            FileClose(1)
+            BranchComboBox2.Items.Clear()
+            BranchFilterComboBox.Items.Clear()
+            BranchFilterComboBox.Items.Add("Tüm Şubeler")
+            For i = 0 To Plan.BranchCount - 1
+                BranchFilterComboBox.Items.Add(LessonDays(i).Title)
+                BranchComboBox2.Items.Add(LessonDays(i).Title)
+            Next
+            RefreshList("şubelerim")
+
+
+            '&_Öğretmenler için saat doldurma yüzdelerini yap
+            k = 0
+            total = 0
+            _pendingCount = 0
+            j = 0
+            ' weekly is text, but + with a numeric operand adds numerically, so it ends up holding
+            ' the sum.
+            weekly = 0
+            For i = 0 To Plan.GroupCount - 1
+                '******************************haftalık toplam ders sayısını hesaplıyoruz
+                weekly = weekly + DayGroups(i).WeeklyCounts(0)
+
+                '******************************ogretmen saatlerini doldurma oranı için gerekli bilgileri hesaplıyoruz
+                For slot = 0 To 9
+                    If DayGroups(i).Blocks(0).Slots(slot) = 1 Then
+                        k = k + 1
+                    End If
+                Next
+                For slot = 0 To 9
+                    If DayGroups(i).Blocks(0).Slots(slot) = 2 Then
+                        j = j + 1
+                    End If
+                Next
+            Next
+            total = k + j
+            ' Blocks per level are multiplied by the number of sections at that level. For
+            ' example, 3 ones and 2 twos with 4 level-5 sections give (3+2)*4 = 20.
+            _pendingCount = total * Plan.TypeCounts(0)
+
+            ' With Flag3 set, the label also shows the split between slots marked 1 and slots
+            ' marked 2.
+            If Flag3 Then Label5.Text = "Haftalık Toplam Ders Sayısı: " & weekly & " öbek " & k & " " & j Else Label5.Text = "Haftalık Toplam Ders Sayısı: " & weekly
+
+
+            k = 0
+            j = 0
+            total = 0
+            weekly = 0
+            For i = 0 To Plan.GroupCount - 1
+                '******************************haftalık toplam ders sayısını hesaplıyoruz
+                weekly = weekly + DayGroups(i).WeeklyCounts(1)
+
+                '******************************ogretmen saatlerini doldurma oranı için gerekli bilgileri hesaplıyoruz
+                For slot = 0 To 9
+                    If DayGroups(i).Blocks(1).Slots(slot) = 1 Then
+                        k = k + 1
+                    End If
+                Next
+                For slot = 0 To 9
+                    If DayGroups(i).Blocks(1).Slots(slot) = 2 Then
+                        j = j + 1
+                    End If
+                Next
+            Next
+            total = k + j
+            _pendingCount = _pendingCount + total * Plan.TypeCounts(1)
+
+            If Flag3 Then Label4.Text = "Haftalık Toplam Ders Sayısı: " & weekly & " öbek " & k & " " & j Else Label4.Text = "Haftalık Toplam Ders Sayısı: " & weekly
+
+
+            k = 0
+            j = 0
+            weekly = 0
+            For i = 0 To Plan.GroupCount - 1
+                '******************************haftalık toplam ders sayısını hesaplıyoruz
+                weekly = weekly + DayGroups(i).WeeklyCounts(2)
+
+                '******************************ogretmen saatlerini doldurma oranı için gerekli bilgileri hesaplıyoruz
+                For slot = 0 To 9
+                    If DayGroups(i).Blocks(2).Slots(slot) = 1 Then
+                        k = k + 1
+                    End If
+                Next
+                For slot = 0 To 9
+                    If DayGroups(i).Blocks(2).Slots(slot) = 2 Then
+                        j = j + 1
+                    End If
+                Next
+            Next
+            total = k + j
+            _pendingCount = _pendingCount + total * Plan.TypeCounts(2)
+
+            If Flag3 Then Label3.Text = "Haftalık toplam Ders Sayısı: " & weekly & " öbek " & k & " " & j Else Label3.Text = "Haftalık Toplam Ders Sayısı: " & weekly
+
+            k = 0
+            j = 0
+
+            weekly = 0
+            For i = 0 To Plan.GroupCount - 1
+                '******************************haftalık toplam ders sayısını hesaplıyoruz
+                weekly = weekly + DayGroups(i).WeeklyCounts(3)
+
+                '******************************ogretmen saatlerini doldurma oranı için gerekli bilgileri hesaplıyoruz
+                For slot = 0 To 9
+                    If DayGroups(i).Blocks(3).Slots(slot) = 1 Then
+                        k = k + 1
+                    End If
+                Next
+                For slot = 0 To 9
+                    If DayGroups(i).Blocks(3).Slots(slot) = 2 Then
+                        j = j + 1
+                    End If
+                Next
+            Next
+            total = k + j
+            _pendingCount = _pendingCount + total * Plan.TypeCounts(3)
+
+            If Flag3 Then Label2.Text = "Haftalık Toplam Ders Sayısı: " & weekly & " öbek " & k & " " & j Else Label2.Text = "Haftalık Toplam Ders Sayısı: " & weekly
+
+            If Flag3 Then Label1.Text = "Toplam Öbek Sayısı: " & _pendingCount
+
+            'progres barı oluştur
+            If _pendingCount <> 0 Then AssignmentProgress.Maximum = _pendingCount
+            AssignedCountLabel.Text = _pendingCount
+
+        End If
+
+        ' This shows the count stored in record 1, not the number of records found.
+        Label10.Text = "Kayıtlı " & Plan.BranchCount & "  şube bulunmaktadır."
+        FillSlotList("şubelerim")
+    End Sub
+    ''' <summary>
+    ''' Writes one availability slot for the teacher named in TeacherComboBox. That text must match
+    ''' an active teacher record. foundIndex counts active teacher records in file order, the same
+    ''' order as RoomGrids.
+    ''' </summary>
+    Public Sub UpdateTeacherField(recordName As String, slot As Int16, value As String)
+        Dim recordNumber As Int16
+
+        Dim position As Int16
+        Dim foundIndex As Int16
+        FileOpen(1, FilePath, OpenMode.Random, , , 5000)
+
+        FileGet(1, Record, 1)
+        recordNumber = 1
+        position = 0
+        Do While Not EOF(1)
+            FileGet(1, Record, recordNumber)
+            If Record.Names(41) = "Öğretmen" And Record.Names(42) = "True" Then
+
+                If Record.Names(0) = TeacherComboBox.Text Then
+                    foundIndex = position
+                    Exit Do
+                End If
+                position = position + 1
+            End If
+            recordNumber = recordNumber + 1
+        Loop
+        'ogretmenlerin atanabilecegi subeler degistirildiginde pgh nin
+        'objelerindeki izinli olup olmadıgı bilgisini değiştirmemizin nedeni
+        'solda workpanel listesinin doğru olması için. Yani ataması yapıldıktan sonra
+        'eğer öğretmenin atanabilirliği sıfırlanmıs olsa öğretmen listesinden silinir
+        'dolayısıyla atanamaz.
+        RoomGrids(foundIndex).Allowed(slot) = value
+        ' Teacher availability uses the same offset 50 block as section availability.
+        Record.Names(50 + slot) = value
+        FilePut(1, Record, recordNumber)
+        FileClose(1)
+
+    End Sub
+    ''' <summary>
+    ''' Stores the whole availability table of the section chosen in BranchComboBox2, both in
+    ''' LessonDays and in the file. The Boolean flags are written as "True" or "False", which are
+    ''' the spellings LoadRecords reads back.
+    ''' </summary>
+    Public Sub SaveBranchWeights(recordName As String, ByRef table As FlagTable)
+        Dim recordNumber As Int16
+
+        Dim position As Int16
+        Dim foundIndex As Int16
+        FileOpen(1, FilePath, OpenMode.Random, , , 5000)
+        Dim slot As Int16
+        FileGet(1, Record, 1)
+        recordNumber = 1
+        position = 0
+        Do While Not EOF(1) 'subeler 
+            FileGet(1, Record, recordNumber)
+            If Record.Names(41) = "Şube" And Record.Names(42) = "True" Then
+
+                If Record.Names(0) = BranchComboBox2.Text Then
+                    foundIndex = position
+                    Exit Do
+                End If
+                position = position + 1
+            End If
+            recordNumber = recordNumber + 1
+        Loop
+        For slot = 0 To RoomInfo.TotalHours - 1
+
+            LessonDays(foundIndex).Active(slot) = table.Flags(slot)
+
+            Record.Names(50 + slot) = table.Flags(slot)
+        Next
+        FilePut(1, Record, recordNumber)
+        FileClose(1)
+    End Sub
+    ''' <summary>
+    ''' Sets one availability slot of the section chosen in BranchComboBox2. The value must be
+    ''' "True" or "False": it is converted to Boolean for Active, and LoadRecords recognises only
+    ''' those two spellings.
+    ''' </summary>
+    Public Sub UpdateBranchField(recordName As String, slot As Int16, value As String)
+        Dim recordNumber As Int16
+
+        Dim position As Int16
+        Dim foundIndex As Int16
+        FileOpen(1, FilePath, OpenMode.Random, , , 5000)
+
+        FileGet(1, Record, 1)
+        recordNumber = 1
+        position = 0
+        Do While Not EOF(1) 'subeler 
+            FileGet(1, Record, recordNumber)
+            If Record.Names(41) = "Şube" And Record.Names(42) = "True" Then
+
+                If Record.Names(0) = BranchComboBox2.Text Then
+                    foundIndex = position
+                    Exit Do
+                End If
+                position = position + 1
+            End If
+            recordNumber = recordNumber + 1
+        Loop
+        LessonDays(foundIndex).Active(slot) = value
+        Record.Names(50 + slot) = value
+        FilePut(1, Record, recordNumber)
+        FileClose(1)
+
+    End Sub
+    ''' <summary>
+    ''' Adds, for each subject and each section it is assigned to, the subject group's lesson total
+    ''' for that section's level. Kind minus LevelBase selects the level. For example, with
+    ''' LevelBase 5, a kind-7 section reads Totals(2).
+    ''' </summary>
+    Public Function CountTotalLessons(section As String) As Int32
+
+        Dim subject, branch As Int32
+        Dim total As Int32
+        total = 0
+        For subject = 0 To Plan.SubjectCount - 1
+            For branch = 0 To Plan.BranchCount - 1
+                If CellStyles(subject).Branches(branch) = True Then
+                    total = total + DayGroups(CellStyles(subject).GroupIndex).Totals(LessonDays(branch).Kind - Plan.LevelBase)
+                End If
+            Next branch
+        Next subject
+
+        CountTotalLessons = total
+    End Function
+    ''' <summary>
+    ''' slot runs from 0 to TotalHours, where TotalHours stands for the position after the last hour
+    ''' and looks only at the last mark. Inside that range, one marked neighbour is enough.
+    ''' </summary>
+    Public Function IsEitherNeighborSet(branch As Int32, slot As Int32, day As Int32, hour As Int32, note As String) As Boolean
+        Dim result As Boolean
+        result = False
+        If slot = 0 Then
+            If LessonDays(branch).Marks(2) Then result = True
+        Else
+            If slot = RoomInfo.TotalHours Then
+                If LessonDays(branch).Marks(RoomInfo.TotalHours - 1) Then result = True
+            Else
+                If LessonDays(branch).Marks(slot - 1) Or LessonDays(branch).Marks(slot + 1) Then result = True
+            End If
+        End If
+        IsEitherNeighborSet = result
+    End Function
+    ''' <summary>
+    ''' Same edge handling as IsEitherNeighborSet. Inside the range, both neighbours must be marked.
+    ''' </summary>
+    Public Function AreBothNeighborsSet(branch As Int32, slot As Int32, day As Int32, hour As Int32, note As String) As Boolean
+        Dim result As Boolean
+        result = False
+        If slot = 0 Then
+            If LessonDays(branch).Marks(2) Then result = True
+        Else
+            If slot = RoomInfo.TotalHours Then
+                If LessonDays(branch).Marks(RoomInfo.TotalHours - 1) Then result = True
+            Else
+                If LessonDays(branch).Marks(slot - 1) Then
+                    If LessonDays(branch).Marks(slot + 1) Then result = True
+                End If
+            End If
+        End If
+        AreBothNeighborsSet = result
+    End Function
+    Public Sub ResetForm()
+        Dim slot As Int32
+        ' IsLoaded is set before the clicks below so any handler they trigger treats the form as
+        ' loaded.
+        IsLoaded = True
+        ContactGroup.Enabled = True
+        AddressGroup.Enabled = True
+        PaymentGroup.Enabled = True
+        FourthGroupBox.Enabled = True
+        FifthGroupBox.Enabled = True
+        For slot = 0 To RoomInfo.TotalHours - 1
+            ' The button arrays are addressed from 1 to TotalHours, one button per slot.
+            SlotButtons(slot + 1).Text = ""
+
+            ButtonGroup(slot + 1).Text = ""
+        Next
+        BranchCodeBox.Text = ""
+        BranchNameBox.Text = ""
+        ApplyButton3.PerformClick()
+        ApplyButton4.PerformClick()
+
+    End Sub
+    Public Sub EmptyHandler()
+    End Sub
+
+    ''' <summary>
+    ''' Labels the grid and starts the distribution timer. The grid must already have at least 5 *
+    ''' HoursPerDay + 1 rows and 2 + BranchCount or 2 + TeacherCount columns.
+    ''' </summary>
+    Public Sub StartDistribution()
+        Dim day As Int32
+        Dim hour As Int16
+        Dim column As Int16
+
+        ScheduleGrid.Clear()
+        ScheduleGrid.set_TextMatrix(0, 0, "      ALNENOR")
+
+        For day = 0 To 4
+            For hour = 0 To Plan.HoursPerDay - 1
+                ' Row 0 is the header. A lesson row is day * HoursPerDay + hour + 1, so with 8
+                ' hours a day, Wednesday's first hour (day 2) is row 17. Column 0 holds the day
+                ' name and column 1 the hour name. Exactly five days are laid out, so DayNames
+                ' needs at least five entries.
+                ScheduleGrid.set_TextMatrix(day * Plan.HoursPerDay + hour + 1, 1, hour + 1 & ". Saat")
+                ScheduleGrid.set_TextMatrix(day * Plan.HoursPerDay + hour + 1, 0, RoomInfo.DayNames(day))
+            Next 'hour
+        Next 'day
+
+        ' Every row of a day carries the same day name so that column 0 can merge them into one
+        ' cell.
+        ScheduleGrid.set_MergeCol(0, True)
+        If BranchColumnRadio.Checked Then
+            For column = 0 To Plan.BranchCount - 1
+                ' Columns from 2 onward hold either sections or teachers, depending on the radio
+                ' choice.
+                ScheduleGrid.set_TextMatrix(0, 2 + column, LessonDays(column).Subject)
+            Next
+        End If
+        If ByTeacherRadio.Checked Then
+            For column = 0 To Plan.TeacherCount - 1
+                ScheduleGrid.set_TextMatrix(0, 2 + column, RoomGrids(column).Name)
+            Next
+        End If
+        OverrideCheckBox.Checked = False
+        Counter18 = 0
+        IsPrinting = False
+        CurrentSemester = "Dağıtılıyor..."
+        DistributionTimer.Start()
+        ActionButton.Enabled = True
+        ' While the timer runs, ActionButton acts as the stop button and StartButton stays
+        ' disabled, so distribution cannot be started twice.
+        ActionButton.Text = "Durdur"
+        Flag29 = True
+        AppendLog("Dağıtım başladı...")
+        StartButton.Enabled = False
+
+    End Sub
+End Class

@@ -1,0 +1,584 @@
+Imports System
+Imports Microsoft.VisualBasic.FileIO
+Imports System.Threading
+Imports System.Threading.Thread
+Imports System.IO
+Imports System.Security.Cryptography
+Imports Microsoft.VisualBasic.Compatibility
+
+Partial Class TimetableForm
+  Inherits System.Windows.Forms.Form
+
+#Region "Zamanlayıcı"
+
+#End Region
+
+  Public WithEvents Label18 As Label
+
+  Public Sub FinishDeployment(ByVal arabildigince As Boolean, ByVal rakam As Integer)
+    Call ApplyMode(0)
+    If ScheduleData.HasChanges Then FileClose(112)
+    Flag29 = False
+    DistributionTimer.Stop()
+    If arabildigince = False Then If ScheduleData.HasChanges Then WriteLine(112, "Dağıtım Gerçekleşti Bitsin " & Counter9)
+    ActionButton.Enabled = True
+    ActionButton.Text = "Dağıtımı Sıfırla"
+    StartButton.Enabled = True
+    AssignmentProgress.Value = 0
+    SubtitleLabel.Text = "0"
+    PendingCountLabel.Text = "0"
+    DetailLabel.Text = "0"
+    InfoLabel1.Text = "Dağıtım işlemi tamamlandı."
+    InfoLabel1.Refresh()
+    ScheduleData.CurrentSemester = "Dağıtım işlemi tamamlandı."
+    AssignmentProgress.Value = AssignmentProgress.Maximum
+    ScheduleData.IsPrinting = True
+    FileClose(3)
+    ScheduleData.Plan.Completed = True
+    If arabildigince = False Then SaveDataFile(False, arabildigince, "dağıtım_gerçekleşti_bitsin_jjhhgg", rakam, "True")
+    If ScheduleData.ShowNotes = False Then OverrideCheckBox.Checked = True
+  End Sub
+  Public Sub ResumeDeployment(ByVal arabildigince As Boolean)
+    If ScheduleData.HasChanges Then WriteLine(112, "dağıtım_gerçekleşti_bitsin_ama_tekrar_donecek " & Counter9)
+    DistributionTimer.Start()
+    StartButton.Enabled = False
+    ActionButton.Text = "Durdur"
+    AssignmentProgress.Value = 0
+    PendingCountLabel.Text = _pendingCount
+    FileClose(3)
+  End Sub
+
+  Public Sub CancelDeployment(ByVal secim As Short, ByVal text As String, ByVal acilsin As Boolean, ByVal arabildigince As Boolean)
+    If arabildigince = False Then If ScheduleData.HasChanges Then WriteLine(112, "dağıtım_bitsin_jjdfsd" & Counter9)
+    OverrideCheckBox.Checked = True
+    IncludeTeachersCheckBox.Checked = True
+    BranchesCheckBox.Checked = True
+    FileClose(112)
+    Flag29 = False
+    DistributionTimer.Stop()
+    Counter18 = 0
+    ElapsedTimeLabel.Text = FormatClock(Counter18)
+    ElapsedTimeLabel.Text = "00:00:00"
+    Label18.Text = ""
+    ScheduleData.CurrentDayIndex = 0
+    ScheduleData.CurrentPeriodIndex = 0
+    AppendLog("Dağıtım gerçekleşmeden, işlem sonlandırıldı...")
+    StartButton.Enabled = True
+    AssignmentProgress.Value = 0
+    SubtitleLabel.Text = "0"
+    PendingCountLabel.Text = "0"
+    DetailLabel.Text = "0"
+    If secim = 0 Then
+      ActionButton.Enabled = False
+      ActionButton.Text = "Durdur"
+    Else
+      ActionButton.Enabled = True
+      ActionButton.Text = "Dağıtımı Sıfırla"
+    End If
+    AttemptsLabel.Text = "Deneme Sayısı"
+    InfoLabel1.Text = "Ders dağıtımı başlamadı."
+    ScheduleData.CurrentSemester = "Ders dağıtımı başlamadı."
+    ScheduleData.IsPrinting = False
+    FileClose(3)
+    If arabildigince = False Then ResetTimetable(False, "")
+    For i As Short = 1 To 10
+      MainTabs.TabPages(i).Enabled = True
+    Next
+    If acilsin = False And arabildigince = False Then
+      FileClose(1)
+      If ScheduleData.Plan.Completed = True Then
+        SaveDataFile(False, arabildigince, "dağıtım_bitsin_jkhgfc", ScheduleData.DefaultSpan, "True")
+      Else
+        SaveDataFile(True, arabildigince, "dağıtım_bitsin_jkhwerv", 10000, "False")
+      End If
+
+    End If
+  End Sub
+  Public Sub StopDeployment(ByVal secim As Short, ByVal text As String, ByVal acilsin As Boolean, ByVal arabildigince As Boolean)
+    If arabildigince = False Then If ScheduleData.HasChanges Then WriteLine(112, "dağıtım_bitsin_jjdfsd" & Counter9)
+    FileClose(112)
+    Flag29 = False
+    DistributionTimer.Stop()
+    Counter18 = 0
+    ElapsedTimeLabel.Text = FormatClock(Counter18)
+    ElapsedTimeLabel.Text = "00:00:00"
+    Label18.Text = ""
+    ScheduleData.CurrentDayIndex = 0
+    ScheduleData.CurrentPeriodIndex = 0
+    AppendLog("Dağıtım gerçekleşmeden, işlem sonlandırıldı...")
+    StartButton.Enabled = True
+    AssignmentProgress.Value = 0
+    SubtitleLabel.Text = "0"
+    PendingCountLabel.Text = "0"
+    DetailLabel.Text = "0"
+    If secim = 0 Then
+      ActionButton.Enabled = False
+      ActionButton.Text = "Durdur"
+    Else
+      ActionButton.Enabled = True
+      ActionButton.Text = "Dağıtımı Sıfırla"
+    End If
+    AttemptsLabel.Text = "Deneme Sayısı"
+    InfoLabel1.Text = "Ders dağıtımı başlamadı."
+    ScheduleData.CurrentSemester = "Ders dağıtımı başlamadı."
+    ScheduleData.IsPrinting = False
+    FileClose(3)
+    If arabildigince = False Then ResetTimetable(False, "")
+    For i As Short = 1 To 10
+      MainTabs.TabPages(i).Enabled = True
+    Next
+    If acilsin = False And arabildigince = False Then
+      FileClose(1)
+      If ScheduleData.Plan.Completed = True Then
+        SaveDataFile(True, arabildigince, "dağıtım_bitsin_jyuwe", ScheduleData.DefaultSpan, "True")
+      Else
+        SaveDataFile(True, arabildigince, "dağıtım_bitsin_erczq", 10000, "False")
+      End If
+    End If
+  End Sub
+  Public Sub OpenSchedule(ByVal dizin As String)
+
+    Dim ff As String
+    With Me.OpenDialog
+      .Filter = "Timetable Maker File|*.hkk"
+      .InitialDirectory = dizin
+      If .ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+        Me.MainTabs.SelectTab(0)
+
+        Me.MainTabs.Refresh()
+        ff = .FileName
+
+        LoadDataFile(ff, False, True)
+      End If
+    End With
+  End Sub
+
+  Public Function CheckConflicts(ByVal showReport As Boolean) As Boolean
+    Dim changed As Boolean
+    Dim slots(9) As Short
+    Dim slot0, slot1, slot2, slot3, slot4, slot5, slot6, slot7, slot8, slot9 As Short
+    Dim marks(9) As Boolean
+    ScheduleData.CurrentDayIndex = 0
+    ScheduleData.CurrentPeriodIndex = 0
+    OptionsForm.ConflictWindow.BranchList.Items.Clear()
+    Dim mark0, mark1, mark2, mark3, mark4, mark5, mark6, mark7, mark8, mark9 As Boolean
+    Dim groupIdx, cellIdx, n, count, pos, code, teacherCode As Integer
+    Dim lessonName, groupName, ownerName As String
+    Dim row, total As Integer
+    For groupIdx = 0 To ScheduleData.Plan.GroupCount - 1
+      For cellIdx = 0 To ScheduleData.RoomInfo.CellCount - 1
+        mark0 = False
+        mark1 = False
+        mark2 = False
+        mark3 = False
+        mark4 = False
+        mark5 = False
+        mark6 = False
+        mark7 = False
+        slots(0) = 0
+        slots(1) = 0
+        slots(2) = 0
+        slots(3) = 0
+        slots(4) = 0
+        slots(5) = 0
+        slots(6) = 0
+        slots(7) = 0
+        slots(8) = 0
+        slots(9) = 0
+        marks(0) = False
+        marks(1) = False
+        marks(2) = False
+        marks(3) = False
+        marks(4) = False
+        marks(5) = False
+        marks(6) = False
+        marks(7) = False
+        marks(8) = False
+        marks(9) = False
+        If ScheduleData.RoomGrids(groupIdx).IsSet(cellIdx) Then
+          code = ScheduleData.RoomGrids(groupIdx).Codes(cellIdx)
+          lessonName = ScheduleData.RoomGrids(groupIdx).Lessons(cellIdx)
+          groupName = ScheduleData.RoomGrids(groupIdx).Groups(cellIdx)
+          ownerName = ScheduleData.RoomGrids(groupIdx).Title
+          count = 0
+          For n = 0 To 9
+            pos = ScheduleData.FindGroupIndex(cellIdx) * 10 + n
+            If ScheduleData.RoomGrids(groupIdx).Groups(pos) = groupName And groupName <> "" And ScheduleData.RoomGrids(groupIdx).IsSet(pos) Then
+              If ScheduleData.RoomGrids(groupIdx).Lessons(pos) = lessonName And lessonName <> "" Then
+                count = count + 1
+                slots(n) = CShort(pos)
+                marks(n) = True
+              End If
+            End If
+          Next
+          If count > 2 Then
+            slot0 = slots(0)
+            slot1 = slots(1)
+            slot2 = slots(2)
+            slot3 = slots(3)
+            slot4 = slots(4)
+            slot5 = slots(5)
+            slot6 = slots(6)
+            slot7 = slots(7)
+            slot8 = slots(8)
+            slot9 = slots(9)
+            mark0 = marks(0)
+            mark1 = marks(1)
+            mark2 = marks(2)
+            mark3 = marks(3)
+            mark4 = marks(4)
+            mark5 = marks(5)
+            mark6 = marks(6)
+            mark7 = marks(7)
+            mark8 = marks(8)
+            mark9 = marks(9)
+            AddScheduleEntry(code, groupName, CShort(cellIdx), CShort(count), lessonName, ScheduleData.FindGroupIndex(cellIdx), slot0, slot1, slot2, slot3, slot4, slot5, slot6, slot7, slot8, slot9, mark0, mark1, mark2, mark3, mark4, mark5, mark6, mark7, mark8, mark9, "sube")
+          End If
+        End If
+      Next
+    Next
+    OptionsForm.ConflictWindow.TeacherList.Items.Clear()
+    For groupIdx = 0 To ScheduleData.Plan.TeacherCount - 1
+      For cellIdx = 0 To ScheduleData.RoomInfo.CellCount - 1
+        mark0 = False
+        mark1 = False
+        mark2 = False
+        mark3 = False
+        mark4 = False
+        mark5 = False
+        mark6 = False
+        mark7 = False
+        slots(0) = 0
+        slots(1) = 0
+        slots(2) = 0
+        slots(3) = 0
+        slots(4) = 0
+        slots(5) = 0
+        slots(6) = 0
+        slots(7) = 0
+        slots(8) = 0
+        slots(9) = 0
+        marks(0) = False
+        marks(1) = False
+        marks(2) = False
+        marks(3) = False
+        marks(4) = False
+        marks(5) = False
+        marks(6) = False
+        marks(7) = False
+        marks(8) = False
+        marks(9) = False
+        If ScheduleData.LessonDays(groupIdx).IsSet(cellIdx) Then
+          teacherCode = ScheduleData.LessonDays(groupIdx).Code
+          lessonName = ScheduleData.LessonDays(groupIdx).Lessons(cellIdx)
+          ownerName = ScheduleData.LessonDays(groupIdx).Groups(cellIdx)
+          groupName = ScheduleData.LessonDays(groupIdx).Title
+          count = 0
+          For n = 0 To 9
+            pos = ScheduleData.FindGroupIndex(cellIdx) * 10 + n
+            If ScheduleData.LessonDays(groupIdx).Groups(pos) = ownerName And ownerName <> "" And ScheduleData.LessonDays(groupIdx).IsSet(pos) Then
+              count = count + 1
+              slots(n) = CShort(pos)
+              marks(n) = True
+            End If
+          Next
+          If count > 2 Then
+            slot0 = slots(0)
+            slot1 = slots(1)
+            slot2 = slots(2)
+            slot3 = slots(3)
+            slot4 = slots(4)
+            slot5 = slots(5)
+            slot6 = slots(6)
+            slot7 = slots(7)
+            slot8 = slots(8)
+            slot9 = slots(9)
+            mark0 = marks(0)
+            mark1 = marks(1)
+            mark2 = marks(2)
+            mark3 = marks(3)
+            mark4 = marks(4)
+            mark5 = marks(5)
+            mark6 = marks(6)
+            mark7 = marks(7)
+            mark8 = marks(8)
+            mark9 = marks(9)
+            AddScheduleEntry2(teacherCode, ownerName, CShort(cellIdx), CShort(count), ownerName, ScheduleData.FindGroupIndex(cellIdx), slot0, slot1, slot2, slot3, slot4, slot5, slot6, slot7, slot8, slot9, mark0, mark1, mark2, mark3, mark4, mark5, mark6, mark7, mark8, mark9, "ogretmen")
+          End If
+        End If
+      Next
+    Next
+    For row = 0 To ScheduleData.CurrentDayIndex - 1
+      OptionsForm.ConflictWindow.BranchList.Items.Add(CStr(row + 1))
+      If ScheduleData.TimeSlots(row).Kind = "sube" Then
+        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).GroupName & " şubesinin ")
+        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(ScheduleData.RoomInfo.DayNames(ScheduleData.TimeSlots(row).Day) & " günü ")
+        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(CStr(ScheduleData.TimeSlots(row).Hours) & " saat ")
+        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).Lesson & " dersi yerleşti.")
+        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(" dersi bulunmakta.")
+      End If
+    Next
+    For row = 0 To ScheduleData.CurrentPeriodIndex - 1
+      If ScheduleData.TimeSlotCache(row).Kind = "ogretmen" Then
+        OptionsForm.ConflictWindow.TeacherList.Items.Add(CStr(row + 1))
+        OptionsForm.ConflictWindow.TeacherList.Items(row).SubItems.Add(ScheduleData.TimeSlotCache(row).GroupName & " in " & ScheduleData.LessonDays(ScheduleData.TimeSlotCache(row).OwnerCode).Title & " şubesinde 1 günde (" & ScheduleData.RoomInfo.DayNames(ScheduleData.TimeSlotCache(row).Day) & ") " & CStr(ScheduleData.TimeSlotCache(row).Hours) & " saat dersi bulunmakta.")
+      End If
+    Next
+    If OptionsForm.ConflictWindow.BranchList.Items.Count = 0 Then
+      If OptionsForm.ConflictWindow.TeacherList.Items.Count = 0 Then
+        OptionsForm.ConflictWindow.FixButton.Enabled = False
+        OptionsForm.ConflictWindow.DetailButton.Enabled = False
+      End If
+    End If
+    total = OptionsForm.ConflictWindow.TeacherList.Items.Count * 3 + OptionsForm.ConflictWindow.BranchList.Items.Count * 10
+    If showReport Then
+      VB6.Support.ShowForm(OptionsForm.ConflictWindow, VB6.FormShowConstants.Modal, Nothing)
+    Else
+      If total < ScheduleData.DefaultSpan Then
+        ScheduleData.DefaultSpan = CShort(total)
+        changed = True
+      End If
+    End If
+    Return changed
+  End Function
+
+  Public Function CountConflicts() As Integer
+    Dim slots(9) As Short
+    Dim slot0, slot1, slot2, slot3, slot4, slot5, slot6, slot7, slot8, slot9 As Short
+    Dim marks(9) As Boolean
+    ScheduleData.CurrentDayIndex = 0
+    ScheduleData.CurrentPeriodIndex = 0
+    OptionsForm.ConflictWindow.BranchList.Items.Clear()
+    Dim mark0, mark1, mark2, mark3, mark4, mark5, mark6, mark7, mark8, mark9 As Boolean
+    Dim groupIdx, cellIdx, n, count, pos, code, teacherCode As Integer
+    Dim lessonName, groupName, ownerName As String
+    Dim row, total As Integer
+    For groupIdx = 0 To ScheduleData.Plan.GroupCount - 1
+      For cellIdx = 0 To ScheduleData.RoomInfo.CellCount - 1
+        mark0 = False
+        mark1 = False
+        mark2 = False
+        mark3 = False
+        mark4 = False
+        mark5 = False
+        mark6 = False
+        mark7 = False
+        slots(0) = 0
+        slots(1) = 0
+        slots(2) = 0
+        slots(3) = 0
+        slots(4) = 0
+        slots(5) = 0
+        slots(6) = 0
+        slots(7) = 0
+        slots(8) = 0
+        slots(9) = 0
+        marks(0) = False
+        marks(1) = False
+        marks(2) = False
+        marks(3) = False
+        marks(4) = False
+        marks(5) = False
+        marks(6) = False
+        marks(7) = False
+        marks(8) = False
+        marks(9) = False
+        If ScheduleData.RoomGrids(groupIdx).IsSet(cellIdx) Then
+          code = ScheduleData.RoomGrids(groupIdx).Codes(cellIdx)
+          lessonName = ScheduleData.RoomGrids(groupIdx).Lessons(cellIdx)
+          groupName = ScheduleData.RoomGrids(groupIdx).Groups(cellIdx)
+          ownerName = ScheduleData.RoomGrids(groupIdx).Title
+          count = 0
+          For n = 0 To 9
+            pos = ScheduleData.FindGroupIndex(cellIdx) * 10 + n
+            If ScheduleData.RoomGrids(groupIdx).Groups(pos) = groupName And groupName <> "" And ScheduleData.RoomGrids(groupIdx).IsSet(pos) Then
+              If ScheduleData.RoomGrids(groupIdx).Lessons(pos) = lessonName And lessonName <> "" Then
+                count = count + 1
+                slots(n) = CShort(pos)
+                marks(n) = True
+              End If
+            End If
+          Next
+          If count > 2 Then
+            slot0 = slots(0)
+            slot1 = slots(1)
+            slot2 = slots(2)
+            slot3 = slots(3)
+            slot4 = slots(4)
+            slot5 = slots(5)
+            slot6 = slots(6)
+            slot7 = slots(7)
+            slot8 = slots(8)
+            slot9 = slots(9)
+            mark0 = marks(0)
+            mark1 = marks(1)
+            mark2 = marks(2)
+            mark3 = marks(3)
+            mark4 = marks(4)
+            mark5 = marks(5)
+            mark6 = marks(6)
+            mark7 = marks(7)
+            mark8 = marks(8)
+            mark9 = marks(9)
+            AddScheduleEntry(code, groupName, CShort(cellIdx), CShort(count), lessonName, ScheduleData.FindGroupIndex(cellIdx), slot0, slot1, slot2, slot3, slot4, slot5, slot6, slot7, slot8, slot9, mark0, mark1, mark2, mark3, mark4, mark5, mark6, mark7, mark8, mark9, "sube")
+          End If
+        End If
+      Next
+    Next
+    OptionsForm.ConflictWindow.TeacherList.Items.Clear()
+    For groupIdx = 0 To ScheduleData.Plan.TeacherCount - 1
+      For cellIdx = 0 To ScheduleData.RoomInfo.CellCount - 1
+        mark0 = False
+        mark1 = False
+        mark2 = False
+        mark3 = False
+        mark4 = False
+        mark5 = False
+        mark6 = False
+        mark7 = False
+        slots(0) = 0
+        slots(1) = 0
+        slots(2) = 0
+        slots(3) = 0
+        slots(4) = 0
+        slots(5) = 0
+        slots(6) = 0
+        slots(7) = 0
+        slots(8) = 0
+        slots(9) = 0
+        marks(0) = False
+        marks(1) = False
+        marks(2) = False
+        marks(3) = False
+        marks(4) = False
+        marks(5) = False
+        marks(6) = False
+        marks(7) = False
+        marks(8) = False
+        marks(9) = False
+        If ScheduleData.LessonDays(groupIdx).IsSet(cellIdx) Then
+          teacherCode = ScheduleData.LessonDays(groupIdx).Code
+          lessonName = ScheduleData.LessonDays(groupIdx).Lessons(cellIdx)
+          ownerName = ScheduleData.LessonDays(groupIdx).Groups(cellIdx)
+          groupName = ScheduleData.LessonDays(groupIdx).Title
+          count = 0
+          For n = 0 To 9
+            pos = ScheduleData.FindGroupIndex(cellIdx) * 10 + n
+            If ScheduleData.LessonDays(groupIdx).Groups(pos) = ownerName And ownerName <> "" And ScheduleData.LessonDays(groupIdx).IsSet(pos) Then
+              count = count + 1
+              slots(n) = CShort(pos)
+              marks(n) = True
+            End If
+          Next
+          If count > 2 Then
+            slot0 = slots(0)
+            slot1 = slots(1)
+            slot2 = slots(2)
+            slot3 = slots(3)
+            slot4 = slots(4)
+            slot5 = slots(5)
+            slot6 = slots(6)
+            slot7 = slots(7)
+            slot8 = slots(8)
+            slot9 = slots(9)
+            mark0 = marks(0)
+            mark1 = marks(1)
+            mark2 = marks(2)
+            mark3 = marks(3)
+            mark4 = marks(4)
+            mark5 = marks(5)
+            mark6 = marks(6)
+            mark7 = marks(7)
+            mark8 = marks(8)
+            mark9 = marks(9)
+            AddScheduleEntry2(teacherCode, ownerName, CShort(cellIdx), CShort(count), ownerName, ScheduleData.FindGroupIndex(cellIdx), slot0, slot1, slot2, slot3, slot4, slot5, slot6, slot7, slot8, slot9, mark0, mark1, mark2, mark3, mark4, mark5, mark6, mark7, mark8, mark9, "ogretmen")
+          End If
+        End If
+      Next
+    Next
+    For row = 0 To ScheduleData.CurrentDayIndex - 1
+      OptionsForm.ConflictWindow.BranchList.Items.Add(CStr(row + 1))
+      If ScheduleData.TimeSlots(row).Kind = "sube" Then
+        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).GroupName & " şubesinin ")
+        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(ScheduleData.RoomInfo.DayNames(ScheduleData.TimeSlots(row).Day) & " günü ")
+        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(CStr(ScheduleData.TimeSlots(row).Hours) & " saat ")
+        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).Lesson & " dersi yerleşti.")
+        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(" dersi bulunmakta.")
+      End If
+    Next
+    For row = 0 To ScheduleData.CurrentPeriodIndex - 1
+      If ScheduleData.TimeSlotCache(row).Kind = "ogretmen" Then
+        OptionsForm.ConflictWindow.TeacherList.Items.Add(CStr(row + 1))
+        OptionsForm.ConflictWindow.TeacherList.Items(row).SubItems.Add(ScheduleData.TimeSlotCache(row).GroupName & " in " & ScheduleData.LessonDays(ScheduleData.TimeSlotCache(row).OwnerCode).Title & " şubesinde 1 günde (" & ScheduleData.RoomInfo.DayNames(ScheduleData.TimeSlotCache(row).Day) & ") " & CStr(ScheduleData.TimeSlotCache(row).Hours) & " saat dersi bulunmakta.")
+      End If
+    Next
+    If OptionsForm.ConflictWindow.BranchList.Items.Count = 0 Then
+      If OptionsForm.ConflictWindow.TeacherList.Items.Count = 0 Then
+        OptionsForm.ConflictWindow.FixButton.Enabled = False
+        OptionsForm.ConflictWindow.DetailButton.Enabled = False
+      End If
+    End If
+    total = OptionsForm.ConflictWindow.TeacherList.Items.Count * 3 + OptionsForm.ConflictWindow.BranchList.Items.Count * 10
+    If total < ScheduleData.DefaultSpan Then
+      Return total
+    Else
+      Return ScheduleData.DefaultSpan
+    End If
+  End Function
+
+  Private Sub AddScheduleEntry(ByVal ownerCode As Integer, ByVal groupName As String, ByVal cell As Short, ByVal count As Short, ByVal lessonName As String, ByVal day As Short, ByVal cell0 As Short, ByVal cell1 As Short, ByVal cell2 As Short, ByVal cell3 As Short, ByVal cell4 As Short, ByVal cell5 As Short, ByVal cell6 As Short, ByVal cell7 As Short, ByVal cell8 As Short, ByVal cell9 As Short, ByVal mark0 As Boolean, ByVal mark1 As Boolean, ByVal mark2 As Boolean, ByVal mark3 As Boolean, ByVal mark4 As Boolean, ByVal mark5 As Boolean, ByVal mark6 As Boolean, ByVal mark7 As Boolean, ByVal mark8 As Boolean, ByVal mark9 As Boolean, ByVal kind As String)
+    Dim i As Integer
+    Dim found As Boolean = False
+    For i = 0 To ScheduleData.CurrentDayIndex - 1
+      If kind = "sube" Then
+        If ScheduleData.TimeSlots(i).GroupName = groupName Then
+          If ScheduleData.TimeSlots(i).Lesson = lessonName Then
+            If ScheduleData.TimeSlots(i).Day = day Then
+              found = True
+              Return
+            End If
+          End If
+        End If
+      End If
+      If kind = "ogretmen" Then
+        If ScheduleData.TimeSlots(i).Lesson = lessonName Then
+          If ScheduleData.TimeSlots(i).Day = day Then
+            found = True
+            Return
+          End If
+        End If
+      End If
+    Next
+    ScheduleData.CurrentDayIndex = CByte(ScheduleData.CurrentDayIndex + 1)
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Initialize()
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Index = CByte(ScheduleData.CurrentDayIndex - 1)
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).GroupName = groupName
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Slot = cell
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Hours = count
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Lesson = lessonName
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Day = day
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).OwnerCode = CShort(ownerCode)
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Kind = kind
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(0) = cell0
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(1) = cell1
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(2) = cell2
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(3) = cell3
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(4) = cell4
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(5) = cell5
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(6) = cell6
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(7) = cell7
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(8) = cell8
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(9) = cell9
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(0) = mark0
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(1) = mark1
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(2) = mark2
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(3) = mark3
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(4) = mark4
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(5) = mark5
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(6) = mark6
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(7) = mark7
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(8) = mark8
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(9) = mark9
+  End Sub
+
+End Class

@@ -1,0 +1,590 @@
+Partial Friend Class TimetableForm
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents ComboBox2 As System.Windows.Forms.ComboBox
+    Public WithEvents CourseComboBox As System.Windows.Forms.ComboBox
+    Public WithEvents ClassComboBox As System.Windows.Forms.ComboBox
+    Public WithEvents TeacherComboBox As System.Windows.Forms.ComboBox
+    Public WithEvents CountStatusLabel As System.Windows.Forms.Label
+    Public WithEvents Label22 As System.Windows.Forms.Label
+    Public WithEvents Label23 As System.Windows.Forms.Label
+    Public WithEvents BranchComboBox2 As System.Windows.Forms.ComboBox
+    Public WithEvents AutoSaveCheckBox As System.Windows.Forms.CheckBox
+
+    Public Shared Property Instance() As TimetableForm
+        Get
+            If Instance2 Is Nothing OrElse Instance2.IsDisposed Then
+                Flag1 = True
+                Instance2 = New TimetableForm()
+                Flag1 = False
+            End If
+            Return Instance2
+        End Get
+        Set(ByVal value As TimetableForm)
+            Instance2 = value
+        End Set
+    End Property
+
+    Public Function ComputeMinimalColor(ByVal dayIndex As Short, ByVal slotIndex As Short) As Short
+        Dim slot As Short
+        Dim pass As Short
+        Dim lowest As Short
+        Dim best As Short
+        Dim highest As Short
+        Dim used(9) As Boolean
+        highest = 1
+        For k As Short = 0 To 9
+            used(k) = False
+        Next k
+        For pass = 1 To 8
+            lowest = 9
+            For slot = 0 To 9
+                If ScheduleData.FindGroupIndex(slotIndex) * 8 + slot <> slotIndex Then
+                    If used(slot) = False Then
+                        If ScheduleData.LessonDays(dayIndex).r(ScheduleData.FindGroupIndex(slotIndex) * 8 + slot) = True Then
+                            If ScheduleData.LessonDays(dayIndex).aa(ScheduleData.FindGroupIndex(slotIndex) * 8 + slot) < lowest Then
+                                lowest = ScheduleData.LessonDays(dayIndex).aa(ScheduleData.FindGroupIndex(slotIndex) * 8 + slot)
+                                best = slot
+                                used(slot) = True
+                            End If
+                        End If
+                    End If
+                End If
+            Next
+            If lowest <> 9 Then
+                ScheduleData.LessonDays(dayIndex).aa(ScheduleData.FindGroupIndex(slotIndex) * 8 + best) = pass
+                If pass > highest Then highest = pass
+            End If
+        Next pass
+        Return highest + 1
+    End Function
+
+    Public Sub ShowUnderfilledWarnings(ByVal prefix As String)
+        Dim slot As Short
+        Dim index As Short
+        Dim filled As Short
+        For index = 0 To ScheduleData.Plan.e - 1
+            If ScheduleData.CellStyles(index).o = True Then
+                filled = 0
+                For slot = 0 To ScheduleData.RoomInfo.d - 1
+                    If ScheduleData.CellStyles(index).m(slot) = True Then
+                        filled = filled + 1
+                    End If
+                Next slot
+                If filled < ScheduleData.CellStyles(index).h Then
+                    MsgBox(prefix & "   " & ScheduleData.RoomGrids(ScheduleData.CellStyles(index).e).d & " altprogramında bir sorun var gibi görünüyor.")
+                End If
+            End If
+        Next
+    End Sub
+
+    Public Sub AppState(ByVal slot As Integer, ByVal dayIndex As Integer, ByVal styleIndex As Integer, ByVal length As Integer, ByVal isFixed As Boolean, ByVal caption As String, ByVal assignment As String, ByVal groupNo As Integer)
+        ScheduleData.LessonDays(dayIndex).r(slot) = True
+        ScheduleData.LessonDays(dayIndex).u(slot) = -1
+        ScheduleData.LessonDays(dayIndex).bpw(slot) = isFixed
+        ScheduleData.LessonDays(dayIndex).x(slot) = length
+        ScheduleData.LessonDays(dayIndex).o(slot) = ScheduleData.CellStyles(styleIndex).e
+        ScheduleData.LessonDays(dayIndex).p(slot) = ScheduleData.CellStyles(styleIndex).g
+        ScheduleData.LessonDays(dayIndex).q(slot) = styleIndex
+        ScheduleData.LessonDays(dayIndex).k(slot) = ScheduleData.CellStyles(styleIndex).f
+        ScheduleData.LessonDays(dayIndex).m(slot) = ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).d
+        ScheduleData.LessonDays(dayIndex).n(slot) = ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).e
+        ScheduleData.LessonDays(dayIndex).y(slot) = "," & assignment
+        ScheduleData.LessonDays(dayIndex).aa(slot) = ComputeMinimalColor(dayIndex, slot)
+        ScheduleData.LessonDays(dayIndex).ab(slot) = groupNo
+        ScheduleData.LessonDays(dayIndex).l(slot) = ScheduleData.DayGroups(ScheduleData.CellStyles(styleIndex).g).e
+        ScheduleData.CellStyles(styleIndex).m(slot) = True
+        ScheduleData.CellStyles(styleIndex).k(slot) = ScheduleData.LessonDays(dayIndex).b
+        ScheduleData.CellStyles(styleIndex).i = ScheduleData.CellStyles(styleIndex).i + 1
+        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).m(slot) = True
+        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).p(slot) = dayIndex
+        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).i(slot) = ScheduleData.LessonDays(ScheduleData.CellStyles(styleIndex).k(slot)).c
+        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).k(slot) = ScheduleData.DayGroups(ScheduleData.CellStyles(styleIndex).g).d
+        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).l(slot) = ScheduleData.DayGroups(ScheduleData.CellStyles(styleIndex).g).e
+        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).i(slot) = ScheduleData.LessonDays(ScheduleData.CellStyles(styleIndex).k(slot)).c
+        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).j(slot) = ScheduleData.LessonDays(ScheduleData.CellStyles(styleIndex).k(slot)).d
+        If OverrideCheckBox.CheckState = CheckState.Checked Then ScheduleData.RenderGrid(2, "şubeye_ve_öğretmene_atama_yap")
+        If ScheduleData.IsEditing = True Then
+            DetectAndReportConflicts(assignment, ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).d, ScheduleData.CellStyles(styleIndex).f)
+            ValidateLessonCounts(assignment, dayIndex, ScheduleData.CellStyles(styleIndex).h, styleIndex, slot)
+            If HasPendingRestrictions(assignment) = True Then
+                If OverrideCheckBox.CheckState = CheckState.Checked Then ScheduleData.RenderGrid(2, "şubeye_ve_öğretmene_atama_yap")
+            End If
+        End If
+    End Sub
+
+    Private Sub OnAutoSaveChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AutoSaveCheckBox.CheckStateChanged
+        ScheduleData.IsEditing = AutoSaveCheckBox.Checked
+    End Sub
+
+    Public Sub ResetTimetable(ByVal resetFixed As Boolean, ByVal caller As String)
+        Dim mode As Integer
+        Dim slot As Integer
+        If OverrideCheckBox.Checked = True Then
+            ScheduleGrid.Clear()
+            ScheduleGrid.set_TextMatrix(0, 0, "      ALNENOR")
+            ScheduleGrid.MergeCells = MSFlexGridLib.MergeCellsSettings.flexMergeFree
+            For dayNo As Integer = 0 To 4
+                For hour As Integer = 0 To ScheduleData.Plan.ab - 1
+                    ScheduleGrid.set_TextMatrix(dayNo * ScheduleData.Plan.ab + hour + 1, 1, CStr(hour + 1) & ". Saat")
+                    ScheduleGrid.set_MergeRow(hour + 1, True)
+                    ScheduleGrid.set_TextMatrix(dayNo * ScheduleData.Plan.ab + hour + 1, 0, ScheduleData.RoomInfo.b(dayNo))
+                Next
+            Next
+        End If
+        For dayIdx As Integer = 0 To ScheduleData.Plan.d - 1
+            For slotIdx As Short = 0 To ScheduleData.RoomInfo.d - 1
+                If ScheduleData.LessonDays(dayIdx).s(slotIdx) = False Then
+                    ScheduleData.LessonDays(dayIdx).ab(slotIdx) = -1
+                    ResetSlot(slotIdx, dayIdx, 0, " + sıfırla_asdf", False)
+                    ScheduleData.LessonDays(dayIdx).x(slotIdx) = 0
+                    ScheduleData.LessonDays(dayIdx).r(slotIdx) = False
+                    ScheduleData.LessonDays(dayIdx).o(slotIdx) = -1
+                    ScheduleData.LessonDays(dayIdx).p(slotIdx) = -1
+                    ScheduleData.LessonDays(dayIdx).q(slotIdx) = -1
+                    ScheduleData.LessonDays(dayIdx).k(slotIdx) = ""
+                    ScheduleData.LessonDays(dayIdx).l(slotIdx) = ""
+                    ScheduleData.LessonDays(dayIdx).m(slotIdx) = ""
+                    ScheduleData.LessonDays(dayIdx).n(slotIdx) = ""
+                    ScheduleData.LessonDays(dayIdx).s(slotIdx) = False
+                Else
+                    If resetFixed = True Then
+                        ResetSlot(slotIdx, dayIdx, 0, " + sıfırla_ghjk", False)
+                        ScheduleData.LessonDays(dayIdx).x(slotIdx) = 0
+                        ScheduleData.LessonDays(dayIdx).r(slotIdx) = False
+                        ScheduleData.LessonDays(dayIdx).o(slotIdx) = -1
+                        ScheduleData.LessonDays(dayIdx).p(slotIdx) = -1
+                        ScheduleData.LessonDays(dayIdx).q(slotIdx) = -1
+                        ScheduleData.LessonDays(dayIdx).k(slotIdx) = ""
+                        ScheduleData.LessonDays(dayIdx).l(slotIdx) = ""
+                        ScheduleData.LessonDays(dayIdx).m(slotIdx) = ""
+                        ScheduleData.LessonDays(dayIdx).n(slotIdx) = ""
+                        ScheduleData.LessonDays(dayIdx).s(slotIdx) = False
+                    End If
+                End If
+            Next
+        Next
+        If resetFixed = True Then
+            For itemIdx As Integer = 0 To ScheduleData.Plan.e - 1
+                For slotIdx As Short = 0 To ScheduleData.RoomInfo.d - 1
+                    ScheduleData.CellStyles(itemIdx).k(slotIdx) = -1
+                    ScheduleData.CellStyles(itemIdx).m(slotIdx) = False
+                    ScheduleData.CellStyles(itemIdx).l(slotIdx) = False
+                Next
+                ScheduleData.CellStyles(itemIdx).i = 0
+                ScheduleData.CellStyles(itemIdx).j = 0
+                ScheduleData.CellStyles(itemIdx).o = False
+            Next
+        Else
+            For itemIdx As Integer = 0 To ScheduleData.Plan.e - 1
+                For slotIdx As Short = 0 To ScheduleData.RoomInfo.d - 1
+                    If ScheduleData.CellStyles(itemIdx).l(slotIdx) = True Then
+                        ScheduleData.CellStyles(itemIdx).k(slotIdx) = -1
+                    Else
+                        ScheduleData.CellStyles(itemIdx).k(slotIdx) = -1
+                        ScheduleData.CellStyles(itemIdx).m(slotIdx) = False
+                        ScheduleData.CellStyles(itemIdx).l(slotIdx) = False
+                    End If
+                Next
+                ScheduleData.CellStyles(itemIdx).o = False
+                ScheduleData.CellStyles(itemIdx).i = ScheduleData.CellStyles(itemIdx).j
+            Next
+        End If
+        If resetFixed = True Then
+            For itemIdx As Integer = 0 To ScheduleData.Plan.f - 1
+                For slotIdx As Short = 0 To ScheduleData.RoomInfo.d - 1
+                    ScheduleData.RoomGrids(itemIdx).i(slotIdx) = ""
+                    ScheduleData.RoomGrids(itemIdx).j(slotIdx) = ""
+                    ScheduleData.RoomGrids(itemIdx).k(slotIdx) = ""
+                    ScheduleData.RoomGrids(itemIdx).l(slotIdx) = ""
+                    ScheduleData.RoomGrids(itemIdx).m(slotIdx) = False
+                    ScheduleData.RoomGrids(itemIdx).p(slotIdx) = -1
+                    ScheduleData.RoomGrids(itemIdx).o(slotIdx) = False
+                Next
+            Next
+        Else
+            For itemIdx As Integer = 0 To ScheduleData.Plan.f - 1
+                For slotIdx As Short = 0 To ScheduleData.RoomInfo.d - 1
+                    If ScheduleData.RoomGrids(itemIdx).o(slotIdx) = False Then
+                        ScheduleData.RoomGrids(itemIdx).i(slotIdx) = ""
+                        ScheduleData.RoomGrids(itemIdx).j(slotIdx) = ""
+                        ScheduleData.RoomGrids(itemIdx).k(slotIdx) = ""
+                        ScheduleData.RoomGrids(itemIdx).l(slotIdx) = ""
+                        ScheduleData.RoomGrids(itemIdx).m(slotIdx) = False
+                        ScheduleData.RoomGrids(itemIdx).p(slotIdx) = -1
+                        ScheduleData.RoomGrids(itemIdx).o(slotIdx) = False
+                    End If
+                Next
+            Next
+        End If
+        For buttonIdx As Integer = 0 To ScheduleData.RoomInfo.d - 1
+            SlotButtons(buttonIdx + 1).Text = ""
+            ButtonGroup(buttonIdx + 1).Text = ""
+        Next
+        mode = 2
+        For dayIdx As Integer = 0 To ScheduleData.Plan.d - 1
+            slot = 0
+            Do
+                If mode = 2 Then
+                    If ScheduleData.LessonDays(dayIdx).s(slot) = True Then
+                        Instance.ScheduleGrid.set_TextMatrix(slot + 1, dayIdx + 2, ScheduleData.LessonDays(dayIdx).n(slot))
+                    End If
+                End If
+                If mode = 1 Then
+                    If ScheduleData.LessonDays(dayIdx).s(slot) = True Then
+                        Instance.ScheduleGrid.set_TextMatrix(slot + 1, dayIdx + 2, ScheduleData.LessonDays(dayIdx).k(slot))
+                    End If
+                End If
+                If mode = 3 Then
+                    If ScheduleData.LessonDays(dayIdx).s(slot) = True Then
+                        Instance.ScheduleGrid.set_TextMatrix(slot + 1, dayIdx + 2, CStr(ScheduleData.LessonDays(dayIdx).r(slot)))
+                    End If
+                End If
+                slot = slot + 1
+            Loop Until slot > 49
+        Next
+        If resetFixed = True Then
+            LessonAssignForm.Instance.ResetScheduleRecords()
+        End If
+    End Sub
+
+    Private Sub InitializeCells(ByVal caller As String)
+        Dim deployedCount As Integer
+        Dim column As Short
+        Dim index As Integer
+        Dim slot As Short
+
+        ScheduleGrid.MergeCells = MSFlexGridLib.MergeCellsSettings.flexMergeFree
+        ScheduleGrid.set_MergeCol(0, True)
+        For column = 0 To 33
+            ScheduleGrid.set_MergeCol(column, True)
+        Next
+
+        If ScheduleData.IsPrinting Then
+            For index = 0 To ScheduleData.Plan.d - 1
+                For slot = 0 To ScheduleData.RoomInfo.d - 1
+                    If ScheduleData.LessonDays(index).r(slot) = True Then
+                        ScheduleData.LessonDays(index).y(slot) = ",Atama Yok"
+                        ScheduleData.LessonDays(index).z(slot) = ",Iptal Yok"
+                        ScheduleData.LessonDays(index).aa(slot) = 0
+                        ScheduleData.LessonDays(index).bpw(slot) = False
+                        ScheduleData.LessonDays(index).x(slot) = 0
+                    Else
+                        ScheduleData.LessonDays(index).y(slot) = ",Atama Yok"
+                        ScheduleData.LessonDays(index).z(slot) = ",Iptal Yok"
+                        ScheduleData.LessonDays(index).aa(slot) = 0
+                        ScheduleData.LessonDays(index).r(slot) = False
+                        ScheduleData.LessonDays(index).bpw(slot) = False
+                        ScheduleData.LessonDays(index).q(slot) = -1
+                        ScheduleData.LessonDays(index).x(slot) = 0
+                        ScheduleData.LessonDays(index).m(slot) = ""
+                        ScheduleData.LessonDays(index).k(slot) = ""
+                        ScheduleData.LessonDays(index).o(slot) = -1
+                        ScheduleData.LessonDays(index).p(slot) = -1
+                    End If
+                    If ScheduleData.LessonDays(index).r(slot) = False Then
+                        ResetSlot(slot, index, -1, "ilk_sıfırla_kjazp", False)
+                    End If
+                Next slot
+            Next index
+        Else
+            For index = 0 To ScheduleData.Plan.d - 1
+                For slot = 0 To ScheduleData.RoomInfo.d - 1
+                    If ScheduleData.LessonDays(index).s(slot) = True Then
+                        ScheduleData.LessonDays(index).y(slot) = ",Atama Yok"
+                        ScheduleData.LessonDays(index).z(slot) = ",Iptal Yok"
+                        ScheduleData.LessonDays(index).aa(slot) = 0
+                        ScheduleData.LessonDays(index).bpw(slot) = False
+                        ScheduleData.LessonDays(index).x(slot) = 0
+                        ScheduleData.LessonDays(index).o(slot) = -1
+                        ScheduleData.LessonDays(index).p(slot) = -1
+                        ScheduleData.LessonDays(index).x(slot) = 0
+                    Else
+                        ScheduleData.LessonDays(index).y(slot) = ",Atama Yok"
+                        ScheduleData.LessonDays(index).z(slot) = ",Iptal Yok"
+                        ScheduleData.LessonDays(index).aa(slot) = 0
+                        ScheduleData.LessonDays(index).r(slot) = False
+                        ScheduleData.LessonDays(index).bpw(slot) = False
+                        ScheduleData.LessonDays(index).q(slot) = -1
+                        ScheduleData.LessonDays(index).x(slot) = 0
+                        ScheduleData.LessonDays(index).m(slot) = ""
+                        ScheduleData.LessonDays(index).k(slot) = ""
+                        ScheduleData.LessonDays(index).o(slot) = -1
+                        ScheduleData.LessonDays(index).p(slot) = -1
+                        ScheduleData.LessonDays(index).y(slot) = ",Atama Yok"
+                        ScheduleData.LessonDays(index).z(slot) = ",Iptal Yok"
+                        ScheduleData.LessonDays(index).r(slot) = False
+                        ScheduleData.LessonDays(index).x(slot) = 0
+                        ScheduleData.LessonDays(index).s(slot) = False
+                        ResetSlot(slot, index, -1, "ilk_sıfırla_hhggaq", False)
+                    End If
+                Next slot
+            Next index
+        End If
+
+        For index = 0 To ScheduleData.Plan.e - 1
+            ScheduleData.CellStyles(index).o = False
+            ScheduleData.CellStyles(index).i = 0
+        Next index
+
+        If ScheduleData.IsPrinting Then
+            For index = 0 To ScheduleData.Plan.f - 1
+                For slot = 0 To ScheduleData.RoomInfo.d - 1
+                    If ScheduleData.RoomGrids(index).m(slot) = False Then
+                        ScheduleData.RoomGrids(index).i(slot) = ""
+                        ScheduleData.RoomGrids(index).m(slot) = False
+                        ScheduleData.RoomGrids(index).p(slot) = -1
+                        ScheduleData.RoomGrids(index).o(slot) = False
+                    End If
+                Next slot
+            Next index
+        Else
+            For index = 0 To ScheduleData.Plan.f - 1
+                For slot = 0 To ScheduleData.RoomInfo.d - 1
+                    If ScheduleData.RoomGrids(index).o(slot) = True Then
+                        ScheduleData.RoomGrids(index).p(slot) = -1
+                    Else
+                        ScheduleData.RoomGrids(index).i(slot) = ""
+                        ScheduleData.RoomGrids(index).j(slot) = ""
+                        ScheduleData.RoomGrids(index).k(slot) = ""
+                        ScheduleData.RoomGrids(index).l(slot) = ""
+                        ScheduleData.RoomGrids(index).m(slot) = False
+                        ScheduleData.RoomGrids(index).p(slot) = -1
+                        ScheduleData.RoomGrids(index).o(slot) = False
+                    End If
+                Next slot
+            Next index
+        End If
+
+        If ScheduleData.IsPrinting Then
+            FinishDeployment(True, deployedCount)
+        Else
+            CancelDeployment(0, "", False, True)
+        End If
+    End Sub
+
+    Private Sub OnClickNoAction(eventSender As Object, eventArgs As EventArgs) Handles ComboBox1.TextChanged
+    End Sub
+    Private Sub OnSecondaryNoAction(eventSender As Object, eventArgs As EventArgs) Handles ComboBox1.SelectedIndexChanged
+    End Sub
+
+    Private Sub OnTeacherSelected(sender As Object, e As EventArgs) Handles TeacherComboBox.SelectedIndexChanged
+        Dim spare As Integer
+        Dim totalLessons As Int32
+        Dim teacherIndex As Int16
+        Dim counter As Integer
+
+        counter = 0
+
+        For i As Integer = 0 To ScheduleData.RoomInfo.d - 1
+            ButtonGroup(i + 1).Text = ""
+        Next
+
+        teacherIndex = TeacherComboBox.SelectedIndex
+
+        For sst As Integer = 0 To ScheduleData.RoomInfo.d - 1
+
+            If ScheduleData.RoomGrids(teacherIndex).m(sst) = True Then
+
+                counter = counter + 1
+
+                If OptionCheckBox1.Checked = True And OptionCheckBox2.Checked = True Then
+                    ButtonGroup(sst + 1).Text = ScheduleData.RoomGrids(teacherIndex).i(sst) & vbCrLf & ScheduleData.RoomGrids(teacherIndex).k(sst)
+                End If
+
+                If OptionCheckBox1.Checked = True And OptionCheckBox2.Checked = False Then
+                    ButtonGroup(sst + 1).Text = ScheduleData.RoomGrids(teacherIndex).k(sst)
+                End If
+
+                If OptionCheckBox1.Checked = False And OptionCheckBox2.Checked = True Then
+                    ButtonGroup(sst + 1).Text = ScheduleData.RoomGrids(teacherIndex).i(sst)
+                End If
+
+            End If
+
+            If ScheduleData.RoomGrids(teacherIndex).n(sst) = True Then
+                ButtonGroup(sst + 1).BackColor = ColorTranslator.FromOle(QBColor(14))
+            Else
+                ButtonGroup(sst + 1).BackColor = ColorTranslator.FromOle(QBColor(1))
+            End If
+
+        Next
+
+        totalLessons = CountLessons(teacherIndex, spare)
+
+        Label23.Text = "Ders Sayısı:" & totalLessons.ToString
+        Label22.Text = "Yerleşitirilen Ders Sayısı:" & counter.ToString
+
+        CountStatusLabel.BackColor = ColorTranslator.FromOle(QBColor(9))
+
+        If totalLessons > counter Then
+            CountStatusLabel.BackColor = ColorTranslator.FromOle(QBColor(4))
+        End If
+
+    End Sub
+    Private Sub OnSectionSelected(eventSender As Object, eventArgs As EventArgs) Handles BranchComboBox2.SelectedIndexChanged
+        Dim hour As Int16
+
+        For hour = 0 To ScheduleData.RoomInfo.d - 1
+
+            SlotButtons(hour + 1).Text = ""
+
+            If ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).r(hour) = True Then
+                If OptionCheckBox4.Checked = True And OptionCheckBox3.Checked = True Then
+                    SlotButtons(hour + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).k(hour) & vbCrLf & ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).m(hour)
+                End If
+                If OptionCheckBox4.Checked = True And OptionCheckBox3.Checked = False Then
+                    SlotButtons(hour + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).k(hour)
+                End If
+                If OptionCheckBox4.Checked = False And OptionCheckBox3.Checked = True Then
+                    SlotButtons(hour + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).m(hour)
+                End If
+            End If
+            If ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).w(hour) = True Then
+                SlotButtons(hour + 1).BackColor = ColorTranslator.FromOle(QBColor(14))
+            Else
+                SlotButtons(hour + 1).BackColor = ColorTranslator.FromOle(QBColor(1))
+            End If
+        Next
+
+    End Sub
+    Private Sub PopulateSlotsFromClass(eventSender As Object, eventArgs As EventArgs) Handles ClassComboBox.TextChanged
+        Dim usedHours As Integer
+        Dim lessonCount As Integer
+        Dim spare As Integer
+        Dim totalHours As Integer
+
+        CourseComboBox.SelectedIndex = -1
+        ComboBox2.Items.Clear()
+        lessonCount = CountLessons(ClassComboBox.SelectedIndex + 1, spare)
+
+        For hour As Short = 0 To totalHours - usedHours
+
+            If hour > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).h Then
+                Exit For
+            End If
+
+            If hour + lessonCount > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).h Then
+                Exit For
+            End If
+
+            ComboBox2.Items.Add(CStr(hour))
+
+        Next
+
+        If ComboBox2.Items.Count <> 0 Then ComboBox2.SelectedIndex = 0
+
+    End Sub
+    Private Sub PopulateSlotsFromClassAlt(eventSender As Object, eventArgs As EventArgs) Handles ClassComboBox.SelectedIndexChanged
+        Dim totalHours As Integer
+        Dim lessonCount As Integer
+        Dim usedHours As Integer
+        Dim spare As Integer
+
+        CourseComboBox.SelectedIndex = -1
+        ComboBox2.Items.Clear()
+        lessonCount = CountLessons(ClassComboBox.SelectedIndex + 1, spare)
+
+        For hour As Short = 0 To totalHours - usedHours
+
+            If hour > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).h Then
+                Exit For
+            End If
+
+            If hour + lessonCount > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).h Then
+                Exit For
+            End If
+
+            ComboBox2.Items.Add(CStr(hour))
+
+        Next
+
+        If ComboBox2.Items.Count <> 0 Then ComboBox2.SelectedIndex = 0
+
+    End Sub
+    Private Sub OnCourseSelected(eventSender As Object, eventArgs As EventArgs) Handles CourseComboBox.TextChanged
+        Dim availableHours As Int32
+        Dim lessonCount As Int32
+        Dim spare As Int32
+        Dim usedHours As Int32
+
+        ComboBox2.Items.Clear()
+
+        For styleIdx As Integer = 0 To ScheduleData.Plan.e - 1
+            If ScheduleData.CellStyles(styleIdx).f = CourseComboBox.SelectedItem Then
+                usedHours = usedHours + ScheduleData.CellStyles(styleIdx).h
+            End If
+        Next
+
+        For groupIdx As Integer = 0 To ScheduleData.Plan.g - 1
+            For dayIdx As Int16 = 0 To ScheduleData.Plan.d - 1
+                If ScheduleData.DayGroups(groupIdx).d = CourseComboBox.SelectedItem Then
+                    availableHours = availableHours + ScheduleData.DayGroups(groupIdx).f(CByte(ScheduleData.LessonDays(dayIdx).e - ScheduleData.Plan.r))
+                End If
+            Next
+        Next
+
+        ComboBox2.Items.Clear()
+        lessonCount = CountLessons(ClassComboBox.SelectedIndex, spare)
+
+        For hour As Integer = 0 To availableHours - usedHours
+
+            If hour > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).h Then
+                Exit For
+            End If
+
+            If hour + lessonCount > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).h Then
+                Exit For
+            End If
+
+            ComboBox2.Items.Add(hour)
+        Next
+
+        If ComboBox2.Items.Count <> 0 Then ComboBox2.SelectedIndex = 0
+
+    End Sub
+    Private Sub OnCourseSelectedAlt(eventSender As Object, eventArgs As EventArgs) Handles CourseComboBox.SelectedIndexChanged
+        Dim selectedLessonCount As Int32
+        Dim spare As Int32
+
+        ComboBox2.Items.Clear()
+
+        Dim availableHours As Int32
+        Dim usedHours As Int32
+
+        For styleIdx As Integer = 0 To ScheduleData.Plan.e - 1
+            If ScheduleData.CellStyles(styleIdx).f = CourseComboBox.SelectedItem Then
+                usedHours = usedHours + ScheduleData.CellStyles(styleIdx).h
+            End If
+        Next
+
+        For groupIdx As Integer = 0 To ScheduleData.Plan.g - 1
+            For dayIdx As Int16 = 0 To ScheduleData.Plan.d - 1
+                If ScheduleData.DayGroups(groupIdx).d = CourseComboBox.SelectedItem Then
+                    availableHours = availableHours + ScheduleData.DayGroups(groupIdx).f(CByte(ScheduleData.LessonDays(dayIdx).e - ScheduleData.Plan.r))
+                End If
+            Next
+        Next
+
+        ComboBox2.Items.Clear()
+        selectedLessonCount = CountLessons(ClassComboBox.SelectedIndex, spare)
+
+        For hour As Integer = 0 To availableHours - usedHours
+
+            If hour > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).h Then
+                Exit For
+            End If
+
+            If hour + selectedLessonCount > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).h Then
+                Exit For
+            End If
+
+            ComboBox2.Items.Add(hour)
+        Next
+
+
+        If ComboBox2.Items.Count <> 0 Then ComboBox2.SelectedIndex = 0
+
+    End Sub
+
+End Class

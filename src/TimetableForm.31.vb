@@ -1,0 +1,743 @@
+Option Strict Off
+Option Explicit On
+Partial Friend Class TimetableForm
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Places a one-hour course in branch by moving an existing two-hour block of that branch into
+    ''' a free pair slot, slot + 1. course then goes into the hour the block left. Returns True on
+    ''' the first swap that passes every check, and False with nothing changed otherwise.
+    ''' </summary>
+    Public Function TryPlaceScenarioThree(ByVal course As Integer, ByVal branch As Integer, ByVal priority As Integer) As Boolean
+        Dim teacher As Integer
+        Dim teacherPriority As Integer
+        Dim found As Boolean
+        Dim slot As Integer
+        Dim other As Integer
+        Dim mode As Integer
+        TryPlaceScenarioThree = False
+        Dim courseName As String = ScheduleData.RoomGrids(ScheduleData.CellStyles(course).e).d
+        For slot = 0 To ScheduleData.RoomInfo.d - 1
+            ' Both hours of the pair must have the same FindGroupIndex, so a two-hour block never
+            ' crosses a group boundary.
+            If ScheduleData.FindGroupIndex(slot) = ScheduleData.FindGroupIndex(slot + 1) Then
+                If IsSlotAvailable(slot, slot + 1, branch, "case1_senaryo3_aaa", teacher, "Şubenin bu saati uygun değil.") Then
+                    For other = 0 To ScheduleData.RoomInfo.d - 1
+                        found = False
+                        mode = 0
+                        If CheckTeacherConflict(other, other, course, "case1_senaryo3_bbb", "Öğretmenin bu saati uygun değil.") Then
+                            ' x = 2 marks a two-hour lesson. bpw set means this hour is the
+                            ' block's first hour, so the block is other and other + 1 (mode 1).
+                            ' Otherwise it is the second hour, so the block is other - 1 and other
+                            ' (mode 2).
+                            If ScheduleData.LessonDays(branch).x(other) = 2 Then
+                                If ScheduleData.LessonDays(branch).bpw(other) Then
+                                    mode = 1
+                                    teacher = ScheduleData.LessonDays(branch).q(other)
+                                    teacherPriority = ScheduleData.LessonDays(branch).ab(other)
+                                    found = True
+                                End If
+                            End If
+                        End If
+                        ' bpw cannot be both set and clear, so at most one of these two checks
+                        ' sets mode and found.
+                        If CheckTeacherConflict(other, other, course, "case1_senaryo3_ccc", "Öğretmenin bu saati uygun değil.") Then
+                            If ScheduleData.LessonDays(branch).x(other) = 2 Then
+                                If Not ScheduleData.LessonDays(branch).bpw(other) Then
+                                    mode = 2
+                                    found = True
+                                    teacher = ScheduleData.LessonDays(branch).q(other)
+                                    teacherPriority = ScheduleData.LessonDays(branch).ab(other)
+                                End If
+                            End If
+                        End If
+                        If found Then
+                            ' The moved block's lesson must be free at both new hours before
+                            ' anything is reset, so a failed candidate leaves the schedule
+                            ' unchanged.
+                            If CheckTeacherConflict(slot, slot + 1, teacher, "case1_senaryo3_ddd", "Öğretmenin bu saati uygun değil.") Then
+                                If mode = 1 Then
+                                    ' The whole block is cleared before it is written at slot and
+                                    ' slot + 1, so the hour at other is empty when course is
+                                    ' placed there.
+                                    ResetSlot(other, branch, teacher, "case1_senaryo3_ghdcvx", False)
+                                    ResetSlot(other + 1, branch, teacher, "case1_senaryo3_tyuplt", True)
+                                End If
+                                If mode = 2 Then
+                                    ResetSlot(other - 1, branch, teacher, "case1_senaryo3_ghdcvw", False)
+                                    ResetSlot(other, branch, teacher, "case1_senaryo3_tyuwev", True)
+                                End If
+                                AppState(slot, branch, teacher, 2, True, CStr(ScheduleData.LessonDays(branch).s(slot)), "case1_senaryo3_yuh", teacherPriority)
+                                AppState(slot + 1, branch, teacher, 2, False, CStr(ScheduleData.LessonDays(branch).s(slot + 1)), "case1_senaryo3_ddh", teacherPriority)
+                                ' course takes the hour at other. In mode 2 that is the block's
+                                ' second hour, and the freed first hour other - 1 stays empty.
+                                AppState(other, branch, course, 1, True, CStr(ScheduleData.LessonDays(branch).s(other)), "case1_senaryo3_bej", priority)
+                                TryPlaceScenarioThree = True
+                                Exit Function
+                            End If
+                        End If
+                    Next
+                End If
+            End If
+        Next
+    End Function
+
+    ''' <summary>
+    ''' Places a one-hour course at a slot free for branch. Another branch may already hold a lesson
+    ''' at that slot with the same CellStyles e as course. That lesson is swapped with one of a
+    ''' different e in the same branch, so slot no longer holds that e there. Returns False with
+    ''' nothing changed when no swap passes.
+    ''' </summary>
+    Public Function TryPlaceScenarioFour(ByVal course As Integer, ByVal branch As Integer, ByVal priority As Integer) As Boolean
+        Dim teacherPriority As Integer
+        Dim teacher As Integer
+        Dim otherSlot As Integer
+        Dim slot As Integer
+        Dim otherBranch As Integer
+        Dim otherTeacher As Integer
+        Dim otherPriority As Integer
+        TryPlaceScenarioFour = False
+        For slot = 0 To ScheduleData.RoomInfo.d - 1
+            If IsSlotAvailable(slot, slot, branch, "case1_senaryo4_cdkj", course, "Şubenin bu saati uygun değil.") Then
+                For otherBranch = 0 To ScheduleData.Plan.d - 1
+                    If ScheduleData.LessonDays(otherBranch).x(slot) = 1 Then
+                        ' Only lessons whose s flag is clear are moved.
+                        If Not ScheduleData.LessonDays(otherBranch).s(slot) Then
+                            If ScheduleData.CellStyles(ScheduleData.LessonDays(otherBranch).q(slot)).e = ScheduleData.CellStyles(course).e Then
+                                teacher = ScheduleData.LessonDays(otherBranch).q(slot)
+                                teacherPriority = ScheduleData.LessonDays(otherBranch).ab(slot)
+                                For otherSlot = 0 To ScheduleData.RoomInfo.d - 1
+                                    If ScheduleData.LessonDays(otherBranch).x(otherSlot) = 1 Then
+                                        If Not ScheduleData.LessonDays(otherBranch).s(otherSlot) Then
+                                            If ScheduleData.CellStyles(ScheduleData.LessonDays(otherBranch).q(otherSlot)).e <> ScheduleData.CellStyles(course).e Then
+                                                otherTeacher = ScheduleData.LessonDays(otherBranch).q(otherSlot)
+                                                otherPriority = ScheduleData.LessonDays(otherBranch).ab(otherSlot)
+                                                ' Three checks must all pass before any reset: the
+                                                ' first lesson is free at otherSlot, the second
+                                                ' lesson at slot, and course at slot.
+                                                If CheckTeacherConflict(otherSlot, otherSlot, teacher, "case1_senaryo4_rrvv", "Öğretmenin bu saati uygun değil.") Then
+                                                    If CheckTeacherConflict(slot, slot, otherTeacher, "case1_senaryo4_errt", "Öğretmenin bu saati uygun değil.") Then
+                                                        If CheckTeacherConflict(slot, slot, course, "case1_senaryo4_bgopwc", "Öğretmenin bu saati uygun değil.") Then
+                                                            ' Both lessons are cleared before either is written,
+                                                            ' because each goes into the hour the other left.
+                                                            ResetSlot(slot, otherBranch, teacher, "case1_senaryo4_jkqs", True)
+                                                            ResetSlot(otherSlot, otherBranch, otherTeacher, "case1_senaryo4_hjzs", True)
+                                                            AppState(otherSlot, otherBranch, teacher, 1, True, CStr(ScheduleData.LessonDays(otherBranch).s(otherSlot)), "case1_senaryo4_gopğ", teacherPriority)
+                                                            AppState(slot, otherBranch, otherTeacher, 1, True, CStr(ScheduleData.LessonDays(otherBranch).s(slot)), "case1_senaryo4_posr", otherPriority)
+                                                            AppState(slot, branch, course, 1, True, CStr(ScheduleData.LessonDays(otherBranch).s(otherSlot)), "case1_senaryo4_hkty", priority)
+                                                            TryPlaceScenarioFour = True
+                                                            Exit Function
+                                                        End If
+                                                    End If
+                                                End If
+                                            End If
+                                        End If
+                                    End If
+                                Next
+                            End If
+                        End If
+                    End If
+                Next
+            End If
+        Next
+    End Function
+
+    ''' <summary>
+    ''' Places a one-hour course at an hour of branch held by a two-hour block. The block moves onto
+    ''' an adjacent pair that starts or ends with a one-hour lesson of the same e. That lesson takes
+    ''' the block's other old hour. Two passes run: the first with the single lesson at other, the
+    ''' second with it at other + 1.
+    ''' </summary>
+    Public Function TryPlaceScenarioFive(ByVal course As Integer, ByVal branch As Integer, ByVal priority As Integer) As Boolean
+        Dim otherPriority As Integer
+        Dim courseGroup As Integer
+        Dim otherTeacher As Integer
+        Dim slot As Integer
+        Dim mode As Integer
+        Dim other As Integer
+        Dim teacher As Integer
+        Dim teacherPriority As Integer
+        Dim courseName As String = ScheduleData.RoomGrids(ScheduleData.CellStyles(course).e).d
+        TryPlaceScenarioFive = False
+        For slot = 0 To ScheduleData.RoomInfo.d - 1
+            mode = 0
+            If CheckTeacherConflict(slot, slot, course, "case1_senaryo5_aaa", "Öğretmenin bu saati uygun değil.") Then
+                If ScheduleData.LessonDays(branch).r(slot) Then
+                    If ScheduleData.LessonDays(branch).x(slot) = 2 Then
+                        courseGroup = ScheduleData.CellStyles(ScheduleData.LessonDays(branch).q(slot)).e
+                        teacher = ScheduleData.LessonDays(branch).q(slot)
+                        teacherPriority = ScheduleData.LessonDays(branch).ab(slot)
+                        If ScheduleData.LessonDays(branch).bpw(slot) Then
+                            ' mode 1: slot is the block's first hour, so the block is slot, slot +
+                            ' 1. mode 2: slot is its second hour, so the block is slot - 1, slot.
+                            mode = 1
+                        Else
+                            mode = 2
+                        End If
+                        For other = 0 To ScheduleData.RoomInfo.d - 1
+                            If ScheduleData.FindGroupIndex(other) = ScheduleData.FindGroupIndex(other + 1) Then
+                                If ScheduleData.LessonDays(branch).r(other) Then
+                                    If ScheduleData.LessonDays(branch).x(other) = 1 Then
+                                        ' The single lesson stays at other, so only other + 1 must
+                                        ' be free for branch before the block can cover both.
+                                        If IsSlotAvailable(other + 1, other + 1, branch, "case1_senaryo5_fgfh", teacher, "Şubenin bu saati uygun değil.") Then
+                                            If ScheduleData.CellStyles(ScheduleData.LessonDays(branch).q(other)).e = courseGroup Then
+                                                otherTeacher = ScheduleData.LessonDays(branch).q(other)
+                                                otherPriority = ScheduleData.LessonDays(branch).ab(other)
+                                                If mode = 1 Then
+                                                    If CheckTeacherConflict(other + 1, other + 1, teacher, "case1_senaryo5_rtr", "Öğretmenin bu saati uygun değil.") Then
+                                                        ' All three hours are cleared before any placement,
+                                                        ' because the block is written over the single
+                                                        ' lesson's old hour.
+                                                        ResetSlot(other, branch, otherTeacher, "case1_senaryo5_şsd", True)
+                                                        ResetSlot(slot, branch, teacher, "case1_senaryo5_şlk", False)
+                                                        ResetSlot(slot + 1, branch, teacher, "case1_senaryo5_slo", True)
+                                                        AppState(other, branch, teacher, 2, True, CStr(ScheduleData.LessonDays(branch).s(other)), "case1_senaryo5_cfg", teacherPriority)
+                                                        AppState(other + 1, branch, teacher, 2, False, CStr(ScheduleData.LessonDays(branch).s(other + 1)), "case1_senaryo5_zxcw", teacherPriority)
+                                                        ' The single lesson fills the block's hour that
+                                                        ' course does not take, so the branch loses no hour.
+                                                        AppState(slot + 1, branch, otherTeacher, 1, True, CStr(ScheduleData.LessonDays(branch).s(slot + 1)), "case1_senaryo5_jhğ", otherPriority)
+                                                        AppState(slot, branch, course, 1, True, CStr(ScheduleData.LessonDays(branch).s(slot)), "case1_senaryo5_hjk", priority)
+                                                        TryPlaceScenarioFive = True
+                                                        Exit Function
+                                                    End If
+                                                End If
+                                                If mode = 2 Then
+                                                    If CheckTeacherConflict(other + 1, other + 1, teacher, "case1_senaryo5_öza", "Öğretmenin bu saati uygun değil.") Then
+                                                        ResetSlot(other, branch, otherTeacher, "case1_senaryo5_lllğ", True)
+                                                        ResetSlot(slot - 1, branch, teacher, "case1_senaryo5_dddp", False)
+                                                        ResetSlot(slot, branch, teacher, "case1_senaryo5_eeeö", True)
+                                                        AppState(other, branch, teacher, 2, True, CStr(ScheduleData.LessonDays(branch).s(other)), "case1_senaryo5_rrrö", teacherPriority)
+                                                        AppState(other + 1, branch, teacher, 2, False, CStr(ScheduleData.LessonDays(branch).s(other + 1)), "case1_senaryo5_qqqv", teacherPriority)
+                                                        AppState(slot - 1, branch, otherTeacher, 1, True, CStr(ScheduleData.LessonDays(branch).s(other)), "case1_senaryo5_sdsa", otherPriority)
+                                                        AppState(slot, branch, course, 1, True, CStr(ScheduleData.LessonDays(branch).s(other + 1)), "case1_senaryo5_sdko", priority)
+                                                        TryPlaceScenarioFive = True
+                                                        Exit Function
+                                                    End If
+                                                End If
+                                            End If
+                                        End If
+                                    End If
+                                End If
+                            End If
+                        Next
+                    End If
+                End If
+            End If
+        Next
+        ' Second pass: same swap, but the single lesson sits at other + 1 and other must be free.
+        For slot = 0 To ScheduleData.RoomInfo.d - 1
+            mode = 0
+            If CheckTeacherConflict(slot, slot, course, "case1_senaryo5_qwwqq", "Öğretmenin bu saati uygun değil.") Then
+                If ScheduleData.LessonDays(branch).r(slot) Then
+                    If ScheduleData.LessonDays(branch).x(slot) = 2 Then
+                        courseGroup = ScheduleData.CellStyles(ScheduleData.LessonDays(branch).q(slot)).e
+                        teacher = ScheduleData.LessonDays(branch).q(slot)
+                        teacherPriority = ScheduleData.LessonDays(branch).ab(slot)
+                        If ScheduleData.LessonDays(branch).bpw(slot) Then
+                            mode = 1
+                        Else
+                            mode = 2
+                        End If
+                        For other = 0 To ScheduleData.RoomInfo.d - 1
+                            If ScheduleData.FindGroupIndex(other) = ScheduleData.FindGroupIndex(other + 1) Then
+                                If ScheduleData.LessonDays(branch).r(other + 1) Then
+                                    If ScheduleData.LessonDays(branch).x(other + 1) = 1 Then
+                                        ' Unlike the first pass, this pass also requires the
+                                        ' single lesson's s flag to be clear.
+                                        If Not ScheduleData.LessonDays(branch).s(other + 1) Then
+                                            If IsSlotAvailable(other, other, branch, "case1_senaryo5_hklk", teacher, "Şubenin bu saati uygun değil.") Then
+                                                If ScheduleData.CellStyles(ScheduleData.LessonDays(branch).q(other + 1)).e = courseGroup Then
+                                                    otherTeacher = ScheduleData.LessonDays(branch).q(other + 1)
+                                                    otherPriority = ScheduleData.LessonDays(branch).ab(other + 1)
+                                                    If mode = 1 Then
+                                                        If CheckTeacherConflict(other, other, teacher, "case1_senaryo5_rtmn", "Öğretmenin bu saati uygun değil.") Then
+                                                            ResetSlot(other + 1, branch, otherTeacher, "case1_senaryo5_dfdfw", True)
+                                                            ResetSlot(slot, branch, teacher, "case1_senaryo5_khaz", False)
+                                                            ResetSlot(slot + 1, branch, teacher, "case1_senaryo5_fgfii", True)
+                                                            AppState(other, branch, teacher, 2, True, CStr(ScheduleData.LessonDays(branch).s(other)), "case1_senaryo5_wewewew", teacherPriority)
+                                                            AppState(other + 1, branch, teacher, 2, False, CStr(ScheduleData.LessonDays(branch).s(other + 1)), "case1_senaryo5_ghcx", teacherPriority)
+                                                            AppState(slot + 1, branch, otherTeacher, 1, True, CStr(ScheduleData.LessonDays(branch).s(slot + 1)), "case1_senaryo5_ddşğ", otherPriority)
+                                                            AppState(slot, branch, course, 1, True, CStr(ScheduleData.LessonDays(branch).s(slot)), "case1_senaryo5_qqwvb", priority)
+                                                            TryPlaceScenarioFive = True
+                                                            Exit Function
+                                                        End If
+                                                    End If
+                                                    If mode = 2 Then
+                                                        If CheckTeacherConflict(other, other, teacher, "case1_senaryo5_xmö", "Öğretmenin bu saati uygun değil.") Then
+                                                            ResetSlot(other + 1, branch, otherTeacher, "case1_senaryo5-cvğğ", True)
+                                                            ResetSlot(slot - 1, branch, teacher, "case1_senaryo5_kjaz", False)
+                                                            ResetSlot(slot, branch, teacher, "case1_senaryo5_,,,,", True)
+                                                            AppState(other, branch, teacher, 2, True, CStr(ScheduleData.LessonDays(branch).s(other)), "case1_senaryo5_ookz", teacherPriority)
+                                                            AppState(other + 1, branch, teacher, 2, False, CStr(ScheduleData.LessonDays(branch).s(other + 1)), "case1_senaryo5_hgds", teacherPriority)
+                                                            AppState(slot - 1, branch, otherTeacher, 1, True, CStr(ScheduleData.LessonDays(branch).s(other)), "case1_senaryo5_ğzes", otherPriority)
+                                                            AppState(slot, branch, course, 1, True, CStr(ScheduleData.LessonDays(branch).s(other + 1)), "case1_senaryo5_erer", priority)
+                                                            TryPlaceScenarioFive = True
+                                                            Exit Function
+                                                        End If
+                                                    End If
+                                                End If
+                                            End If
+                                        End If
+                                    End If
+                                End If
+                            End If
+                        Next
+                    End If
+                End If
+            End If
+        Next
+    End Function
+
+    ''' <summary>
+    ''' Counts the two-hour entries (bpq = 2) of the branch across all Plan.g day groups.
+    ''' </summary>
+    Public Function CountDoubleHours(ByVal branch As Integer) As Integer
+        Dim day As Integer
+        Dim count As Integer = 0
+        Dim j As Integer
+        For day = 0 To ScheduleData.Plan.g - 1
+            ' The DayGroups row is the branch's e offset by Plan.r. With e = 12 and r = 10, row 2
+            ' is read.
+            For j = 0 To ScheduleData.DayGroups(day).g(ScheduleData.LessonDays(branch).e - ScheduleData.Plan.r) - 1
+                If ScheduleData.DayGroups(day).h(ScheduleData.LessonDays(branch).e - ScheduleData.Plan.r).bpq(j) = 2 Then
+                    count = count + 1
+                End If
+            Next
+        Next
+        CountDoubleHours = count
+    End Function
+
+    ''' <summary>
+    ''' Counts pairs of consecutive w-marked hours within one group without overlap. Three marked
+    ''' hours in a row count as 1, and four count as 2.
+    ''' </summary>
+    Public Function CountAdjacentSlots(ByVal branch As Integer) As Integer
+        Dim i As Integer
+        Dim count As Integer = 0
+        For i = 0 To 49
+            If ScheduleData.FindGroupIndex(i) = ScheduleData.FindGroupIndex(i + 1) Then
+                If ScheduleData.LessonDays(branch).w(i) Then
+                    If ScheduleData.LessonDays(branch).w(i + 1) Then
+                        count = count + 1
+                        ' Skipping the pair's second hour stops it from also starting the next
+                        ' pair.
+                        i = i + 1
+                    End If
+                End If
+            End If
+        Next
+        CountAdjacentSlots = count
+    End Function
+
+    ''' <summary>
+    ''' Same pair count as CountAdjacentSlots, read from the n flags of a RoomGrids entry.
+    ''' </summary>
+    Public Function CountAdjacentBranchSlots(ByVal grid As Integer) As Integer
+        Dim i As Integer
+        Dim count As Integer = 0
+        For i = 0 To 49
+            If ScheduleData.FindGroupIndex(i) = ScheduleData.FindGroupIndex(i + 1) Then
+                If ScheduleData.RoomGrids(grid).n(i) Then
+                    If ScheduleData.RoomGrids(grid).n(i + 1) Then
+                        count = count + 1
+                        i = i + 1
+                    End If
+                End If
+            End If
+        Next
+        CountAdjacentBranchSlots = count
+    End Function
+
+    ''' <summary>
+    ''' Selecting all the text on entry lets typing replace the name.
+    ''' </summary>
+    Private Sub SelectClassNameText(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ClassNameBox.Enter
+        With ClassNameBox
+            .SelectionStart = 0
+            .SelectionLength = Len(ClassNameBox.Text)
+        End With
+    End Sub
+    ''' <summary>
+    ''' On entering the name box, its text is replaced by the first three characters of the code
+    ''' box. The whole code is used when either box holds fewer than three characters.
+    ''' </summary>
+    Private Sub UpdateShortCode(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BranchNameBox.Enter
+        With BranchNameBox
+            .SelectionStart = 0
+            .SelectionLength = Len(BranchNameBox.Text)
+            ' OrElse stops Substring(0, 3) from running on a code shorter than three characters,
+            ' which would throw.
+            If Len(BranchNameBox.Text) < 3 OrElse Len(BranchCodeBox.Text) < 3 Then
+                BranchNameBox.Text = BranchCodeBox.Text
+            Else
+                BranchNameBox.Text = BranchCodeBox.Text.Substring(0, 3)
+            End If
+
+        End With
+    End Sub
+    Public Sub ResetCursor(ByVal start As Integer, ByVal value As Integer, ByVal target As Integer)
+        Counter28 = start
+        Counter30 = start
+        Counter27 = start
+        ' Counter31 starts at Plan.d, the LessonDays count the branch loops use, not at start.
+        Counter31 = ScheduleData.Plan.d
+        Counter26 = start
+        Counter32 = start
+        Counter33 = start
+        Counter24 = start
+        Counter23 = start
+        target = value
+    End Sub
+    Public Function FindUnassignedIndex(ByVal lastRow As Integer) As Integer
+        Dim match As Integer
+        Dim current As Integer
+        For X As Integer = 0 To lastRow + 1
+            If ScheduleData.ClassRows(X).v = "Atama Yok" Then
+                match = current
+            End If
+        Next
+        FindUnassignedIndex = Nothing
+    End Function
+    ''' <summary>
+    ''' Returns 0 when the hour holds the first hour of a lesson with x = v whose course name
+    ''' matches sb's, and -1 otherwise.
+    ''' </summary>
+    Public Function CheckSameCourseAt(ByVal sb As Integer, ByVal ö As Integer, ByVal hrs As Integer, ByVal v As Integer) As Integer
+        ' q = -1 marks an empty hour. It is checked first so CellStyles is never indexed with -1.
+        If ScheduleData.LessonDays(ö).q(hrs) = -1 Then
+            CheckSameCourseAt = -1
+            Exit Function
+        End If
+        ' Courses are matched by their RoomGrids name, so different e entries with the same name
+        ' count as the same course.
+        If ScheduleData.RoomGrids(ScheduleData.CellStyles(sb).e).d = ScheduleData.RoomGrids(ScheduleData.CellStyles(ScheduleData.LessonDays(ö).q(hrs)).e).d Then
+            If ScheduleData.LessonDays(ö).x(hrs) = v Then
+                If ScheduleData.LessonDays(ö).bpw(hrs) = True Then
+                    CheckSameCourseAt = 0 'Fazla ders konabilir.
+                    Exit Function
+                End If
+            End If
+        End If
+        CheckSameCourseAt = -1
+    End Function
+    ''' <summary>
+    ''' Looks for two consecutive hours that are both second hours of two-hour blocks, which no
+    ''' single block produces. Only the first such hour found is shown, with the branch c and slot.
+    ''' </summary>
+    Public Function FindDoubleBlockConflict() As Integer
+        For p As Integer = 0 To ScheduleData.Plan.d - 1
+            For s As Integer = 0 To 49
+                If ScheduleData.LessonDays(p).x(s) = 2 Then
+                    If ScheduleData.LessonDays(p).x(s + 1) = 2 Then
+                        If ScheduleData.LessonDays(p).bpw(s) = False Then
+                            If ScheduleData.LessonDays(p).bpw(s + 1) = False Then
+                                Dim kk As Integer = 2
+                                Dim deg7 As String = "bvzbxvbxbm"
+                                ScheduleData.RenderGrid(kk, deg7)
+                                MsgBox(ScheduleData.LessonDays(p).c + "    " + CStr(s))
+                                Exit Function
+                            End If
+                        End If
+                    End If
+                End If
+            Next
+        Next
+        FindDoubleBlockConflict = Nothing
+    End Function
+    ''' <summary>
+    ''' Warns when the hour after içerik2 is the second hour of a two-hour block, meaning that hour
+    ''' cannot take a new lesson.
+    ''' </summary>
+    Public Sub CheckNextSlotFree(icerik1 As Integer, içerik2 As Integer, m As String)
+        Dim deg7 As String = "ghgdfghd"
+        Dim kk As Integer = 2
+        ' Slot 49 is the last hour and has no next hour to read.
+        If içerik2 = 49 Then
+            Exit Sub
+        End If
+        If ScheduleData.LessonDays(icerik1).x(içerik2 + 1) = 2 Then
+            If ScheduleData.LessonDays(icerik1).bpw(içerik2 + 1) = True Then
+                Exit Sub
+            End If
+            ScheduleData.RenderGrid(kk, deg7)
+        End If
+
+    End Sub
+    Public Sub ShowFixedWarning()
+        Dim deg7 As String = "fdsgsjh"
+        Dim kk As Integer = 2
+        ScheduleData.RenderGrid(kk, deg7)
+    End Sub
+
+    ''' <summary>
+    ''' Each call undoes one EnterNesting. The text is written only when Flag5 is set.
+    ''' </summary>
+    Public Sub LogPlacement(branchName As String, courseName As String, teacherName As String, slot As Integer, order As Integer, caseNumber As Integer)
+        Counter5 = Counter5 - 1
+        If Flag5 = True Then
+            ' Str adds a leading space to non-negative numbers, so the fields are already
+            ' separated.
+            Text3 = "Atom= Yerleşti... " & Str(Offset1) & " " & Str(Counter9) & " " & courseName & " " & branchName & "_şubesi " & order & "_sırası " & " Case=" & caseNumber
+            ' WriteLine to file number 1 needs that file open for output beforehand.
+            WriteLine(1, TAB(), Text3)
+        End If
+    End Sub
+    ''' <summary>
+    ''' Must be paired with exactly one LogPlacement call, which decrements the same counter.
+    ''' </summary>
+    Public Sub EnterNesting()
+        Counter5 = Counter5 + 1
+    End Sub
+    ''' <summary>
+    ''' Same count as CountDoubleHours, but returned as a Byte. More than 255 matches raises an
+    ''' OverflowException.
+    ''' </summary>
+    Public Function CountDoubleHoursByte(sb As Integer) As Byte
+        Dim i As Integer
+        Dim j As Integer
+        Dim Ul_degs10 As Byte
+        For i = 0 To ScheduleData.Plan.g - 1
+            For j = 0 To ScheduleData.DayGroups(i).g(ScheduleData.LessonDays(sb).e - ScheduleData.Plan.r) - 1
+                If ScheduleData.DayGroups(i).h(ScheduleData.LessonDays(sb).e - ScheduleData.Plan.r).bpq(j) = 2 Then
+                    Ul_degs10 = Ul_degs10 + 1
+                End If
+            Next
+        Next
+        CountDoubleHoursByte = Ul_degs10
+    End Function
+    ''' <summary>
+    ''' Blocks until code in this class sets Flag20 to True. DoEvents keeps the form responsive, and
+    ''' handlers can re-enter this form while it waits.
+    ''' </summary>
+    Public Sub WaitUntilReady()
+        Flag20 = False
+        If Flag20 = False Then
+            Dim Ul_kk As Integer = 2
+            Dim Ul_degs7 As String = "oıwewvvbn"
+            ScheduleData.RenderGrid(Ul_kk, Ul_degs7)
+            While (True)
+                System.Windows.Forms.Application.DoEvents()
+                If Flag20 = True Then
+                    Exit While
+                End If
+            End While
+        End If
+    End Sub
+    ''' <summary>
+    ''' Counts the m-marked hours over every CellStyles entry whose e equals s_turu.
+    ''' </summary>
+    Public Function CountMarkedSlots(s_turu As Int16) As Int32
+        Dim i As Int32
+        Dim j As Int32
+        Dim toplamAralk As Int32 = 0
+        Dim Ul_degs10 As String
+        For i = 0 To ScheduleData.Plan.e - 1
+            If ScheduleData.CellStyles(i).e = s_turu Then
+                For j = 0 To 49
+                    If ScheduleData.CellStyles(i).m(j) = True Then
+                        toplamAralk = toplamAralk + 1
+                    End If
+                Next
+
+            End If
+        Next
+        Ul_degs10 = ScheduleData.RoomGrids(s_turu).d
+        CountMarkedSlots = toplamAralk
+    End Function
+    ''' <summary>
+    ''' Only the first RoomGrids entry with b equal to s_turu is counted. If none matches, the
+    ''' function returns 0.
+    ''' </summary>
+    Public Function CountFreeSlotsForBranch(s_turu As Int16) As Int32
+        Dim i As Int32
+        Dim j As Int32
+        Dim toplamAralk As Int32 = 0
+        Dim Ul_degs10 As String
+        For i = 0 To ScheduleData.Plan.f - 1
+            If ScheduleData.RoomGrids(i).b = s_turu Then
+                For j = 0 To 49
+                    If ScheduleData.RoomGrids(ScheduleData.CellStyles(i).e).n(j) = False Then
+                        toplamAralk = toplamAralk + 1
+                    End If
+                Next
+                Ul_degs10 = ScheduleData.RoomGrids(s_turu).d
+                CountFreeSlotsForBranch = toplamAralk
+                Exit For
+            End If
+        Next
+    End Function
+    ''' <summary>
+    ''' Only the first RoomGrids entry with b equal to s_turu is counted. If none matches, the
+    ''' function returns 0.
+    ''' </summary>
+    Public Function CountBlockedSlotsForBranch(ByVal s_turu As Int16) As Int32
+        Dim i As Int32
+        Dim j As Int32
+        Dim toplamAralk As Int32 = 0
+        Dim Ul_degs10 As String
+        For i = 0 To ScheduleData.Plan.f - 1
+            If ScheduleData.RoomGrids(i).b = s_turu Then
+                For j = 0 To 49
+                    If ScheduleData.RoomGrids(i).n(j) = True Then
+                        toplamAralk = toplamAralk + 1
+                    End If
+                Next
+                Ul_degs10 = ScheduleData.RoomGrids(s_turu).d
+                CountBlockedSlotsForBranch = toplamAralk
+                Exit For
+            End If
+        Next
+    End Function
+    ''' <summary>
+    ''' Counts the one-hour lessons among seven hours from the start of s_gn's group. If
+    ''' FindGroupIndex returns 2, slots 20 to 26 are checked.
+    ''' </summary>
+    Public Function CountSingleSlotsOnDay(sbgr As Int32, s_gn As Int32) As Int32
+        Counter12 = 0
+
+        Dim j As Integer
+        Dim k As Integer
+        j = ScheduleData.FindGroupIndex(s_gn) * 10
+        For k = j To j + 6
+
+            If ScheduleData.LessonDays(sbgr).x(k) = 1 Then
+                Counter12 = Counter12 + 1
+            End If
+
+        Next k
+        CountSingleSlotsOnDay = Counter12
+    End Function
+    Public Function AverageSingleSlots(sbgr As Int32) As Int32
+        Dim i As Int32
+        Dim j As Int32
+        For i = 0 To ScheduleData.Plan.g - 1
+            For j = 0 To ScheduleData.DayGroups(i).g(ScheduleData.LessonDays(sbgr).e - ScheduleData.Plan.r) - 1
+                If ScheduleData.DayGroups(i).h(ScheduleData.LessonDays(sbgr).e - ScheduleData.Plan.r).bpq(j) = 1 Then
+                    Counter12 = Counter12 + 1
+                End If
+            Next
+        Next
+        ' The division is done in floating point and then rounded on return. 13 single hours give
+        ' 2.6, returned as 3.
+        AverageSingleSlots = Counter12 / 5
+    End Function
+    Public Sub ColorScheduleRow(sbgr As Int32)
+        Dim Ul_i As Int32
+        Dim Ul_j As Int32
+        Dim Ul_IscByt As Int32 = 0
+        For Ul_j = 0 To 49
+            ScheduleData.LessonDays(sbgr).ad(Ul_j) = False
+            ScheduleData.LessonDays(sbgr).ac(Ul_j) = -1
+        Next
+        For Ul_i = 0 To 49
+            Ul_IscByt = 0
+            For Ul_j = 0 To 49
+                If ScheduleData.LessonDays(sbgr).ad(Ul_j) = False Then
+                    If ScheduleData.LessonDays(sbgr).ab(Ul_j) > Ul_IscByt Then
+                        Ul_IscByt = Ul_j
+                    End If
+                End If
+            Next
+            If Ul_IscByt <> -1 Then
+                ScheduleData.LessonDays(sbgr).ac(Ul_IscByt) = Ul_i
+                ScheduleData.LessonDays(sbgr).ad(Ul_IscByt) = True
+                ' When the ranked hour starts a two-hour block, its second hour gets the same rank
+                ' and is marked done.
+                If ScheduleData.LessonDays(sbgr).x(Ul_IscByt) = 2 Then
+                    If ScheduleData.LessonDays(sbgr).bpw(Ul_IscByt) = True Then
+                        ScheduleData.LessonDays(sbgr).ac(Ul_IscByt + 1) = Ul_i
+                        ScheduleData.LessonDays(sbgr).ad(Ul_IscByt + 1) = True
+                    End If
+                End If
+            End If
+        Next
+        ' The grid column is the branch index plus 2, and the row is the slot plus 1, leaving room
+        ' for the leading column and row.
+        ScheduleGrid.Col = sbgr + 2
+        ScheduleGrid.ColSel = 1
+        For Ul_j = 0 To 49
+            ScheduleGrid.Row = Ul_j + 1
+            ScheduleGrid.RowSel = 1
+            If ScheduleData.LessonDays(sbgr).ac(Ul_j) <> -1 Then
+                ' Rank 10 gives RGB(60, 195, 0). Lower ranks are greener.
+                ScheduleGrid.CellBackColor = System.Drawing.ColorTranslator.FromOle(RGB(ScheduleData.LessonDays(sbgr).ac(Ul_j) * 6, 255 - ScheduleData.LessonDays(sbgr).ac(Ul_j) * 6, 0))
+            End If
+        Next
+    End Sub
+    ''' <summary>
+    ''' Ranks the hours of column Ul_sbgr by the a values in UlayakKisiti. Each round takes the
+    ''' highest a among entries not yet taken. Every entry with that a and with c set gets the
+    ''' round's number, so tied entries share a rank.
+    ''' </summary>
+    Public Sub ColorRankedRows(Ul_sbgr As Int32, ByRef UlayakKisiti As ScheduleData.RecordBatch, ts As Int16)
+
+        ' Redraw stays off while many cells change, so the grid repaints once when it is turned
+        ' back on.
+        TimetableForm.Instance.ScheduleGrid.Redraw = False
+
+        Dim Ul_i As Int32
+        Dim Ul_m As Int32
+        Dim Ul_j As Int32
+        Dim ul_degs25 As ScheduleData.RecordBatch
+        Dim Ul_IscByt_2 As Int32
+
+        ul_degs25.Initialize()
+        For Ul_j = 0 To 49
+            ScheduleData.LessonDays(Ul_sbgr).ad(Ul_j) = False
+            ' -31941 marks an hour with no rank, and those cells keep their colour.
+            ScheduleData.LessonDays(Ul_sbgr).ac(Ul_j) = -31941
+        Next
+        For Ul_i = 0 To 49
+            For Ul_j = 0 To 49
+                ' The scratch marks are cleared each round, so only this round's tied entries are
+                ' copied.
+                ul_degs25.Entries(Ul_j).b = False
+            Next
+            If UlayakKisiti.Entries(Ul_i).c = True Then
+                ' Any a value above -30000 can win the round.
+                Ul_IscByt_2 = -30000
+                Ul_m = -1
+                For Ul_j = 0 To 49
+                    If UlayakKisiti.Entries(Ul_j).b = False Then
+                        If UlayakKisiti.Entries(Ul_j).a > Ul_IscByt_2 Then
+                            Ul_m = Ul_j
+                            Ul_IscByt_2 = UlayakKisiti.Entries(Ul_j).a
+                        End If
+                    End If
+                Next
+            End If
+            For Ul_j = 0 To 49
+                If UlayakKisiti.Entries(Ul_j).a = Ul_IscByt_2 And UlayakKisiti.Entries(Ul_j).c = True Then
+                    ul_degs25.Entries(Ul_j).b = True
+                End If
+            Next
+            If Ul_m <> -1 Then
+                For Ul_j = 0 To 49
+                    If ul_degs25.Entries(Ul_j).b = True Then
+                        ' UlayakKisiti is ByRef, so the b flags set here stay set in the caller's
+                        ' batch and those entries are skipped in later rounds.
+                        UlayakKisiti.Entries(Ul_j).b = True
+                        ScheduleData.LessonDays(Ul_sbgr).ac(Ul_j) = Ul_i
+                        ScheduleData.LessonDays(Ul_sbgr).ad(Ul_j) = True
+                    End If
+                Next
+            End If
+
+        Next
+        ScheduleGrid.Refresh()
+        ScheduleGrid.Col = Ul_sbgr + 2
+        ScheduleGrid.ColSel = 1
+        For Ul_j = 0 To 49
+            ScheduleGrid.Row = Ul_j + 1
+            ScheduleGrid.RowSel = 1
+            If ScheduleData.LessonDays(Ul_sbgr).ac(Ul_j) <> -31941 Then
+                ' ts scales the colour from green toward red. With ts = 5, rank 10 gives RGB(50,
+                ' 205, 0).
+                ScheduleGrid.CellBackColor = System.Drawing.ColorTranslator.FromOle(RGB(ScheduleData.LessonDays(Ul_sbgr).ac(Ul_j) * ts, 255 - ScheduleData.LessonDays(Ul_sbgr).ac(Ul_j) * ts, 0))
+            End If
+        Next
+        TimetableForm.Instance.ScheduleGrid.Redraw = True
+
+    End Sub
+End Class

@@ -1,0 +1,317 @@
+Imports Microsoft.VisualBasic.Compatibility.VB6
+
+Partial Friend Class TimetableForm
+    Inherits Form
+
+    Private Sub ShowClassDetails(sender As Object, e As EventArgs) Handles BranchListView.ItemActivate
+        Dim i As Integer
+        Dim k As Integer
+        k = BranchListView.SelectedItems(0).Index
+        BranchCodeBox.Text = (ScheduleData.LessonDays(k).Code)
+        BranchNameBox.Text = (ScheduleData.LessonDays(k).Name)
+        SelectMatchingItem(BranchComboBox, ScheduleData.LessonDays(k).Grade & ". Sınıf")
+        SelectMatchingItem(AreaBox, ScheduleData.LessonDays(k).Area)
+        AssignmentListView.Items.Clear()
+        Dim ax As String
+        Dim say = 0
+        For i = 0 To ScheduleData.Plan.ClassCount - 1
+            ' The Hours column for a course is its grade minus the plan's first grade. Only
+            ' classes with at least one hour for this course are listed.
+            If (ScheduleData.DayGroups(i).Hours(ScheduleData.LessonDays(k).Grade - ScheduleData.Plan.FirstGrade)) > 0 Then
+                ' The row index comes from say rather than i, so skipped classes leave no gaps in
+                ' the list.
+                AssignmentListView.Items.Add(say + 1)
+                AssignmentListView.Items(say).SubItems.Add(ScheduleData.LessonDays(k).Code)
+                AssignmentListView.Items(say).SubItems.Add(ScheduleData.DayGroups(i).Name)
+                AssignmentListView.Items(say).SubItems.Add(ScheduleData.DayGroups(i).Hours(ScheduleData.LessonDays(k).Grade - ScheduleData.Plan.FirstGrade))
+                ' Only the first assignment of this class that selects course k adds a teacher
+                ' column. If none matches, the row has no teacher cell.
+                For j = 0 To ScheduleData.Plan.AssignmentCount - 1
+                    If ScheduleData.CellStyles(j).ClassName = ScheduleData.DayGroups(i).Name Then
+                        If ScheduleData.CellStyles(j).Selected(k) = True Then
+                            ax = ScheduleData.RoomGrids(ScheduleData.CellStyles(j).TeacherIndex).Name
+                            AssignmentListView.Items(say).SubItems.Add(ax)
+                            Exit For
+                        End If
+                    End If
+                Next j
+                say = say + 1
+            End If
+        Next
+    End Sub
+
+    Private Sub ShowCourseDetails(sender As Object, e As EventArgs) Handles AssignmentList.ItemActivate
+        Dim k As Short
+        Dim asama As Integer
+        k = AssignmentList.SelectedItems(0).Index
+        ' AssignmentList rows are read in CellStyles order, so the selected row index is the
+        ' assignment index.
+        SelectMatchingItem(ClassComboBox, ScheduleData.RoomGrids(ScheduleData.CellStyles(k).TeacherIndex).Name)
+        SelectMatchingItem(CourseComboBox, ScheduleData.DayGroups(ScheduleData.CellStyles(k).ClassIndex).Name)
+        If (ComboBox2.Items.Count <> 0) Then
+            ComboBox2.SelectedIndex = 0
+        End If
+        Dim j As Integer
+        ' SlotList must hold one item per course, in course order, because Selected(j) maps
+        ' directly onto SlotList.Items(j).
+        For j = 0 To ScheduleData.Plan.CourseCount - 1
+            If ScheduleData.CellStyles(k).Selected(j) = True Then
+                SlotList.Items(j).Checked = True
+            Else
+                SlotList.Items(j).Checked = False
+            End If
+        Next
+        Dim i As Integer
+        Dim hocanin_ders_sayisi As Integer
+        For i = 0 To ScheduleData.Plan.AssignmentCount - 1
+            If ScheduleData.CellStyles(i).ClassName = Me.CourseComboBox.SelectedItem Then
+                hocanin_ders_sayisi = hocanin_ders_sayisi + ScheduleData.CellStyles(i).Hours
+            End If
+        Next i
+        Dim toplam_kapasite As Integer
+        Dim a As Integer
+        Dim b As Short
+        For a = 0 To ScheduleData.Plan.ClassCount - 1
+            For b = 0 To ScheduleData.Plan.CourseCount - 1
+                If ScheduleData.DayGroups(a).Name = Me.CourseComboBox.SelectedItem Then
+                    toplam_kapasite = toplam_kapasite + ScheduleData.DayGroups(a).Hours(ScheduleData.LessonDays(b).Grade - ScheduleData.Plan.FirstGrade)
+                End If
+            Next b
+        Next a
+        ' The hours combo is rebuilt with the values 0 to 49 before the assignment's hour count is
+        ' selected in it.
+        ComboBox2.Items.Clear()
+        For i = 0 To 49
+            ComboBox2.Items.Add(i)
+        Next
+        If ComboBox2.Items.Count <> 0 Then
+            SelectMatchingItem(ComboBox2, ScheduleData.CellStyles(AssignmentList.SelectedItems(0).Index).Hours)
+        End If
+        Dim dz As Integer
+        ' The label reads asama after this call. It stays 0 unless CountLessons sets it through a
+        ' ByRef parameter.
+        dz = CountLessons(ScheduleData.CellStyles(AssignmentList.SelectedItems(0).Index).TeacherIndex, asama)
+        Label18.Text = ScheduleData.RoomGrids(ScheduleData.CellStyles(AssignmentList.SelectedItems(0).Index).TeacherIndex).Name & "'a  " & asama & "  dersten toplam  " & dz & " saat atandı. İkili ders öbek sayısı  " & CountOverlappingSlots(ScheduleData.CellStyles(AssignmentList.SelectedItems(0).Index).TeacherIndex)
+    End Sub
+
+    Private Sub ShowTeacherDetails(sender As Object, e As EventArgs) Handles ResultsListView.ItemActivate
+        ' ResultsListView rows are read in RoomGrids order, so the row index is the teacher index.
+        FullNameBox.Text = (ScheduleData.RoomGrids(ResultsListView.SelectedItems(0).Index).Name)
+        ClassNameBox.Text = (ScheduleData.RoomGrids(ResultsListView.SelectedItems(0).Index).Code)
+        AreaCombo.Text = (ScheduleData.RoomGrids(ResultsListView.SelectedItems(0).Index).Area)
+        SelectMatchingItem(MaxCourseCombo, ScheduleData.RoomGrids(ResultsListView.SelectedItems(0).Index).MaxCount)
+    End Sub
+
+    Private Sub SetCommentSubject(sender As Object, e As EventArgs) Handles CommenterTitleBox.TextChanged
+        CommenterTitleBox.Text = ScheduleData.SlotLabels(2)
+    End Sub
+
+    Private Sub HandleUnusedClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    ''' <summary>
+    ''' The name, surname and comment fields are checked in that order, and focus moves to the first
+    ''' empty one. Whitespace-only text passes these checks.
+    ''' </summary>
+    Private Sub SubmitComment(sender As Object, e As EventArgs) Handles SendCommentButton.Click
+        If CommenterNameBox.Text <> "" Then
+            If CommenterSurnameBox.Text <> "" Then
+                If CommentTextBox.Text <> "" Then
+                    Try
+                        ' These ids must exist in the page loaded in CommentBrowser.
+                        ' GetElementById returns Nothing for a missing id, and the resulting
+                        ' exception lands in the Catch below.
+                        CommentBrowser.Document.GetElementById("TextBox1").InnerText = CommenterNameBox.Text
+                        CommentBrowser.Document.GetElementById("TextBox2").InnerText = CommenterSurnameBox.Text
+                        CommentBrowser.Document.GetElementById("TextBox3").InnerText = CommentTextBox.Text
+                        CommentBrowser.Document.GetElementById("TextBox4").InnerText = ScheduleData.ContactCache.Sender
+                        ' The page receives the term, department, class name and department number
+                        ' as one space-separated line.
+                        CommentBrowser.Document.GetElementById("TextBox5").InnerText = ScheduleData.Plan.Term & " " & ScheduleData.Plan.Department & " " & ScheduleData.Plan.ClassName & " ( " & ScheduleData.Plan.DepartmentNumber & " )"
+                        CommentBrowser.Document.GetElementById("Button1").InvokeMember("Click")
+                        ' The inputs are cleared only after the page's button has been clicked
+                        ' without error. After a failure, the typed text stays for another
+                        ' attempt.
+                        CommenterNameBox.Text = ""
+                        CommenterSurnameBox.Text = ""
+                        CommentTextBox.Text = ""
+                        MsgBox("Yorumunuz kaydedildi. Onaylandıktan sonra yayınlanacaktır.")
+                    Catch ex As Exception
+                        MsgBox("Görüşünüz bir sorun nedeniyle kaydedilemedi. Tekrar deneyiniz.")
+                    End Try
+                Else
+                    MsgBox("Lütfen görüşünüzü yazınız.")
+                    CommentTextBox.Focus()
+                End If
+            Else
+                MsgBox("Lütfen soyadınızı yazınız.")
+                CommenterSurnameBox.Focus()
+            End If
+        Else
+            MsgBox("Lütfen adınızı yazınız.")
+            CommenterNameBox.Focus()
+        End If
+    End Sub
+
+    Private Sub OnResizeEvent(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnPaintEvent(sender As Object, e As EventArgs) Handles FilterComboBox.SelectedIndexChanged
+
+    End Sub
+
+    Private Sub OnLoadEvent(sender As Object, e As EventArgs)
+
+    End Sub
+
+    ''' <summary>
+    ''' The comment returned is set only for the first course whose assigned hours exceed its open
+    ''' slots. When every course fits, it is never assigned and the function returns Nothing.
+    ''' </summary>
+    Private Sub OnShownEvent(sender As Object, e As EventArgs) Handles FilterComboBox.TextChanged
+
+    End Sub
+
+    Private Sub OnClosingEvent(sender As Object, e As EventArgs)
+
+    End Sub
+
+    ''' <summary>
+    ''' A count of 0 returns an empty string.
+    ''' </summary>
+    Private Function FormatDuration(ByVal a As Integer) As String
+        Dim saat, dakika, saniye As Short
+        Dim kelime As String
+        kelime = ""
+        ' The count splits into hours, minutes and seconds. For example, 3725 becomes 1 saat, 2
+        ' dakika, 5 saniye.
+        saat = Int(a / 3600)
+        If a < 3600 Then
+            saat = 0
+            dakika = Int(a / 60)
+        Else
+            dakika = Int((a - (saat * 3600)) / 60)
+        End If
+        If a < 60 Then
+            dakika = 0
+            saniye = a
+        Else
+            If saat > 0 Then
+                saniye = a - (saat * 3600) - (dakika * 60)
+            Else
+                saniye = a - (dakika * 60)
+            End If
+        End If
+        ' Each part is appended only when it is nonzero, and each keeps its trailing separator. So
+        ' 3600 gives "1 saat, " with no minutes or seconds.
+        If saat > 0 Then
+            kelime = saat & " saat, "
+        End If
+        If dakika > 0 Then
+            kelime = kelime & dakika & " dakika, "
+        End If
+        If saniye <> 0 Then
+            kelime = kelime & saniye & " saniye "
+        End If
+        Return kelime
+    End Function
+
+    ''' <summary>
+    ''' The same split as FormatDuration, padded as hh:mm:ss. For example, 3725 gives "01:02:05".
+    ''' Hours do not wrap at 24, so 90000 gives "25:00:00".
+    ''' </summary>
+    Private Function FormatClock(ByVal a As Integer) As String
+        Dim saat, dakika, saniye As Short
+        Dim kelime As String
+        kelime = ""
+        saat = Int(a / 3600)
+        If a < 3600 Then
+            saat = 0
+            dakika = Int(a / 60)
+        Else
+            dakika = Int((a - (saat * 3600)) / 60)
+        End If
+        If a < 60 Then
+            dakika = 0
+            saniye = a
+        Else
+            If saat > 0 Then
+                saniye = a - (saat * 3600) - (dakika * 60)
+            Else
+                saniye = a - (dakika * 60)
+            End If
+        End If
+        Dim ad1, ad3, ad5 As String
+        ' Str puts a leading space before positive numbers, and LTrim removes it before padding.
+        ad1 = LTrim(Str(saat))
+        ad3 = LTrim(Str(dakika))
+        ad5 = LTrim(Str(saniye))
+        If saat < 10 Then
+            ad1 = "0" & LTrim(Str(saat))
+        End If
+        If dakika < 10 Then
+            ad3 = "0" & LTrim(Str(dakika))
+        End If
+        If saniye < 10 Then
+            ad5 = "0" & LTrim(Str(saniye))
+        End If
+        kelime = ad1 & ":" & ad3 & ":" & ad5
+        Return kelime
+    End Function
+
+    Private Sub RetryCounterIncrement()
+        Try
+            ScheduleData.LastTickCount = ScheduleData.LastTickCount + 1
+            Call RunAndExit()
+        Catch ex As Exception
+            MsgBox("123")
+        End Try
+    End Sub
+
+    Private Sub RunAndExit()
+        Try
+            ScheduleData.LastTickCount = ScheduleData.LastTickCount + 1
+            Call RetryCounterIncrement()
+        Catch ex As Exception
+            MsgBox("123")
+        End Try
+        ScheduleData.LastTickCount = 0
+        Call RetryCounterIncrement()
+        End
+    End Sub
+
+    Private Function ValidateAssignments() As String
+        Dim hocaninbolamk As Integer
+        Dim i, k As Integer
+        Dim kelimece As String
+        For i = 0 To ScheduleData.Plan.CourseCount - 1
+            k = 0
+            hocaninbolamk = 0
+            For j = 0 To ScheduleData.Plan.ClassCount - 1
+                ' This adds up the hours every class needs for course i, using the same grade
+                ' offset as the class details list.
+                k = k + ScheduleData.DayGroups(j).Hours(ScheduleData.LessonDays(i).Grade - ScheduleData.Plan.FirstGrade)
+            Next
+            ' Only slots marked open for this course count toward the number of hours it can take.
+            For z = 0 To ScheduleData.RoomInfo.SlotCount - 1
+                If ScheduleData.LessonDays(i).OpenSlots(z) Then
+                    hocaninbolamk = hocaninbolamk + 1
+                End If
+            Next z
+            If k > hocaninbolamk Then
+                kelimece = ScheduleData.LessonDays(i).Code & "  şubesine açık saat sayısından daha fazla ders atanmış."
+                Exit For
+            End If
+        Next i
+        Return kelimece
+    End Function
+
+    Private Sub ShowMessage(fır As String)
+        ' The report text is set before the form is shown, so the form opens with the message
+        ' already in place.
+        OptionsForm.ReportForm.ReportTextBox.Text = fır
+        ShowForm(OptionsForm.ReportForm, 1, Nothing)
+    End Sub
+End Class

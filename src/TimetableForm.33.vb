@@ -1,0 +1,629 @@
+Partial Friend Class TimetableForm
+    Inherits Form
+
+    Private Sub RunDistribution(ByVal a As Boolean, ByVal b As String)
+
+        Dim i, j As Integer
+        Dim k As Integer
+        Dim grp As Short
+        Dim tmp As Long
+        Dim tmp1, tmp2, tmp3, tmp4, tmp5, tmp6 As Integer
+        Dim brz As Integer
+        Dim brq As Boolean
+        Dim m, n, sayac As Integer
+        Dim sb As Integer
+        Dim sinir As Integer
+        Dim bry As String
+        Dim brt As Integer = 0
+        Dim bru As Integer = 0
+        Dim brv, brw As Boolean
+        Dim brx As Short = 0
+        Dim ok As MsgBoxResult
+        Dim uc As Integer
+        Dim p, o As Integer
+        Dim ilkDers, ilkP As Integer
+        Dim cevap As Short
+        Dim m2 As Long
+        Dim x3, x4, oran As Integer
+        Dim y3, z9 As Integer
+        Dim y4, yz As Short
+        Dim yw As Integer
+        Dim xz3 As Integer
+        Dim refSayi As Integer
+        Dim kotaA, kotaB As Integer
+        Dim uhl, uhx, sira As Single
+        Dim sonuc As Boolean
+        Dim brs As Boolean
+
+        g.HasChanges = False
+        g.TitleText = GenerateRandomCode(1) & ".txt"
+
+        Counter9 = 0
+        g.IsReadOnly = False
+
+        Counter10 = 0
+        Counter11 = 0
+        Flag13 = False
+        Flag14 = False
+        n = 0
+
+        brs = g.IsLoaded
+        If brs = True Then
+            'en az birinin atanmış olması lazım
+            brt = 0
+            bru = 0
+            Counter20 = 0
+            brx = 0
+            bry = "Bilinmeyen sebepten."
+            brv = True
+            brw = True
+            Counter15 = 0
+            Counter5 = 0
+            Counter2 = 33333
+            Flag7 = False
+            Flag8 = False
+            Flag6 = False
+            Flag25 = AutoSaveCheckBox2.Checked
+            Flag24 = CheckBox1.Checked
+            g.IsDirty = OptionCheckBox5.Checked
+
+            If g.Plan.e Then
+                If Not (g.IsPrinting = False Or a = False) Then
+                    GoTo kk8
+                End If
+kk3:
+                If Flag2 = False Then
+                    'Çıkış oluşuyor
+                    ok = MsgBox("Atanmamış dersler bulunmaktadır. (Atanmamış derslere Dağılım Dengesi sekmesinden bakılabilir.) Yine de devam etmek istiyor musunuz?", MsgBoxStyle.YesNo)
+                    If ok = MsgBoxResult.No Then
+                        GoTo kk4
+                    End If
+                End If
+                'İkili ders öbeklerinde kısıtlama var mı kontrol edildi
+                For tmp3 = 0 To g.Plan.d - 1
+                    If CountDoubleHours(tmp3) > CountAdjacentSlots(tmp3) Then
+                        MsgBox(g.LessonDays(tmp3).c & " şubesinin ikili ders öbekleri alanlarında daralma bulunmakta. Bu şubenin açık-kapalı saatlerini kontrol ediniz")
+                        GoTo kk4
+                    End If
+                Next
+                'Atanan öğretmenlerde sorun yok mu kontrol edildi
+                For tmp3 = 0 To g.Plan.f - 1
+                    tmp6 = CountLessons(tmp3, 1)
+                    tmp4 = CountBlockedSlotsForBranch(tmp3)
+                    If tmp6 > tmp4 Then
+                        MsgBox(g.RoomGrids(tmp3).d & "  öğretmenine açık saat sayısından daha fazla ders atanmış. Bu öğretmenin açık-kapalı saatlerini kontrol ediniz.")
+                        GoTo kk4
+                    End If
+                Next
+
+                'Atanan şubelerde sorun yok mu kontrol edildi
+                For tmp2 = 0 To g.Plan.d - 1
+                    tmp6 = 0
+                    For tmp5 = 0 To g.Plan.g - 1
+                        tmp6 = tmp6 + g.DayGroups(tmp5).f(g.LessonDays(tmp2).e - g.Plan.r)
+                    Next
+                    tmp4 = 0
+                    For tmp5 = 0 To g.RoomInfo.d - 1
+                        If g.LessonDays(tmp2).w(tmp5) Then
+                            tmp4 = tmp4 + 1
+                        End If
+                    Next
+                    If tmp6 > tmp4 Then
+                        MsgBox(g.LessonDays(tmp2).c & "  şubesine açık saat sayısından daha fazla ders atanmış.")
+                        GoTo kk4
+                    End If
+                Next
+
+                Randomize()
+                Counter8 = 40
+                Counter17 = 350
+
+                sinir = 300000
+
+                If b = "main" Then
+                    g.DefaultSpan = 10000
+                    My.Forms.x.dn.Enabled = True
+                    My.Forms.x.df.Enabled = True
+                End If
+
+                brq = False
+
+                g.IsEditing = AutoSaveCheckBox.Checked
+                Flag9 = True
+                Flag10 = True
+                Flag11 = False
+                Flag12 = False
+                g.IsEditing = False
+
+                Counter29 = 2 'ikili ders tutma önemli (her seferinde kazandıracak)
+                Counter28 = 7 'kontrolde gerçek değeri göstermez 10 iken
+                Counter30 = 0
+                Counter27 = 12
+                Counter26 = 8
+                Counter32 = 12
+                AreaCombo.Text = Counter32
+                Counter25 = 1
+                Counter33 = 0
+                Counter24 = 6
+                Counter34 = 9
+                Counter23 = 18
+                Counter22 = 3
+
+                InputTextBox1.Text = Counter29
+                InputTextBox2.Text = Counter28
+                InputTextBox3.Text = Counter30
+                InputTextBox4.Text = Counter27
+                InputTextBox5.Text = Counter31
+                InputTextBox6.Text = Counter26
+                InputTextBox7.Text = Counter32
+                InputTextBox8.Text = Counter23
+
+                For grp = 0 To g.Plan.g - 1
+                    For tmp1 = 0 To 3
+                        For tmp = 0 To g.DayGroups(grp).g(tmp1) - 1
+                            If g.DayGroups(grp).h(tmp1).bpq(tmp) = 2 Then
+                                For sb = 0 To g.Plan.d - 1
+                                    If g.LessonDays(sb).e - g.Plan.r = tmp1 Then
+                                        g.LessonDays(sb).f = g.LessonDays(sb).f + 1
+                                    End If
+                                Next sb
+                            End If
+                        Next tmp
+                    Next tmp1
+                Next grp
+
+                Counter35 = 0
+                Counter35 = Counter35 + Counter29 * 5
+                Counter35 = Counter35 + Counter28 * 50
+                Counter35 = Counter35 - Counter30 * 1
+                Counter35 = Counter35 + Counter27 * 2
+                Counter35 = Counter35 + Counter26 * 10
+                Counter35 = Counter35 + Counter32 * 15
+                Counter35 = Counter35 - Counter24 * 1
+                Counter35 = Counter35 - 1 * Counter34
+                Counter35 = Counter35 + Counter23 * 15
+                Counter35 = Counter35 + Counter22 * 50
+                'Öğretmenleri eşitlemek için yaptık
+                Counter21 = 0
+                Counter21 = Counter21 - Counter29 * 5
+                Counter21 = Counter21 + Counter28 * 1
+                Counter21 = Counter21 + Counter30 * 1
+                For sayac = 1 To 5
+                    Counter21 = Counter21 + Counter27 * 1
+                Next sayac
+                Counter21 = Counter21 + Counter26 * 1
+                Counter21 = Counter21 + Counter32 * 1
+                Counter21 = Counter21 - 350
+                Counter21 = Counter21 - Counter34 * Counter34
+                Counter21 = Counter21 + Counter23 * 0
+                Counter21 = Int(Counter21 / Counter25)
+
+                Offset2 = 0
+
+                If ValidateTeacherHours() Then
+                    If ValidateBranchHours() Then
+                        If IsAlwaysValid() Then
+                            If ConfirmOverloadedHours() Then
+                                If ValidateCourseOverlaps() Then
+                                    If ValidateWeeklyHours() Then
+                                        If ValidateDoubleLessons() Then
+                                            ClearUnlockedCells()
+                                            IncludeTeachersCheckBox.Checked = True
+                                            For k = 0 To g.Plan.d - 1
+                                                tmp6 = 0
+                                                For tmp5 = 0 To g.Plan.g - 1
+                                                    tmp6 = tmp6 + g.DayGroups(tmp5).f(g.LessonDays(k).e - g.Plan.r)
+                                                Next
+                                                tmp4 = 0
+                                                For tmp5 = 0 To g.RoomInfo.d - 1
+                                                    If g.LessonDays(k).w(tmp5) Then
+                                                        tmp4 = tmp4 + 1
+                                                    End If
+                                                Next
+                                                If tmp6 > tmp4 Then
+                                                    MsgBox(g.LessonDays(k).c & "  şubesinin ders sayisi ile acik ders sayisi esit değil")
+                                                    GoTo kk4
+                                                End If
+                                            Next
+
+                                            StartDistribution()
+                                            Flag5 = False
+                                            Flag20 = True
+                                            Flag26 = False
+                                            Flag21 = False
+                                            Flag22 = False
+                                            Flag23 = True
+                                            Offset3 = 0
+                                            Flag15 = True
+                                            Flag16 = True
+                                            Flag17 = True
+                                            Flag18 = True
+                                            Flag19 = True
+                                            Flag28 = True
+                                            ilkDers = 0
+                                            ilkP = 3
+                                            j = 0
+                                            m = Counter35
+                                            i = 0
+
+                                            Offset3 = Offset3 + 1
+
+                                            AssignmentProgress.Value = 0
+
+                                            If Flag26 = True Then GoTo kk4
+                                            System.Windows.Forms.Application.DoEvents()
+                                            If Flag26 = True Then GoTo kk4
+kk1:
+                                            If brz > brt Then
+                                                brt = brz
+                                                ExportOptions1.a = g.RoomGrids(g.CellStyles(k).e).d
+                                                ExportOptions1.c = g.DayGroups(g.CellStyles(k).g).d
+                                                ExportOptions1.b = g.LessonDays(uc).c
+                                                ExportOptions1.d = p
+                                            End If
+                                            brz = 0
+                                            Counter19 = 0
+                                            ResetTimetable(False, "")
+                                            Counter20 = Counter20 + 1
+                                            AttemptsLabel.Text = Counter20 & ".  deneme"
+
+                                            uhl = 0.0#
+                                            Values1(Counter20) = brt
+                                            If brt > bru Then
+                                                bru = brt
+                                                SubtitleLabel.Text = bru
+                                            End If
+                                            brt = 0
+                                            For sira = 1 To Counter20
+                                                uhl = uhl + Values1(sira)
+                                            Next
+                                            If Counter20 - 1 Then
+                                                uhx = uhl / (Counter20 - 1)
+                                            End If
+                                            PendingCountLabel.Text = uhx 'ortalama
+
+                                            Counter19 = Counter19 + 1
+
+                                            If Flag26 Then GoTo kk4
+                                            System.Windows.Forms.Application.DoEvents()
+                                            If Flag26 Then GoTo kk4
+
+                                            Counter1 = m
+                                            If brv Then
+                                                tmp = m
+                                                g.CurrentSemester = "Hazırlanılıyor..."
+                                                InfoLabel1.Text = "Hazırlanılıyor..."
+                                                brv = False
+                                            Else
+                                                tmp = brx
+                                            End If
+
+                                            Do
+                                                If Flag26 Then GoTo kk4
+                                                System.Windows.Forms.Application.DoEvents()
+                                                If Flag26 Then GoTo kk4
+
+                                                k = ilkDers
+                                                Do
+                                                    If Flag26 Then GoTo kk4
+                                                    System.Windows.Forms.Application.DoEvents()
+                                                    If Flag26 Then GoTo kk4
+
+                                                    If g.CellStyles(k).o = False Then
+                                                        uc = i
+                                                        Do
+                                                            If Flag26 Then GoTo kk4
+                                                            System.Windows.Forms.Application.DoEvents()
+                                                            If Flag26 Then GoTo kk4
+
+                                                            If g.CheckQuota(kotaA, kotaB, uc, g.CellStyles(k).g, g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(o), bry) = False Then
+                                                                If g.CellStyles(k).n(uc) = True Then
+
+                                                                    p = ilkP
+                                                                    Do
+                                                                        If Flag26 Then GoTo kk4
+                                                                        System.Windows.Forms.Application.DoEvents()
+                                                                        If Flag26 Then GoTo kk4
+
+                                                                        o = j
+                                                                        Do
+                                                                            If Flag26 Then GoTo kk4
+                                                                            System.Windows.Forms.Application.DoEvents()
+                                                                            If Flag26 Then GoTo kk4
+
+                                                                            If Flag16 = False Then
+                                                                                cevap = MsgBox("kp   : " & p & "   k3 :  " & o & "   saatler(k3) :  " & g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(o), MsgBoxStyle.YesNo)
+                                                                            End If
+                                                                            If cevap = vbYes Then Flag16 = True
+
+                                                                            If Flag15 = False Then
+                                                                                cevap = MsgBox(" saatler(k3)   " & g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(o) & "  şubeler_k1).hangi_5678-5  " & (g.LessonDays(uc).e - g.Plan.r) & "  şubeler_k1).subenin_adi_zxc  " & g.LessonDays(uc).c, MsgBoxStyle.YesNo)
+                                                                            End If
+                                                                            If cevap = vbYes Then Flag15 = True
+
+                                                                            If g.RoomGrids(g.CellStyles(k).e).d = "Ayşe KARA" Then
+                                                                                Counter6 = Counter7
+                                                                            End If
+
+                                                                            m2 = 0
+
+                                                                            x4 = CountAdjacentBranchSlots(g.CellStyles(k).e)
+                                                                            x3 = CountOverlappingSlots(g.CellStyles(k).e)
+                                                                            If x3 = 0 Then
+                                                                                m2 = m2 - Counter30 * x4 / 1 - Counter30
+                                                                            Else
+                                                                                m2 = m2 - (Counter30 * x4) / x3
+                                                                            End If
+                                                                            m2 = m2 + Counter29 * g.DayGroups(g.CellStyles(k).g).g(g.LessonDays(uc).e - g.Plan.r)
+                                                                            m2 = m2 + Counter28 * GetTotalHours(k)
+                                                                            oran = CountBlockedSlotsForBranch(g.CellStyles(k).e) / GetTotalHours(k)
+                                                                            m2 = m2 - Counter30 * oran
+
+                                                                            y4 = 0
+                                                                            For yz = 0 To g.DayGroups(g.CellStyles(k).g).g(g.LessonDays(uc).e - g.Plan.r) - 1
+                                                                                If g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(yz) = 2 Then
+                                                                                    y4 = y4 + 1
+                                                                                End If
+                                                                            Next
+
+                                                                            m2 = m2 + Counter27 * y4
+
+                                                                            m2 = m2 + Counter27 * g.DayGroups(g.CellStyles(k).g).f(g.LessonDays(uc).e - g.Plan.r) / g.DayGroups(g.CellStyles(k).g).g(g.LessonDays(uc).e - g.Plan.r)
+                                                                            m2 = m2 + Counter26 * g.DayGroups(g.CellStyles(k).g).f(g.LessonDays(uc).e - g.Plan.r)
+                                                                            m2 = m2 + Counter32 * CountOverlappingSlots(g.CellStyles(k).e)
+
+                                                                            z9 = 0
+                                                                            For yw = 0 To g.RoomInfo.d - 1
+                                                                                If g.RoomGrids(g.CellStyles(k).e).n(yw) Then
+                                                                                    z9 = z9 + 1
+                                                                                End If
+                                                                            Next
+                                                                            m2 = m2 - Counter24 * (z9 / CountLessons(g.CellStyles(k).e, refSayi))
+                                                                            m2 = m2 + CountDoubleHoursByte(uc) * Counter23
+                                                                            m2 = m2 + Counter22 * g.CellStyles(k).h
+                                                                            m2 = Int(m2 / Counter25)
+
+                                                                            y3 = 0
+                                                                            For yw = 0 To g.RoomInfo.d - 1
+                                                                                If g.LessonDays(uc).w(yw) Then
+                                                                                    y3 = y3 + 1
+                                                                                End If
+                                                                            Next
+
+                                                                            If g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(o) = 1 Then
+                                                                                m2 = m2 - y3 * Counter34
+                                                                            End If
+                                                                            If g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(o) = 2 Then
+                                                                                m2 = m2 - (y3 * Counter34 / 2)
+                                                                            End If
+
+                                                                            If m2 = tmp And g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(o) = p Then
+
+                                                                                InfoLabel1.Text = g.RoomGrids(g.CellStyles(k).e).d & "  " & g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(o) & " saat " & g.DayGroups(g.CellStyles(k).g).d & " " & g.LessonDays(uc).c & " şubesine atanıyor."
+                                                                                If brw = True Then
+                                                                                    brw = False
+
+                                                                                    g.CurrentSemester = "Dağıtılıyor..."
+                                                                                    InfoLabel1.Text = "Dağıtılıyor..."
+                                                                                    brx = m2 + 1
+                                                                                End If
+
+                                                                                brz = brz + 1
+
+                                                                                AssignmentProgress.Value = brz
+                                                                                If Flag26 Then GoTo kk4
+
+                                                                                g.ClassRows(brz).t = False
+                                                                                g.ClassRows(brz).u = False
+                                                                                For xz3 = 0 To 49
+                                                                                    g.ClassRows(brz).m(xz3) = False
+                                                                                Next xz3
+                                                                                DetailLabel.Text = brz
+                                                                                If OverrideCheckBox.CheckState = CheckState.Checked Then
+                                                                                    g.RenderGrid(2, "poıuvbn")
+                                                                                End If
+
+                                                                                If g.CellStyles(k).i < g.CellStyles(k).h Then
+                                                                                    If g.CheckQuota(kotaA, kotaB, uc, g.CellStyles(k).g, g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(o), bry) = False Then
+
+                                                                                        Select Case g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(o)
+
+                                                                                            Case 1
+
+                                                                                                If TryPlaceLesson(k, uc, brz, "Command12_Click") Then
+                                                                                                    If g.HasChanges Then WriteLine(112, "JAM______1111111 " & Counter9)
+                                                                                                Else
+                                                                                                    If Flag26 Then GoTo kk4
+                                                                                                    If brz > sinir Then
+                                                                                                        g.RenderGrid(2, "hghgdshgbv")
+                                                                                                        MsgBox(g.LessonDays(uc).c & "  " & g.RoomGrids(g.CellStyles(k).e).d & "  " & g.CellStyles(k).f & "  yerleştirilemedi devam_etttt3 Case 1")
+                                                                                                    End If
+                                                                                                    GoTo kk1
+                                                                                                End If
+
+                                                                                            Case 2
+
+                                                                                                Counter13 = uc
+                                                                                                Counter12 = k
+                                                                                                _pendingMode = 2
+
+                                                                                                If ResolveCaseTwo(uc, k, brz, "#motor") Then
+                                                                                                    If g.HasChanges Then WriteLine(112, "JAM______2222222 " & Counter9)
+                                                                                                Else
+                                                                                                    If Flag26 Then GoTo kk4
+                                                                                                    If brz > sinir Then
+                                                                                                        g.RenderGrid(2, "oosghagds")
+                                                                                                        MsgBox(g.LessonDays(Counter13).c & "  " & g.RoomGrids(g.CellStyles(Counter12).e).d & "  yerleştirilemedi devam_etttt3 Case" & _pendingMode)
+                                                                                                    End If
+                                                                                                    GoTo kk1
+                                                                                                End If
+                                                                                        End Select
+                                                                                    End If
+                                                                                End If
+
+                                                                            End If
+
+                                                                            o = o + 1
+                                                                            If o > g.DayGroups(g.CellStyles(k).g).g(g.LessonDays(uc).e - g.Plan.r) + 1 Then
+                                                                                j = 0
+                                                                                Exit Do
+                                                                            End If
+                                                                        Loop
+                                                                        p = p - 1
+                                                                        If p = 0 Then
+                                                                            ilkP = 2
+                                                                            Exit Do
+                                                                        End If
+                                                                    Loop
+                                                                End If
+
+                                                                If g.CellStyles(k).i = g.CellStyles(k).h Then
+                                                                    g.CellStyles(k).o = True
+                                                                    Exit Do
+                                                                End If
+                                                            End If
+
+                                                            uc = uc + 1
+                                                            If uc > g.Plan.d - 1 Then
+                                                                i = 0
+                                                                Exit Do
+                                                            End If
+                                                        Loop
+
+                                                        If Flag26 Then GoTo kk4
+                                                        System.Windows.Forms.Application.DoEvents()
+                                                        If Flag26 Then GoTo kk4
+
+                                                        If g.CellStyles(k).i = g.CellStyles(k).h Then
+                                                            g.CellStyles(k).o = True
+                                                        End If
+                                                    End If
+
+                                                    k = k + 1
+                                                    If k > g.Plan.e - 1 Then
+                                                        ilkDers = 0
+                                                        Exit Do
+                                                    End If
+                                                    If Flag26 Then GoTo kk4
+                                                    If Flag27 Then
+                                                        Flag27 = False
+                                                        If ActionButton.Text = "Durdur" Then
+                                                            ActionButton.Text = "Durduruluyor..."
+                                                            If g.Plan.ae Then
+                                                                LoadDataFile(False, False)
+                                                                FinishDeployment(False, g.DefaultSpan)
+                                                                ShowMessage("Başarılı en son dağıtım geri yüklendi.")
+                                                                If g.IsReadOnly Then
+                                                                    CheckConflicts(True)
+                                                                    g.IsReadOnly = False
+                                                                End If
+                                                                If g.ShowNotes = False Then GoTo kk4
+                                                                ResumeDeployment(False)
+                                                                Flag26 = False
+                                                                brt = 0
+                                                                ResetTimetable(False, "")
+                                                                tmp = m
+                                                                brz = 0
+                                                            Else
+                                                                ResetTimetable(False, "")
+                                                                CancelDeployment(0, "Button2_Click_ghfgas", False, False)
+                                                            End If
+                                                        End If
+                                                        If g.ShowNotes = False Then
+                                                            Flag26 = True
+                                                            GoTo kk4
+                                                        End If
+                                                    End If
+                                                Loop
+
+                                                If at() Then
+
+                                                    InfoLabel1.Text = "Lütfen bekleyiniz..."
+
+                                                    InfoLabel1.Refresh()
+
+                                                    sonuc = CheckConflicts(False)
+                                                    If sonuc = True Then
+
+                                                        If g.IsDirty = True Then
+                                                            My.Computer.Audio.Play(Application.StartupPath & "\Sounds\zapsplat_multimedia_musical_tone_goodbye_logout_00.wav")
+                                                        End If
+
+                                                        OverrideCheckBox.Checked = True
+                                                        IncludeTeachersCheckBox.Checked = True
+                                                        BranchesCheckBox.Checked = True
+
+                                                    End If
+                                                    g.RenderGrid(2, "dkhfj")
+                                                    ApplyAssignments()
+
+                                                    AppendLog("Program başarıyla oluşturuldu. Veri Dosyası: " & g.FilePath)
+                                                    If brq = True Then
+                                                        ResumeDeployment(False)
+                                                    ElseIf sonuc = True Then
+
+                                                        FinishDeployment(False, CountConflicts())
+
+                                                        MainTabs.SelectTab(0)
+
+                                                        ShowMessage("Dağıtım tamamlandı.")
+
+                                                    End If
+                                                    InfoLabel1.Refresh()
+                                                    FileClose(1)
+
+                                                    If brq = True Then
+                                                        tmp = 2200
+                                                        n = n + 1
+                                                        TitleLabel.Text = n
+                                                        'atanan ders sayısı
+                                                        ResetTimetable(False, "")
+                                                        brz = 0
+                                                    End If
+
+                                                    If g.IsReadOnly = True Then
+                                                        CheckConflicts(True)
+                                                        g.IsReadOnly = False
+                                                    End If
+
+                                                    If brq = False Then
+
+                                                        If g.ShowNotes = False Then GoTo kk4
+
+                                                        ResumeDeployment(False)
+
+                                                        tmp = brx
+                                                        n = n + 1
+                                                        ResetTimetable(False, "")
+                                                        brz = 0
+                                                    End If
+                                                End If
+                                                tmp = tmp - 1
+                                            Loop
+                                        End If
+                                    End If
+                                End If
+                            End If
+                        End If
+                    End If
+                End If
+                GoTo kk9
+kk8:
+                If MsgBox("Dağıtılmış Programınız bulunmaktadır. Yine de devam etmek istiyor musunuz?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                    PendingCountLabel.Text = "0"
+                    SubtitleLabel.Text = "0"
+                    DetailLabel.Text = "0"
+                    GoTo kk3
+                End If
+kk9:
+            Else
+                MsgBox("Ders ataması yapılmadı! Ders Dağılımı sekmesinden ders ataması yapabilirsiniz.")
+            End If
+        Else
+            MsgBox(g.SlotLabels(0))
+        End If
+kk4:
+
+    End Sub
+
+End Class

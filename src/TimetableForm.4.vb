@@ -1,0 +1,364 @@
+Partial Class TimetableForm
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents DetailBox As System.Windows.Forms.TextBox
+
+    Private Sub SaveTeacher(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveTeacherButton.Click
+        If IsLoaded = True Then
+            If CurrentSemester <> "Hazırlanılıyor..." And CurrentSemester <> "Dağıtılıyor..." Then
+                'seçilen öğretmen yeni öğretmen ise yeni kayıt atılacak
+                'eklenmeden önce kontrol yapılacak
+                Dim isDuplicate As Boolean = False
+
+                If FullNameBox.Text = "" Then
+                    MsgBox("Ad ve Soyad girilmedi!")
+                    FullNameBox.Focus()
+                    Exit Sub
+                End If
+
+                If isDuplicate = True Then
+                    MsgBox(FullNameBox.Text & " zaten kayıtlı!")
+                    FullNameBox.SelectionStart = 0
+                    FullNameBox.SelectionLength = Len(FullNameBox.Text)
+                    FullNameBox.Focus()
+                    Exit Sub
+                End If
+
+                If ClassNameBox.Text = "" Then
+                    MsgBox("Öğretmen için Kısa Adı giriniz!")
+                    ClassNameBox.Focus()
+                    Exit Sub
+                End If
+
+                If AreaCombo.Text = "" Then
+                    MsgBox("Alanı giriniz")
+                    AreaCombo.Focus()
+                    Exit Sub
+                End If
+
+                If MaxCourseCombo.Text = "" Then
+                    MsgBox("Alabileceği Maksimum Ders Sayısını giriniz!")
+                    MaxCourseCombo.Focus()
+                    Exit Sub
+                End If
+
+                If IsPrinting = True Then
+                    If MsgBox(SlotLabels(3), MsgBoxStyle.OkCancel) = vbCancel Then
+                        Exit Sub
+                    Else
+                        'çakışanları sil
+                        CancelDeployment(0, "", False, False)
+                    End If
+                End If
+
+                'ilk kayıttaki sayılardan öğretmen sayısını al
+                FileOpen(1, FilePath, OpenMode.Random, OpenAccess.Default, OpenShare.Default, 5000)
+
+                FileGet(1, Record, 1)
+                Plan.TeacherCount = Record.Names(0)
+
+                If Plan.TeacherCount <> 0 Then
+                    ReDim RoomGrids(Plan.TeacherCount - 1)
+                End If
+
+                FilterCombo.Items.Add("Tümü")
+
+                Dim recordNo As Integer = 1
+
+                'dosyada var olan bütün öğretmenleri oku
+                'tek tek ad soyadlarını karşılaştır
+                Do Until EOF(1)
+                    FileGet(1, Record, recordNo)
+                    If Record.Names(41) = "Öğretmen" And Record.Names(42) = "True" Then
+                        If Record.Names(0) = FullNameBox.Text Then 'ad soyad
+                            MsgBox("Bu öğretmen mevcut!")
+                            FileClose(1)
+                            Exit Sub
+                        End If
+                    End If
+                    recordNo = recordNo + 1
+                    isDuplicate = False
+                Loop
+
+                'dosyada var olan bütün öğretmenleri yeniden oku
+                'tek tek kısa adlarını karşılaştır
+                recordNo = 1
+                Do Until EOF(1)
+                    FileGet(1, Record, recordNo)
+                    If Record.Names(41) = "Öğretmen" And Record.Names(42) = "True" Then
+                        If Record.Names(1) = ClassNameBox.Text Then 'kısa ad
+                            MsgBox("Bu kısa ada sahip öğretmen mevcut!")
+                            FileClose(1)
+                            Exit Sub
+                        End If
+                    End If
+                    recordNo = recordNo + 1
+                    isDuplicate = False
+                Loop
+
+                Seek(1, 1)
+                recordNo = 1 'kayıt numarası
+
+                'boş öğretmen kaydını bul ve yeni öğretmeni oraya yaz
+                Do
+                    If EOF(1) Then
+                        MsgBox("Öğretmen sayısı sınırı 100'dür!")
+                        Exit Do
+                    End If
+
+                    FileGet(1, Record, recordNo)
+                    If Record.Names(41) = "Öğretmen" And Record.Names(42) = "False" Then
+                        Record.Names(0) = FullNameBox.Text       'ad soyad
+                        Record.Names(1) = ClassNameBox.Text       'kısakod
+                        Record.Names(2) = AreaCombo.Text       'alan
+                        Record.Names(3) = MaxCourseCombo.SelectedItem      'sayı
+                        Record.Names(42) = True
+                        FilePut(1, Record, recordNo)
+
+                        Record.Names(0) = Plan.TeacherCount + 1
+                        Record.Names(1) = Plan.ResultReport
+                        Record.Names(2) = Plan.DayCount
+                        Record.Names(3) = Plan.AssignmentCount
+                        Record.Names(41) = "Sayılar" 'tipi
+                        Record.Names(42) = True
+                        FilePut(1, Record, 1)
+
+                        Exit Do
+                    End If
+                    recordNo = recordNo + 1
+                    isDuplicate = False
+                Loop
+                FileClose(1)
+
+                FullNameBox.Text = ""
+                ClassNameBox.Text = ""
+                AreaCombo.SelectedIndex = -1
+                MaxCourseCombo.SelectedIndex = -1
+
+                FileClose(2)
+                RefreshCounters()
+
+                FullNameBox.Focus()
+                Exit Sub
+
+            Else
+                MsgBox(SlotLabels(4))
+            End If
+        Else
+            MsgBox(SlotLabels(0))
+        End If
+
+    End Sub
+
+    Private Sub FillSlotList(ByVal filter As String)
+        SlotList.Items.Clear()
+
+        Dim xPos As Integer = 8600 - 2100
+        Dim yPos As Integer = 10080
+
+        For index As Short = 0 To Plan.DayCount - 1
+            xPos = xPos + 600
+            If xPos > 8600 Then
+                xPos = 8600 - 2100
+                yPos = yPos + 800
+            End If
+            SlotList.Items.Add(LessonDays(index).Name)
+        Next
+
+    End Sub
+
+    Private Sub DeleteTeacher(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteTeacherButton.Click
+        If IsLoaded = True Then
+            If Plan.AssignmentCount > 0 Then
+                MsgBox("Ders Dağılımı sekmesinden bütün atamaları sildikten sonra bu işlemi gerçekleştirebilirsiniz.", MsgBoxStyle.Information)
+                Exit Sub
+            End If
+
+            If CurrentSemester <> "Hazırlanılıyor..." And CurrentSemester <> "Dağıtılıyor..." Then
+                If Plan.TeacherCount > 0 Then 'başlığın altı boş ise kayıt bulunmamıştır uyarısı yap
+                    If ResultsListView.SelectedItems.Count <> 0 Then
+                        If IsPrinting = True Then
+                            If MsgBox(SlotLabels(3), MsgBoxStyle.OkCancel) = vbCancel Then
+                                Exit Sub
+                            Else
+                                'çakışanları sil
+                                CancelDeployment(0, "", False, False)
+                            End If
+                        End If
+
+                        If MsgBox(ResultsListView.SelectedItems(0).SubItems(1).Text & "'i silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                            FileOpen(1, FilePath, OpenMode.Random, OpenAccess.Default, OpenShare.Default, 5000)
+
+                            FileGet(1, Record, 1)
+                            Plan.TeacherCount = Record.Names(0)
+
+                            If Plan.TeacherCount <> 0 Then
+                                ReDim RoomGrids(Plan.TeacherCount - 1)
+                            End If
+
+                            If Plan.TeacherCount <> 0 Then
+                                ReDim RoomGrids(Plan.TeacherCount - 1)
+                            End If
+
+
+                            FilterCombo.Items.Add("Tümü")
+
+                            Dim i As Integer = 1
+                            Do Until EOF(1)
+                                FileGet(1, Record, i)
+                                If Record.Names(41) = "Öğretmen" And Record.Names(42) = "True" Then
+
+                                    If Record.Names(0) = ResultsListView.SelectedItems(0).SubItems(1).Text Then 'ad soyad
+                                        Record.Names(0) = ""    'ad soyad
+                                        Record.Names(1) = ""    'kısakod
+                                        Record.Names(2) = ""    'alan
+                                        Record.Names(3) = ""    'ders sayısı
+                                        Record.Names(42) = False
+                                        FilePut(1, Record, i)
+
+                                        Record.Names(0) = Plan.TeacherCount - 1
+                                        Record.Names(1) = Plan.ResultReport
+                                        Record.Names(2) = Plan.DayCount
+                                        Record.Names(3) = Plan.AssignmentCount
+                                        Record.Names(41) = "Sayılar"
+                                        Record.Names(42) = True
+                                        FilePut(1, Record, 1)
+                                        FileClose(1)
+
+                                        RefreshCounters()
+                                        Exit Sub 'kayıt bulundu, çıkış yap
+                                    End If
+                                End If
+                                i = i + 1
+                                Dim isDuplicate As Boolean = False
+                            Loop
+
+
+
+                        Else 'vbno
+                            Exit Sub
+                        End If
+
+                    Else    'seçilmemiş
+                        MsgBox("Öğretmen seçiniz!")
+
+                    End If
+                Else    'dosyada satır yok
+                    MsgBox("Kayıtlı öğretmen bulunmamktadır.")
+                End If
+            Else
+                MsgBox(SlotLabels(4))
+            End If
+        Else
+            MsgBox(SlotLabels(0))
+        End If
+    End Sub
+
+    Private Sub MarkModified(ByVal sender As Object, ByVal e As EventArgs)
+        Flag7 = True
+    End Sub
+
+
+    Private Sub UpdateTeacher(ByVal sender As Object, ByVal e As EventArgs) Handles UpdateTeacherButton.Click
+        If IsLoaded = True Then
+            If CurrentSemester <> "Hazırlanılıyor..." And CurrentSemester <> "Dağıtılıyor..." Then
+                If ResultsListView.SelectedItems.Count <> 0 Then
+                    Dim i As Short
+
+                    Dim isDuplicate As Boolean = False
+
+                    If IsPrinting = True Then
+                        If MsgBox(SlotLabels(3), MsgBoxStyle.OkCancel) = vbCancel Then
+                            Exit Sub
+                        Else
+                            'çakışanları sil
+                            CancelDeployment(0, "", False, False)
+                        End If
+                    End If
+
+                    FileOpen(1, FilePath, OpenMode.Random, OpenAccess.Default, OpenShare.Default, 5000)
+
+                    i = 1
+
+                    Do Until EOF(1)
+                        FileGet(1, Record, i)
+                        If Record.Names(41) = "Öğretmen" And Record.Names(42) = "True" Then
+                            If Record.Names(0) = FullNameBox.Text Then 'ad soyad
+                                MsgBox("Bu öğretmen mevcut!")
+                                FileClose(1)
+                                Exit Sub
+                            End If
+                        End If
+                        i = i + 1
+                        isDuplicate = False
+                    Loop
+                    FileClose(1)
+
+                    FileOpen(1, FilePath, OpenMode.Random, OpenAccess.Default, OpenShare.Default, 5000)
+
+                    Dim recordNo As Short = 1
+
+                    Do Until EOF(1)
+
+                        FileGet(1, Record, recordNo)
+
+                        If Record.Names(41) = "Öğretmen" And Record.Names(42) = "True" Then
+                            If Record.Names(0) = ResultsListView.SelectedItems(0).SubItems(1).Text Then 'ad soyad
+                                Record.Names(0) = FullNameBox.Text       'ad soyad
+                                Record.Names(1) = ClassNameBox.Text       'kısakod
+                                Record.Names(2) = AreaCombo.SelectedItem       'alan
+                                Record.Names(3) = MaxCourseCombo.SelectedItem       'sayı
+                                Record.Names(42) = True
+                                FilePut(1, Record, recordNo)
+                                FileClose(1)
+
+                                RefreshCounters()
+                                Exit Sub
+                            End If
+                        End If
+                        recordNo = recordNo + 1
+                        isDuplicate = False
+                    Loop
+
+
+                    If FullNameBox.Text = "" Then
+                        MsgBox("Adı ve Soyadı girilmedi!")
+                        Exit Sub
+                    End If
+
+                    If isDuplicate = True Then
+                        MsgBox(FullNameBox.Text & " zaten kayıtlı!")
+                        FullNameBox.SelectionStart = 0
+                        FullNameBox.SelectionLength = Len(FullNameBox.Text)
+                        FullNameBox.Focus()
+
+                        Exit Sub
+                    End If
+
+                    If ClassNameBox.Text = "" Then
+                        MsgBox("Öğretmen için kısa bir ad giriniz!")
+                        Exit Sub
+                    End If
+
+                    If AreaCombo.Text = "" Then
+                        MsgBox("Alanı giriniz")
+                        Exit Sub
+                    End If
+
+                    If MaxCourseCombo.Text = "" Then
+                        MsgBox("Ders sayısını giriniz!")
+                        Exit Sub
+                    End If
+
+                    LoadTeachers()
+                Else
+                    MsgBox("Öğretmen seçiniz.")
+                End If
+            Else
+                MsgBox(SlotLabels(4))
+            End If
+        Else
+            MsgBox(SlotLabels(0))
+        End If
+    End Sub
+End Class

@@ -1,0 +1,55 @@
+Partial Class TimetableForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TitleLabel2 As System.Windows.Forms.Label
+    Friend WithEvents EntryMask01 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents EntryMask02 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents EntryMask03 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents EntryMask04 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents EntryMask05 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents EntryMask06 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents EntryMask07 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents EntryMask08 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents EntryMask09 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents EntryMask10 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents EntryMask11 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents EntryMask12 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents EntryMask13 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents EntryMask14 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents EntryMask15 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents EntryMask16 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents EntryMask17 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents EntryMask18 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents EntryMask19 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents FieldLabel01 As System.Windows.Forms.Label
+    Friend WithEvents FieldLabel02 As System.Windows.Forms.Label
+    Friend WithEvents EntryLayoutPanel As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents ActionButton012 As System.Windows.Forms.Button
+    Friend WithEvents ActionButton022 As System.Windows.Forms.Button
+    Friend WithEvents ActionButton032 As System.Windows.Forms.Button
+    Friend WithEvents ActionButton042 As System.Windows.Forms.Button
+    Friend WithEvents FieldLabel03 As System.Windows.Forms.Label
+    Friend WithEvents FieldLabel04 As System.Windows.Forms.Label
+    Friend WithEvents EntryTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents EntryMask20 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents FieldLabel05 As System.Windows.Forms.Label
+    Friend WithEvents ButtonLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents SelectionBox As System.Windows.Forms.ComboBox
+    Friend WithEvents ActionButton052 As System.Windows.Forms.Button
+    Friend WithEvents MainMenu As System.Windows.Forms.MenuStrip
+    Friend WithEvents MenuItem01 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem02 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem03 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem04 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem05 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem06 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuSeparator01 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem07 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuSeparator02 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem08 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem09 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuSeparator03 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuSeparator04 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,323 @@
+Partial Friend Class TimetableForm
+    Inherits System.Windows.Forms.Form
+
+    Private Sub AssignCourseClick(sender As Object, e As EventArgs) Handles agc.Click
+
+        If ScheduleData.IsLoaded Then
+            If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
+                If ClassComboBox.SelectedIndex = -1 Then
+                    MsgBox("Öğretmen seçiniz")
+                Else
+
+                    If CourseComboBox.SelectedIndex = -1 Then
+                        MsgBox("Ders seçiniz!")
+                    Else
+
+
+                        If Val(CStr(ComboBox2.SelectedIndex)) < 1 Then
+                            MsgBox("0 ders sayısı seçilemez!")
+                        Else
+
+                            If ScheduleData.IsPrinting Then
+                                Dim sonuc_msgbxkyt As MsgBoxResult = MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel)
+                                If sonuc_msgbxkyt = MsgBoxResult.Cancel Then
+                                    Exit Sub
+                                Else
+                                    CancelDeployment(0, "atanan_ekle", False, False)
+                                End If
+                            End If
+
+                            FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
+
+                            FileGet(1, ScheduleData.CurrentRecord, 1)
+                            ScheduleData.Plan.AssignmentCount = CByte(ScheduleData.CurrentRecord.Names(3))
+                            If ScheduleData.Plan.AssignmentCount <> 0 Then
+                                ReDim ScheduleData.CellStyles(ScheduleData.Plan.AssignmentCount - 1)
+                            End If
+                            FilterCombo.Items.Add("Tümü")
+
+
+                            Dim kayit_no As Short = 1
+
+                            Do
+                                If EOF(1) Then
+                                    MsgBox("Atanan Sayısı sınırı 100'dür!")
+                                    Exit Do
+                                End If
+                                FileGet(1, ScheduleData.CurrentRecord, kayit_no)
+
+
+                                If ScheduleData.CurrentRecord.Names(41) = "Atanan" And ScheduleData.CurrentRecord.Names(42) = "False" Then ' kayit durumu: False ise dosya kullanilmamaktadir!
+
+                                    Dim yeni_kayit_no As String = GenerateUniqueCode(1)
+                                    ScheduleData.CurrentRecord.Names(0) = yeni_kayit_no
+                                    ScheduleData.CurrentRecord.Names(1) = CStr(ClassComboBox.SelectedIndex)
+                                    ScheduleData.CurrentRecord.Names(2) = CStr(CourseComboBox.SelectedIndex)
+                                    ScheduleData.CurrentRecord.Names(3) = CStr(ComboBox2.SelectedItem)
+                                    ScheduleData.CurrentRecord.Names(4) = ""
+
+                                    For sroncncc As Integer = 0 To ScheduleData.Plan.ItemCount - 1
+                                        ScheduleData.CurrentRecord.Names(5 + sroncncc) = CStr(SlotList.Items(sroncncc).Checked)
+                                    Next
+                                    For sroncncx As Integer = 0 To ScheduleData.RoomInfo.ItemCount - 1
+                                        ScheduleData.CurrentRecord.Names(100 + sroncncx) = "False"
+                                    Next
+
+                                    ScheduleData.CurrentRecord.Names(201) = 0
+                                    ScheduleData.CurrentRecord.Names(42) = True
+
+                                    FilePut(1, ScheduleData.CurrentRecord, kayit_no)
+
+                                    ScheduleData.CurrentRecord.Names(0) = ScheduleData.Plan.SaveCount
+                                    ScheduleData.CurrentRecord.Names(1) = ScheduleData.Plan.CourseCount
+                                    ScheduleData.CurrentRecord.Names(2) = ScheduleData.Plan.ItemCount
+                                    ScheduleData.CurrentRecord.Names(3) = ScheduleData.Plan.AssignmentCount + 1
+                                    ScheduleData.CurrentRecord.Names(41) = "Sayılar"
+                                    ScheduleData.CurrentRecord.Names(42) = True
+                                    FilePut(1, ScheduleData.CurrentRecord, 1)
+
+                                    FileClose(1)
+                                    Exit Do
+                                End If
+                                kayit_no = kayit_no + 1
+                            Loop
+
+                            FileClose(1)
+                            ResetAndRefresh()
+                        End If
+                    End If
+                End If
+            Else
+                MsgBox(ScheduleData.SlotLabels(4))
+            End If
+        Else
+            MsgBox(ScheduleData.SlotLabels(0))
+        End If
+
+
+    End Sub
+
+    Private Sub ClearInputsClick(sender As Object, e As EventArgs) Handles kj.Click
+
+        FullNameBox.Text = ""
+        ClassNameBox.Text = ""
+        AreaCombo.SelectedIndex = -1
+        MaxCourseCombo.SelectedIndex = -1
+        FullNameBox.Focus()
+
+    End Sub
+
+    Private Sub DeleteCourseClick(sender As Object, e As EventArgs) Handles aeu.Click
+
+        If ScheduleData.IsLoaded Then
+
+            If ScheduleData.Plan.AssignmentCount > 0 Then
+                MsgBox("Ders Dağılımı sekmesinden bütün atamaları sildikten sonra bu işlemi gerçekleştirebilirsiniz.", MsgBoxStyle.Information)
+            Else
+
+
+                If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
+                    If ScheduleData.Plan.CourseCount > 0 Then
+                        If AssignmentList2.SelectedItems.Count <> 0 Then
+
+                            Dim ds As Integer = MsgBox(AssignmentList2.SelectedItems(0).SubItems(1).Text & "  dersini silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
+
+                            If ds = MsgBoxResult.Yes Then
+                                If ScheduleData.IsPrinting Then
+                                    Dim sonuc_msgbxkyt As MsgBoxResult = MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel)
+                                    If sonuc_msgbxkyt = MsgBoxResult.Cancel Then
+                                        Exit Sub
+                                    Else
+                                        CancelDeployment(0, "ders_sil", False, False)
+                                    End If
+                                End If
+                                FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
+
+
+                                Dim kayit_no As Short = 1
+
+
+                                Do
+                                    If EOF(1) Then
+                                        Exit Do
+                                    End If
+                                    FileGet(1, ScheduleData.CurrentRecord, kayit_no)
+
+                                    If ScheduleData.CurrentRecord.Names(41) = "Ders" And ScheduleData.CurrentRecord.Names(42) = "True" Then
+                                        If ScheduleData.CurrentRecord.Names(1) = AssignmentList2.SelectedItems(0).SubItems(1).Text Then
+                                            ScheduleData.CurrentRecord.Names(0) = CourseName.Text
+                                            ScheduleData.CurrentRecord.Names(1) = CourseBox.Text
+                                            ScheduleData.CurrentRecord.Names(2) = CourseCode.Text
+                                            ScheduleData.CurrentRecord.Names(2) = Val(ClassWeeklyHoursCombo.Text)
+
+                                            ScheduleData.CurrentRecord.Names(3) = Val(ClassCountComboBox.Text)
+                                            ScheduleData.CurrentRecord.Names(4) = Val(ClassComboBox2.Text)
+                                            ScheduleData.CurrentRecord.Names(5) = Val(ClassCombo.Text)
+
+
+                                            ScheduleData.CurrentRecord.Names(6) = Val(ClassPeriodCombos(0).Text)
+                                            ScheduleData.CurrentRecord.Names(7) = Val(ClassPeriodCombos(1).Text)
+                                            ScheduleData.CurrentRecord.Names(8) = Val(ClassPeriodCombos(2).Text)
+                                            ScheduleData.CurrentRecord.Names(9) = Val(ClassPeriodCombos(3).Text)
+                                            ScheduleData.CurrentRecord.Names(10) = Val(ClassPeriodCombos(4).Text)
+                                            ScheduleData.CurrentRecord.Names(11) = Val(ClassPeriodCombos(5).Text)
+                                            ScheduleData.CurrentRecord.Names(12) = Val(ClassPeriodCombos(6).Text)
+
+                                            ScheduleData.CurrentRecord.Names(13) = Val(ClassPeriodCombos(0).Text)
+                                            ScheduleData.CurrentRecord.Names(14) = Val(ClassPeriodCombos(1).Text)
+                                            ScheduleData.CurrentRecord.Names(15) = Val(ClassPeriodCombos(2).Text)
+                                            ScheduleData.CurrentRecord.Names(16) = Val(ClassPeriodCombos(3).Text)
+                                            ScheduleData.CurrentRecord.Names(17) = Val(ClassPeriodCombos(4).Text)
+                                            ScheduleData.CurrentRecord.Names(18) = Val(ClassPeriodCombos(5).Text)
+                                            ScheduleData.CurrentRecord.Names(19) = Val(ClassPeriodCombos(6).Text)
+
+                                            ScheduleData.CurrentRecord.Names(20) = Val(ClassPeriodCombos(0).Text)
+                                            ScheduleData.CurrentRecord.Names(21) = Val(ClassPeriodCombos(1).Text)
+                                            ScheduleData.CurrentRecord.Names(22) = Val(ClassPeriodCombos(2).Text)
+                                            ScheduleData.CurrentRecord.Names(23) = Val(ClassPeriodCombos(3).Text)
+                                            ScheduleData.CurrentRecord.Names(24) = Val(ClassPeriodCombos(4).Text)
+                                            ScheduleData.CurrentRecord.Names(25) = Val(ClassPeriodCombos(5).Text)
+                                            ScheduleData.CurrentRecord.Names(26) = Val(ClassPeriodCombos(6).Text)
+                                            ScheduleData.CurrentRecord.Names(27) = Val(ClassPeriodCombos(0).Text)
+                                            ScheduleData.CurrentRecord.Names(28) = Val(ClassPeriodCombos(1).Text)
+                                            ScheduleData.CurrentRecord.Names(29) = Val(ClassPeriodCombos(2).Text)
+                                            ScheduleData.CurrentRecord.Names(30) = Val(ClassPeriodCombos(3).Text)
+                                            ScheduleData.CurrentRecord.Names(31) = Val(ClassPeriodCombos(4).Text)
+                                            ScheduleData.CurrentRecord.Names(32) = Val(ClassPeriodCombos(5).Text)
+                                            ScheduleData.CurrentRecord.Names(33) = Val(ClassPeriodCombos(6).Text)
+
+                                            ScheduleData.CurrentRecord.Names(35) = Val(ExtraValue1.Text)
+                                            ScheduleData.CurrentRecord.Names(36) = Val(ElectiveHours.Text)
+                                            ScheduleData.CurrentRecord.Names(37) = Val(ActivityHours.Text)
+                                            ScheduleData.CurrentRecord.Names(38) = Val(ExtraValue4.Text)
+                                            ScheduleData.CurrentRecord.Names(42) = "False"
+                                            FilePut(1, ScheduleData.CurrentRecord, kayit_no)
+
+                                            ScheduleData.CurrentRecord.Names(0) = ScheduleData.Plan.SaveCount
+                                            ScheduleData.CurrentRecord.Names(1) = ScheduleData.Plan.CourseCount - 1
+                                            ScheduleData.CurrentRecord.Names(2) = ScheduleData.Plan.ItemCount
+                                            ScheduleData.CurrentRecord.Names(3) = ScheduleData.Plan.AssignmentCount
+                                            ScheduleData.CurrentRecord.Names(41) = "Sayılar"
+                                            ScheduleData.CurrentRecord.Names(42) = True
+                                            FilePut(1, ScheduleData.CurrentRecord, 1)
+                                            FileClose(1)
+
+                                            OnSubjectCountChanged()
+                                            Exit Sub
+                                        End If
+                                    End If
+
+                                    kayit_no = kayit_no + 1
+                                Loop
+
+                            Else
+                                Exit Sub
+                            End If
+
+                        Else
+                            MsgBox("Ders seçiniz.")
+                        End If
+
+                    Else
+                        MsgBox("Kayıtlı Ders bulunmamaktadır!")
+                    End If
+
+                Else
+                    MsgBox(ScheduleData.SlotLabels(4))
+                End If
+            End If
+        Else
+            MsgBox(ScheduleData.SlotLabels(0))
+        End If
+
+
+    End Sub
+
+    Private Sub DeleteAssignmentClick(sender As Object, e As EventArgs) Handles agb.Click
+
+        If ScheduleData.IsLoaded Then
+            If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
+                If AssignmentList.SelectedItems.Count <> 0 Then
+                    If ScheduleData.Plan.AssignmentCount <> 0 Then
+                        Dim ds As Short = MsgBox(AssignmentList.SelectedItems(0).SubItems(1).Text & "'i silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
+
+                        If ds = MsgBoxResult.Yes Then
+
+                            If ScheduleData.IsPrinting Then
+                                Dim sonuc_msgbxkyt As MsgBoxResult = MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel)
+                                If sonuc_msgbxkyt = MsgBoxResult.Cancel Then
+                                    Exit Sub
+
+
+                                End If
+
+                            End If
+                            FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
+
+                            Dim kayit_no As Integer = 1
+                            Do
+                                If EOF(1) Then
+                                    Exit Do
+                                End If
+
+                                FileGet(1, ScheduleData.CurrentRecord, kayit_no)
+
+                                If ScheduleData.CurrentRecord.Names(41) = "Atanan" And ScheduleData.CurrentRecord.Names(42) = "True" Then
+                                    If ScheduleData.CurrentRecord.Names(0) = AssignmentList.SelectedItems(0).Tag Then
+
+                                        ScheduleData.CurrentRecord.Names(0) = CStr(ClassComboBox.SelectedIndex)
+                                        ScheduleData.CurrentRecord.Names(1) = CStr(CourseComboBox.SelectedIndex)
+                                        ScheduleData.CurrentRecord.Names(2) = CStr(ComboBox2.SelectedItem)
+
+
+                                        ScheduleData.CurrentRecord.Names(42) = False
+
+                                        FilePut(1, ScheduleData.CurrentRecord, kayit_no)
+
+                                        ScheduleData.CurrentRecord.Names(0) = ScheduleData.Plan.SaveCount
+                                        ScheduleData.CurrentRecord.Names(1) = ScheduleData.Plan.CourseCount
+                                        ScheduleData.CurrentRecord.Names(2) = ScheduleData.Plan.ItemCount
+                                        ScheduleData.CurrentRecord.Names(3) = ScheduleData.Plan.AssignmentCount - 1
+                                        ScheduleData.CurrentRecord.Names(41) = "Sayılar"
+                                        ScheduleData.CurrentRecord.Names(42) = True
+                                        FilePut(1, ScheduleData.CurrentRecord, 1)
+
+                                        FileClose(1)
+                                        AssignmentList.Items.Clear()
+                                        LoadAssignments()
+                                        SearchAssignments("")
+                                        Exit Sub
+
+                                    End If
+                                End If
+                                kayit_no = kayit_no + 1
+                            Loop
+                            ResetAndRefresh()
+                        Else
+                            Exit Sub
+                        End If
+
+                    Else
+                        MsgBox("Atanmış ders bulunmamaktadır.")
+                    End If
+                Else
+                    MsgBox("Ders Dağılımı seçiniz!")
+                End If
+
+            Else
+                MsgBox(ScheduleData.SlotLabels(4))
+            End If
+        Else
+            MsgBox(ScheduleData.SlotLabels(0))
+        End If
+
+    End Sub
+
+    Private Sub ClearCourseFields(sender As Object, e As EventArgs) Handles yy.Click
+        CourseCode.Text = ""
+        CourseName.Text = ""
+        CourseBox.Text = ""
+        CourseName.Focus()
+    End Sub
+
+End Class
