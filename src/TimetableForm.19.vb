@@ -344,7 +344,6 @@ Partial Friend Class TimetableForm
         Next
         Me.ElectiveHours.Text = index + 1
     End Sub
-    Public Shared WithEvents Instance As TimetableForm
 
     ''' <summary>
     ''' Frees a time for teacherIndex in sectionIndex by moving a lesson of the same branch and

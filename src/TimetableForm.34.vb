@@ -16,7 +16,6 @@ Imports iTextSharp.text.pdf
 Partial Friend Class TimetableForm
     Inherits System.Windows.Forms.Form
 
-    Public Shared Property Instance As TimetableForm
 
     Private Sub ShowMainSection(ByVal sender As Object, ByVal e As EventArgs) Handles agl.Click
         RunDistribution(True, "main")

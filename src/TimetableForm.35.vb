@@ -1,7 +1,6 @@
 Partial Class TimetableForm
     Inherits System.Windows.Forms.Form
 
-    Public Shared Property Instance As TimetableForm
 
     Private Sub DeleteAllCourses(a As Object, b As EventArgs) Handles DeleteCoursesButton.Click
         If IsLoaded Then

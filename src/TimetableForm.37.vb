@@ -5,7 +5,6 @@ Partial Friend Class TimetableForm
     ''' RefreshGrid reaches its controls both through Instance and directly, so Instance must be
     ''' this same form before it runs.
     ''' </summary>
-    Public Shared Property Instance As TimetableForm
 
     ''' <summary>
     ''' Rebuilds the grid whenever BranchesCheckBox changes. Row 0 holds column titles, column 0 the
