@@ -29,7 +29,7 @@ Friend Class LessonAssignForm
 			End If
 		End If
 		InitializeComponent()
-		AddHandler TeacherComboBox.TextChanged, AddressOf TeacherComboBox_TextChanged
+		AddHandler TeacherComboBox.TextChanged, AddressOf TeacherComboBox_SelectedIndexChanged
 	End Sub
 
 	Public Shared Property Instance() As LessonAssignForm
@@ -54,15 +54,15 @@ Friend Class LessonAssignForm
 	''' </summary>
 	Private Sub TeacherComboBox_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TeacherComboBox.SelectedIndexChanged
 		LessonComboBox.Items.Clear()
-		LessonComboBox.Items.Add(ScheduleData.CellStyles(TeacherComboBox.SelectedIndex).f)
+		LessonComboBox.Items.Add(ScheduleData.CellStyles(TeacherComboBox.SelectedIndex).Room)
 		LessonComboBox.SelectedIndex = 0
 		SlotComboBox.Items.Clear()
 		SlotComboBox.Enabled = True
 		Dim ders_say As Integer
 		' If the group has no slot options, the loop does not run, no slot is selected, and Assign
 		' asks for a slot.
-		For ders_say = 0 To ScheduleData.DayGroups(ScheduleData.CellStyles(TeacherComboBox.SelectedIndex).g).g(ScheduleData.LessonDays(CInt(Val(FirstTextBox.Tag))).e - ScheduleData.Plan.r) - 1
-			SlotComboBox.Items.Add(CStr(ScheduleData.DayGroups(ScheduleData.CellStyles(TeacherComboBox.SelectedIndex).g).h(ScheduleData.LessonDays(CInt(Val(FirstTextBox.Tag))).e - ScheduleData.Plan.r).bpq(ders_say)))
+		For ders_say = 0 To ScheduleData.DayGroups(ScheduleData.CellStyles(TeacherComboBox.SelectedIndex).Row).Ends(ScheduleData.LessonDays(CInt(Val(FirstTextBox.Tag))).Kind - ScheduleData.Plan.Version) - 1
+			SlotComboBox.Items.Add(CStr(ScheduleData.DayGroups(ScheduleData.CellStyles(TeacherComboBox.SelectedIndex).Row).Days(ScheduleData.LessonDays(CInt(Val(FirstTextBox.Tag))).Kind - ScheduleData.Plan.Version).Flags(ders_say)))
 		Next 
 		If SlotComboBox.Items.Count > 0 Then SlotComboBox.SelectedIndex = 0
 	End Sub
@@ -90,52 +90,52 @@ Friend Class LessonAssignForm
 				sbs = Val(FirstTextBox.Tag)
 				gun = TeacherComboBox.SelectedIndex
 				saat = Val(SecondTextBox.Tag)
-				If ScheduleData.CellStyles(gun).n(sbs) = True Then
+				If ScheduleData.CellStyles(gun).Hides(sbs) = True Then
 					Dim dilim As Integer = CInt(SlotComboBox.SelectedItem)
 					' Placement continues only while h exceeds i; otherwise the teacher gets no
 					' more lessons.
-					If ScheduleData.CellStyles(gun).h > ScheduleData.CellStyles(gun).i Then
+					If ScheduleData.CellStyles(gun).Column > ScheduleData.CellStyles(gun).Span Then
 						' Only slot values "1" and "2" have cases; any other value places nothing
 						' and shows no message.
 						Select Case SlotComboBox.SelectedItem
 							Case CStr(1)
 								'1 saatlik olduğu için dilimi uygun mu diye bakılmıyor
-								If ScheduleData.CellStyles(gun).m(saat) = False Then
+								If ScheduleData.CellStyles(gun).Locks(saat) = False Then
 									If TimetableForm.Instance.IsSlotAvailable(saat, saat, sbs, "", gun, kont_hata) = True Then
 										If TimetableForm.Instance.CheckTeacherConflict(saat, saat, gun, "", kont_hata2) = True Then
 											' False lets placement go on; on True, dv_h supplies
 											' the text appended to the message.
-											If ScheduleData.CheckQuota(toplam, verilen, sbs, ScheduleData.CellStyles(gun).g, 1, dv_h) = False Then
-												If ScheduleData.IsCourseAvailable(saat, sbs, ScheduleData.CellStyles(gun).f, gun) = True Then
+											If ScheduleData.CheckQuota(toplam, verilen, sbs, ScheduleData.CellStyles(gun).Row, 1, dv_h) = False Then
+												If ScheduleData.IsCourseAvailable(saat, sbs, ScheduleData.CellStyles(gun).Room, gun) = True Then
 													'--ders saatine ders yerleştir--
-													TimetableForm.Instance.AppState(saat, sbs, gun, 1, True, ScheduleData.LessonDays(sbs).y(saat), "ders_ata_auto_qwe", sbe)
-													ScheduleData.LessonDays(sbs).s(saat) = True
-													ScheduleData.CellStyles(gun).l(saat) = True
-													ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).e).o(saat) = True
+													TimetableForm.Instance.AppState(saat, sbs, gun, 1, True, ScheduleData.LessonDays(sbs).Aliases(saat), "ders_ata_auto_qwe", sbe)
+													ScheduleData.LessonDays(sbs).Locks(saat) = True
+													ScheduleData.CellStyles(gun).Marks(saat) = True
+													ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Selected(saat) = True
 													' j must be raised before SaveAssignment, which
 													' writes j into the assigned record.
-													ScheduleData.CellStyles(gun).j = ScheduleData.CellStyles(gun).j + 1
-													SaveAssignment(ScheduleData.CellStyles(gun).e, sbs, saat, ScheduleData.CellStyles(gun).g, gun)
+													ScheduleData.CellStyles(gun).Kind = ScheduleData.CellStyles(gun).Kind + 1
+													SaveAssignment(ScheduleData.CellStyles(gun).Hours, sbs, saat, ScheduleData.CellStyles(gun).Row, gun)
 													Call ScheduleData.RenderGrid(2, "872536hjhh")
 												Else
-													MsgBox(ScheduleData.LessonDays(sbs).c & "  şubesinin nin  " & ScheduleData.RoomInfo.b(ScheduleData.FindGroupIndex(saat)) & " günü  " & ScheduleData.CellStyles(gun).f & " dersi var!")
+													MsgBox(ScheduleData.LessonDays(sbs).Title & "  şubesinin nin  " & ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(saat)) & " günü  " & ScheduleData.CellStyles(gun).Room & " dersi var!")
 												End If
 											Else
-												MsgBox(ScheduleData.LessonDays(sbs).c & " şubesine " & ScheduleData.CellStyles(gun).f & dv_h)
+												MsgBox(ScheduleData.LessonDays(sbs).Title & " şubesine " & ScheduleData.CellStyles(gun).Room & dv_h)
 											End If
 										Else
-											MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).e).d & " için " & kont_hata2)
+											MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Subject & " için " & kont_hata2)
 										End If
 									Else
-										MsgBox(ScheduleData.LessonDays(sbs).c & "  şubesi için: " & kont_hata)
+										MsgBox(ScheduleData.LessonDays(sbs).Title & "  şubesi için: " & kont_hata)
 									End If
 								Else
-									MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).e).d & "'ın bu dersi dolu!")
+									MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Subject & "'ın bu dersi dolu!")
 								End If
 								'2 SAAT
 							Case CStr(2)
-								If ScheduleData.CheckQuota(toplam, verilen, sbs, ScheduleData.CellStyles(gun).g, 2, dv_h) = False Then
-									Call ScheduleData.CheckQuota(toplam, verilen, sbs, ScheduleData.CellStyles(gun).g, 2, dv_h)
+								If ScheduleData.CheckQuota(toplam, verilen, sbs, ScheduleData.CellStyles(gun).Row, 2, dv_h) = False Then
+									Call ScheduleData.CheckQuota(toplam, verilen, sbs, ScheduleData.CellStyles(gun).Row, 2, dv_h)
 									' Example: with toplam 4 and verilen 3, 3 + 2 = 5 exceeds 4,
 									' so the pair is refused.
 									If verilen + 2 <= toplam Then
@@ -144,46 +144,46 @@ Friend Class LessonAssignForm
 										If saat + 1 <> 40 Then
 											If TimetableForm.Instance.IsSlotAvailable(saat, saat + 1, sbs, "", gun, kont_hata) = True Then
 												If TimetableForm.Instance.CheckTeacherConflict(saat, saat + 1, gun, "", kont_hata2) = True Then
-													If ScheduleData.CellStyles(gun).m(saat) = False Then
-														If ScheduleData.CellStyles(gun).m(saat + 1) = False Then
+													If ScheduleData.CellStyles(gun).Locks(saat) = False Then
+														If ScheduleData.CellStyles(gun).Locks(saat + 1) = False Then
 															' Both hours must fall in the same day group.
 															If ScheduleData.FindGroupIndex(saat) = ScheduleData.FindGroupIndex(saat + 1) Then
-																If ScheduleData.IsCourseAvailable(saat, sbs, ScheduleData.CellStyles(gun).f, gun) = True Then
+																If ScheduleData.IsCourseAvailable(saat, sbs, ScheduleData.CellStyles(gun).Room, gun) = True Then
 																	'---ilk saata---
-																	TimetableForm.Instance.AppState(saat, sbs, gun, 2, True, ScheduleData.LessonDays(sbs).y(saat), "ders_ata_auto_wert", sbe)
+																	TimetableForm.Instance.AppState(saat, sbs, gun, 2, True, ScheduleData.LessonDays(sbs).Aliases(saat), "ders_ata_auto_wert", sbe)
 																	'---ikinci saata---
-																	TimetableForm.Instance.AppState(saat + 1, sbs, gun, 2, False, ScheduleData.LessonDays(sbs).y(saat), "ders_ata_auto_erty", sbe)
+																	TimetableForm.Instance.AppState(saat + 1, sbs, gun, 2, False, ScheduleData.LessonDays(sbs).Aliases(saat), "ders_ata_auto_erty", sbe)
 																	' Raised by 2 before both saves, so each save writes
 																	' the final count.
-																	ScheduleData.CellStyles(gun).j = ScheduleData.CellStyles(gun).j + 2
-																	ScheduleData.LessonDays(sbs).s(saat) = True
-																	ScheduleData.LessonDays(sbs).s(saat + 1) = True
-																	ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).e).o(saat) = True
-																	ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).e).o(saat + 1) = True
-																	ScheduleData.CellStyles(gun).l(saat) = True
-																	ScheduleData.CellStyles(gun).l(saat + 1) = True
+																	ScheduleData.CellStyles(gun).Kind = ScheduleData.CellStyles(gun).Kind + 2
+																	ScheduleData.LessonDays(sbs).Locks(saat) = True
+																	ScheduleData.LessonDays(sbs).Locks(saat + 1) = True
+																	ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Selected(saat) = True
+																	ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Selected(saat + 1) = True
+																	ScheduleData.CellStyles(gun).Marks(saat) = True
+																	ScheduleData.CellStyles(gun).Marks(saat + 1) = True
 																	' Each call opens and closes the file, so the two
 																	' hours become separate writes.
-																	Call SaveAssignment(ScheduleData.CellStyles(gun).e, sbs, saat, ScheduleData.CellStyles(gun).g, gun)
-																	Call SaveAssignment(ScheduleData.CellStyles(gun).e, sbs, saat + 1, ScheduleData.CellStyles(gun).g, gun)
+																	Call SaveAssignment(ScheduleData.CellStyles(gun).Hours, sbs, saat, ScheduleData.CellStyles(gun).Row, gun)
+																	Call SaveAssignment(ScheduleData.CellStyles(gun).Hours, sbs, saat + 1, ScheduleData.CellStyles(gun).Row, gun)
 																	Call ScheduleData.RenderGrid(2, "000jjhj")
 																Else
-																	MsgBox(ScheduleData.LessonDays(sbs).c & " şubesinin nin  " & ScheduleData.RoomInfo.b(ScheduleData.FindGroupIndex(saat)) & "   " & ScheduleData.CellStyles(gun).f & " bu dersi var!")
+																	MsgBox(ScheduleData.LessonDays(sbs).Title & " şubesinin nin  " & ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(saat)) & "   " & ScheduleData.CellStyles(gun).Room & " bu dersi var!")
 																End If
 															Else
-																MsgBox("Seçilen ders saatlerinin birincisi " & ScheduleData.RoomInfo.b(ScheduleData.FindGroupIndex(saat)) & "  gününe ikincisi  " & ScheduleData.RoomInfo.b(ScheduleData.FindGroupIndex(saat + 1)) & "  gününe denk geliyor!")
+																MsgBox("Seçilen ders saatlerinin birincisi " & ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(saat)) & "  gününe ikincisi  " & ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(saat + 1)) & "  gününe denk geliyor!")
 															End If
 														Else
-															MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).e).d & "'ın bu dersi dolu!")
+															MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Subject & "'ın bu dersi dolu!")
 														End If
 													Else
-														MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).e).d & "'ın bu dersi dolu!")
+														MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Subject & "'ın bu dersi dolu!")
 													End If
 												Else
-													MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).e).d & " için " & kont_hata2)
+													MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Subject & " için " & kont_hata2)
 												End If
 											Else
-												MsgBox(ScheduleData.LessonDays(sbs).c & "  şubesi için: " & kont_hata)
+												MsgBox(ScheduleData.LessonDays(sbs).Title & "  şubesi için: " & kont_hata)
 											End If
 										Else
 											MsgBox("2 saatlik bir ders son saate yerleştirilemez!")
@@ -192,14 +192,14 @@ Friend Class LessonAssignForm
 										MsgBox("Bir şubeye  " & toplam & "  saatlik bir dersten  " & verilen + 2 & "  saat verilemez!" & "Ders dilimini değiştiriniz.")
 									End If
 								Else
-									MsgBox(ScheduleData.LessonDays(sbs).c & " şubesine " & ScheduleData.CellStyles(gun).f & dv_h)
+									MsgBox(ScheduleData.LessonDays(sbs).Title & " şubesine " & ScheduleData.CellStyles(gun).Room & dv_h)
 								End If
 						End Select
 					Else
-						MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).e).d & "'a daha fazla ders verilemez!")
+						MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Subject & "'a daha fazla ders verilemez!")
 					End If
 				Else
-					MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).e).d & " öğretmenine  " & ScheduleData.LessonDays(sbs).c & "  şubesi " & ScheduleData.DayGroups(ScheduleData.CellStyles(gun).g).d & " dersi için kapalıdır!")
+					MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Subject & " öğretmenine  " & ScheduleData.LessonDays(sbs).Title & "  şubesi " & ScheduleData.DayGroups(ScheduleData.CellStyles(gun).Row).Subject & " dersi için kapalıdır!")
 				End If
 			Else
 				MsgBox("Ders dilimi seçiniz...")
@@ -230,21 +230,21 @@ Friend Class LessonAssignForm
 		Dim kayit As Integer
 		Dim sayac As Integer
 		Dim saat As Integer
-		For sayac = 0 To ScheduleData.Plan.f - 1
+		For sayac = 0 To ScheduleData.Plan.StartPeriod - 1
 			kayit = 1
 			Do While Not EOF(1)
-				FileGet(1, ScheduleData.box, kayit)
-				If ScheduleData.box.Names(41) = "Öğretmen" And ScheduleData.box.Names(42) = "True" Then
-					' Hour fields sit in blocks of 50 from index 100, so RoomInfo.d above 50 would
+				FileGet(1, ScheduleData.CodeList, kayit)
+				If ScheduleData.CodeList.Names(41) = "Öğretmen" And ScheduleData.CodeList.Names(42) = "True" Then
+					' Hour fields sit in blocks of 50 from index 100, so RoomInfo.Count above 50 would
 					' make the blocks overlap.
-					For saat = 0 To ScheduleData.RoomInfo.d - 1
-						ScheduleData.box.Names(300 + saat) = "False"
-						ScheduleData.box.Names(350 + saat) = "False"
-						ScheduleData.box.Names(100 + saat) = ""
-						ScheduleData.box.Names(150 + saat) = ""
-						ScheduleData.box.Names(200 + saat) = ""
-						ScheduleData.box.Names(250 + saat) = ""
-						FilePut(1, ScheduleData.box, kayit)
+					For saat = 0 To ScheduleData.RoomInfo.Count - 1
+						ScheduleData.CodeList.Names(300 + saat) = "False"
+						ScheduleData.CodeList.Names(350 + saat) = "False"
+						ScheduleData.CodeList.Names(100 + saat) = ""
+						ScheduleData.CodeList.Names(150 + saat) = ""
+						ScheduleData.CodeList.Names(200 + saat) = ""
+						ScheduleData.CodeList.Names(250 + saat) = ""
+						FilePut(1, ScheduleData.CodeList, kayit)
 					Next
 				End If
 				kayit = kayit + 1
@@ -252,36 +252,36 @@ Friend Class LessonAssignForm
 		Next
 		' Rewinds to record 1 so EOF turns false for the next record type.
 		Seek(1, 1)
-		For sayac = 0 To ScheduleData.Plan.d - 1
+		For sayac = 0 To ScheduleData.Plan.DayCount - 1
 			kayit = 1
 			Do While Not EOF(1)
-				FileGet(1, ScheduleData.box, kayit)
-				If ScheduleData.box.Names(41) = "Şube" And ScheduleData.box.Names(42) = "True" Then
-					For saat = 0 To ScheduleData.RoomInfo.d - 1
-						ScheduleData.box.Names(300 + saat) = "False"
-						ScheduleData.box.Names(350 + saat) = "False"
-						ScheduleData.box.Names(100 + saat) = ""
-						ScheduleData.box.Names(150 + saat) = ""
-						ScheduleData.box.Names(200 + saat) = ""
-						ScheduleData.box.Names(250 + saat) = ""
-						FilePut(1, ScheduleData.box, kayit)
+				FileGet(1, ScheduleData.CodeList, kayit)
+				If ScheduleData.CodeList.Names(41) = "Şube" And ScheduleData.CodeList.Names(42) = "True" Then
+					For saat = 0 To ScheduleData.RoomInfo.Count - 1
+						ScheduleData.CodeList.Names(300 + saat) = "False"
+						ScheduleData.CodeList.Names(350 + saat) = "False"
+						ScheduleData.CodeList.Names(100 + saat) = ""
+						ScheduleData.CodeList.Names(150 + saat) = ""
+						ScheduleData.CodeList.Names(200 + saat) = ""
+						ScheduleData.CodeList.Names(250 + saat) = ""
+						FilePut(1, ScheduleData.CodeList, kayit)
 					Next
 				End If
 				kayit = kayit + 1
 			Loop
 		Next
 		Seek(1, 1)
-		For sayac = 0 To ScheduleData.Plan.e - 1
+		For sayac = 0 To ScheduleData.Plan.PeriodCount - 1
 			kayit = 1
 			Do While Not EOF(1)
-				FileGet(1, ScheduleData.box, kayit)
-				If ScheduleData.box.Names(41) = "Atanan" And ScheduleData.box.Names(42) = "True" Then
-					For saat = 0 To ScheduleData.RoomInfo.d - 1
-						ScheduleData.box.Names(100 + saat) = "False"
+				FileGet(1, ScheduleData.CodeList, kayit)
+				If ScheduleData.CodeList.Names(41) = "Atanan" And ScheduleData.CodeList.Names(42) = "True" Then
+					For saat = 0 To ScheduleData.RoomInfo.Count - 1
+						ScheduleData.CodeList.Names(100 + saat) = "False"
 					Next
 					' Resets the stored count that SaveAssignment writes from j.
-					ScheduleData.box.Names(201) = CStr(0)
-					FilePut(1, ScheduleData.box, kayit)
+					ScheduleData.CodeList.Names(201) = CStr(0)
+					FilePut(1, ScheduleData.CodeList, kayit)
 				End If
 				kayit = kayit + 1
 			Loop
@@ -294,11 +294,11 @@ Friend Class LessonAssignForm
 		TeacherComboBox.Items.Clear()
 		' Items are added in CellStyles index order; AssignButton_Click uses SelectedIndex as that
 		' index.
-		For drv = 0 To ScheduleData.Plan.e - 1
-			TeacherComboBox.Items.Add(ScheduleData.RoomGrids(ScheduleData.CellStyles(drv).e).d & " (" & ScheduleData.CellStyles(drv).f & ")")
+		For drv = 0 To ScheduleData.Plan.PeriodCount - 1
+			TeacherComboBox.Items.Add(ScheduleData.RoomGrids(ScheduleData.CellStyles(drv).Hours).Subject & " (" & ScheduleData.CellStyles(drv).Room & ")")
 		Next 
-		For drv = 0 To ScheduleData.RoomInfo.a - 1
-			DayComboBox.Items.Add(ScheduleData.RoomInfo.b(drv))
+		For drv = 0 To ScheduleData.RoomInfo.Kind - 1
+			DayComboBox.Items.Add(ScheduleData.RoomInfo.Names(drv))
 		Next 
 	End Sub
 
@@ -315,16 +315,16 @@ Friend Class LessonAssignForm
 		' Records match by name in Names(0); only the first match is updated, and no record is
 		' written when nothing matches.
 		Do While Not EOF(1)
-			FileGet(1, ScheduleData.box, kayit)
-			If ScheduleData.box.Names(41) = "Öğretmen" And ScheduleData.box.Names(42) = "True" Then
-				If ScheduleData.box.Names(0) = ScheduleData.RoomGrids(ogmk).d Then
-					ScheduleData.box.Names(300 + dv_saat) = "True"
-					ScheduleData.box.Names(350 + dv_saat) = "True"
-					ScheduleData.box.Names(100 + dv_saat) = ScheduleData.LessonDays(sbsk).c
-					ScheduleData.box.Names(150 + dv_saat) = ScheduleData.LessonDays(sbsk).d
-					ScheduleData.box.Names(200 + dv_saat) = ScheduleData.DayGroups(dvk).d
-					ScheduleData.box.Names(250 + dv_saat) = ScheduleData.DayGroups(dvk).e
-					FilePut(1, ScheduleData.box, kayit)
+			FileGet(1, ScheduleData.CodeList, kayit)
+			If ScheduleData.CodeList.Names(41) = "Öğretmen" And ScheduleData.CodeList.Names(42) = "True" Then
+				If ScheduleData.CodeList.Names(0) = ScheduleData.RoomGrids(ogmk).Subject Then
+					ScheduleData.CodeList.Names(300 + dv_saat) = "True"
+					ScheduleData.CodeList.Names(350 + dv_saat) = "True"
+					ScheduleData.CodeList.Names(100 + dv_saat) = ScheduleData.LessonDays(sbsk).Title
+					ScheduleData.CodeList.Names(150 + dv_saat) = ScheduleData.LessonDays(sbsk).Subject
+					ScheduleData.CodeList.Names(200 + dv_saat) = ScheduleData.DayGroups(dvk).Subject
+					ScheduleData.CodeList.Names(250 + dv_saat) = ScheduleData.DayGroups(dvk).Teacher
+					FilePut(1, ScheduleData.CodeList, kayit)
 					Exit Do
 				End If
 			End If
@@ -332,16 +332,16 @@ Friend Class LessonAssignForm
 		Loop 
 		kayit = 1
 		Do While Not EOF(1)
-			FileGet(1, ScheduleData.box, kayit)
-			If ScheduleData.box.Names(41) = "Şube" And ScheduleData.box.Names(42) = "True" Then
-				If ScheduleData.box.Names(0) = ScheduleData.LessonDays(sbsk).c Then
-					ScheduleData.box.Names(300 + dv_saat) = "True"
-					ScheduleData.box.Names(350 + dv_saat) = "True"
-					ScheduleData.box.Names(100 + dv_saat) = ScheduleData.RoomGrids(ogmk).d
-					ScheduleData.box.Names(150 + dv_saat) = ScheduleData.RoomGrids(ogmk).e
-					ScheduleData.box.Names(200 + dv_saat) = ScheduleData.DayGroups(dvk).d
-					ScheduleData.box.Names(250 + dv_saat) = ScheduleData.DayGroups(dvk).e
-					FilePut(1, ScheduleData.box, kayit)
+			FileGet(1, ScheduleData.CodeList, kayit)
+			If ScheduleData.CodeList.Names(41) = "Şube" And ScheduleData.CodeList.Names(42) = "True" Then
+				If ScheduleData.CodeList.Names(0) = ScheduleData.LessonDays(sbsk).Title Then
+					ScheduleData.CodeList.Names(300 + dv_saat) = "True"
+					ScheduleData.CodeList.Names(350 + dv_saat) = "True"
+					ScheduleData.CodeList.Names(100 + dv_saat) = ScheduleData.RoomGrids(ogmk).Subject
+					ScheduleData.CodeList.Names(150 + dv_saat) = ScheduleData.RoomGrids(ogmk).Teacher
+					ScheduleData.CodeList.Names(200 + dv_saat) = ScheduleData.DayGroups(dvk).Subject
+					ScheduleData.CodeList.Names(250 + dv_saat) = ScheduleData.DayGroups(dvk).Teacher
+					FilePut(1, ScheduleData.CodeList, kayit)
 					Exit Do
 				End If
 			End If
@@ -349,13 +349,13 @@ Friend Class LessonAssignForm
 		Loop 
 		kayit = 1
 		Do While Not EOF(1)
-			FileGet(1, ScheduleData.box, kayit)
-			If ScheduleData.box.Names(41) = "Atanan" And ScheduleData.box.Names(42) = "True" Then
+			FileGet(1, ScheduleData.CodeList, kayit)
+			If ScheduleData.CodeList.Names(41) = "Atanan" And ScheduleData.CodeList.Names(42) = "True" Then
 				' Names(201) receives the current j, so the caller must update j first.
-				If ScheduleData.box.Names(0) = ScheduleData.CellStyles(sbek).c Then
-					ScheduleData.box.Names(100 + dv_saat) = "True"
-					ScheduleData.box.Names(201) = CStr(ScheduleData.CellStyles(sbek).j)
-					FilePut(1, ScheduleData.box, kayit)
+				If ScheduleData.CodeList.Names(0) = ScheduleData.CellStyles(sbek).Title Then
+					ScheduleData.CodeList.Names(100 + dv_saat) = "True"
+					ScheduleData.CodeList.Names(201) = CStr(ScheduleData.CellStyles(sbek).Kind)
+					FilePut(1, ScheduleData.CodeList, kayit)
 					Exit Do
 				End If
 			End If

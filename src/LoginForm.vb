@@ -88,7 +88,7 @@ Friend Class LoginForm
             If upd = True Then
                 Exit Sub
             End If
-            If Not FtpHelper.Network.IsAvailable Then
+            If Not My.Computer.Network.IsAvailable Then
                 MsgBox("Bağlantı bulunamadı. Internet'e bağlı değilsiniz.")
                 OkButton.Enabled = True
                 OkButton.Text = "OK"

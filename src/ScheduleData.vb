@@ -588,7 +588,7 @@ Module ScheduleData
         Public Flags() As Byte
 
         Public Sub Initialize()
-            ReDim Flags(6)
+            ReDim Flags(9)
         End Sub
     End Structure
 
@@ -1140,14 +1140,14 @@ Module ScheduleData
         Public Steps() As Short
         Public Limits() As Short
         Public Enabled() As Boolean
+        Public BlockStarts() As Boolean
 
         ''' <summary>
-        ''' Only Hides, Marks, Aliases and Tags are allocated here. Names, Codes, Texts, Hours,
-        ''' Counts, Weights and Locks are all read by RenderGrid, CheckQuota or IsCourseAvailable.
-        ''' They stay Nothing until they are sized to 50 elsewhere.
+        ''' Allocates every per-cell array with 50 cells, the range RenderGrid, CheckQuota and
+        ''' IsCourseAvailable index. LoadRecords sizes all but Hides and Tags again to the cell count.
         ''' </summary>
         Public Sub Initialize()
-            ReDim Hides(6), Marks(49), Aliases(49), Tags(49)
+            ReDim Hides(9), Flags(49), Rows(49), Ids(49), Names(49), Codes(49), Labels(49), Texts(49), Hours(49), Counts(49), Weights(49), Marks(49), Locks(49), Offsets(49), Visible(49), Active(49), Keys(49), Aliases(49), Tags(49), Bytes(49), Steps(49), Limits(49), Enabled(49), BlockStarts(49)
         End Sub
     End Structure
 

@@ -22,13 +22,13 @@ Partial Friend Class TimetableForm
             ' Öğretmen isimleri listeye atılır.
             FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
 
-            FileGet(1, ScheduleData.Record, 1)
+            FileGet(1, ScheduleData.CodeList, 1)
             ' Record 1 is the header, and its column 0 holds the teacher count. CByte limits it to
             ' 0–255 and throws on non-numeric text.
-            ScheduleData.Plan.TeacherCount = CByte(ScheduleData.Record.Names(0))
+            ScheduleData.Plan.StartPeriod = CByte(ScheduleData.CodeList.Names(0))
 
-            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.TeacherCount - 1)
-            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.TeacherCount - 1)
+            If ScheduleData.Plan.StartPeriod <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.StartPeriod - 1)
+            If ScheduleData.Plan.StartPeriod <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.StartPeriod - 1)
 
             FilterCombo.Items.Add("Tüm Öğretmenler")
 
@@ -40,32 +40,32 @@ Partial Friend Class TimetableForm
                     FileClose(1)
                     Exit Do
                 End If
-                FileGet(1, ScheduleData.Record, rowNo)
+                FileGet(1, ScheduleData.CodeList, rowNo)
 
                 ' 41. sütun öğretmen/sınıf kayıtlarını ayırıyor.
-                If ScheduleData.Record.Names(41) = "Öğretmen" And ScheduleData.Record.Names(42) = "True" Then
+                If ScheduleData.CodeList.Names(41) = "Öğretmen" And ScheduleData.CodeList.Names(42) = "True" Then
 
                     ' count is 1-based for the row label. count - 1 keeps the list row, the
                     ' RoomGrids entry and the tint in step. More matching records than the header
-                    ' count overruns RoomGrids and TeacherTints.
+                    ' count overruns RoomGrids and GridColors.
                     count = count + 1
                     ResultsListView.Items.Add(CStr(count))
-                    ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.Record.Names(0))
-                    ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.Record.Names(1))
-                    ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.Record.Names(2))
-                    ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.Record.Names(3))
+                    ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.CodeList.Names(0))
+                    ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.CodeList.Names(1))
+                    ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.CodeList.Names(2))
+                    ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.CodeList.Names(3))
 
-                    ScheduleData.RoomGrids(count - 1).Subject = ScheduleData.Record.Names(0)
-                    ScheduleData.RoomGrids(count - 1).Teacher = ScheduleData.Record.Names(1)
-                    ScheduleData.RoomGrids(count - 1).Location = ScheduleData.Record.Names(2)
-                    ScheduleData.RoomGrids(count - 1).Remark = ScheduleData.Record.Names(2)
-                    ScheduleData.RoomGrids(count - 1).Capacity = CShort(ScheduleData.Record.Names(3))
+                    ScheduleData.RoomGrids(count - 1).Subject = ScheduleData.CodeList.Names(0)
+                    ScheduleData.RoomGrids(count - 1).Teacher = ScheduleData.CodeList.Names(1)
+                    ScheduleData.RoomGrids(count - 1).Location = ScheduleData.CodeList.Names(2)
+                    ScheduleData.RoomGrids(count - 1).Remark = ScheduleData.CodeList.Names(2)
+                    ScheduleData.RoomGrids(count - 1).Capacity = CShort(ScheduleData.CodeList.Names(3))
 
-                    ScheduleData.RoomGrids(count - 1).Tint = ScheduleData.Plan.TeacherTints(count - 1).Value
+                    ScheduleData.RoomGrids(count - 1).Tint = ScheduleData.Plan.GridColors(count - 1).Tint
 
-                    ClassComboBox.Items.Add(ScheduleData.Record.Names(0))
-                    TeacherComboBox.Items.Add(ScheduleData.Record.Names(0))
-                    FilterCombo.Items.Add(ScheduleData.Record.Names(0))
+                    ClassComboBox.Items.Add(ScheduleData.CodeList.Names(0))
+                    TeacherComboBox.Items.Add(ScheduleData.CodeList.Names(0))
+                    FilterCombo.Items.Add(ScheduleData.CodeList.Names(0))
 
                     ScheduleData.RoomGrids(count - 1).Initialize()
 
@@ -85,7 +85,7 @@ Partial Friend Class TimetableForm
                     ' Columns 50–99 become Flags(0) to Flags(49). Only the exact text "True" sets
                     ' a flag.
                     For flag = 0 To 49
-                        If ScheduleData.Record.Names(50 + flag) = "True" Then
+                        If ScheduleData.CodeList.Names(50 + flag) = "True" Then
                             ScheduleData.RoomGrids(count - 1).Flags(flag) = True
                         Else
                             ScheduleData.RoomGrids(count - 1).Flags(flag) = False
@@ -93,33 +93,33 @@ Partial Friend Class TimetableForm
                     Next
                     ScheduleData.RoomGrids(count - 1).Title = "AAA"
 
-                    For slot = 0 To ScheduleData.RoomInfo.SlotCount - 1
+                    For slot = 0 To ScheduleData.RoomInfo.Count - 1
                         ScheduleData.RoomGrids(count - 1).Names(slot) = ""
                         ScheduleData.RoomGrids(count - 1).Counts(slot) = -1
                     Next
                     ' Columns are read in blocks of 50 per slot field: 100 names, 150 codes, 200
-                    ' labels, 250 texts, 300 marks, 350 selections and 400 counts. SlotCount must
+                    ' labels, 250 texts, 300 marks, 350 selections and 400 counts. Count must
                     ' stay at 50 or less, or one block runs into the next. For example, slot 50 of
                     ' Names reads column 150, which is the codes column for slot 0.
-                    For slot = 0 To ScheduleData.RoomInfo.SlotCount - 1
-                        If ScheduleData.Record.Names(300 + slot) = "True" Then
+                    For slot = 0 To ScheduleData.RoomInfo.Count - 1
+                        If ScheduleData.CodeList.Names(300 + slot) = "True" Then
                             ScheduleData.RoomGrids(count - 1).Marks(slot) = True
                         Else
                             ScheduleData.RoomGrids(count - 1).Marks(slot) = False
                         End If
 
-                        ScheduleData.RoomGrids(count - 1).Names(slot) = ScheduleData.Record.Names(100 + slot)
-                        ScheduleData.RoomGrids(count - 1).Codes(slot) = ScheduleData.Record.Names(150 + slot)
-                        ScheduleData.RoomGrids(count - 1).Labels(slot) = ScheduleData.Record.Names(200 + slot)
-                        ScheduleData.RoomGrids(count - 1).Texts(slot) = ScheduleData.Record.Names(250 + slot)
-                        If ScheduleData.Record.Names(350 + slot) = "True" Then
+                        ScheduleData.RoomGrids(count - 1).Names(slot) = ScheduleData.CodeList.Names(100 + slot)
+                        ScheduleData.RoomGrids(count - 1).Codes(slot) = ScheduleData.CodeList.Names(150 + slot)
+                        ScheduleData.RoomGrids(count - 1).Labels(slot) = ScheduleData.CodeList.Names(200 + slot)
+                        ScheduleData.RoomGrids(count - 1).Texts(slot) = ScheduleData.CodeList.Names(250 + slot)
+                        If ScheduleData.CodeList.Names(350 + slot) = "True" Then
                             ScheduleData.RoomGrids(count - 1).Selected(slot) = True
                         Else
                             ScheduleData.RoomGrids(count - 1).Selected(slot) = False
                         End If
                         ' Val turns blank or non-numeric text into 0, so such a slot ends with 0,
                         ' not the -1 set above. CShort throws above 32767.
-                        ScheduleData.RoomGrids(count - 1).Counts(slot) = CShort(Val(ScheduleData.Record.Names(400 + slot)))
+                        ScheduleData.RoomGrids(count - 1).Counts(slot) = CShort(Val(ScheduleData.CodeList.Names(400 + slot)))
                     Next slot
                 End If
 
@@ -128,14 +128,14 @@ Partial Friend Class TimetableForm
 
             ' The divisor is the header count, not the number of rows listed. Example: 4 teachers
             ' with 45 lessons in total show 11.25.
-            ItemList.Items.Add("Ortalama Ders Sayısı: " & CStr(Math.Round(lessonSum / ScheduleData.Plan.TeacherCount, 2)))
-            ItemList.Items.Add("Ortalama İkili Öbek Sayısı: " & CStr(Math.Round(groupSum / ScheduleData.Plan.TeacherCount, 2)))
+            ItemList.Items.Add("Ortalama Ders Sayısı: " & CStr(Math.Round(lessonSum / ScheduleData.Plan.StartPeriod, 2)))
+            ItemList.Items.Add("Ortalama İkili Öbek Sayısı: " & CStr(Math.Round(groupSum / ScheduleData.Plan.StartPeriod, 2)))
 
             FileClose(1)
         End If
 
         ' This runs even when no file is loaded, and then it shows the count read earlier.
-        CountLabel.Text = "Kayıtlı " & CStr(ScheduleData.Plan.TeacherCount) & "  öğretmen bulunmaktadır."
+        CountLabel.Text = "Kayıtlı " & CStr(ScheduleData.Plan.StartPeriod) & "  öğretmen bulunmaktadır."
 
     End Sub
 
@@ -151,9 +151,9 @@ Partial Friend Class TimetableForm
         If ScheduleData.IsLoaded = True Then
             ItemList.Items.Clear()
 
-            ' Relies on RoomGrids and ResultsListView already holding TeacherCount entries from
+            ' Relies on RoomGrids and ResultsListView already holding StartPeriod entries from
             ' LoadTeachers. The file is not read.
-            For teacher = 1 To ScheduleData.Plan.TeacherCount
+            For teacher = 1 To ScheduleData.Plan.StartPeriod
                 lessons = CountLessons(ScheduleData.RoomGrids(teacher - 1).Index, groupLessons)
                 lessonSum = lessonSum + lessons
                 ResultsListView.Items(teacher - 1).SubItems.Add(CStr(lessons))
@@ -163,8 +163,8 @@ Partial Friend Class TimetableForm
                 groupSum = groupSum + groups
             Next
 
-            ItemList.Items.Add("Ortalama Ders Sayısı: " & CStr(Math.Round(lessonSum / ScheduleData.Plan.TeacherCount, 2)))
-            ItemList.Items.Add("Ortalama İkili Öbek Sayısı: " & CStr(Math.Round(groupSum / ScheduleData.Plan.TeacherCount, 2)))
+            ItemList.Items.Add("Ortalama Ders Sayısı: " & CStr(Math.Round(lessonSum / ScheduleData.Plan.StartPeriod, 2)))
+            ItemList.Items.Add("Ortalama İkili Öbek Sayısı: " & CStr(Math.Round(groupSum / ScheduleData.Plan.StartPeriod, 2)))
 
         End If
 
@@ -189,11 +189,11 @@ Partial Friend Class TimetableForm
 
             Dim rowNo, count, slot As Integer
 
-            FileGet(1, ScheduleData.Record, 1)
-            ScheduleData.Plan.TeacherCount = CByte(ScheduleData.Record.Names(0))
+            FileGet(1, ScheduleData.CodeList, 1)
+            ScheduleData.Plan.StartPeriod = CByte(ScheduleData.CodeList.Names(0))
 
-            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.TeacherCount - 1)
-            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.TeacherCount - 1)
+            If ScheduleData.Plan.StartPeriod <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.StartPeriod - 1)
+            If ScheduleData.Plan.StartPeriod <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.StartPeriod - 1)
 
             FilterCombo.Items.Add("Tümü")
 
@@ -202,25 +202,25 @@ Partial Friend Class TimetableForm
 
             Do
                 If EOF(1) = True Then Exit Do
-                FileGet(1, ScheduleData.Record, rowNo)
+                FileGet(1, ScheduleData.CodeList, rowNo)
 
-                If ScheduleData.Record.Names(41) = "Öğretmen" And ScheduleData.Record.Names(42) = "True" Then
+                If ScheduleData.CodeList.Names(41) = "Öğretmen" And ScheduleData.CodeList.Names(42) = "True" Then
 
                     count = count + 1
                     ResultsListView.Items.Add(CStr(count))
-                    ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.Record.Names(0))
-                    ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.Record.Names(1))
-                    ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.Record.Names(2))
-                    ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.Record.Names(3))
+                    ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.CodeList.Names(0))
+                    ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.CodeList.Names(1))
+                    ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.CodeList.Names(2))
+                    ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.CodeList.Names(3))
 
-                    ScheduleData.RoomGrids(count - 1).Subject = ScheduleData.Record.Names(0)
-                    ScheduleData.RoomGrids(count - 1).Location = ScheduleData.Record.Names(1)
-                    ScheduleData.RoomGrids(count - 1).Remark = ScheduleData.Record.Names(2)
-                    ScheduleData.RoomGrids(count - 1).Capacity = CShort(ScheduleData.Record.Names(3))
+                    ScheduleData.RoomGrids(count - 1).Subject = ScheduleData.CodeList.Names(0)
+                    ScheduleData.RoomGrids(count - 1).Location = ScheduleData.CodeList.Names(1)
+                    ScheduleData.RoomGrids(count - 1).Remark = ScheduleData.CodeList.Names(2)
+                    ScheduleData.RoomGrids(count - 1).Capacity = CShort(ScheduleData.CodeList.Names(3))
 
                     ' Only ClassComboBox is refilled. TeacherComboBox is cleared above and left
                     ' empty.
-                    ClassComboBox.Items.Add(ScheduleData.Record.Names(0))
+                    ClassComboBox.Items.Add(ScheduleData.CodeList.Names(0))
 
                     ScheduleData.RoomGrids(count - 1).Initialize()
 
@@ -233,7 +233,7 @@ Partial Friend Class TimetableForm
 
                     ScheduleData.RoomGrids(count - 1).Title = "AAA"
 
-                    For slot = 0 To ScheduleData.RoomInfo.SlotCount - 1
+                    For slot = 0 To ScheduleData.RoomInfo.Count - 1
                         ScheduleData.RoomGrids(count - 1).Names(slot) = ""
                         ScheduleData.RoomGrids(count - 1).Counts(slot) = -1
                     Next slot
@@ -245,7 +245,7 @@ Partial Friend Class TimetableForm
             FileClose(1)
         End If
 
-        CountLabel.Text = "Kayıtlı " & CStr(ScheduleData.Plan.TeacherCount) & "  öğretmen bulunmaktadır."
+        CountLabel.Text = "Kayıtlı " & CStr(ScheduleData.Plan.StartPeriod) & "  öğretmen bulunmaktadır."
 
     End Sub
 
@@ -261,11 +261,11 @@ Partial Friend Class TimetableForm
             Dim rowNo, count As Short
             Dim total As Integer
 
-            FileGet(1, ScheduleData.Record, 1)
+            FileGet(1, ScheduleData.CodeList, 1)
             ' In the header, column 3 holds the assignment count. CByte limits it to 0–255.
-            ScheduleData.Plan.AssignmentCount = CByte(ScheduleData.Record.Names(3))
+            ScheduleData.Plan.PeriodCount = CByte(ScheduleData.CodeList.Names(3))
 
-            If ScheduleData.Plan.AssignmentCount <> 0 Then ReDim ScheduleData.CellStyles(ScheduleData.Plan.AssignmentCount - 1)
+            If ScheduleData.Plan.PeriodCount <> 0 Then ReDim ScheduleData.CellStyles(ScheduleData.Plan.PeriodCount - 1)
 
             rowNo = 1
             count = 0
@@ -274,46 +274,46 @@ Partial Friend Class TimetableForm
 
             Do
                 If EOF(1) = True Then Exit Do
-                FileGet(1, ScheduleData.Record, rowNo)
+                FileGet(1, ScheduleData.CodeList, rowNo)
 
                 ' Assignment records are marked "Atanan" in column 41 and "True" in column 42,
                 ' both matched exactly.
-                If ScheduleData.Record.Names(41) = "Atanan" And ScheduleData.Record.Names(42) = "True" Then
+                If ScheduleData.CodeList.Names(41) = "Atanan" And ScheduleData.CodeList.Names(42) = "True" Then
 
                     count = count + 1
 
                     ScheduleData.CellStyles(count - 1).Initialize()
-                    teacherName = ScheduleData.RoomGrids(CInt(ScheduleData.Record.Names(1))).Subject
+                    teacherName = ScheduleData.RoomGrids(CInt(ScheduleData.CodeList.Names(1))).Subject
 
                     AssignmentList.Items.Add(CStr(count))
-                    AssignmentList.Items(count - 1).Tag = ScheduleData.Record.Names(0)
+                    AssignmentList.Items(count - 1).Tag = ScheduleData.CodeList.Names(0)
 
-                    AssignmentList.Items(count - 1).SubItems.Add(ScheduleData.RoomGrids(CInt(Val(ScheduleData.Record.Names(1)))).Subject)
-                    dayIndex = CInt(Val(ScheduleData.Record.Names(2)))
-                    AssignmentList.Items(count - 1).SubItems.Add(ScheduleData.DayGroups(CInt(ScheduleData.Record.Names(2))).Name)
-                    AssignmentList.Items(count - 1).SubItems.Add(ScheduleData.Record.Names(3))
-                    AssignmentList.Items(count - 1).SubItems.Add(ScheduleData.Record.Names(0))
+                    AssignmentList.Items(count - 1).SubItems.Add(ScheduleData.RoomGrids(CInt(Val(ScheduleData.CodeList.Names(1)))).Subject)
+                    dayIndex = CInt(Val(ScheduleData.CodeList.Names(2)))
+                    AssignmentList.Items(count - 1).SubItems.Add(ScheduleData.DayGroups(CInt(ScheduleData.CodeList.Names(2))).Subject)
+                    AssignmentList.Items(count - 1).SubItems.Add(ScheduleData.CodeList.Names(3))
+                    AssignmentList.Items(count - 1).SubItems.Add(ScheduleData.CodeList.Names(0))
 
                     ScheduleData.CellStyles(count - 1).Kind = 0
                     ScheduleData.CellStyles(count - 1).Index = CShort(count - 1)
-                    ScheduleData.CellStyles(count - 1).Title = ScheduleData.Record.Names(0)
+                    ScheduleData.CellStyles(count - 1).Title = ScheduleData.CodeList.Names(0)
 
-                    ScheduleData.CellStyles(count - 1).Subject = ScheduleData.RoomGrids(CInt(ScheduleData.Record.Names(1))).Title
+                    ScheduleData.CellStyles(count - 1).Subject = ScheduleData.RoomGrids(CInt(ScheduleData.CodeList.Names(1))).Title
                     ' Hours takes the teacher index from column 1, not an hour figure.
                     ' SwapTeacherSlots and the per-assignment counts below use it as an index into
                     ' RoomGrids.
-                    ScheduleData.CellStyles(count - 1).Hours = CShort(ScheduleData.Record.Names(1))
+                    ScheduleData.CellStyles(count - 1).Hours = CShort(ScheduleData.CodeList.Names(1))
 
-                    ScheduleData.CellStyles(count - 1).Room = ScheduleData.DayGroups(CInt(ScheduleData.Record.Names(2))).Name
+                    ScheduleData.CellStyles(count - 1).Room = ScheduleData.DayGroups(CInt(ScheduleData.CodeList.Names(2))).Subject
                     ' Row keeps the day-group index from column 2, which is the same index used
                     ' for the Room name.
-                    ScheduleData.CellStyles(count - 1).Row = CShort(ScheduleData.Record.Names(2))
+                    ScheduleData.CellStyles(count - 1).Row = CShort(ScheduleData.CodeList.Names(2))
 
-                    ScheduleData.CellStyles(count - 1).Column = CShort(ScheduleData.Record.Names(3))
-                    ScheduleData.CellStyles(count - 1).Tint = ScheduleData.Plan.CellTints(count - 1).Value
+                    ScheduleData.CellStyles(count - 1).Column = CShort(ScheduleData.CodeList.Names(3))
+                    ScheduleData.CellStyles(count - 1).Tint = ScheduleData.Plan.PaletteColors(count - 1).Tint
 
-                    For slot = 0 To ScheduleData.RoomInfo.SlotCount - 1
-                        If ScheduleData.Record.Names(300 + slot) = "True" Then
+                    For slot = 0 To ScheduleData.RoomInfo.Count - 1
+                        If ScheduleData.CodeList.Names(300 + slot) = "True" Then
                             ScheduleData.CellStyles(count - 1).Sizes(slot) = -1
                         Else
                             ScheduleData.CellStyles(count - 1).Sizes(slot) = 0
@@ -322,12 +322,12 @@ Partial Friend Class TimetableForm
 
                     ' Only the exact texts "True" and "False" change Marks and Locks, and they
                     ' always change together. Any other text leaves both unchanged.
-                    For slot = 0 To ScheduleData.RoomInfo.SlotCount - 1
-                        If ScheduleData.Record.Names(100 + slot) = "True" Then
+                    For slot = 0 To ScheduleData.RoomInfo.Count - 1
+                        If ScheduleData.CodeList.Names(100 + slot) = "True" Then
                             ScheduleData.CellStyles(count - 1).Marks(slot) = True
                             ScheduleData.CellStyles(count - 1).Locks(slot) = True
                         End If
-                        If ScheduleData.Record.Names(100 + slot) = "False" Then
+                        If ScheduleData.CodeList.Names(100 + slot) = "False" Then
                             ScheduleData.CellStyles(count - 1).Marks(slot) = False
                             ScheduleData.CellStyles(count - 1).Locks(slot) = False
                         End If
@@ -335,168 +335,168 @@ Partial Friend Class TimetableForm
 
                     ' The Kind of 0 set above is replaced by column 201, and Span copies it. CByte
                     ' throws outside 0–255.
-                    ScheduleData.CellStyles(count - 1).Kind = CByte(ScheduleData.Record.Names(201))
+                    ScheduleData.CellStyles(count - 1).Kind = CByte(ScheduleData.CodeList.Names(201))
                     ScheduleData.CellStyles(count - 1).Span = ScheduleData.CellStyles(count - 1).Kind
 
                     ' Columns 5 to 36 map to Hides(0) to Hides(31), so Hides(i) reads column 5 +
                     ' i. CBool throws on empty or non-boolean text, so all of these columns must
                     ' be filled.
-                    If CBool(ScheduleData.Record.Names(5)) Then
+                    If CBool(ScheduleData.CodeList.Names(5)) Then
                         ScheduleData.CellStyles(count - 1).Hides(0) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(0) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(6)) Then
+                    If CBool(ScheduleData.CodeList.Names(6)) Then
                         ScheduleData.CellStyles(count - 1).Hides(1) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(1) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(7)) Then
+                    If CBool(ScheduleData.CodeList.Names(7)) Then
                         ScheduleData.CellStyles(count - 1).Hides(2) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(2) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(8)) Then
+                    If CBool(ScheduleData.CodeList.Names(8)) Then
                         ScheduleData.CellStyles(count - 1).Hides(3) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(3) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(9)) Then
+                    If CBool(ScheduleData.CodeList.Names(9)) Then
                         ScheduleData.CellStyles(count - 1).Hides(4) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(4) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(10)) Then
+                    If CBool(ScheduleData.CodeList.Names(10)) Then
                         ScheduleData.CellStyles(count - 1).Hides(5) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(5) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(11)) Then
+                    If CBool(ScheduleData.CodeList.Names(11)) Then
                         ScheduleData.CellStyles(count - 1).Hides(6) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(6) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(12)) Then
+                    If CBool(ScheduleData.CodeList.Names(12)) Then
                         ScheduleData.CellStyles(count - 1).Hides(7) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(7) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(13)) Then
+                    If CBool(ScheduleData.CodeList.Names(13)) Then
                         ScheduleData.CellStyles(count - 1).Hides(8) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(8) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(14)) Then
+                    If CBool(ScheduleData.CodeList.Names(14)) Then
                         ScheduleData.CellStyles(count - 1).Hides(9) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(9) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(15)) Then
+                    If CBool(ScheduleData.CodeList.Names(15)) Then
                         ScheduleData.CellStyles(count - 1).Hides(10) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(10) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(16)) Then
+                    If CBool(ScheduleData.CodeList.Names(16)) Then
                         ScheduleData.CellStyles(count - 1).Hides(11) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(11) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(17)) Then
+                    If CBool(ScheduleData.CodeList.Names(17)) Then
                         ScheduleData.CellStyles(count - 1).Hides(12) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(12) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(18)) Then
+                    If CBool(ScheduleData.CodeList.Names(18)) Then
                         ScheduleData.CellStyles(count - 1).Hides(13) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(13) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(19)) Then
+                    If CBool(ScheduleData.CodeList.Names(19)) Then
                         ScheduleData.CellStyles(count - 1).Hides(14) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(14) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(20)) Then
+                    If CBool(ScheduleData.CodeList.Names(20)) Then
                         ScheduleData.CellStyles(count - 1).Hides(15) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(15) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(21)) Then
+                    If CBool(ScheduleData.CodeList.Names(21)) Then
                         ScheduleData.CellStyles(count - 1).Hides(16) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(16) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(22)) Then
+                    If CBool(ScheduleData.CodeList.Names(22)) Then
                         ScheduleData.CellStyles(count - 1).Hides(17) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(17) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(23)) Then
+                    If CBool(ScheduleData.CodeList.Names(23)) Then
                         ScheduleData.CellStyles(count - 1).Hides(18) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(18) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(24)) Then
+                    If CBool(ScheduleData.CodeList.Names(24)) Then
                         ScheduleData.CellStyles(count - 1).Hides(19) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(19) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(25)) Then
+                    If CBool(ScheduleData.CodeList.Names(25)) Then
                         ScheduleData.CellStyles(count - 1).Hides(20) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(20) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(26)) Then
+                    If CBool(ScheduleData.CodeList.Names(26)) Then
                         ScheduleData.CellStyles(count - 1).Hides(21) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(21) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(27)) Then
+                    If CBool(ScheduleData.CodeList.Names(27)) Then
                         ScheduleData.CellStyles(count - 1).Hides(22) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(22) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(28)) Then
+                    If CBool(ScheduleData.CodeList.Names(28)) Then
                         ScheduleData.CellStyles(count - 1).Hides(23) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(23) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(29)) Then
+                    If CBool(ScheduleData.CodeList.Names(29)) Then
                         ScheduleData.CellStyles(count - 1).Hides(24) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(24) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(30)) Then
+                    If CBool(ScheduleData.CodeList.Names(30)) Then
                         ScheduleData.CellStyles(count - 1).Hides(25) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(25) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(31)) Then
+                    If CBool(ScheduleData.CodeList.Names(31)) Then
                         ScheduleData.CellStyles(count - 1).Hides(26) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(26) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(32)) Then
+                    If CBool(ScheduleData.CodeList.Names(32)) Then
                         ScheduleData.CellStyles(count - 1).Hides(27) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(27) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(33)) Then
+                    If CBool(ScheduleData.CodeList.Names(33)) Then
                         ScheduleData.CellStyles(count - 1).Hides(28) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(28) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(34)) Then
+                    If CBool(ScheduleData.CodeList.Names(34)) Then
                         ScheduleData.CellStyles(count - 1).Hides(29) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(29) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(35)) Then
+                    If CBool(ScheduleData.CodeList.Names(35)) Then
                         ScheduleData.CellStyles(count - 1).Hides(30) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(30) = False
                     End If
-                    If CBool(ScheduleData.Record.Names(36)) Then
+                    If CBool(ScheduleData.CodeList.Names(36)) Then
                         ScheduleData.CellStyles(count - 1).Hides(31) = True
                     Else
                         ScheduleData.CellStyles(count - 1).Hides(31) = False
@@ -511,7 +511,7 @@ Partial Friend Class TimetableForm
             Loop
             FileClose(1)
 
-            AssignmentTotalLabel.Text = "Toplam " & CStr(ScheduleData.Plan.AssignmentCount) & " atama bulunmaktadır."
+            AssignmentTotalLabel.Text = "Toplam " & CStr(ScheduleData.Plan.PeriodCount) & " atama bulunmaktadır."
 
             total = CountTotalLessons("atananlarım")
             AssignedCountLabel.Text = CStr(total)
@@ -520,7 +520,7 @@ Partial Friend Class TimetableForm
             AssignmentProgress.Maximum = total
 
             ' Atamaların ders yükü ve ikili öbek yükü hesaplanır.
-            For slot = 0 To ScheduleData.Plan.AssignmentCount - 1
+            For slot = 0 To ScheduleData.Plan.PeriodCount - 1
                 AssignmentList.Items(slot).SubItems.Add(CStr(CountLessons(ScheduleData.CellStyles(slot).Hours, groupLessons)))
                 AssignmentList.Items(slot).SubItems.Add(CStr(CountOverlappingSlots(ScheduleData.CellStyles(slot).Hours)))
             Next
@@ -539,7 +539,7 @@ Partial Friend Class TimetableForm
         Dim E3 As Integer
         Dim E4 As Integer
         E3 = CInt(ScheduleData.RoomGrids(ScheduleData.CellStyles(a).Hours).Subject)
-        E4 = CInt(ScheduleData.LessonDays(b).Name) ' değiştirilecek dersin bulunduğu şube
+        E4 = CInt(ScheduleData.LessonDays(b).Title) ' değiştirilecek dersin bulunduğu şube
 
         SwapTeacherSlots = False
 
@@ -548,27 +548,27 @@ Partial Friend Class TimetableForm
 
         ' The loops do not stop after a trade, so one call can make several trades, and later
         ' checks see the states changed by earlier ones.
-        For z = 0 To ScheduleData.RoomInfo.SlotCount - 1
+        For z = 0 To ScheduleData.RoomInfo.Count - 1
 
             ' Öğretmenin bu saatinin derse uygun olup olmadığı kontrol ediliyor.
             If CheckTeacherConflict(z, z, a, "yer_değiştir_case1", "Öğretmenin bu saati uygun değil.") Then
-                For t = 0 To ScheduleData.Plan.SectionCount - 1
+                For t = 0 To ScheduleData.Plan.DayCount - 1
                     If ScheduleData.LessonDays(t).Active(z) Then
                         ' Only slots in state 1 are considered, both for section t at z and for
                         ' section t at d.
-                        If ScheduleData.LessonDays(t).States(z) = 1 Then
+                        If ScheduleData.LessonDays(t).Keys(z) = 1 Then
 
                             ' E40: yeri değişecek dersin öğretmeni
-                            E40 = ScheduleData.LessonDays(b).TeacherIds(z)
+                            E40 = ScheduleData.LessonDays(b).Weights(z)
 
-                            For d = 0 To ScheduleData.RoomInfo.SlotCount - 1
-                                If ScheduleData.LessonDays(t).TeacherIds(d) = E40 Then
-                                    If ScheduleData.LessonDays(t).States(d) = 1 Then
+                            For d = 0 To ScheduleData.RoomInfo.Count - 1
+                                If ScheduleData.LessonDays(t).Weights(d) = E40 Then
+                                    If ScheduleData.LessonDays(t).Keys(d) = 1 Then
 
                                         If IsSlotAvailable(d, d, t, "yer_değiştir_case1", E40, "Şubenin bu saati uygun değil.") Then
 
                                             Dim d99 As String
-                                            d99 = "Yer Değiştir   " & ScheduleData.LessonDays(t).Name & "  şubesinin " & CStr(d) & " te bulunan dersi " & CStr(z) & "  alınacak"
+                                            d99 = "Yer Değiştir   " & ScheduleData.LessonDays(t).Title & "  şubesinin " & CStr(d) & " te bulunan dersi " & CStr(z) & "  alınacak"
 
                                             ' Each trade shows a message box and waits for it to
                                             ' close before any state changes.
@@ -580,11 +580,11 @@ Partial Friend Class TimetableForm
                                             ' moment of that call.
                                             ResetSlot(d, t, E40, "yer_değiştir_case1", True)
 
-                                            AppState(z, t, E40, 1, True, ScheduleData.LessonDays(t).Notes(z), "yer_değiştir_case1", c)
+                                            AppState(z, t, E40, 1, True, ScheduleData.LessonDays(t).Aliases(z), "yer_değiştir_case1", c)
 
-                                            AppState(d, b, E40, 1, True, ScheduleData.LessonDays(b).Notes(d), "yer_değiştir_case1", c)
+                                            AppState(d, b, E40, 1, True, ScheduleData.LessonDays(b).Aliases(d), "yer_değiştir_case1", c)
 
-                                            AppState(z, b, a, 1, True, ScheduleData.LessonDays(b).Notes(z), "yer_değiştir_case1", c)
+                                            AppState(z, b, a, 1, True, ScheduleData.LessonDays(b).Aliases(z), "yer_değiştir_case1", c)
 
                                             SwapTeacherSlots = True
                                         End If

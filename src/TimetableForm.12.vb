@@ -10,17 +10,17 @@ Partial Friend Class TimetableForm
 
     ''' <summary>
     ''' Rebuilds the entry list with 1-based row numbers. The list is cleared first so that
-    ''' Items(index) is the row just added for Entries(index).
+    ''' Items(index) is the row just added for Courses(index).
     ''' </summary>
     Public Sub RefreshSlotList()
         Dim index As Int16
         FileListView.Items.Clear()
-        For index = 0 To Plan.EntryCount - 1
+        For index = 0 To Plan.Rows - 1
             FileListView.Items.Add(index + 1)
-            FileListView.Items.Item(index).SubItems.Add(Plan.Entries(index).Name)
-            FileListView.Items.Item(index).SubItems.Add(Plan.Entries(index).Description)
+            FileListView.Items.Item(index).SubItems.Add(Plan.Courses(index).Name)
+            FileListView.Items.Item(index).SubItems.Add(Plan.Courses(index).Code)
         Next
-        LanguageComboBox.SelectedItem = Plan.Language
+        LanguageComboBox.SelectedItem = Plan.Footnote
     End Sub
     ''' <summary>
     ''' Reads every active section record from the random-access file, each 5000 bytes long, into
@@ -36,147 +36,147 @@ Partial Friend Class TimetableForm
         Dim slot As Int32
         Dim kindText As String
         If IsLoaded Then
-            Plan.TypeCounts(0) = 0
-            Plan.TypeCounts(1) = 0
-            Plan.TypeCounts(2) = 0
-            Plan.TypeCounts(3) = 0
+            Plan.Padding(0) = 0
+            Plan.Padding(1) = 0
+            Plan.Padding(2) = 0
+            Plan.Padding(3) = 0
             BranchListView.Items.Clear()
 
             FileOpen(1, FilePath, OpenMode.Random, , , 5000)
             ' Record 1 holds the section count in Names(2). LessonDays is sized from it, so the
             ' file must not hold more active sections than this number. Record 1 is also scanned
             ' again by the loop.
-            FileGet(1, Record, 1)
-            Plan.BranchCount = Record.Names(2)
-            If (Plan.BranchCount <> 0) Then ReDim LessonDays(Plan.BranchCount - 1)
+            FileGet(1, CodeList, 1)
+            Plan.DayCount = CodeList.Names(2)
+            If (Plan.DayCount <> 0) Then ReDim LessonDays(Plan.DayCount - 1)
             FilterCombo.Items.Add("Tümü")
             i = 1
             count = 0
             Do While Not EOF(1) 'subeler 
-                FileGet(1, Record, i)
+                FileGet(1, CodeList, i)
                 ' Names(41) holds the record type and Names(42) marks the record as active. The
                 ' position among active section records becomes the LessonDays index, and the
                 ' Update and Save methods below rely on that same order.
-                If Record.Names(41) = "Şube" And Record.Names(42) = "True" Then
+                If CodeList.Names(41) = "Şube" And CodeList.Names(42) = "True" Then
                     count = count + 1
                     LessonDays(count - 1).Initialize()
                     LessonDays(count - 1).Index = count - 1
                     ' Per-slot fields live in blocks of 50 in Names, starting at offsets 50, 100,
-                    ' 150 and so on. TotalHours must stay at or below 50, or one block runs into
+                    ' 150 and so on. Count must stay at or below 50, or one block runs into
                     ' the next.
-                    ReDim LessonDays(count - 1).Ids(RoomInfo.TotalHours - 1)
-                    ReDim LessonDays(count - 1).Flags(RoomInfo.TotalHours - 1)
-                    ReDim LessonDays(count - 1).Rows(RoomInfo.TotalHours - 1)
-                    ReDim LessonDays(count - 1).Names(RoomInfo.TotalHours - 1)
-                    ReDim LessonDays(count - 1).Codes(RoomInfo.TotalHours - 1)
-                    ReDim LessonDays(count - 1).Labels(RoomInfo.TotalHours - 1)
-                    ReDim LessonDays(count - 1).Texts(RoomInfo.TotalHours - 1)
-                    ReDim LessonDays(count - 1).Hours(RoomInfo.TotalHours - 1)
-                    ReDim LessonDays(count - 1).Counts(RoomInfo.TotalHours - 1)
-                    ReDim LessonDays(count - 1).Weights(RoomInfo.TotalHours - 1)
-                    ReDim LessonDays(count - 1).Marks(RoomInfo.TotalHours - 1)
-                    ReDim LessonDays(count - 1).Locks(RoomInfo.TotalHours - 1)
-                    For j = 0 To RoomInfo.TotalHours - 1
+                    ReDim LessonDays(count - 1).Ids(RoomInfo.Count - 1)
+                    ReDim LessonDays(count - 1).Flags(RoomInfo.Count - 1)
+                    ReDim LessonDays(count - 1).Rows(RoomInfo.Count - 1)
+                    ReDim LessonDays(count - 1).Names(RoomInfo.Count - 1)
+                    ReDim LessonDays(count - 1).Codes(RoomInfo.Count - 1)
+                    ReDim LessonDays(count - 1).Labels(RoomInfo.Count - 1)
+                    ReDim LessonDays(count - 1).Texts(RoomInfo.Count - 1)
+                    ReDim LessonDays(count - 1).Hours(RoomInfo.Count - 1)
+                    ReDim LessonDays(count - 1).Counts(RoomInfo.Count - 1)
+                    ReDim LessonDays(count - 1).Weights(RoomInfo.Count - 1)
+                    ReDim LessonDays(count - 1).Marks(RoomInfo.Count - 1)
+                    ReDim LessonDays(count - 1).Locks(RoomInfo.Count - 1)
+                    For j = 0 To RoomInfo.Count - 1
                         LessonDays(count - 1).Locks(j) = False
                     Next
-                    ReDim LessonDays(count - 1).Offsets(RoomInfo.TotalHours - 1)
-                    ReDim LessonDays(count - 1).Visible(RoomInfo.TotalHours - 1)
-                    ReDim LessonDays(count - 1).Active(RoomInfo.TotalHours - 1)
-                    ReDim LessonDays(count - 1).Keys(RoomInfo.TotalHours - 1)
-                    For j = 0 To RoomInfo.TotalHours - 1
+                    ReDim LessonDays(count - 1).Offsets(RoomInfo.Count - 1)
+                    ReDim LessonDays(count - 1).Visible(RoomInfo.Count - 1)
+                    ReDim LessonDays(count - 1).Active(RoomInfo.Count - 1)
+                    ReDim LessonDays(count - 1).Keys(RoomInfo.Count - 1)
+                    For j = 0 To RoomInfo.Count - 1
                         LessonDays(count - 1).Keys(j) = 0
                     Next
-                    ReDim LessonDays(count - 1).Aliases(RoomInfo.TotalHours - 1)
-                    For j = 0 To RoomInfo.TotalHours - 1
+                    ReDim LessonDays(count - 1).Aliases(RoomInfo.Count - 1)
+                    For j = 0 To RoomInfo.Count - 1
                         LessonDays(count - 1).Aliases(j) = ""
                     Next
-                    ReDim LessonDays(count - 1).Bytes(RoomInfo.TotalHours - 1)
-                    For j = 0 To RoomInfo.TotalHours - 1
+                    ReDim LessonDays(count - 1).Bytes(RoomInfo.Count - 1)
+                    For j = 0 To RoomInfo.Count - 1
                         LessonDays(count - 1).Bytes(j) = 0
                     Next
-                    ReDim LessonDays(count - 1).Steps(RoomInfo.TotalHours - 1)
-                    ReDim LessonDays(count - 1).Limits(RoomInfo.TotalHours - 1)
-                    ReDim LessonDays(count - 1).Enabled(RoomInfo.TotalHours - 1)
-                    ' Plan.Colors needs at least as many entries as there are active sections.
-                    LessonDays(count - 1).Tint = Plan.Colors(count - 1).Value
+                    ReDim LessonDays(count - 1).Steps(RoomInfo.Count - 1)
+                    ReDim LessonDays(count - 1).Limits(RoomInfo.Count - 1)
+                    ReDim LessonDays(count - 1).Enabled(RoomInfo.Count - 1), LessonDays(count - 1).BlockStarts(RoomInfo.Count - 1)
+                    ' Plan.TextColors needs at least as many entries as there are active sections.
+                    LessonDays(count - 1).Tint = Plan.TextColors(count - 1).Tint
                     BranchListView.Items.Add(count)
-                    BranchListView.Items.Item(count - 1).SubItems.Add(Record.Names(0))
-                    BranchListView.Items.Item(count - 1).SubItems.Add(Record.Names(1))
-                    BranchListView.Items.Item(count - 1).SubItems.Add(Record.Names(2))
-                    BranchListView.Items.Item(count - 1).SubItems.Add(Record.Names(3))
-                    LessonDays(count - 1).Title = Record.Names(0)
+                    BranchListView.Items.Item(count - 1).SubItems.Add(CodeList.Names(0))
+                    BranchListView.Items.Item(count - 1).SubItems.Add(CodeList.Names(1))
+                    BranchListView.Items.Item(count - 1).SubItems.Add(CodeList.Names(2))
+                    BranchListView.Items.Item(count - 1).SubItems.Add(CodeList.Names(3))
+                    LessonDays(count - 1).Title = CodeList.Names(0)
                     For k = 0 To 49
                         ' Only the exact text "True" or "False" changes availability. Any other
                         ' text leaves the slot at its default of False.
-                        If Record.Names(50 + k) = "True" Then
+                        If CodeList.Names(50 + k) = "True" Then
                             LessonDays(count - 1).Active(k) = True
                         End If
-                        If Record.Names(50 + k) = "False" Then
+                        If CodeList.Names(50 + k) = "False" Then
                             LessonDays(count - 1).Active(k) = False
                         End If
                     Next
 
-                    For k = 0 To RoomInfo.TotalHours - 1
-                        If Record.Names(50 + k) = "True" Then
+                    For k = 0 To RoomInfo.Count - 1
+                        If CodeList.Names(50 + k) = "True" Then
                             LessonDays(count - 1).Active(k) = True
                         End If
-                        If Record.Names(50 + k) = "False" Then
+                        If CodeList.Names(50 + k) = "False" Then
                             LessonDays(count - 1).Active(k) = False
                         End If
                     Next
-                    LessonDays(count - 1).Subject = Record.Names(1)
-                    LessonDays(count - 1).Kind = Record.Names(2)
-                    LessonDays(count - 1).Remark = Record.Names(3)
-                    kindText = Record.Names(2)
+                    LessonDays(count - 1).Subject = CodeList.Names(1)
+                    LessonDays(count - 1).Kind = CodeList.Names(2)
+                    LessonDays(count - 1).Remark = CodeList.Names(3)
+                    kindText = CodeList.Names(2)
 
-                    ' Kind is numeric text, and grade levels 5 to 8 map to TypeCounts(0) to
-                    ' TypeCounts(3). For example, a kind of "7" adds to TypeCounts(2). Other kinds
+                    ' Kind is numeric text, and grade levels 5 to 8 map to Padding(0) to
+                    ' Padding(3). For example, a kind of "7" adds to Padding(2). Other kinds
                     ' are counted in none of them.
                     Select Case kindText
                         Case 5
-                            Plan.TypeCounts(0) = Plan.TypeCounts(0) + 1
+                            Plan.Padding(0) = Plan.Padding(0) + 1
                         Case 6
-                            Plan.TypeCounts(1) = Plan.TypeCounts(1) + 1
+                            Plan.Padding(1) = Plan.Padding(1) + 1
 
                         Case 7
-                            Plan.TypeCounts(2) = Plan.TypeCounts(2) + 1
+                            Plan.Padding(2) = Plan.Padding(2) + 1
 
                         Case 8
-                            Plan.TypeCounts(3) = Plan.TypeCounts(3) + 1
+                            Plan.Padding(3) = Plan.Padding(3) + 1
 
                     End Select
-                    k = LessonDays(count - 1).Kind - Plan.LevelBase
+                    k = LessonDays(count - 1).Kind - Plan.Version
 
                     LessonDays(count - 1).Span = 0
 
-                    For j = 0 To RoomInfo.TotalHours - 1
+                    For j = 0 To RoomInfo.Count - 1
 
-                        If Record.Names(300 + j) = "True" Then
+                        If CodeList.Names(300 + j) = "True" Then
                             LessonDays(count - 1).Marks(j) = True
                         Else
                             LessonDays(count - 1).Marks(j) = False
                         End If
-                        LessonDays(count - 1).Labels(j) = Record.Names(100 + j)
-                        LessonDays(count - 1).Texts(j) = Record.Names(150 + j)
-                        LessonDays(count - 1).Names(j) = Record.Names(200 + j)
-                        LessonDays(count - 1).Codes(j) = Record.Names(250 + j)
+                        LessonDays(count - 1).Labels(j) = CodeList.Names(100 + j)
+                        LessonDays(count - 1).Texts(j) = CodeList.Names(150 + j)
+                        LessonDays(count - 1).Names(j) = CodeList.Names(200 + j)
+                        LessonDays(count - 1).Codes(j) = CodeList.Names(250 + j)
                         ' Field 350 serves either as a lock flag or as a count. "True" or "False"
                         ' sets Locks, and any other text is read as a count with Locks left False.
-                        If Record.Names(350 + j) = "True" Then
+                        If CodeList.Names(350 + j) = "True" Then
                             LessonDays(count - 1).Locks(j) = True
                         Else
                             LessonDays(count - 1).Locks(j) = False
                         End If
-                        If Record.Names(350 + j) <> "True" And Record.Names(350 + j) <> "False" Then
-                            LessonDays(count - 1).Counts(j) = Record.Names(350 + j)
+                        If CodeList.Names(350 + j) <> "True" And CodeList.Names(350 + j) <> "False" Then
+                            LessonDays(count - 1).Counts(j) = CodeList.Names(350 + j)
                         End If
                         ' Weights and Hours take only non-boolean text. A "True" or "False" here
                         ' leaves the default of 0.
-                        If Record.Names(400 + j) <> "True" And Record.Names(400 + j) <> "False" Then
-                            LessonDays(count - 1).Weights(j) = Record.Names(400 + j)
+                        If CodeList.Names(400 + j) <> "True" And CodeList.Names(400 + j) <> "False" Then
+                            LessonDays(count - 1).Weights(j) = CodeList.Names(400 + j)
                         End If
-                        If Record.Names(450 + j) <> "True" And Record.Names(450 + j) <> "False" Then
-                            LessonDays(count - 1).Hours(j) = Record.Names(450 + j)
+                        If CodeList.Names(450 + j) <> "True" And CodeList.Names(450 + j) <> "False" Then
+                            LessonDays(count - 1).Hours(j) = CodeList.Names(450 + j)
                         End If
 
                     Next
@@ -187,11 +187,11 @@ Partial Friend Class TimetableForm
             BranchComboBox2.Items.Clear()
             BranchFilterComboBox.Items.Clear()
             BranchFilterComboBox.Items.Add("Tüm Şubeler")
-            For i = 0 To Plan.BranchCount - 1
+            For i = 0 To Plan.DayCount - 1
                 BranchFilterComboBox.Items.Add(LessonDays(i).Title)
                 BranchComboBox2.Items.Add(LessonDays(i).Title)
             Next
-            RefreshList("şubelerim")
+            ShowUnderfilledWarnings("şubelerim")
 
 
             '&_Öğretmenler için saat doldurma yüzdelerini yap
@@ -202,18 +202,18 @@ Partial Friend Class TimetableForm
             ' weekly is text, but + with a numeric operand adds numerically, so it ends up holding
             ' the sum.
             weekly = 0
-            For i = 0 To Plan.GroupCount - 1
+            For i = 0 To Plan.Mode - 1
                 '******************************haftalık toplam ders sayısını hesaplıyoruz
-                weekly = weekly + DayGroups(i).WeeklyCounts(0)
+                weekly = weekly + DayGroups(i).Starts(0)
 
                 '******************************ogretmen saatlerini doldurma oranı için gerekli bilgileri hesaplıyoruz
                 For slot = 0 To 9
-                    If DayGroups(i).Blocks(0).Slots(slot) = 1 Then
+                    If DayGroups(i).Days(0).Flags(slot) = 1 Then
                         k = k + 1
                     End If
                 Next
                 For slot = 0 To 9
-                    If DayGroups(i).Blocks(0).Slots(slot) = 2 Then
+                    If DayGroups(i).Days(0).Flags(slot) = 2 Then
                         j = j + 1
                     End If
                 Next
@@ -221,7 +221,7 @@ Partial Friend Class TimetableForm
             total = k + j
             ' Blocks per level are multiplied by the number of sections at that level. For
             ' example, 3 ones and 2 twos with 4 level-5 sections give (3+2)*4 = 20.
-            _pendingCount = total * Plan.TypeCounts(0)
+            _pendingCount = total * Plan.Padding(0)
 
             ' With Flag3 set, the label also shows the split between slots marked 1 and slots
             ' marked 2.
@@ -232,24 +232,24 @@ Partial Friend Class TimetableForm
             j = 0
             total = 0
             weekly = 0
-            For i = 0 To Plan.GroupCount - 1
+            For i = 0 To Plan.Mode - 1
                 '******************************haftalık toplam ders sayısını hesaplıyoruz
-                weekly = weekly + DayGroups(i).WeeklyCounts(1)
+                weekly = weekly + DayGroups(i).Starts(1)
 
                 '******************************ogretmen saatlerini doldurma oranı için gerekli bilgileri hesaplıyoruz
                 For slot = 0 To 9
-                    If DayGroups(i).Blocks(1).Slots(slot) = 1 Then
+                    If DayGroups(i).Days(1).Flags(slot) = 1 Then
                         k = k + 1
                     End If
                 Next
                 For slot = 0 To 9
-                    If DayGroups(i).Blocks(1).Slots(slot) = 2 Then
+                    If DayGroups(i).Days(1).Flags(slot) = 2 Then
                         j = j + 1
                     End If
                 Next
             Next
             total = k + j
-            _pendingCount = _pendingCount + total * Plan.TypeCounts(1)
+            _pendingCount = _pendingCount + total * Plan.Padding(1)
 
             If Flag3 Then Label4.Text = "Haftalık Toplam Ders Sayısı: " & weekly & " öbek " & k & " " & j Else Label4.Text = "Haftalık Toplam Ders Sayısı: " & weekly
 
@@ -257,24 +257,24 @@ Partial Friend Class TimetableForm
             k = 0
             j = 0
             weekly = 0
-            For i = 0 To Plan.GroupCount - 1
+            For i = 0 To Plan.Mode - 1
                 '******************************haftalık toplam ders sayısını hesaplıyoruz
-                weekly = weekly + DayGroups(i).WeeklyCounts(2)
+                weekly = weekly + DayGroups(i).Starts(2)
 
                 '******************************ogretmen saatlerini doldurma oranı için gerekli bilgileri hesaplıyoruz
                 For slot = 0 To 9
-                    If DayGroups(i).Blocks(2).Slots(slot) = 1 Then
+                    If DayGroups(i).Days(2).Flags(slot) = 1 Then
                         k = k + 1
                     End If
                 Next
                 For slot = 0 To 9
-                    If DayGroups(i).Blocks(2).Slots(slot) = 2 Then
+                    If DayGroups(i).Days(2).Flags(slot) = 2 Then
                         j = j + 1
                     End If
                 Next
             Next
             total = k + j
-            _pendingCount = _pendingCount + total * Plan.TypeCounts(2)
+            _pendingCount = _pendingCount + total * Plan.Padding(2)
 
             If Flag3 Then Label3.Text = "Haftalık toplam Ders Sayısı: " & weekly & " öbek " & k & " " & j Else Label3.Text = "Haftalık Toplam Ders Sayısı: " & weekly
 
@@ -282,24 +282,24 @@ Partial Friend Class TimetableForm
             j = 0
 
             weekly = 0
-            For i = 0 To Plan.GroupCount - 1
+            For i = 0 To Plan.Mode - 1
                 '******************************haftalık toplam ders sayısını hesaplıyoruz
-                weekly = weekly + DayGroups(i).WeeklyCounts(3)
+                weekly = weekly + DayGroups(i).Starts(3)
 
                 '******************************ogretmen saatlerini doldurma oranı için gerekli bilgileri hesaplıyoruz
                 For slot = 0 To 9
-                    If DayGroups(i).Blocks(3).Slots(slot) = 1 Then
+                    If DayGroups(i).Days(3).Flags(slot) = 1 Then
                         k = k + 1
                     End If
                 Next
                 For slot = 0 To 9
-                    If DayGroups(i).Blocks(3).Slots(slot) = 2 Then
+                    If DayGroups(i).Days(3).Flags(slot) = 2 Then
                         j = j + 1
                     End If
                 Next
             Next
             total = k + j
-            _pendingCount = _pendingCount + total * Plan.TypeCounts(3)
+            _pendingCount = _pendingCount + total * Plan.Padding(3)
 
             If Flag3 Then Label2.Text = "Haftalık Toplam Ders Sayısı: " & weekly & " öbek " & k & " " & j Else Label2.Text = "Haftalık Toplam Ders Sayısı: " & weekly
 
@@ -312,7 +312,7 @@ Partial Friend Class TimetableForm
         End If
 
         ' This shows the count stored in record 1, not the number of records found.
-        Label10.Text = "Kayıtlı " & Plan.BranchCount & "  şube bulunmaktadır."
+        Label10.Text = "Kayıtlı " & Plan.DayCount & "  şube bulunmaktadır."
         FillSlotList("şubelerim")
     End Sub
     ''' <summary>
@@ -327,14 +327,14 @@ Partial Friend Class TimetableForm
         Dim foundIndex As Int16
         FileOpen(1, FilePath, OpenMode.Random, , , 5000)
 
-        FileGet(1, Record, 1)
+        FileGet(1, CodeList, 1)
         recordNumber = 1
         position = 0
         Do While Not EOF(1)
-            FileGet(1, Record, recordNumber)
-            If Record.Names(41) = "Öğretmen" And Record.Names(42) = "True" Then
+            FileGet(1, CodeList, recordNumber)
+            If CodeList.Names(41) = "Öğretmen" And CodeList.Names(42) = "True" Then
 
-                If Record.Names(0) = TeacherComboBox.Text Then
+                If CodeList.Names(0) = TeacherComboBox.Text Then
                     foundIndex = position
                     Exit Do
                 End If
@@ -347,10 +347,10 @@ Partial Friend Class TimetableForm
         'solda workpanel listesinin doğru olması için. Yani ataması yapıldıktan sonra
         'eğer öğretmenin atanabilirliği sıfırlanmıs olsa öğretmen listesinden silinir
         'dolayısıyla atanamaz.
-        RoomGrids(foundIndex).Allowed(slot) = value
+        RoomGrids(foundIndex).Flags(slot) = value
         ' Teacher availability uses the same offset 50 block as section availability.
-        Record.Names(50 + slot) = value
-        FilePut(1, Record, recordNumber)
+        CodeList.Names(50 + slot) = value
+        FilePut(1, CodeList, recordNumber)
         FileClose(1)
 
     End Sub
@@ -366,14 +366,14 @@ Partial Friend Class TimetableForm
         Dim foundIndex As Int16
         FileOpen(1, FilePath, OpenMode.Random, , , 5000)
         Dim slot As Int16
-        FileGet(1, Record, 1)
+        FileGet(1, CodeList, 1)
         recordNumber = 1
         position = 0
         Do While Not EOF(1) 'subeler 
-            FileGet(1, Record, recordNumber)
-            If Record.Names(41) = "Şube" And Record.Names(42) = "True" Then
+            FileGet(1, CodeList, recordNumber)
+            If CodeList.Names(41) = "Şube" And CodeList.Names(42) = "True" Then
 
-                If Record.Names(0) = BranchComboBox2.Text Then
+                If CodeList.Names(0) = BranchComboBox2.Text Then
                     foundIndex = position
                     Exit Do
                 End If
@@ -381,13 +381,13 @@ Partial Friend Class TimetableForm
             End If
             recordNumber = recordNumber + 1
         Loop
-        For slot = 0 To RoomInfo.TotalHours - 1
+        For slot = 0 To RoomInfo.Count - 1
 
             LessonDays(foundIndex).Active(slot) = table.Flags(slot)
 
-            Record.Names(50 + slot) = table.Flags(slot)
+            CodeList.Names(50 + slot) = table.Flags(slot)
         Next
-        FilePut(1, Record, recordNumber)
+        FilePut(1, CodeList, recordNumber)
         FileClose(1)
     End Sub
     ''' <summary>
@@ -402,14 +402,14 @@ Partial Friend Class TimetableForm
         Dim foundIndex As Int16
         FileOpen(1, FilePath, OpenMode.Random, , , 5000)
 
-        FileGet(1, Record, 1)
+        FileGet(1, CodeList, 1)
         recordNumber = 1
         position = 0
         Do While Not EOF(1) 'subeler 
-            FileGet(1, Record, recordNumber)
-            If Record.Names(41) = "Şube" And Record.Names(42) = "True" Then
+            FileGet(1, CodeList, recordNumber)
+            If CodeList.Names(41) = "Şube" And CodeList.Names(42) = "True" Then
 
-                If Record.Names(0) = BranchComboBox2.Text Then
+                If CodeList.Names(0) = BranchComboBox2.Text Then
                     foundIndex = position
                     Exit Do
                 End If
@@ -418,25 +418,25 @@ Partial Friend Class TimetableForm
             recordNumber = recordNumber + 1
         Loop
         LessonDays(foundIndex).Active(slot) = value
-        Record.Names(50 + slot) = value
-        FilePut(1, Record, recordNumber)
+        CodeList.Names(50 + slot) = value
+        FilePut(1, CodeList, recordNumber)
         FileClose(1)
 
     End Sub
     ''' <summary>
     ''' Adds, for each subject and each section it is assigned to, the subject group's lesson total
-    ''' for that section's level. Kind minus LevelBase selects the level. For example, with
-    ''' LevelBase 5, a kind-7 section reads Totals(2).
+    ''' for that section's level. Kind minus Version selects the level. For example, with
+    ''' Version 5, a kind-7 section reads Totals(2).
     ''' </summary>
     Public Function CountTotalLessons(section As String) As Int32
 
         Dim subject, branch As Int32
         Dim total As Int32
         total = 0
-        For subject = 0 To Plan.SubjectCount - 1
-            For branch = 0 To Plan.BranchCount - 1
-                If CellStyles(subject).Branches(branch) = True Then
-                    total = total + DayGroups(CellStyles(subject).GroupIndex).Totals(LessonDays(branch).Kind - Plan.LevelBase)
+        For subject = 0 To Plan.PeriodCount - 1
+            For branch = 0 To Plan.DayCount - 1
+                If CellStyles(subject).Hides(branch) = True Then
+                    total = total + DayGroups(CellStyles(subject).Row).Starts(LessonDays(branch).Kind - Plan.Version)
                 End If
             Next branch
         Next subject
@@ -444,7 +444,7 @@ Partial Friend Class TimetableForm
         CountTotalLessons = total
     End Function
     ''' <summary>
-    ''' slot runs from 0 to TotalHours, where TotalHours stands for the position after the last hour
+    ''' slot runs from 0 to Count, where Count stands for the position after the last hour
     ''' and looks only at the last mark. Inside that range, one marked neighbour is enough.
     ''' </summary>
     Public Function IsEitherNeighborSet(branch As Int32, slot As Int32, day As Int32, hour As Int32, note As String) As Boolean
@@ -453,8 +453,8 @@ Partial Friend Class TimetableForm
         If slot = 0 Then
             If LessonDays(branch).Marks(2) Then result = True
         Else
-            If slot = RoomInfo.TotalHours Then
-                If LessonDays(branch).Marks(RoomInfo.TotalHours - 1) Then result = True
+            If slot = RoomInfo.Count Then
+                If LessonDays(branch).Marks(RoomInfo.Count - 1) Then result = True
             Else
                 If LessonDays(branch).Marks(slot - 1) Or LessonDays(branch).Marks(slot + 1) Then result = True
             End If
@@ -470,8 +470,8 @@ Partial Friend Class TimetableForm
         If slot = 0 Then
             If LessonDays(branch).Marks(2) Then result = True
         Else
-            If slot = RoomInfo.TotalHours Then
-                If LessonDays(branch).Marks(RoomInfo.TotalHours - 1) Then result = True
+            If slot = RoomInfo.Count Then
+                If LessonDays(branch).Marks(RoomInfo.Count - 1) Then result = True
             Else
                 If LessonDays(branch).Marks(slot - 1) Then
                     If LessonDays(branch).Marks(slot + 1) Then result = True
@@ -490,8 +490,8 @@ Partial Friend Class TimetableForm
         PaymentGroup.Enabled = True
         FourthGroupBox.Enabled = True
         FifthGroupBox.Enabled = True
-        For slot = 0 To RoomInfo.TotalHours - 1
-            ' The button arrays are addressed from 1 to TotalHours, one button per slot.
+        For slot = 0 To RoomInfo.Count - 1
+            ' The button arrays are addressed from 1 to Count, one button per slot.
             SlotButtons(slot + 1).Text = ""
 
             ButtonGroup(slot + 1).Text = ""
@@ -507,7 +507,7 @@ Partial Friend Class TimetableForm
 
     ''' <summary>
     ''' Labels the grid and starts the distribution timer. The grid must already have at least 5 *
-    ''' HoursPerDay + 1 rows and 2 + BranchCount or 2 + TeacherCount columns.
+    ''' MaxLoad + 1 rows and 2 + DayCount or 2 + StartPeriod columns.
     ''' </summary>
     Public Sub StartDistribution()
         Dim day As Int32
@@ -518,13 +518,13 @@ Partial Friend Class TimetableForm
         ScheduleGrid.set_TextMatrix(0, 0, "      ALNENOR")
 
         For day = 0 To 4
-            For hour = 0 To Plan.HoursPerDay - 1
-                ' Row 0 is the header. A lesson row is day * HoursPerDay + hour + 1, so with 8
+            For hour = 0 To Plan.MaxLoad - 1
+                ' Row 0 is the header. A lesson row is day * MaxLoad + hour + 1, so with 8
                 ' hours a day, Wednesday's first hour (day 2) is row 17. Column 0 holds the day
-                ' name and column 1 the hour name. Exactly five days are laid out, so DayNames
+                ' name and column 1 the hour name. Exactly five days are laid out, so Names
                 ' needs at least five entries.
-                ScheduleGrid.set_TextMatrix(day * Plan.HoursPerDay + hour + 1, 1, hour + 1 & ". Saat")
-                ScheduleGrid.set_TextMatrix(day * Plan.HoursPerDay + hour + 1, 0, RoomInfo.DayNames(day))
+                ScheduleGrid.set_TextMatrix(day * Plan.MaxLoad + hour + 1, 1, hour + 1 & ". Saat")
+                ScheduleGrid.set_TextMatrix(day * Plan.MaxLoad + hour + 1, 0, RoomInfo.Names(day))
             Next 'hour
         Next 'day
 
@@ -532,15 +532,15 @@ Partial Friend Class TimetableForm
         ' cell.
         ScheduleGrid.set_MergeCol(0, True)
         If BranchColumnRadio.Checked Then
-            For column = 0 To Plan.BranchCount - 1
+            For column = 0 To Plan.DayCount - 1
                 ' Columns from 2 onward hold either sections or teachers, depending on the radio
                 ' choice.
                 ScheduleGrid.set_TextMatrix(0, 2 + column, LessonDays(column).Subject)
             Next
         End If
         If ByTeacherRadio.Checked Then
-            For column = 0 To Plan.TeacherCount - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + column, RoomGrids(column).Name)
+            For column = 0 To Plan.StartPeriod - 1
+                ScheduleGrid.set_TextMatrix(0, 2 + column, RoomGrids(column).Subject)
             Next
         End If
         OverrideCheckBox.Checked = False

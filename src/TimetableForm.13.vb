@@ -34,7 +34,7 @@ Partial Class TimetableForm
     AssignmentProgress.Value = AssignmentProgress.Maximum
     ScheduleData.IsPrinting = True
     FileClose(3)
-    ScheduleData.Plan.Completed = True
+    ScheduleData.Plan.IsPrinted = True
     If arabildigince = False Then SaveDataFile(False, arabildigince, "dağıtım_gerçekleşti_bitsin_jjhhgg", rakam, "True")
     If ScheduleData.ShowNotes = False Then OverrideCheckBox.Checked = True
   End Sub
@@ -86,7 +86,7 @@ Partial Class TimetableForm
     Next
     If acilsin = False And arabildigince = False Then
       FileClose(1)
-      If ScheduleData.Plan.Completed = True Then
+      If ScheduleData.Plan.IsPrinted = True Then
         SaveDataFile(False, arabildigince, "dağıtım_bitsin_jkhgfc", ScheduleData.DefaultSpan, "True")
       Else
         SaveDataFile(True, arabildigince, "dağıtım_bitsin_jkhwerv", 10000, "False")
@@ -129,7 +129,7 @@ Partial Class TimetableForm
     Next
     If acilsin = False And arabildigince = False Then
       FileClose(1)
-      If ScheduleData.Plan.Completed = True Then
+      If ScheduleData.Plan.IsPrinted = True Then
         SaveDataFile(True, arabildigince, "dağıtım_bitsin_jyuwe", ScheduleData.DefaultSpan, "True")
       Else
         SaveDataFile(True, arabildigince, "dağıtım_bitsin_erczq", 10000, "False")
@@ -160,13 +160,13 @@ Partial Class TimetableForm
     Dim marks(9) As Boolean
     ScheduleData.CurrentDayIndex = 0
     ScheduleData.CurrentPeriodIndex = 0
-    OptionsForm.ConflictWindow.BranchList.Items.Clear()
+    My.Forms.form_report_after.BranchList.Items.Clear()
     Dim mark0, mark1, mark2, mark3, mark4, mark5, mark6, mark7, mark8, mark9 As Boolean
     Dim groupIdx, cellIdx, n, count, pos, code, teacherCode As Integer
     Dim lessonName, groupName, ownerName As String
     Dim row, total As Integer
-    For groupIdx = 0 To ScheduleData.Plan.GroupCount - 1
-      For cellIdx = 0 To ScheduleData.RoomInfo.CellCount - 1
+    For groupIdx = 0 To ScheduleData.Plan.StartPeriod - 1
+      For cellIdx = 0 To ScheduleData.RoomInfo.Count - 1
         mark0 = False
         mark1 = False
         mark2 = False
@@ -195,16 +195,16 @@ Partial Class TimetableForm
         marks(7) = False
         marks(8) = False
         marks(9) = False
-        If ScheduleData.RoomGrids(groupIdx).IsSet(cellIdx) Then
+        If ScheduleData.RoomGrids(groupIdx).Marks(cellIdx) Then
           code = ScheduleData.RoomGrids(groupIdx).Codes(cellIdx)
-          lessonName = ScheduleData.RoomGrids(groupIdx).Lessons(cellIdx)
-          groupName = ScheduleData.RoomGrids(groupIdx).Groups(cellIdx)
+          lessonName = ScheduleData.RoomGrids(groupIdx).Texts(cellIdx)
+          groupName = ScheduleData.RoomGrids(groupIdx).Names(cellIdx)
           ownerName = ScheduleData.RoomGrids(groupIdx).Title
           count = 0
           For n = 0 To 9
             pos = ScheduleData.FindGroupIndex(cellIdx) * 10 + n
-            If ScheduleData.RoomGrids(groupIdx).Groups(pos) = groupName And groupName <> "" And ScheduleData.RoomGrids(groupIdx).IsSet(pos) Then
-              If ScheduleData.RoomGrids(groupIdx).Lessons(pos) = lessonName And lessonName <> "" Then
+            If ScheduleData.RoomGrids(groupIdx).Names(pos) = groupName And groupName <> "" And ScheduleData.RoomGrids(groupIdx).Marks(pos) Then
+              If ScheduleData.RoomGrids(groupIdx).Texts(pos) = lessonName And lessonName <> "" Then
                 count = count + 1
                 slots(n) = CShort(pos)
                 marks(n) = True
@@ -237,9 +237,9 @@ Partial Class TimetableForm
         End If
       Next
     Next
-    OptionsForm.ConflictWindow.TeacherList.Items.Clear()
-    For groupIdx = 0 To ScheduleData.Plan.TeacherCount - 1
-      For cellIdx = 0 To ScheduleData.RoomInfo.CellCount - 1
+    My.Forms.form_report_after.TeacherList.Items.Clear()
+    For groupIdx = 0 To ScheduleData.Plan.DayCount - 1
+      For cellIdx = 0 To ScheduleData.RoomInfo.Count - 1
         mark0 = False
         mark1 = False
         mark2 = False
@@ -268,15 +268,15 @@ Partial Class TimetableForm
         marks(7) = False
         marks(8) = False
         marks(9) = False
-        If ScheduleData.LessonDays(groupIdx).IsSet(cellIdx) Then
-          teacherCode = ScheduleData.LessonDays(groupIdx).Code
-          lessonName = ScheduleData.LessonDays(groupIdx).Lessons(cellIdx)
-          ownerName = ScheduleData.LessonDays(groupIdx).Groups(cellIdx)
+        If ScheduleData.LessonDays(groupIdx).Marks(cellIdx) Then
+          teacherCode = ScheduleData.LessonDays(groupIdx).Index
+          lessonName = ScheduleData.LessonDays(groupIdx).Codes(cellIdx)
+          ownerName = ScheduleData.LessonDays(groupIdx).Labels(cellIdx)
           groupName = ScheduleData.LessonDays(groupIdx).Title
           count = 0
           For n = 0 To 9
             pos = ScheduleData.FindGroupIndex(cellIdx) * 10 + n
-            If ScheduleData.LessonDays(groupIdx).Groups(pos) = ownerName And ownerName <> "" And ScheduleData.LessonDays(groupIdx).IsSet(pos) Then
+            If ScheduleData.LessonDays(groupIdx).Labels(pos) = ownerName And ownerName <> "" And ScheduleData.LessonDays(groupIdx).Marks(pos) Then
               count = count + 1
               slots(n) = CShort(pos)
               marks(n) = True
@@ -309,30 +309,30 @@ Partial Class TimetableForm
       Next
     Next
     For row = 0 To ScheduleData.CurrentDayIndex - 1
-      OptionsForm.ConflictWindow.BranchList.Items.Add(CStr(row + 1))
-      If ScheduleData.TimeSlots(row).Kind = "sube" Then
-        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).GroupName & " şubesinin ")
-        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(ScheduleData.RoomInfo.DayNames(ScheduleData.TimeSlots(row).Day) & " günü ")
-        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(CStr(ScheduleData.TimeSlots(row).Hours) & " saat ")
-        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).Lesson & " dersi yerleşti.")
-        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(" dersi bulunmakta.")
+      My.Forms.form_report_after.BranchList.Items.Add(CStr(row + 1))
+      If ScheduleData.TimeSlots(row).Label = "sube" Then
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).Code & " şubesinin ")
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.RoomInfo.Names(ScheduleData.TimeSlots(row).EndHour) & " günü ")
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(CStr(ScheduleData.TimeSlots(row).StartMinute) & " saat ")
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).Name & " dersi yerleşti.")
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(" dersi bulunmakta.")
       End If
     Next
     For row = 0 To ScheduleData.CurrentPeriodIndex - 1
-      If ScheduleData.TimeSlotCache(row).Kind = "ogretmen" Then
-        OptionsForm.ConflictWindow.TeacherList.Items.Add(CStr(row + 1))
-        OptionsForm.ConflictWindow.TeacherList.Items(row).SubItems.Add(ScheduleData.TimeSlotCache(row).GroupName & " in " & ScheduleData.LessonDays(ScheduleData.TimeSlotCache(row).OwnerCode).Title & " şubesinde 1 günde (" & ScheduleData.RoomInfo.DayNames(ScheduleData.TimeSlotCache(row).Day) & ") " & CStr(ScheduleData.TimeSlotCache(row).Hours) & " saat dersi bulunmakta.")
+      If ScheduleData.TimeSlotCache(row).Label = "ogretmen" Then
+        My.Forms.form_report_after.TeacherList.Items.Add(CStr(row + 1))
+        My.Forms.form_report_after.TeacherList.Items(row).SubItems.Add(ScheduleData.TimeSlotCache(row).Code & " in " & ScheduleData.LessonDays(ScheduleData.TimeSlotCache(row).EndMinute).Title & " şubesinde 1 günde (" & ScheduleData.RoomInfo.Names(ScheduleData.TimeSlotCache(row).EndHour) & ") " & CStr(ScheduleData.TimeSlotCache(row).StartMinute) & " saat dersi bulunmakta.")
       End If
     Next
-    If OptionsForm.ConflictWindow.BranchList.Items.Count = 0 Then
-      If OptionsForm.ConflictWindow.TeacherList.Items.Count = 0 Then
-        OptionsForm.ConflictWindow.FixButton.Enabled = False
-        OptionsForm.ConflictWindow.DetailButton.Enabled = False
+    If My.Forms.form_report_after.BranchList.Items.Count = 0 Then
+      If My.Forms.form_report_after.TeacherList.Items.Count = 0 Then
+        My.Forms.form_report_after.FindBetterButton.Enabled = False
+        My.Forms.form_report_after.ShowAllCheckBox.Enabled = False
       End If
     End If
-    total = OptionsForm.ConflictWindow.TeacherList.Items.Count * 3 + OptionsForm.ConflictWindow.BranchList.Items.Count * 10
+    total = My.Forms.form_report_after.TeacherList.Items.Count * 3 + My.Forms.form_report_after.BranchList.Items.Count * 10
     If showReport Then
-      VB6.Support.ShowForm(OptionsForm.ConflictWindow, VB6.FormShowConstants.Modal, Nothing)
+      VB6.Support.ShowForm(My.Forms.form_report_after, VB6.FormShowConstants.Modal, Nothing)
     Else
       If total < ScheduleData.DefaultSpan Then
         ScheduleData.DefaultSpan = CShort(total)
@@ -348,13 +348,13 @@ Partial Class TimetableForm
     Dim marks(9) As Boolean
     ScheduleData.CurrentDayIndex = 0
     ScheduleData.CurrentPeriodIndex = 0
-    OptionsForm.ConflictWindow.BranchList.Items.Clear()
+    My.Forms.form_report_after.BranchList.Items.Clear()
     Dim mark0, mark1, mark2, mark3, mark4, mark5, mark6, mark7, mark8, mark9 As Boolean
     Dim groupIdx, cellIdx, n, count, pos, code, teacherCode As Integer
     Dim lessonName, groupName, ownerName As String
     Dim row, total As Integer
-    For groupIdx = 0 To ScheduleData.Plan.GroupCount - 1
-      For cellIdx = 0 To ScheduleData.RoomInfo.CellCount - 1
+    For groupIdx = 0 To ScheduleData.Plan.StartPeriod - 1
+      For cellIdx = 0 To ScheduleData.RoomInfo.Count - 1
         mark0 = False
         mark1 = False
         mark2 = False
@@ -383,16 +383,16 @@ Partial Class TimetableForm
         marks(7) = False
         marks(8) = False
         marks(9) = False
-        If ScheduleData.RoomGrids(groupIdx).IsSet(cellIdx) Then
+        If ScheduleData.RoomGrids(groupIdx).Marks(cellIdx) Then
           code = ScheduleData.RoomGrids(groupIdx).Codes(cellIdx)
-          lessonName = ScheduleData.RoomGrids(groupIdx).Lessons(cellIdx)
-          groupName = ScheduleData.RoomGrids(groupIdx).Groups(cellIdx)
+          lessonName = ScheduleData.RoomGrids(groupIdx).Texts(cellIdx)
+          groupName = ScheduleData.RoomGrids(groupIdx).Names(cellIdx)
           ownerName = ScheduleData.RoomGrids(groupIdx).Title
           count = 0
           For n = 0 To 9
             pos = ScheduleData.FindGroupIndex(cellIdx) * 10 + n
-            If ScheduleData.RoomGrids(groupIdx).Groups(pos) = groupName And groupName <> "" And ScheduleData.RoomGrids(groupIdx).IsSet(pos) Then
-              If ScheduleData.RoomGrids(groupIdx).Lessons(pos) = lessonName And lessonName <> "" Then
+            If ScheduleData.RoomGrids(groupIdx).Names(pos) = groupName And groupName <> "" And ScheduleData.RoomGrids(groupIdx).Marks(pos) Then
+              If ScheduleData.RoomGrids(groupIdx).Texts(pos) = lessonName And lessonName <> "" Then
                 count = count + 1
                 slots(n) = CShort(pos)
                 marks(n) = True
@@ -425,9 +425,9 @@ Partial Class TimetableForm
         End If
       Next
     Next
-    OptionsForm.ConflictWindow.TeacherList.Items.Clear()
-    For groupIdx = 0 To ScheduleData.Plan.TeacherCount - 1
-      For cellIdx = 0 To ScheduleData.RoomInfo.CellCount - 1
+    My.Forms.form_report_after.TeacherList.Items.Clear()
+    For groupIdx = 0 To ScheduleData.Plan.DayCount - 1
+      For cellIdx = 0 To ScheduleData.RoomInfo.Count - 1
         mark0 = False
         mark1 = False
         mark2 = False
@@ -456,15 +456,15 @@ Partial Class TimetableForm
         marks(7) = False
         marks(8) = False
         marks(9) = False
-        If ScheduleData.LessonDays(groupIdx).IsSet(cellIdx) Then
-          teacherCode = ScheduleData.LessonDays(groupIdx).Code
-          lessonName = ScheduleData.LessonDays(groupIdx).Lessons(cellIdx)
-          ownerName = ScheduleData.LessonDays(groupIdx).Groups(cellIdx)
+        If ScheduleData.LessonDays(groupIdx).Marks(cellIdx) Then
+          teacherCode = ScheduleData.LessonDays(groupIdx).Index
+          lessonName = ScheduleData.LessonDays(groupIdx).Codes(cellIdx)
+          ownerName = ScheduleData.LessonDays(groupIdx).Labels(cellIdx)
           groupName = ScheduleData.LessonDays(groupIdx).Title
           count = 0
           For n = 0 To 9
             pos = ScheduleData.FindGroupIndex(cellIdx) * 10 + n
-            If ScheduleData.LessonDays(groupIdx).Groups(pos) = ownerName And ownerName <> "" And ScheduleData.LessonDays(groupIdx).IsSet(pos) Then
+            If ScheduleData.LessonDays(groupIdx).Labels(pos) = ownerName And ownerName <> "" And ScheduleData.LessonDays(groupIdx).Marks(pos) Then
               count = count + 1
               slots(n) = CShort(pos)
               marks(n) = True
@@ -497,28 +497,28 @@ Partial Class TimetableForm
       Next
     Next
     For row = 0 To ScheduleData.CurrentDayIndex - 1
-      OptionsForm.ConflictWindow.BranchList.Items.Add(CStr(row + 1))
-      If ScheduleData.TimeSlots(row).Kind = "sube" Then
-        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).GroupName & " şubesinin ")
-        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(ScheduleData.RoomInfo.DayNames(ScheduleData.TimeSlots(row).Day) & " günü ")
-        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(CStr(ScheduleData.TimeSlots(row).Hours) & " saat ")
-        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).Lesson & " dersi yerleşti.")
-        OptionsForm.ConflictWindow.BranchList.Items(row).SubItems.Add(" dersi bulunmakta.")
+      My.Forms.form_report_after.BranchList.Items.Add(CStr(row + 1))
+      If ScheduleData.TimeSlots(row).Label = "sube" Then
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).Code & " şubesinin ")
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.RoomInfo.Names(ScheduleData.TimeSlots(row).EndHour) & " günü ")
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(CStr(ScheduleData.TimeSlots(row).StartMinute) & " saat ")
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).Name & " dersi yerleşti.")
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(" dersi bulunmakta.")
       End If
     Next
     For row = 0 To ScheduleData.CurrentPeriodIndex - 1
-      If ScheduleData.TimeSlotCache(row).Kind = "ogretmen" Then
-        OptionsForm.ConflictWindow.TeacherList.Items.Add(CStr(row + 1))
-        OptionsForm.ConflictWindow.TeacherList.Items(row).SubItems.Add(ScheduleData.TimeSlotCache(row).GroupName & " in " & ScheduleData.LessonDays(ScheduleData.TimeSlotCache(row).OwnerCode).Title & " şubesinde 1 günde (" & ScheduleData.RoomInfo.DayNames(ScheduleData.TimeSlotCache(row).Day) & ") " & CStr(ScheduleData.TimeSlotCache(row).Hours) & " saat dersi bulunmakta.")
+      If ScheduleData.TimeSlotCache(row).Label = "ogretmen" Then
+        My.Forms.form_report_after.TeacherList.Items.Add(CStr(row + 1))
+        My.Forms.form_report_after.TeacherList.Items(row).SubItems.Add(ScheduleData.TimeSlotCache(row).Code & " in " & ScheduleData.LessonDays(ScheduleData.TimeSlotCache(row).EndMinute).Title & " şubesinde 1 günde (" & ScheduleData.RoomInfo.Names(ScheduleData.TimeSlotCache(row).EndHour) & ") " & CStr(ScheduleData.TimeSlotCache(row).StartMinute) & " saat dersi bulunmakta.")
       End If
     Next
-    If OptionsForm.ConflictWindow.BranchList.Items.Count = 0 Then
-      If OptionsForm.ConflictWindow.TeacherList.Items.Count = 0 Then
-        OptionsForm.ConflictWindow.FixButton.Enabled = False
-        OptionsForm.ConflictWindow.DetailButton.Enabled = False
+    If My.Forms.form_report_after.BranchList.Items.Count = 0 Then
+      If My.Forms.form_report_after.TeacherList.Items.Count = 0 Then
+        My.Forms.form_report_after.FindBetterButton.Enabled = False
+        My.Forms.form_report_after.ShowAllCheckBox.Enabled = False
       End If
     End If
-    total = OptionsForm.ConflictWindow.TeacherList.Items.Count * 3 + OptionsForm.ConflictWindow.BranchList.Items.Count * 10
+    total = My.Forms.form_report_after.TeacherList.Items.Count * 3 + My.Forms.form_report_after.BranchList.Items.Count * 10
     If total < ScheduleData.DefaultSpan Then
       Return total
     Else
@@ -531,9 +531,9 @@ Partial Class TimetableForm
     Dim found As Boolean = False
     For i = 0 To ScheduleData.CurrentDayIndex - 1
       If kind = "sube" Then
-        If ScheduleData.TimeSlots(i).GroupName = groupName Then
-          If ScheduleData.TimeSlots(i).Lesson = lessonName Then
-            If ScheduleData.TimeSlots(i).Day = day Then
+        If ScheduleData.TimeSlots(i).Code = groupName Then
+          If ScheduleData.TimeSlots(i).Name = lessonName Then
+            If ScheduleData.TimeSlots(i).EndHour = day Then
               found = True
               Return
             End If
@@ -541,8 +541,8 @@ Partial Class TimetableForm
         End If
       End If
       If kind = "ogretmen" Then
-        If ScheduleData.TimeSlots(i).Lesson = lessonName Then
-          If ScheduleData.TimeSlots(i).Day = day Then
+        If ScheduleData.TimeSlots(i).Name = lessonName Then
+          If ScheduleData.TimeSlots(i).EndHour = day Then
             found = True
             Return
           End If
@@ -551,34 +551,34 @@ Partial Class TimetableForm
     Next
     ScheduleData.CurrentDayIndex = CByte(ScheduleData.CurrentDayIndex + 1)
     ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Initialize()
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Index = CByte(ScheduleData.CurrentDayIndex - 1)
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).GroupName = groupName
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Slot = cell
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Hours = count
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Lesson = lessonName
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Day = day
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).OwnerCode = CShort(ownerCode)
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Kind = kind
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(0) = cell0
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(1) = cell1
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(2) = cell2
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(3) = cell3
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(4) = cell4
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(5) = cell5
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(6) = cell6
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(7) = cell7
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(8) = cell8
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Cells(9) = cell9
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(0) = mark0
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(1) = mark1
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(2) = mark2
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(3) = mark3
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(4) = mark4
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(5) = mark5
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(6) = mark6
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(7) = mark7
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(8) = mark8
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Marks(9) = mark9
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Kind = CByte(ScheduleData.CurrentDayIndex - 1)
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Code = groupName
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).StartHour = cell
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).StartMinute = count
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Name = lessonName
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).EndHour = day
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).EndMinute = CShort(ownerCode)
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Label = kind
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(0) = cell0
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(1) = cell1
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(2) = cell2
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(3) = cell3
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(4) = cell4
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(5) = cell5
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(6) = cell6
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(7) = cell7
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(8) = cell8
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(9) = cell9
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(0) = mark0
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(1) = mark1
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(2) = mark2
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(3) = mark3
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(4) = mark4
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(5) = mark5
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(6) = mark6
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(7) = mark7
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(8) = mark8
+    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(9) = mark9
   End Sub
 
 End Class

@@ -8,116 +8,116 @@ Partial Friend Class TimetableForm
 
         FileOpen(1, FilePath, OpenMode.Random, , , 5000)
 
-        FileGet(1, RecordBuffer, 1)
+        FileGet(1, CodeList, 1)
 
-        If RecordBuffer.Names(6) = "False" Then
-            Plan.StoredFlag = False
+        If CodeList.Names(6) = "False" Then
+            Plan.IsPrinted = False
         End If
 
-        If RecordBuffer.Names(6) = "True" Then
-            Plan.StoredFlag = True
+        If CodeList.Names(6) = "True" Then
+            Plan.IsPrinted = True
         End If
 
         'ögretmenden aktar 4 geçici değişken tutucu
-        If RecordBuffer.Names(4) = "OK" Then
+        If CodeList.Names(4) = "OK" Then
             IsPrinting = True
         Else
             IsPrinting = False
             Call CancelDeployment(0, "", tümünden, ögretmenden)
         End If
 
-        If RecordBuffer.Names(5) = "False" Or RecordBuffer.Names(5) = "True" Then
+        If CodeList.Names(5) = "False" Or CodeList.Names(5) = "True" Then
             DefaultSpan = 10000
         Else
-            DefaultSpan = Val(RecordBuffer.Names(5))
+            DefaultSpan = Val(CodeList.Names(5))
             If DefaultSpan = 0 Then
-                OptionsForm.Instance.SpanOption.Enabled = False
+                TimetableForm.Instance.SpanControl.Enabled = False
             Else
-                OptionsForm.Instance.SpanOption.Enabled = True
+                TimetableForm.Instance.SpanControl.Enabled = True
             End If
         End If
 
-        FileGet(1, RecordBuffer, 2)
+        FileGet(1, CodeList, 2)
 
-        EntryMask01.Text = RecordBuffer.Names(201)
-        EntryMask20.Text = RecordBuffer.Names(202)
-        EntryMask02.Text = RecordBuffer.Names(203)
-        EntryMask03.Text = RecordBuffer.Names(204)
-        EntryMask04.Text = RecordBuffer.Names(205)
-        EntryMask05.Text = RecordBuffer.Names(206)
-        EntryMask06.Text = RecordBuffer.Names(207)
-        EntryMask07.Text = RecordBuffer.Names(208)
-        EntryMask08.Text = RecordBuffer.Names(209)
-        EntryMask09.Text = RecordBuffer.Names(210)
-        EntryMask10.Text = RecordBuffer.Names(211)
-        EntryMask11.Text = RecordBuffer.Names(212)
-        EntryMask12.Text = RecordBuffer.Names(213)
-        EntryMask13.Text = RecordBuffer.Names(214)
-        EntryMask14.Text = RecordBuffer.Names(215)
-        EntryMask15.Text = RecordBuffer.Names(216)
-        EntryMask16.Text = RecordBuffer.Names(217)
-        EntryMask17.Text = RecordBuffer.Names(218)
-        EntryMask18.Text = RecordBuffer.Names(219)
-        EntryMask19.Text = RecordBuffer.Names(220)
+        EntryMask01.Text = CodeList.Names(201)
+        EntryMask20.Text = CodeList.Names(202)
+        EntryMask02.Text = CodeList.Names(203)
+        EntryMask03.Text = CodeList.Names(204)
+        EntryMask04.Text = CodeList.Names(205)
+        EntryMask05.Text = CodeList.Names(206)
+        EntryMask06.Text = CodeList.Names(207)
+        EntryMask07.Text = CodeList.Names(208)
+        EntryMask08.Text = CodeList.Names(209)
+        EntryMask09.Text = CodeList.Names(210)
+        EntryMask10.Text = CodeList.Names(211)
+        EntryMask11.Text = CodeList.Names(212)
+        EntryMask12.Text = CodeList.Names(213)
+        EntryMask13.Text = CodeList.Names(214)
+        EntryMask14.Text = CodeList.Names(215)
+        EntryMask15.Text = CodeList.Names(216)
+        EntryMask16.Text = CodeList.Names(217)
+        EntryMask17.Text = CodeList.Names(218)
+        EntryMask18.Text = CodeList.Names(219)
+        EntryMask19.Text = CodeList.Names(220)
 
 
         Plan.Initialize()
 
 
-        Plan.FirstNames(0) = EntryMask01.Text
-        Plan.FirstNames(1) = EntryMask02.Text
-        Plan.FirstNames(2) = EntryMask04.Text
-        Plan.FirstNames(3) = EntryMask06.Text
-        Plan.FirstNames(4) = EntryMask08.Text
-        Plan.FirstNames(5) = EntryMask10.Text
-        Plan.FirstNames(6) = EntryMask12.Text
-        Plan.FirstNames(7) = EntryMask14.Text
-        Plan.FirstNames(8) = EntryMask16.Text
-        Plan.FirstNames(9) = EntryMask18.Text
+        Plan.Lines(0) = EntryMask01.Text
+        Plan.Lines(1) = EntryMask02.Text
+        Plan.Lines(2) = EntryMask04.Text
+        Plan.Lines(3) = EntryMask06.Text
+        Plan.Lines(4) = EntryMask08.Text
+        Plan.Lines(5) = EntryMask10.Text
+        Plan.Lines(6) = EntryMask12.Text
+        Plan.Lines(7) = EntryMask14.Text
+        Plan.Lines(8) = EntryMask16.Text
+        Plan.Lines(9) = EntryMask18.Text
 
-        Plan.LastNames(0) = EntryMask20.Text
-        Plan.LastNames(1) = EntryMask03.Text
-        Plan.LastNames(2) = EntryMask05.Text
-        Plan.LastNames(3) = EntryMask07.Text
-        Plan.LastNames(4) = EntryMask09.Text
-        Plan.LastNames(5) = EntryMask11.Text
-        Plan.LastNames(6) = EntryMask13.Text
-        Plan.LastNames(7) = EntryMask15.Text
-        Plan.LastNames(8) = EntryMask17.Text
-        Plan.LastNames(9) = EntryMask19.Text
+        Plan.AltLines(0) = EntryMask20.Text
+        Plan.AltLines(1) = EntryMask03.Text
+        Plan.AltLines(2) = EntryMask05.Text
+        Plan.AltLines(3) = EntryMask07.Text
+        Plan.AltLines(4) = EntryMask09.Text
+        Plan.AltLines(5) = EntryMask11.Text
+        Plan.AltLines(6) = EntryMask13.Text
+        Plan.AltLines(7) = EntryMask15.Text
+        Plan.AltLines(8) = EntryMask17.Text
+        Plan.AltLines(9) = EntryMask19.Text
         ''''''
-        Plan.ProvinceName = RecordBuffer.Names(0)
-        Plan.AddText = RecordBuffer.Names(1)
-        Plan.SchoolName = RecordBuffer.Names(2)
-        Plan.TeacherName = RecordBuffer.Names(3)
-        Plan.DetailText = RecordBuffer.Names(4)
+        Plan.Subtitle = CodeList.Names(0)
+        Plan.Footer = CodeList.Names(1)
+        Plan.Header = CodeList.Names(2)
+        Plan.Caption = CodeList.Names(3)
+        Plan.Notes = CodeList.Names(4)
 
-        Plan.ExtraText = RecordBuffer.Names(12)
-        Plan.SummaryText = RecordBuffer.Names(13)
-        Plan.LayoutVersion = Val(RecordBuffer.Names(42))
-        SelectionBox.Text = RecordBuffer.Names(42)
-        Select Case RecordBuffer.Names(5)
+        Plan.Title = CodeList.Names(12)
+        Plan.Place = CodeList.Names(13)
+        Plan.MaxLoad = Val(CodeList.Names(42))
+        SelectionBox.Text = CodeList.Names(42)
+        Select Case CodeList.Names(5)
             Case "0"
-                Plan.LevelName = "İlkokul"
-                Plan.FirstGrade = 1
+                Plan.Footnote = "İlkokul"
+                Plan.Version = 1
             Case "1"
-                Plan.LevelName = "Ortaokul"
-                Plan.FirstGrade = 5
+                Plan.Footnote = "Ortaokul"
+                Plan.Version = 5
             Case "2"
-                Plan.LevelName = "Lise"
-                Plan.FirstGrade = 9
+                Plan.Footnote = "Lise"
+                Plan.Version = 9
         End Select
 
-        Select Case RecordBuffer.Names(5)
+        Select Case CodeList.Names(5)
             Case "İlkokul"
-                Plan.LevelName = "İlkokul"
-                Plan.FirstGrade = 1
+                Plan.Footnote = "İlkokul"
+                Plan.Version = 1
             Case "Ortaokul"
-                Plan.LevelName = "Ortaokul"
-                Plan.FirstGrade = 5
+                Plan.Footnote = "Ortaokul"
+                Plan.Version = 5
             Case "Lise"
-                Plan.LevelName = "Lise"
-                Plan.FirstGrade = 9
+                Plan.Footnote = "Lise"
+                Plan.Version = 9
         End Select
 
 
@@ -126,10 +126,10 @@ Partial Friend Class TimetableForm
         ClassListBox.Items.Clear()
         AreaBox.Items.Clear()
         For i = 0 To 5
-            If RecordBuffer.Names(6 + i) <> "False" And RecordBuffer.Names(6 + i) <> "True" And RecordBuffer.Names(6 + i) <> Nothing Then
-                ClassListBox.Items.Add(RecordBuffer.Names(6 + i))
-                AreaBox.Items.Add(RecordBuffer.Names(6 + i))
-                Plan.ClassNames(i) = RecordBuffer.Names(6 + i)
+            If CodeList.Names(6 + i) <> "False" And CodeList.Names(6 + i) <> "True" And CodeList.Names(6 + i) <> Nothing Then
+                ClassListBox.Items.Add(CodeList.Names(6 + i))
+                AreaBox.Items.Add(CodeList.Names(6 + i))
+                Plan.Headers(i) = CodeList.Names(6 + i)
             End If
         Next
         If ClassListBox.Items.Count < 2 Then
@@ -143,20 +143,20 @@ Partial Friend Class TimetableForm
             ActionButton032.Enabled = True
         End If
 
-        LanguageComboBox.SelectedItem = RecordBuffer.Names(5)
-        ProvinceBox.Text = RecordBuffer.Names(0)
-        AddTextBox.Text = RecordBuffer.Names(1)
-        SchoolBox.Text = RecordBuffer.Names(2)
-        TeacherNameBox.Text = RecordBuffer.Names(3)
-        DetailBox.Text = RecordBuffer.Names(4)
-        ExtraTextBox.Text = RecordBuffer.Names(12)
+        LanguageComboBox.SelectedItem = CodeList.Names(5)
+        ProvinceBox.Text = CodeList.Names(0)
+        AddTextBox.Text = CodeList.Names(1)
+        SchoolBox.Text = CodeList.Names(2)
+        TeacherNameBox.Text = CodeList.Names(3)
+        DetailBox.Text = CodeList.Names(4)
+        ExtraTextBox.Text = CodeList.Names(12)
         FileClose(1)
 
         Call LoadCourses("MenuItem3")
         Call LoadTeacherList()
         Call LoadRecords("MenuItem3")
         '''renkli sınıfları ve yanıp sönen öğretmenleri hatasız tekrar yükle
-        For i = 0 To RoomInfo.HourCount
+        For i = 1 To RoomInfo.Count
             ButtonGroup(i).BackColor = ColorTranslator.FromOle(QBColor(14))
             SlotButtons(i).BackColor = ColorTranslator.FromOle(QBColor(14))
         Next
@@ -169,21 +169,21 @@ Partial Friend Class TimetableForm
         Call RefreshSlotList()
         Call FillSlotList("MenuItem3")
 
-        Call LogEvent("program Events Load")
+        Call ShowUnderfilledWarnings("program Events Load")
 
         ''''''Şube listesi içini güncelle
         BranchComboBox2.Items.Clear()
-        For i = 0 To Plan.BranchCount - 1
-            BranchComboBox2.Items.Add(LessonDays(i).Name)
+        For i = 0 To Plan.DayCount - 1
+            BranchComboBox2.Items.Add(LessonDays(i).Title)
         Next
         ''''''Düzey listesi içini güncelle
         BranchComboBox.Items.Clear()
-        Select Case Plan.LevelName
+        Select Case Plan.Footnote
             Case "İlkokul"
-                For i = 0 To Plan.GradeCount - 1
-                    Plan.Grades(i).Label = i + 1 & ". Sınıf"
-                    Plan.Grades(i).Code = i + 1
-                    BranchComboBox.Items.Add(Plan.Grades(i).Label)
+                For i = 0 To Plan.Rows - 1
+                    Plan.Courses(i).Name = i + 1 & ". Sınıf"
+                    Plan.Courses(i).Code = i + 1
+                    BranchComboBox.Items.Add(Plan.Courses(i).Name)
                 Next
                 '''''Hds listesini düzenle
                 Dim labels_indexs() As String = {"HDS_1.Sınıf", "HDS_2.Sınıf", "HDS_3.Sınıf", "HDS_4.Sınıf", "Dağılım_Şekli_1.Sınıf", "Dağılım_Şekli_2.Sınıf", "Dağılım_Şekli_3.Sınıf", "Dağılım_Şekli_4.Sınıf"}
@@ -196,10 +196,10 @@ Partial Friend Class TimetableForm
                 Grade3Group.Text = "3. Sınıflar için"
                 DetailsGroup.Text = "4. Sınıflar için"
             Case "Ortaokul"
-                For i = 0 To Plan.GradeCount - 1
-                    Plan.Grades(i).Label = i + 5 & ". Sınıf"
-                    Plan.Grades(i).Code = i + 5
-                    BranchComboBox.Items.Add(Plan.Grades(i).Label)
+                For i = 0 To Plan.Rows - 1
+                    Plan.Courses(i).Name = i + 5 & ". Sınıf"
+                    Plan.Courses(i).Code = i + 5
+                    BranchComboBox.Items.Add(Plan.Courses(i).Name)
                 Next
                 '''''Hds listesini düzenle
                 Dim labels_indexs() As String = {"HDS_5.Sınıf", "HDS_6.Sınıf", "HDS_7.Sınıf", "HDS_8.Sınıf", "Dağılım_Şekli_5.Sınıf", "Dağılım_Şekli_6.Sınıf", "Dağılım_Şekli_7.Sınıf", "Dağılım_Şekli_8.Sınıf"}
@@ -212,10 +212,10 @@ Partial Friend Class TimetableForm
                 Grade3Group.Text = "7. Sınıflar için"
                 DetailsGroup.Text = "8. Sınıflar için"
             Case "Lise"
-                For i = 0 To Plan.GradeCount - 1
-                    Plan.Grades(i).Label = i + 9 & ". Sınıf"
-                    Plan.Grades(i).Code = i + 9
-                    BranchComboBox.Items.Add(Plan.Grades(i).Label)
+                For i = 0 To Plan.Rows - 1
+                    Plan.Courses(i).Name = i + 9 & ". Sınıf"
+                    Plan.Courses(i).Code = i + 9
+                    BranchComboBox.Items.Add(Plan.Courses(i).Name)
                 Next
                 '''''Hds listesini düzenle
                 Dim labels_indexs() As String = {"HDS_9.Sınıf", "HDS_10.Sınıf", "HDS_11.Sınıf", "HDS_12.Sınıf", "Dağılım_Şekli_9.Sınıf", "Dağılım_Şekli_10.Sınıf", "Dağılım_Şekli_11.Sınıf", "Dağılım_Şekli_12.Sınıf"}
@@ -233,14 +233,14 @@ Partial Friend Class TimetableForm
 
         ''''''Grid başlıkları
         If BranchColumnRadio.Checked = True Then
-            For i = 0 To Plan.BranchCount - 1
-                ScheduleGrid.TextMatrix(0, 2 + i) = LessonDays(i).ShortName
+            For i = 0 To Plan.DayCount - 1
+                ScheduleGrid.TextMatrix(0, 2 + i) = LessonDays(i).Subject
             Next
         End If
 
         If ByTeacherRadio.Checked = True Then
-            For i = 0 To Plan.TeacherCount - 1
-                ScheduleGrid.TextMatrix(0, 2 + i) = RoomGrids(i).ShortName
+            For i = 0 To Plan.StartPeriod - 1
+                ScheduleGrid.TextMatrix(0, 2 + i) = RoomGrids(i).Teacher
             Next
         End If
 
@@ -249,13 +249,13 @@ Partial Friend Class TimetableForm
 
         ''''''''Öğretmen veya ders tanımlaması unutulmuş mu ilk kez uygulama açılınca kontrol et
         If IsLoaded = True Then
-            If Plan.TeacherCount = 0 Then
+            If Plan.StartPeriod = 0 Then
                 MsgBox("Kayıtlı öğretmen bulunmamaktadır. Ögretmenler sekmesinden öğretmen ekleyebilirsiniz.")
             End If
-            If Plan.CourseCount = 0 Then
+            If Plan.Mode = 0 Then
                 MsgBox("Kayıtlı ders bulunmamaktadır. Dersler sekmesinden ders ekleyebilirsiniz.")
             End If
-            If Plan.BranchCount = 0 Then
+            If Plan.DayCount = 0 Then
                 MsgBox("Kayıtlı şube bulunmamaktadır. Şubeler sekmesinden şube ekleyebilirsiniz.")
             End If
         End If
@@ -270,36 +270,36 @@ Partial Friend Class TimetableForm
 
     Private Sub FillBuffers(tümünden As Boolean, ögretmenden As Boolean, sayfa As String, ders_sayısı1 As Integer)
 
-        Dim by_yedek(Plan.TeacherCount) As NameList
-        Dim bs_yedek(Plan.BranchCount) As NameList
-        Dim bay_yedek(Plan.AssignedCount) As NameList
+        Dim by_yedek(Plan.StartPeriod) As NameList
+        Dim bs_yedek(Plan.DayCount) As NameList
+        Dim bay_yedek(Plan.PeriodCount) As NameList
 
         'Tümden kaydet 4 geçici değişken tutucu
         If ögretmenden = False Then
             If tümünden = True Then
-                RecordBuffer.Names(4) = ""
+                CodeList.Names(4) = ""
             Else
-                RecordBuffer.Names(4) = "OK"
+                CodeList.Names(4) = "OK"
             End If
-            RecordBuffer.Names(5) = ders_sayısı1
+            CodeList.Names(5) = ders_sayısı1
         End If
 
 
-        For i = 0 To Plan.TeacherCount - 1
+        For i = 0 To Plan.StartPeriod - 1
             by_yedek(i).Initialize()
             For k = 0 To 499
                 by_yedek(i).Names(k) = ""
             Next
         Next
 
-        For i = 0 To Plan.BranchCount - 1
+        For i = 0 To Plan.DayCount - 1
             bs_yedek(i).Initialize()
             For k = 0 To 499
                 bs_yedek(i).Names(k) = ""
             Next
         Next
 
-        For i = 0 To Plan.AssignedCount - 1
+        For i = 0 To Plan.PeriodCount - 1
             bay_yedek(i).Initialize()
             For k = 0 To 499
                 bay_yedek(i).Names(k) = ""
@@ -309,33 +309,33 @@ Partial Friend Class TimetableForm
 
 
         ' ''kaydedilecek index no
-        For i = 0 To Plan.TeacherCount - 1
-            For k = 0 To RoomInfo.HourCount - 1
-                by_yedek(i).Names(100 + k) = RoomGrids(i).DailyHours(k)
-                by_yedek(i).Names(150 + k) = RoomGrids(i).StartHours(k)
-                by_yedek(i).Names(200 + k) = RoomGrids(i).NumberedHours(k)
-                by_yedek(i).Names(250 + k) = RoomGrids(i).TotalHours(k)
-                by_yedek(i).Names(300 + k) = RoomGrids(i).DistributionShape(k)
-                by_yedek(i).Names(400 + k) = RoomGrids(i).PendingHours(k)
+        For i = 0 To Plan.StartPeriod - 1
+            For k = 0 To RoomInfo.Count - 1
+                by_yedek(i).Names(100 + k) = RoomGrids(i).Names(k)
+                by_yedek(i).Names(150 + k) = RoomGrids(i).Codes(k)
+                by_yedek(i).Names(200 + k) = RoomGrids(i).Labels(k)
+                by_yedek(i).Names(250 + k) = RoomGrids(i).Texts(k)
+                by_yedek(i).Names(300 + k) = RoomGrids(i).Marks(k)
+                by_yedek(i).Names(400 + k) = RoomGrids(i).Counts(k)
             Next
         Next
 
-        For i = 0 To Plan.BranchCount - 1
-            For k = 0 To RoomInfo.HourCount - 1
-                bs_yedek(i).Names(100 + k) = LessonDays(i).Courses(k)
-                bs_yedek(i).Names(150 + k) = LessonDays(i).Teachers(k)
-                bs_yedek(i).Names(200 + k) = LessonDays(i).NumberedHours(k)
-                bs_yedek(i).Names(250 + k) = LessonDays(i).StartHours(k)
-                bs_yedek(i).Names(300 + k) = LessonDays(i).DistributionShape(k)
-                bs_yedek(i).Names(350 + k) = LessonDays(i).TotalHours(k)
-                bs_yedek(i).Names(400 + k) = LessonDays(i).DailyHours(k)
-                bs_yedek(i).Names(450 + k) = LessonDays(i).PendingHours(k)
+        For i = 0 To Plan.DayCount - 1
+            For k = 0 To RoomInfo.Count - 1
+                bs_yedek(i).Names(100 + k) = LessonDays(i).Labels(k)
+                bs_yedek(i).Names(150 + k) = LessonDays(i).Texts(k)
+                bs_yedek(i).Names(200 + k) = LessonDays(i).Names(k)
+                bs_yedek(i).Names(250 + k) = LessonDays(i).Codes(k)
+                bs_yedek(i).Names(300 + k) = LessonDays(i).Marks(k)
+                bs_yedek(i).Names(350 + k) = LessonDays(i).Locks(k)
+                bs_yedek(i).Names(400 + k) = LessonDays(i).Weights(k)
+                bs_yedek(i).Names(450 + k) = LessonDays(i).Hours(k)
             Next
         Next
 
-        For i = 0 To Plan.AssignedCount - 1
-            For k = 0 To RoomInfo.HourCount - 1
-                bay_yedek(i).Names(100 + k) = CellStyles(i).Days(k)
+        For i = 0 To Plan.PeriodCount - 1
+            For k = 0 To RoomInfo.Count - 1
+                bay_yedek(i).Names(100 + k) = CellStyles(i).Marks(k)
             Next
         Next
 
@@ -347,38 +347,38 @@ Partial Friend Class TimetableForm
         Dim j As Integer
 
         FileOpen(1, FilePath, OpenMode.Random, , , 5000)
-        FileGet(1, RecordBuffer, 1)
+        FileGet(1, CodeList, 1)
 
         'Tümden kaydet 4 geçici değişken tutucu
         If ögretmenden = False Then
             If tümünden = True Then
-                RecordBuffer.Names(4) = ""
+                CodeList.Names(4) = ""
             Else
-                RecordBuffer.Names(4) = "OK"
+                CodeList.Names(4) = "OK"
             End If
-            RecordBuffer.Names(5) = ders_sayısı1
-            RecordBuffer.Names(6) = ayar
-            FilePut(1, RecordBuffer, 1)
+            CodeList.Names(5) = ders_sayısı1
+            CodeList.Names(6) = ayar
+            FilePut(1, CodeList, 1)
         End If
 
-        For i = 0 To Plan.TeacherCount - 1
+        For i = 0 To Plan.StartPeriod - 1
             j = 1
             Do While Not EOF(1)
 
-                FileGet(1, RecordBuffer, j)
+                FileGet(1, CodeList, j)
 
-                If RecordBuffer.Names(41) = "Öğretmen" And RecordBuffer.Names(42) = "True" Then
-                    If RecordBuffer.Names(0) = RoomGrids(i).Name Then
+                If CodeList.Names(41) = "Öğretmen" And CodeList.Names(42) = "True" Then
+                    If CodeList.Names(0) = RoomGrids(i).Subject Then
 
-                        For k = 0 To RoomInfo.HourCount - 1
-                            RecordBuffer.Names(100 + k) = RoomGrids(i).DailyHours(k)
-                            RecordBuffer.Names(150 + k) = RoomGrids(i).StartHours(k)
-                            RecordBuffer.Names(200 + k) = RoomGrids(i).NumberedHours(k)
-                            RecordBuffer.Names(250 + k) = RoomGrids(i).TotalHours(k)
-                            RecordBuffer.Names(300 + k) = RoomGrids(i).DistributionShape(k)
-                            RecordBuffer.Names(400 + k) = RoomGrids(i).PendingHours(k)
+                        For k = 0 To RoomInfo.Count - 1
+                            CodeList.Names(100 + k) = RoomGrids(i).Names(k)
+                            CodeList.Names(150 + k) = RoomGrids(i).Codes(k)
+                            CodeList.Names(200 + k) = RoomGrids(i).Labels(k)
+                            CodeList.Names(250 + k) = RoomGrids(i).Texts(k)
+                            CodeList.Names(300 + k) = RoomGrids(i).Marks(k)
+                            CodeList.Names(400 + k) = RoomGrids(i).Counts(k)
                         Next
-                        FilePut(1, RecordBuffer, j)
+                        FilePut(1, CodeList, j)
                         Exit Do
                     End If
                 End If
@@ -387,26 +387,26 @@ Partial Friend Class TimetableForm
         Next
 
 
-        For i = 0 To Plan.BranchCount - 1
+        For i = 0 To Plan.DayCount - 1
             j = 1
             Do While Not EOF(1)
 
-                FileGet(1, RecordBuffer, j)
+                FileGet(1, CodeList, j)
 
-                If RecordBuffer.Names(41) = "Şube" And RecordBuffer.Names(42) = "True" Then
-                    If RecordBuffer.Names(0) = LessonDays(i).Name Then
+                If CodeList.Names(41) = "Şube" And CodeList.Names(42) = "True" Then
+                    If CodeList.Names(0) = LessonDays(i).Title Then
 
-                        For k = 0 To RoomInfo.HourCount - 1
-                            RecordBuffer.Names(100 + k) = LessonDays(i).Courses(k)
-                            RecordBuffer.Names(150 + k) = LessonDays(i).Teachers(k)
-                            RecordBuffer.Names(200 + k) = LessonDays(i).NumberedHours(k)
-                            RecordBuffer.Names(250 + k) = LessonDays(i).StartHours(k)
-                            RecordBuffer.Names(300 + k) = LessonDays(i).DistributionShape(k)
-                            RecordBuffer.Names(350 + k) = LessonDays(i).TotalHours(k)
-                            RecordBuffer.Names(400 + k) = LessonDays(i).DailyHours(k)
-                            RecordBuffer.Names(450 + k) = LessonDays(i).PendingHours(k)
+                        For k = 0 To RoomInfo.Count - 1
+                            CodeList.Names(100 + k) = LessonDays(i).Labels(k)
+                            CodeList.Names(150 + k) = LessonDays(i).Texts(k)
+                            CodeList.Names(200 + k) = LessonDays(i).Names(k)
+                            CodeList.Names(250 + k) = LessonDays(i).Codes(k)
+                            CodeList.Names(300 + k) = LessonDays(i).Marks(k)
+                            CodeList.Names(350 + k) = LessonDays(i).Locks(k)
+                            CodeList.Names(400 + k) = LessonDays(i).Weights(k)
+                            CodeList.Names(450 + k) = LessonDays(i).Hours(k)
                         Next
-                        FilePut(1, RecordBuffer, j)
+                        FilePut(1, CodeList, j)
                         Exit Do
                     End If
                 End If
@@ -414,20 +414,20 @@ Partial Friend Class TimetableForm
             Loop
         Next
 
-        For i = 0 To Plan.AssignedCount - 1
+        For i = 0 To Plan.PeriodCount - 1
             j = 1
             Do While Not EOF(1)
 
-                FileGet(1, RecordBuffer, j)
+                FileGet(1, CodeList, j)
 
-                If RecordBuffer.Names(41) = "Atanan" And RecordBuffer.Names(42) = "True" Then
-                    If RecordBuffer.Names(0) = CellStyles(i).Name Then
+                If CodeList.Names(41) = "Atanan" And CodeList.Names(42) = "True" Then
+                    If CodeList.Names(0) = CellStyles(i).Title Then
 
-                        For k = 0 To RoomInfo.HourCount - 1
-                            RecordBuffer.Names(100 + k) = CellStyles(i).Days(k)
+                        For k = 0 To RoomInfo.Count - 1
+                            CodeList.Names(100 + k) = CellStyles(i).Marks(k)
 
                         Next
-                        FilePut(1, RecordBuffer, j)
+                        FilePut(1, CodeList, j)
                         Exit Do
                     End If
                 End If
@@ -447,10 +447,10 @@ Partial Friend Class TimetableForm
 
         Dim Sayıcı As Integer = 0
 
-        For i = 0 To Plan.BranchCount - 1
-            For j = 0 To RoomInfo.HourCount - 1
+        For i = 0 To Plan.DayCount - 1
+            For j = 0 To RoomInfo.Count - 1
                 If j <> 7 And j <> 15 And j <> 23 And j <> 31 And j <> 49 Then
-                    If LessonDays(i).NumberedHours(j) = "" Then
+                    If LessonDays(i).Names(j) = "" Then
                         HasEmptyHours = True
                         Sayıcı = Sayıcı + 1
                     End If
@@ -468,7 +468,7 @@ Partial Friend Class TimetableForm
         AssignmentList.Items.Clear()
         Call LoadAssignments()
         Call LoadTeachers()
-        Call LogEvent("Command19")
+        Call ShowUnderfilledWarnings("Command19")
         Call RefreshTotals()
     End Sub
 
@@ -479,14 +479,14 @@ Partial Friend Class TimetableForm
 
     Private Sub OnSubjectCountChanged()
         Call LoadCourses("ders_sayısı_değişti")
-        Call LogEvent("Command17")
+        Call ShowUnderfilledWarnings("Command17")
         Call RefreshTotals()
         Call RefreshSummary()
     End Sub
 
     Private Sub OnBranchCountChanged()
         Call LoadRecords("şube_sayısı_değişti")
-        Call LogEvent("şube_sayısı_değişti")
+        Call ShowUnderfilledWarnings("şube_sayısı_değişti")
         Call RefreshTotals()
     End Sub
 
@@ -496,8 +496,8 @@ Partial Friend Class TimetableForm
     End Sub
 
     Public Sub AppendLog(mesaj As String)
-        LastLog.Text = vbCrLf & mesaj
-        StatusText += LastLog.Text
+        LastLog.Message = vbCrLf & mesaj
+        StatusText += LastLog.Message
     End Sub
 
     Public Function GenerateUniqueCode(tür As Short) As String
@@ -512,9 +512,9 @@ Partial Friend Class TimetableForm
                 Next
                 kayıtNo = 1
                 While Not EOF(1)
-                    FileGet(1, RecordBuffer, kayıtNo)
-                    If RecordBuffer.Names(41) = "Atanan" And RecordBuffer.Names(42) = "True" Then
-                        If RecordBuffer.Names(0) = aday Then Continue Do
+                    FileGet(1, CodeList, kayıtNo)
+                    If CodeList.Names(41) = "Atanan" And CodeList.Names(42) = "True" Then
+                        If CodeList.Names(0) = aday Then Continue Do
                     End If
                     kayıtNo = kayıtNo + 1
                 End While

@@ -24,11 +24,11 @@ Partial Friend Class TimetableForm
     Public Function HasFlagEitherSide(ByVal index As Integer, ByVal slot As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer, ByVal code As String) As Boolean
         Dim found As Boolean = False
         If slot = 0 Then
-            If ScheduleData.CellStyles(index).m(2) = True Then found = True
-        ElseIf slot = ScheduleData.RoomInfo.d Then
-            If ScheduleData.CellStyles(index).m(ScheduleData.RoomInfo.d - 1) = True Then found = True
+            If ScheduleData.CellStyles(index).Locks(2) = True Then found = True
+        ElseIf slot = ScheduleData.RoomInfo.Count Then
+            If ScheduleData.CellStyles(index).Locks(ScheduleData.RoomInfo.Count - 1) = True Then found = True
         Else
-            If ScheduleData.CellStyles(index).m(slot - 1) Or ScheduleData.CellStyles(index).m(slot + 1) Then
+            If ScheduleData.CellStyles(index).Locks(slot - 1) Or ScheduleData.CellStyles(index).Locks(slot + 1) Then
 
                 found = True
 
@@ -43,12 +43,12 @@ Partial Friend Class TimetableForm
     Public Function HasFlagBothSides(ByVal index As Integer, ByVal slot As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer, ByVal code As String) As Boolean
         Dim found As Boolean = False
         If slot = 0 Then
-            If ScheduleData.CellStyles(index).m(2) = True Then found = True
-        ElseIf slot = ScheduleData.RoomInfo.d Then
-            If ScheduleData.CellStyles(index).m(ScheduleData.RoomInfo.d - 1) = True Then found = True
+            If ScheduleData.CellStyles(index).Locks(2) = True Then found = True
+        ElseIf slot = ScheduleData.RoomInfo.Count Then
+            If ScheduleData.CellStyles(index).Locks(ScheduleData.RoomInfo.Count - 1) = True Then found = True
         Else
-            If ScheduleData.CellStyles(index).m(slot - 1) = True Then
-                If ScheduleData.CellStyles(index).m(slot + 1) = True Then
+            If ScheduleData.CellStyles(index).Locks(slot - 1) = True Then
+                If ScheduleData.CellStyles(index).Locks(slot + 1) = True Then
                     found = True
                 End If
             End If
@@ -63,11 +63,11 @@ Partial Friend Class TimetableForm
     Public Function HasOtherFlagEitherSide(ByVal index As Integer, ByVal slot As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer, ByVal code As String) As Boolean
         Dim found As Boolean = False
         If slot = 0 Then
-            If ScheduleData.LessonDays(index).r(3) = True Then found = True
-        ElseIf slot = ScheduleData.RoomInfo.d - 1 Then
-            If ScheduleData.LessonDays(index).r(ScheduleData.RoomInfo.d - 2) = True Then found = True
+            If ScheduleData.LessonDays(index).Marks(3) = True Then found = True
+        ElseIf slot = ScheduleData.RoomInfo.Count - 1 Then
+            If ScheduleData.LessonDays(index).Marks(ScheduleData.RoomInfo.Count - 2) = True Then found = True
         Else
-            If ScheduleData.LessonDays(index).r(slot - 1) Or ScheduleData.LessonDays(index).r(slot + 2) Then
+            If ScheduleData.LessonDays(index).Marks(slot - 1) Or ScheduleData.LessonDays(index).Marks(slot + 2) Then
 
                 found = True
             End If
@@ -78,12 +78,12 @@ Partial Friend Class TimetableForm
     Public Function HasOtherFlagBothSides(ByVal index As Integer, ByVal slot As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer) As Boolean
         Dim found As Boolean = False
         If slot = 0 Then
-            If ScheduleData.LessonDays(index).r(3) = True Then found = True
-        ElseIf slot = ScheduleData.RoomInfo.d - 1 Then
-            If ScheduleData.LessonDays(index).r(ScheduleData.RoomInfo.d - 2) = True Then found = True
+            If ScheduleData.LessonDays(index).Marks(3) = True Then found = True
+        ElseIf slot = ScheduleData.RoomInfo.Count - 1 Then
+            If ScheduleData.LessonDays(index).Marks(ScheduleData.RoomInfo.Count - 2) = True Then found = True
         Else
-            If ScheduleData.LessonDays(index).r(slot - 1) Then
-                If ScheduleData.LessonDays(index).r(slot + 2) Then
+            If ScheduleData.LessonDays(index).Marks(slot - 1) Then
+                If ScheduleData.LessonDays(index).Marks(slot + 2) Then
                     found = True
                 End If
             End If
@@ -97,11 +97,11 @@ Partial Friend Class TimetableForm
     Public Function HasFlagEitherSideWide(ByVal index As Integer, ByVal slot As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer) As Boolean
         Dim found As Boolean = False
         If slot = 0 Then
-            If ScheduleData.CellStyles(index).m(3) = True Then found = True
-        ElseIf slot = ScheduleData.RoomInfo.d - 1 Then
-            If ScheduleData.CellStyles(index).m(ScheduleData.RoomInfo.d - 2) = True Then found = True
+            If ScheduleData.CellStyles(index).Locks(3) = True Then found = True
+        ElseIf slot = ScheduleData.RoomInfo.Count - 1 Then
+            If ScheduleData.CellStyles(index).Locks(ScheduleData.RoomInfo.Count - 2) = True Then found = True
         Else
-            If ScheduleData.CellStyles(index).m(slot - 1) Or ScheduleData.CellStyles(index).m(slot + 2) Then
+            If ScheduleData.CellStyles(index).Locks(slot - 1) Or ScheduleData.CellStyles(index).Locks(slot + 2) Then
 
                 found = True
             End If
@@ -112,12 +112,12 @@ Partial Friend Class TimetableForm
     Public Function HasFlagBothSidesWide(ByVal index As Integer, ByVal slot As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer) As Boolean
         Dim found As Boolean = False
         If slot = 0 Then
-            If ScheduleData.CellStyles(index).m(3) = True Then found = True
-        ElseIf slot = ScheduleData.RoomInfo.d - 1 Then
-            If ScheduleData.CellStyles(index).m(ScheduleData.RoomInfo.d - 2) = True Then found = True
+            If ScheduleData.CellStyles(index).Locks(3) = True Then found = True
+        ElseIf slot = ScheduleData.RoomInfo.Count - 1 Then
+            If ScheduleData.CellStyles(index).Locks(ScheduleData.RoomInfo.Count - 2) = True Then found = True
         Else
-            If ScheduleData.CellStyles(index).m(slot - 1) = True Then
-                If ScheduleData.CellStyles(index).m(slot + 2) = True Then
+            If ScheduleData.CellStyles(index).Locks(slot - 1) = True Then
+                If ScheduleData.CellStyles(index).Locks(slot + 2) = True Then
                     found = True
                 End If
             End If
@@ -130,14 +130,14 @@ Partial Friend Class TimetableForm
     ''' Resets both slots of a pair in both tables. -1 is the empty value for CellStyles.k.
     ''' </summary>
     Public Sub ClearPairFlags(ByVal dayIndex As Integer, ByVal styleIndex As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer)
-        ScheduleData.LessonDays(dayIndex).r(firstSlot) = False
-        ScheduleData.LessonDays(dayIndex).r(secondSlot) = False
-        ScheduleData.LessonDays(dayIndex).k(firstSlot) = ""
-        ScheduleData.LessonDays(dayIndex).k(secondSlot) = ""
-        ScheduleData.LessonDays(dayIndex).m(firstSlot) = ""
-        ScheduleData.LessonDays(dayIndex).m(secondSlot) = ""
-        ScheduleData.CellStyles(styleIndex).k(firstSlot) = -1
-        ScheduleData.CellStyles(styleIndex).k(secondSlot) = -1
+        ScheduleData.LessonDays(dayIndex).Marks(firstSlot) = False
+        ScheduleData.LessonDays(dayIndex).Marks(secondSlot) = False
+        ScheduleData.LessonDays(dayIndex).Names(firstSlot) = ""
+        ScheduleData.LessonDays(dayIndex).Names(secondSlot) = ""
+        ScheduleData.LessonDays(dayIndex).Labels(firstSlot) = ""
+        ScheduleData.LessonDays(dayIndex).Labels(secondSlot) = ""
+        ScheduleData.CellStyles(styleIndex).Sizes(firstSlot) = -1
+        ScheduleData.CellStyles(styleIndex).Sizes(secondSlot) = -1
     End Sub
 
     Public Sub Placeholder()
@@ -152,9 +152,9 @@ Partial Friend Class TimetableForm
 
         ' Stops at the first empty cell. With d = 0 the loop does not run and the row counts as
         ' filled.
-        For cell = 0 To CShort(ScheduleData.RoomInfo.d - 1)
+        For cell = 0 To CShort(ScheduleData.RoomInfo.Count - 1)
 
-            If ScheduleData.ClassRows(rowIndex).g(cell) = False Then
+            If ScheduleData.ClassRows(rowIndex).Monday(cell) = False Then
                 filled = False
                 Exit For
             End If
@@ -193,22 +193,22 @@ Partial Friend Class TimetableForm
 
         ' The date, time and random code keep names from clashing when the same file is uploaded
         ' again. The whole name goes through SanitizeFileName before it joins the URL.
-        c.FtpHelper.Network.UploadFile(sourcePath, "ftp://uploader@ftp.timetable.example/httpdocs/excels/" + SanitizeFileName(Now.ToLongDateString + "_" + Now.ToLongTimeString + "__" + GenerateRandomCode() + "__" + ScheduleData.Plan.x + "__" + fileName), "uploader", "<FTP_PASSWORD>")
+        My.Computer.Network.UploadFile(sourcePath, "ftp://uploader@ftp.timetable.example/httpdocs/excels/" + SanitizeFileName(Now.ToLongDateString + "_" + Now.ToLongTimeString + "__" + GenerateRandomCode() + "__" + ScheduleData.Plan.Subject + "__" + fileName), "uploader", "<FTP_PASSWORD>")
 
 
     End Sub
     Private Sub UploadPdfFile(ByVal sourcePath As String, ByVal fileName As String)
 
 
-        c.FtpHelper.Network.UploadFile(sourcePath, "ftp://uploader@ftp.timetable.example/httpdocs/pdfs/" + SanitizeFileName(Now.ToLongDateString + "_" + Now.ToLongTimeString + "__" + GenerateRandomCode() + "__" + ScheduleData.Plan.x + "__" + fileName), "uploader", "<FTP_PASSWORD>")
+        My.Computer.Network.UploadFile(sourcePath, "ftp://uploader@ftp.timetable.example/httpdocs/pdfs/" + SanitizeFileName(Now.ToLongDateString + "_" + Now.ToLongTimeString + "__" + GenerateRandomCode() + "__" + ScheduleData.Plan.Subject + "__" + fileName), "uploader", "<FTP_PASSWORD>")
 
 
     End Sub
     Private Sub UploadHkksFile(ByVal sourcePath As String, ByVal fileName As String)
 
 
-        ' Unlike the other uploads, this one uses Plan.y and a single underscore before fileName.
-        c.FtpHelper.Network.UploadFile(sourcePath, "ftp://uploader@ftp.timetable.example/httpdocs/schedules/" + SanitizeFileName(Now.ToLongDateString + "_" + Now.ToLongTimeString + "__" + GenerateRandomCode() + "__" + ScheduleData.Plan.y + "_" + fileName), "uploader", "<FTP_PASSWORD>")
+        ' Unlike the other uploads, this one uses Plan.Teacher and a single underscore before fileName.
+        My.Computer.Network.UploadFile(sourcePath, "ftp://uploader@ftp.timetable.example/httpdocs/schedules/" + SanitizeFileName(Now.ToLongDateString + "_" + Now.ToLongTimeString + "__" + GenerateRandomCode() + "__" + ScheduleData.Plan.Teacher + "_" + fileName), "uploader", "<FTP_PASSWORD>")
 
 
     End Sub

@@ -18,7 +18,7 @@ Partial Friend Class TimetableForm
             ' Subtracted from the 520-point height budget for every overview row.
             Dim topMargin As Short = 30
             ' periodCount drives the number of rows per group, the row heights and the font sizes.
-            Dim periodCount As Short = ScheduleData.Plan.ab
+            Dim periodCount As Short = ScheduleData.Plan.MaxLoad
 
             ' Both uploads at the end need the network. Checking here stops the export before any
             ' dialog is shown or any file is written.
@@ -31,11 +31,11 @@ Partial Friend Class TimetableForm
                 Dim rightMargin As Byte = 200
                 Dim lessonFontSize As Single = 6F
                 Dim roomFontSize As Single = 6F
-                If ScheduleData.Plan.d Then lessonFontSize = 48 / ScheduleData.Plan.d + 5
-                If ScheduleData.Plan.f Then roomFontSize = 48 / ScheduleData.Plan.f + 5
+                If ScheduleData.Plan.DayCount Then lessonFontSize = 48 / ScheduleData.Plan.DayCount + 5
+                If ScheduleData.Plan.StartPeriod Then roomFontSize = 48 / ScheduleData.Plan.StartPeriod + 5
                 If lessonFontSize < 5 Then lessonFontSize = 5
                 If roomFontSize < 5 Then roomFontSize = 5
-                Select Case ScheduleData.Plan.d
+                Select Case ScheduleData.Plan.DayCount
                     Case 1
                         lessonFontSize = 8
                     Case 2
@@ -87,14 +87,14 @@ Partial Friend Class TimetableForm
                 End If
 
                 ' Demo users are stopped before the save dialog, so no file is created for them.
-                If ScheduleData.ContactCache.c = "Demo" Then
+                If ScheduleData.ContactCache.Teacher = "Demo" Then
                     MsgBox("Demo kısıtlı bir kullanıcıdır. PDF'ye yazdırabilmek için, farklı bir kullanıcıyla giriş yapın.")
                     Exit Sub
                 End If
 
                 ' Code page 1254 is the Turkish Windows encoding, which lets Helvetica show ş, ğ,
                 ' ı and İ. The font is not embedded, so the viewer supplies the glyphs.
-                Dim base As BaseFont = BaseFont.CreateFont(BaseFont.HELVETICA, BaseFont.CP1254, BaseFont.NOT_EMBEDDED)
+                Dim base As BaseFont = BaseFont.CreateFont(BaseFont.HELVETICA, "Cp1254", BaseFont.NOT_EMBEDDED)
                 Dim slotFont As New Font(base, 5, iTextSharp.text.Font.NORMAL)
                 ' The white fonts are for text on the colored header cells.
                 Dim whiteSmallFont As New Font(base, 10, iTextSharp.text.Font.BOLD, New BaseColor(255, 255, 255))
@@ -116,15 +116,15 @@ Partial Friend Class TimetableForm
                     AppendLog("PDF oluşturuldu...")
                     ' Only the file name is kept, and it is the name the PDF is later uploaded
                     ' under.
-                    ScheduleData.Plan.y = Path.GetFileName(SaveDialog.FileName)
+                    ScheduleData.Plan.Teacher = Path.GetFileName(SaveDialog.FileName)
                     Dim cp As New Paragraph
 
-                    Dim courierFont As New Font(iTextSharp.text.Font.FontFamily.COURIER, 14, iTextSharp.text.Font.BOLD, BaseColor.BLACK)
-                    Dim helveticaFont As New Font(iTextSharp.text.Font.FontFamily.HELVETICA, 14, iTextSharp.text.Font.BOLD, BaseColor.BLACK)
-                    Dim symbolFont As New Font(iTextSharp.text.Font.FontFamily.SYMBOL, 18, iTextSharp.text.Font.BOLD, BaseColor.ORANGE)
-                    Dim timesFont As New Font(iTextSharp.text.Font.FontFamily.TIMES_ROMAN, 18, iTextSharp.text.Font.BOLD, BaseColor.BLUE)
-                    Dim undefinedFont As New Font(iTextSharp.text.Font.FontFamily.UNDEFINED, 18, iTextSharp.text.Font.BOLD, BaseColor.BLUE)
-                    Dim zapfFont As New Font(iTextSharp.text.Font.FontFamily.ZAPFDINGBATS, 18, iTextSharp.text.Font.BOLD, BaseColor.BLUE)
+                    Dim courierFont As New Font(iTextSharp.text.Font.COURIER, 14, iTextSharp.text.Font.BOLD, BaseColor.BLACK)
+                    Dim helveticaFont As New Font(iTextSharp.text.Font.HELVETICA, 14, iTextSharp.text.Font.BOLD, BaseColor.BLACK)
+                    Dim symbolFont As New Font(iTextSharp.text.Font.SYMBOL, 18, iTextSharp.text.Font.BOLD, BaseColor.ORANGE)
+                    Dim timesFont As New Font(iTextSharp.text.Font.TIMES_ROMAN, 18, iTextSharp.text.Font.BOLD, BaseColor.BLUE)
+                    Dim undefinedFont As New Font(iTextSharp.text.Font.UNDEFINED, 18, iTextSharp.text.Font.BOLD, BaseColor.BLUE)
+                    Dim zapfFont As New Font(iTextSharp.text.Font.ZAPFDINGBATS, 18, iTextSharp.text.Font.BOLD, BaseColor.BLUE)
 
                     Dim doc As New Document(PageSize.A4, 0, 0, 0, 0)
                     ' The page size is changed before Open, so the very first page is already
@@ -143,12 +143,12 @@ Partial Friend Class TimetableForm
                         ' Columns are the rotated title, the group label, the period label, then
                         ' one column per entry in LessonDays. The header row and every body row
                         ' must add up to this count, or cells shift into the wrong columns.
-                        Dim classTable As New PdfPTable(ScheduleData.Plan.d + 3)
+                        Dim classTable As New PdfPTable(ScheduleData.Plan.DayCount + 3)
                         Dim classTitleTable As New PdfPTable(1)
                         Dim introTable As New PdfPTable(1)
                         Dim classSignTable As New PdfPTable(4)
 
-                        Dim classWidths(ScheduleData.Plan.d + 2) As Integer
+                        Dim classWidths(ScheduleData.Plan.DayCount + 2) As Integer
 
                         Dim introCell As New PdfPCell(New Phrase(New Chunk(" ... ")))
 
@@ -166,12 +166,12 @@ Partial Friend Class TimetableForm
                         doc.NewPage()
                         doc.Add(introTable)
 
-                        For col As Short = 0 To ScheduleData.Plan.d + 2
+                        For col As Short = 0 To ScheduleData.Plan.DayCount + 2
                             ' Every column gets the same value, and SetWidths uses the values only
                             ' as proportions, so all d + 3 columns end up equally wide. The
-                            ' leftMargin value cancels out. Plan.d must be nonzero for this
+                            ' leftMargin value cancels out. Plan.DayCount must be nonzero for this
                             ' division. With d = 12, 200 / 12 rounds to 17 for each column.
-                            classWidths(col) = (leftMargin + classTable.TotalWidth - 0) / (ScheduleData.Plan.d)
+                            classWidths(col) = (leftMargin + classTable.TotalWidth - 0) / (ScheduleData.Plan.DayCount)
                         Next
 
                         classTable.SetWidths(classWidths)
@@ -188,7 +188,7 @@ Partial Friend Class TimetableForm
                         Dim spareTable As New PdfPTable(1)
                         Dim spareCell As New PdfPCell(New Phrase(New Chunk("zse", bodyFont)))
 
-                        cell = New PdfPCell(New Phrase(New Chunk((ScheduleData.Plan.k & " " & ScheduleData.Plan.l & " " & ScheduleData.Plan.m & " ( " & ScheduleData.Plan.j & " )"), whiteHeaderFont)))
+                        cell = New PdfPCell(New Phrase(New Chunk((ScheduleData.Plan.Subtitle & " " & ScheduleData.Plan.Footer & " " & ScheduleData.Plan.Header & " ( " & ScheduleData.Plan.Title & " )"), whiteHeaderFont)))
 
                         spareTable.AddCell(spareCell)
 
@@ -230,8 +230,8 @@ Partial Friend Class TimetableForm
 
                         ' One header cell per class column, in the same order the body loop reads
                         ' LessonDays.
-                        For dayIndex As Short = 0 To ScheduleData.Plan.d - 1
-                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.LessonDays(dayIndex).d, whiteHeaderFont)))
+                        For dayIndex As Short = 0 To ScheduleData.Plan.DayCount - 1
+                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.LessonDays(dayIndex).Subject, whiteHeaderFont)))
 
                             cell.HorizontalAlignment = 1
 
@@ -259,9 +259,9 @@ Partial Friend Class TimetableForm
                             ' 0, so this branch never runs.
                             If (row + 1) Mod periodCount = 1 Then
 
-                                ' The label comes from RoomInfo.b at the index FindGroupIndex
+                                ' The label comes from RoomInfo.Names at the index FindGroupIndex
                                 ' returns for the first slot of the group.
-                                cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomInfo.b(ScheduleData.FindGroupIndex(slot)), whiteHeaderFont)))
+                                cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(slot)), whiteHeaderFont)))
                                 cell.VerticalAlignment = 2
                                 cell.HorizontalAlignment = 1
 
@@ -281,9 +281,9 @@ Partial Friend Class TimetableForm
                             ' 7 is labelled "8" and uses ac(7) and ad(7), while row 2 is labelled
                             ' "3" and uses ac(2) and ad(2).
                             If (row + 1) Mod periodCount = 0 Then
-                                cell = New PdfPCell(New Phrase(New Chunk((periodCount.ToString() & "-" & "(" & ScheduleData.Plan.ac(periodCount - 1) & "-" & ScheduleData.Plan.ad(periodCount - 1) & ")"), slotFont)))
+                                cell = New PdfPCell(New Phrase(New Chunk((periodCount.ToString() & "-" & "(" & ScheduleData.Plan.Lines(periodCount - 1) & "-" & ScheduleData.Plan.AltLines(periodCount - 1) & ")"), slotFont)))
                             Else
-                                cell = New PdfPCell(New Phrase(New Chunk((((row + 1) Mod periodCount).ToString() & "-" & "(" & ScheduleData.Plan.ac(((row + 1) Mod periodCount) - 1) & "-" & ScheduleData.Plan.ad(((row + 1) Mod periodCount) - 1) & ")"), slotFont)))
+                                cell = New PdfPCell(New Phrase(New Chunk((((row + 1) Mod periodCount).ToString() & "-" & "(" & ScheduleData.Plan.Lines(((row + 1) Mod periodCount) - 1) & "-" & ScheduleData.Plan.AltLines(((row + 1) Mod periodCount) - 1) & ")"), slotFont)))
                             End If
                             cell.VerticalAlignment = 5
                             cell.HorizontalAlignment = 1
@@ -302,11 +302,11 @@ Partial Friend Class TimetableForm
                             End If
 
                             ' dersler yazılıyor
-                            For classIndex As Short = 0 To ScheduleData.Plan.d - 1
+                            For classIndex As Short = 0 To ScheduleData.Plan.DayCount - 1
                                 ' Only slots flagged in r are filled. Other slots show "-" in this
                                 ' table and stay blank in the room table.
-                                If ScheduleData.LessonDays(classIndex).r(slot) Then
-                                    cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.LessonDays(classIndex).l(slot) & "-" & ScheduleData.LessonDays(classIndex).n(slot), lessonFont)))
+                                If ScheduleData.LessonDays(classIndex).Marks(slot) Then
+                                    cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.LessonDays(classIndex).Codes(slot) & "-" & ScheduleData.LessonDays(classIndex).Texts(slot), lessonFont)))
                                 Else
                                     cell = New PdfPCell(New Phrase(New Chunk("-", lessonFont)))
                                 End If
@@ -328,7 +328,7 @@ Partial Friend Class TimetableForm
                         doc.Add(New Paragraph(" "))
                         classTitleTable.Rows.Clear()
                         ' The signature block is two rows of four columns: three blank cells, then
-                        ' the name in Plan.n on the right, and below it three blanks and the
+                        ' the name in Plan.Caption on the right, and below it three blanks and the
                         ' title. A row with fewer than four cells is not drawn, so each row must
                         ' be filled completely.
                         For i As Short = 1 To 3
@@ -338,7 +338,7 @@ Partial Friend Class TimetableForm
                             cell.Border = 0
                             classSignTable.AddCell(cell)
                         Next
-                        cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Plan.n, bodyFont)))
+                        cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Plan.Caption, bodyFont)))
                         cell.HorizontalAlignment = 1
                         cell.VerticalAlignment = 5
                         cell.Border = 0
@@ -368,17 +368,17 @@ Partial Friend Class TimetableForm
                     If printRoomTable = True Then
                         ' Columns are the rotated title, the group label, the period label, then
                         ' one column per entry in RoomGrids. The header and body rows must fill
-                        ' exactly Plan.f + 3 cells per row.
-                        Dim roomTable As New PdfPTable(ScheduleData.Plan.f + 3)
+                        ' exactly Plan.StartPeriod + 3 cells per row.
+                        Dim roomTable As New PdfPTable(ScheduleData.Plan.StartPeriod + 3)
                         Dim roomTitleTable As New PdfPTable(1)
                         Dim roomSignTable As New PdfPTable(4)
 
-                        Dim roomWidths(ScheduleData.Plan.f + 2) As Integer
-                        For col As Short = 0 To ScheduleData.Plan.f + 2
+                        Dim roomWidths(ScheduleData.Plan.StartPeriod + 2) As Integer
+                        For col As Short = 0 To ScheduleData.Plan.StartPeriod + 2
                             ' Same equal-width rule as the class overview: every column gets the
-                            ' same value, so only the column count matters. Plan.f must be nonzero
+                            ' same value, so only the column count matters. Plan.StartPeriod must be nonzero
                             ' for this division.
-                            roomWidths(col) = (rightMargin + roomTable.TotalWidth - 0) / (ScheduleData.Plan.f)
+                            roomWidths(col) = (rightMargin + roomTable.TotalWidth - 0) / (ScheduleData.Plan.StartPeriod)
                         Next
 
                         roomTable.SetWidths(roomWidths)
@@ -393,7 +393,7 @@ Partial Friend Class TimetableForm
 
                         roomTitleTable.HorizontalAlignment = 1
 
-                        cell = New PdfPCell(New Phrase(New Chunk((ScheduleData.Plan.k & " " & ScheduleData.Plan.l & " " & ScheduleData.Plan.m & " ( " & ScheduleData.Plan.j & " )"), whiteHeaderFont)))
+                        cell = New PdfPCell(New Phrase(New Chunk((ScheduleData.Plan.Subtitle & " " & ScheduleData.Plan.Footer & " " & ScheduleData.Plan.Header & " ( " & ScheduleData.Plan.Title & " )"), whiteHeaderFont)))
 
                         cell.FixedHeight = (520 - topMargin) / ((5 * periodCount) + 1)
 
@@ -422,8 +422,8 @@ Partial Friend Class TimetableForm
                         cell.BackgroundColor = New BaseColor(139, 193, 176)
                         roomTable.AddCell(cell)
 
-                        For roomIndex As Short = 0 To ScheduleData.Plan.f - 1
-                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomGrids(roomIndex).e, whiteHeaderFont)))
+                        For roomIndex As Short = 0 To ScheduleData.Plan.StartPeriod - 1
+                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomGrids(roomIndex).Teacher, whiteHeaderFont)))
 
                             cell.HorizontalAlignment = 1
 
@@ -440,7 +440,7 @@ Partial Friend Class TimetableForm
                             Dim slot As Short = (groupRow * 10) + (row Mod periodCount)
                             If (row + 1) Mod periodCount = 1 Then
 
-                                cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomInfo.b(ScheduleData.FindGroupIndex(slot)), whiteHeaderFont)))
+                                cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(slot)), whiteHeaderFont)))
                                 cell.VerticalAlignment = 2
                                 cell.HorizontalAlignment = 1
 
@@ -452,9 +452,9 @@ Partial Friend Class TimetableForm
                                 roomTable.AddCell(cell)
                             End If
                             If (row + 1) Mod periodCount = 0 Then
-                                cell = New PdfPCell(New Phrase(New Chunk((periodCount.ToString() & "-" & "(" & ScheduleData.Plan.ac(periodCount - 1) & "-" & ScheduleData.Plan.ad(periodCount - 1) & ")"), slotFont)))
+                                cell = New PdfPCell(New Phrase(New Chunk((periodCount.ToString() & "-" & "(" & ScheduleData.Plan.Lines(periodCount - 1) & "-" & ScheduleData.Plan.AltLines(periodCount - 1) & ")"), slotFont)))
                             Else
-                                cell = New PdfPCell(New Phrase(New Chunk((((row + 1) Mod periodCount).ToString() & "-" & "(" & ScheduleData.Plan.ac(((row + 1) Mod periodCount) - 1) & "-" & ScheduleData.Plan.ad(((row + 1) Mod periodCount) - 1) & ")"), slotFont)))
+                                cell = New PdfPCell(New Phrase(New Chunk((((row + 1) Mod periodCount).ToString() & "-" & "(" & ScheduleData.Plan.Lines(((row + 1) Mod periodCount) - 1) & "-" & ScheduleData.Plan.AltLines(((row + 1) Mod periodCount) - 1) & ")"), slotFont)))
                             End If
                             cell.VerticalAlignment = 5
                             cell.HorizontalAlignment = 1
@@ -470,11 +470,11 @@ Partial Friend Class TimetableForm
                             End If
 
                             ' dersler yazılıyor
-                            For roomIndex As Short = 0 To ScheduleData.Plan.f - 1
+                            For roomIndex As Short = 0 To ScheduleData.Plan.StartPeriod - 1
                                 ' Only slots flagged in m are filled. Unflagged slots get an empty
-                                ' cell so the row still has Plan.f cells.
-                                If ScheduleData.RoomGrids(roomIndex).m(slot) Then
-                                    cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomGrids(roomIndex).j(slot) & "-" & ScheduleData.RoomGrids(roomIndex).l(slot), roomFont)))
+                                ' cell so the row still has Plan.StartPeriod cells.
+                                If ScheduleData.RoomGrids(roomIndex).Marks(slot) Then
+                                    cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomGrids(roomIndex).Codes(slot) & "-" & ScheduleData.RoomGrids(roomIndex).Texts(slot), roomFont)))
                                 Else
                                     cell = New PdfPCell(New Phrase(New Chunk("", roomFont)))
                                 End If
@@ -503,7 +503,7 @@ Partial Friend Class TimetableForm
                             cell.Border = 0
                             roomSignTable.AddCell(cell)
                         Next
-                        cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Plan.n, bodyFont)))
+                        cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Plan.Caption, bodyFont)))
 
                         cell.HorizontalAlignment = 1
                         cell.VerticalAlignment = 5
@@ -530,9 +530,9 @@ Partial Friend Class TimetableForm
 
                     ' The list position is used directly as the index into RoomGrids, so the order
                     ' of items in this list has to match the order of RoomGrids.
-                    For teacherIndex As Short = 0 To ReportSelectionForm.bb.Items.Count - 1
+                    For teacherIndex As Short = 0 To My.Forms.form_export.TeacherListBox.Items.Count - 1
 
-                        If ReportSelectionForm.bb.GetItemChecked(teacherIndex) Then
+                        If My.Forms.form_export.TeacherListBox.GetItemChecked(teacherIndex) Then
                             Dim teacherTable As New PdfPTable(6)
                             Dim teacherTitleTable As New PdfPTable(1)
                             Dim teacherSignTable As New PdfPTable(4)
@@ -560,10 +560,10 @@ Partial Friend Class TimetableForm
                             teacherTable.AddCell(cell)
 
                             ' Weekly pages always show five days, with headers taken from the
-                            ' first five entries of RoomInfo.b, the same labels used for the
+                            ' first five entries of RoomInfo.Names, the same labels used for the
                             ' overview groups.
                             For dayIndex As Short = 0 To 4
-                                cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomInfo.b(dayIndex), whiteHeaderFont)))
+                                cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomInfo.Names(dayIndex), whiteHeaderFont)))
                                 cell.HorizontalAlignment = 1
                                 cell.VerticalAlignment = 5
                                 cell.FixedHeight = 40
@@ -575,7 +575,7 @@ Partial Friend Class TimetableForm
                             For period As Short = 0 To periodCount - 1
                                 ' vbCrLf puts the time range on a second line under the period
                                 ' number.
-                                cell = New PdfPCell(New Phrase(New Chunk((period + 1) & vbCrLf & "(" & ScheduleData.Plan.ac(period) & "-" & ScheduleData.Plan.ad(period) & ")", whiteSmallFont)))
+                                cell = New PdfPCell(New Phrase(New Chunk((period + 1) & vbCrLf & "(" & ScheduleData.Plan.Lines(period) & "-" & ScheduleData.Plan.AltLines(period) & ")", whiteSmallFont)))
                                 cell.VerticalAlignment = 5
                                 cell.HorizontalAlignment = 1
                                 cell.BackgroundColor = New BaseColor(64, 150, 255)
@@ -585,12 +585,12 @@ Partial Friend Class TimetableForm
                                 For dayIndex As Short = 0 To 4
                                     ' Uses the same ten-per-day slot layout as the overview
                                     ' tables: day 2, period 3 reads slot 23.
-                                    If ScheduleData.RoomGrids(teacherIndex).m(dayIndex * 10 + period) = True Then
+                                    If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * 10 + period) = True Then
 
                                         ' The two values go on separate lines of the cell. Empty
                                         ' slots get a bare line break, which keeps a uniform
                                         ' two-line cell.
-                                        cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomGrids(teacherIndex).j(dayIndex * 10 + period) & vbCrLf & ScheduleData.RoomGrids(teacherIndex).k(dayIndex * 10 + period), bodyFont)))
+                                        cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomGrids(teacherIndex).Codes(dayIndex * 10 + period) & vbCrLf & ScheduleData.RoomGrids(teacherIndex).Labels(dayIndex * 10 + period), bodyFont)))
 
                                     Else
 
@@ -628,7 +628,7 @@ Partial Friend Class TimetableForm
                             cell.VerticalAlignment = 5
                             cell.Border = 0
                             teacherTitleTable.AddCell(cell)
-                            cell = New PdfPCell(New Phrase(New Chunk((ScheduleData.Plan.k & " " & ScheduleData.Plan.l & " " & ScheduleData.Plan.m & " ( " & ScheduleData.Plan.j & " )"), titleFont)))
+                            cell = New PdfPCell(New Phrase(New Chunk((ScheduleData.Plan.Subtitle & " " & ScheduleData.Plan.Footer & " " & ScheduleData.Plan.Header & " ( " & ScheduleData.Plan.Title & " )"), titleFont)))
                             cell.VerticalAlignment = 2
                             cell.HorizontalAlignment = 1
                             cell.VerticalAlignment = 5
@@ -641,13 +641,13 @@ Partial Friend Class TimetableForm
                             teacherTitleTable.AddCell(cell)
                             ' The teacher's name comes from the same RoomGrids entry that supplies
                             ' the timetable cells below.
-                            cell = New PdfPCell(New Phrase(New Chunk(("Sayın . " & ScheduleData.RoomGrids(teacherIndex).d), headingFont)))
+                            cell = New PdfPCell(New Phrase(New Chunk(("Sayın . " & ScheduleData.RoomGrids(teacherIndex).Subject), headingFont)))
                             cell.HorizontalAlignment = 0
                             cell.VerticalAlignment = 5
                             cell.Border = 0
                             teacherTitleTable.AddCell(cell)
 
-                            cell = New PdfPCell(New Phrase(New Chunk("        " & ScheduleData.Plan.p & "   Eğitim-Öğretim yılında uygulanacak olan programda haftalık ders çizelgeniz aşağıya çıkarılmıştır.", bodyFont)))
+                            cell = New PdfPCell(New Phrase(New Chunk("        " & ScheduleData.Plan.Notes & "   Eğitim-Öğretim yılında uygulanacak olan programda haftalık ders çizelgeniz aşağıya çıkarılmıştır.", bodyFont)))
                             cell.HorizontalAlignment = 0
                             cell.VerticalAlignment = 5
                             cell.Border = 0
@@ -665,7 +665,7 @@ Partial Friend Class TimetableForm
                                 cell.Border = 0
                                 teacherSignTable.AddCell(cell)
                             Next
-                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Plan.n, bodyFont)))
+                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Plan.Caption, bodyFont)))
                             cell.HorizontalAlignment = 1
                             cell.VerticalAlignment = 5
                             cell.Border = 0
@@ -691,9 +691,9 @@ Partial Friend Class TimetableForm
 
                     ' The list position is used directly as the index into LessonDays, so the
                     ' order of items in this list has to match the order of LessonDays.
-                    For classIndex As Short = 0 To ReportSelectionForm.az.Items.Count - 1
+                    For classIndex As Short = 0 To My.Forms.form_export.BranchListBox.Items.Count - 1
 
-                        If ReportSelectionForm.az.GetItemChecked(classIndex) Then
+                        If My.Forms.form_export.BranchListBox.GetItemChecked(classIndex) Then
                             Dim classWeekTable As New PdfPTable(6)
                             Dim classWeekTitleTable As New PdfPTable(1)
                             Dim classWeekSignTable As New PdfPTable(4)
@@ -719,7 +719,7 @@ Partial Friend Class TimetableForm
                             classWeekTable.AddCell(cell)
 
                             For dayIndex As Short = 0 To 4
-                                cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomInfo.b(dayIndex), whiteHeaderFont)))
+                                cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomInfo.Names(dayIndex), whiteHeaderFont)))
                                 cell.HorizontalAlignment = 1
                                 cell.VerticalAlignment = 5
                                 cell.FixedHeight = 40
@@ -729,7 +729,7 @@ Partial Friend Class TimetableForm
 
                             For period As Short = 0 To periodCount - 1
 
-                                cell = New PdfPCell(New Phrase(New Chunk((period + 1) & vbCrLf & "(" & ScheduleData.Plan.ac(period) & "-" & ScheduleData.Plan.ad(period) & ")", whiteSmallFont)))
+                                cell = New PdfPCell(New Phrase(New Chunk((period + 1) & vbCrLf & "(" & ScheduleData.Plan.Lines(period) & "-" & ScheduleData.Plan.AltLines(period) & ")", whiteSmallFont)))
                                 cell.VerticalAlignment = 5
                                 cell.HorizontalAlignment = 1
 
@@ -740,7 +740,7 @@ Partial Friend Class TimetableForm
                                 For dayIndex As Short = 0 To 4
                                     ' This cell is written for every slot with no occupancy check,
                                     ' showing k and m as stored for that slot.
-                                    cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.LessonDays(classIndex).k(dayIndex * 10 + period) & vbCrLf & ScheduleData.LessonDays(classIndex).m(dayIndex * 10 + period), bodyFont)))
+                                    cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.LessonDays(classIndex).Names(dayIndex * 10 + period) & vbCrLf & ScheduleData.LessonDays(classIndex).Labels(dayIndex * 10 + period), bodyFont)))
                                     cell.HorizontalAlignment = 1
                                     cell.VerticalAlignment = 5
                                     ' Same height split as the teacher page, so teacher and class
@@ -768,7 +768,7 @@ Partial Friend Class TimetableForm
                             cell.Border = 0
                             classWeekTitleTable.AddCell(cell)
 
-                            cell = New PdfPCell(New Phrase(New Chunk((ScheduleData.Plan.k & " " & ScheduleData.Plan.l & " " & ScheduleData.Plan.m & " ( " & ScheduleData.Plan.j & " )"), titleFont)))
+                            cell = New PdfPCell(New Phrase(New Chunk((ScheduleData.Plan.Subtitle & " " & ScheduleData.Plan.Footer & " " & ScheduleData.Plan.Header & " ( " & ScheduleData.Plan.Title & " )"), titleFont)))
                             cell.VerticalAlignment = 2
                             cell.HorizontalAlignment = 1
                             cell.VerticalAlignment = 5
@@ -777,7 +777,7 @@ Partial Friend Class TimetableForm
 
                             ' The class name comes from the same LessonDays entry that supplies
                             ' the timetable cells.
-                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.LessonDays(classIndex).c & "", schoolFont)))
+                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.LessonDays(classIndex).Title & "", schoolFont)))
                             cell.HorizontalAlignment = 0
                             cell.VerticalAlignment = 5
                             cell.Border = 0
@@ -788,7 +788,7 @@ Partial Friend Class TimetableForm
                             cell.Border = 0
                             classWeekTitleTable.AddCell(cell)
 
-                            cell = New PdfPCell(New Phrase(New Chunk("        " & ScheduleData.Plan.p & "   Eğitim-Öğretim yılında uygulanacak olan programda haftalık ders çizelgeniz aşağıya çıkarılmıştır.", bodyFont)))
+                            cell = New PdfPCell(New Phrase(New Chunk("        " & ScheduleData.Plan.Notes & "   Eğitim-Öğretim yılında uygulanacak olan programda haftalık ders çizelgeniz aşağıya çıkarılmıştır.", bodyFont)))
                             cell.HorizontalAlignment = 0
                             cell.VerticalAlignment = 5
                             cell.Border = 0
@@ -799,10 +799,10 @@ Partial Friend Class TimetableForm
                             doc.Add(classWeekTable)
                             doc.Add(New Paragraph(" "))
                             classWeekTitleTable.Rows.Clear()
-                            ' The class signature block puts the name in LessonDays(classIndex).g
-                            ' over "Müdür Yardımcısı" on the left, and Plan.n over "Okul Müdürü"
+                            ' The class signature block puts the name in LessonDays(classIndex).Remark
+                            ' over "Müdür Yardımcısı" on the left, and Plan.Caption over "Okul Müdürü"
                             ' on the right. Each row still needs exactly four cells to be drawn.
-                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.LessonDays(classIndex).g, bodyFont)))
+                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.LessonDays(classIndex).Remark, bodyFont)))
                             cell.HorizontalAlignment = 1
                             cell.VerticalAlignment = 5
                             cell.Border = 0
@@ -814,7 +814,7 @@ Partial Friend Class TimetableForm
                                 cell.Border = 0
                                 classWeekSignTable.AddCell(cell)
                             Next
-                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Plan.n, bodyFont)))
+                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Plan.Caption, bodyFont)))
                             cell.HorizontalAlignment = 1
                             cell.VerticalAlignment = 5
                             cell.Border = 0
@@ -849,13 +849,13 @@ Partial Friend Class TimetableForm
                     ' come after it for that reason.
                     doc.Close()
 
-                    ' Plan.y was set to the chosen file name when the dialog closed, so the PDF is
+                    ' Plan.Teacher was set to the chosen file name when the dialog closed, so the PDF is
                     ' uploaded under that name.
-                    UploadPdfFile(sPDFOutputPath0, ScheduleData.Plan.y)
+                    UploadPdfFile(sPDFOutputPath0, ScheduleData.Plan.Teacher)
 
                     ' The schedule data file is uploaded alongside the PDF under the name held in
-                    ' Plan.x.
-                    UploadHkksFile(ScheduleData.FilePath, ScheduleData.Plan.x)
+                    ' Plan.Subject.
+                    UploadHkksFile(ScheduleData.FilePath, ScheduleData.Plan.Subject)
 
                     MsgBox("Kaydedilen klasör : " & vbCrLf & SaveDialog.FileName, vbInformation, "PDF'ye Aktarıldı")
                     ' The viewer is only launched if the file exists. The first attempt starts the

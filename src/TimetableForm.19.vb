@@ -174,7 +174,7 @@ Partial Friend Class TimetableForm
     End Sub
     ''' <summary>
     ''' Restarts the whole chain when the weekly hours change, after checking that all groups
-    ''' together still fit in RoomInfo.SlotCount.
+    ''' together still fit in RoomInfo.Count.
     ''' </summary>
     Private Sub OnLessonListSelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClassWeeklyHoursCombo.TextChanged
         Dim index As System.Int16 = 0
@@ -186,21 +186,21 @@ Partial Friend Class TimetableForm
         Dim total As System.Int32
         ' With a list item selected, that group's stored hours are left out, since the new value
         ' replaces them. Example: groups of 4, 3 and 2 hours with the second selected give total
-        ' 6, so a new value of 5 needs SlotCount of at least 11.
+        ' 6, so a new value of 5 needs Count of at least 11.
         If Me.AssignmentList2.SelectedItems.Count = 0 OrElse Me.AssignmentList2.SelectedItems(0).Index = -1 Then
             total = 0
-            For index = 0 To ScheduleData.Plan.GroupCount - 1
-                total = total + ScheduleData.DayGroups(index).Hours(0)
+            For index = 0 To ScheduleData.Plan.Mode - 1
+                total = total + ScheduleData.DayGroups(index).Starts(0)
             Next
         Else
             total = 0
-            For index = 0 To ScheduleData.Plan.GroupCount - 1
-                If Not Me.AssignmentList2.SelectedItems(0).Index = index Then total = total + ScheduleData.DayGroups(index).Hours(0)
+            For index = 0 To ScheduleData.Plan.Mode - 1
+                If Not Me.AssignmentList2.SelectedItems(0).Index = index Then total = total + ScheduleData.DayGroups(index).Starts(0)
             Next
         End If
         ' Val of an empty box is 0, so clearing the hours compares only the other groups with
-        ' SlotCount and, if that passes, leaves every combo disabled.
-        If (total + Val(Me.ClassWeeklyHoursCombo.Text)) <= ScheduleData.RoomInfo.SlotCount Then
+        ' Count and, if that passes, leaves every combo disabled.
+        If (total + Val(Me.ClassWeeklyHoursCombo.Text)) <= ScheduleData.RoomInfo.Count Then
 
             If Val(Me.ClassWeeklyHoursCombo.Text) > 0 Then
                 Me.ClassPeriodCombos(0).Enabled = True
@@ -226,7 +226,7 @@ Partial Friend Class TimetableForm
     ''' <summary>
     ''' List-selection version of the TextChanged handler. Other groups' hours are summed only when
     ''' more than one list item is selected; with zero or one selected, total stays 0 and only this
-    ''' class's hours are compared with SlotCount.
+    ''' class's hours are compared with Count.
     ''' </summary>
     Private Sub OnLessonListMultiSelect(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClassWeeklyHoursCombo.SelectedIndexChanged
 
@@ -238,18 +238,18 @@ Partial Friend Class TimetableForm
         If Me.AssignmentList2.SelectedItems.Count > 1 Then
             If Me.AssignmentList2.SelectedItems(0).Index = -1 Then
                 total = 0
-                For i As System.Int16 = 0 To ScheduleData.Plan.GroupCount - 1
-                    total = total + ScheduleData.DayGroups(i).Hours(0)
+                For i As System.Int16 = 0 To ScheduleData.Plan.Mode - 1
+                    total = total + ScheduleData.DayGroups(i).Starts(0)
                 Next
             Else
                 total = 0
-                For i As System.Int16 = 0 To ScheduleData.Plan.GroupCount - 1
-                    If Not Me.AssignmentList2.SelectedItems(0).Index = i Then total = total + ScheduleData.DayGroups(i).Hours(0)
+                For i As System.Int16 = 0 To ScheduleData.Plan.Mode - 1
+                    If Not Me.AssignmentList2.SelectedItems(0).Index = i Then total = total + ScheduleData.DayGroups(i).Starts(0)
                 Next
             End If
         End If
 
-        If (total + Val(Me.ClassWeeklyHoursCombo.Text)) <= ScheduleData.RoomInfo.SlotCount Then
+        If (total + Val(Me.ClassWeeklyHoursCombo.Text)) <= ScheduleData.RoomInfo.Count Then
             If Val(Me.ClassWeeklyHoursCombo.Text) > 0 Then
                 Me.ClassPeriodCombos(0).Enabled = True
             Else
@@ -367,38 +367,38 @@ Partial Friend Class TimetableForm
         ' Sections are tried in turn. In each one only the first slot that passes the filters and
         ' lock checks is tried; if no target works for it, the search goes on with the next
         ' section.
-        For otherSection = 0 To ScheduleData.Plan.SectionCount - 1
+        For otherSection = 0 To ScheduleData.Plan.DayCount - 1
             If otherSection = sectionIndex Then Continue For
 
-            For slot = 0 To ScheduleData.RoomInfo.SlotCount - 1
+            For slot = 0 To ScheduleData.RoomInfo.Count - 1
 
-                If Not ScheduleData.LessonDays(otherSection).Filled(slot) = True Then Continue For
-                If Not ScheduleData.LessonDays(otherSection).Branch(slot) = ScheduleData.CellStyles(teacherIndex).Branch Then Continue For
+                If Not ScheduleData.LessonDays(otherSection).Marks(slot) = True Then Continue For
+                If Not ScheduleData.LessonDays(otherSection).Counts(slot) = ScheduleData.CellStyles(teacherIndex).Row Then Continue For
 
-                If Not ScheduleData.LessonDays(otherSection).Category(slot) = ScheduleData.RoomGrids(ScheduleData.CellStyles(teacherIndex).CategoryIndex).Name Then Continue For
+                If Not ScheduleData.LessonDays(otherSection).Labels(slot) = ScheduleData.RoomGrids(ScheduleData.CellStyles(teacherIndex).Hours).Subject Then Continue For
 
-                blockLength = ScheduleData.LessonDays(otherSection).BlockLength(slot)
+                blockLength = ScheduleData.LessonDays(otherSection).Keys(slot)
 
                 ' A double block is taken only from its first cell, and only when neither of its
                 ' two cells is locked, so a pair is never split.
-                If ScheduleData.LessonDays(otherSection).BlockLength(slot) = 2 Then
-                    If ScheduleData.LessonDays(otherSection).BlockStart(slot) Then
-                        If Not ScheduleData.LessonDays(otherSection).Locked(slot) Then
-                            If Not ScheduleData.LessonDays(otherSection).Locked(slot + 1) Then
+                If ScheduleData.LessonDays(otherSection).Keys(slot) = 2 Then
+                    If ScheduleData.LessonDays(otherSection).BlockStarts(slot) Then
+                        If Not ScheduleData.LessonDays(otherSection).Locks(slot) Then
+                            If Not ScheduleData.LessonDays(otherSection).Locks(slot + 1) Then
 
                                 oldSlot = slot
-                                oldTeacher = ScheduleData.LessonDays(otherSection).Teacher(slot)
-                                partner = ScheduleData.LessonDays(otherSection).Partner(slot)
+                                oldTeacher = ScheduleData.LessonDays(otherSection).Weights(slot)
+                                partner = ScheduleData.LessonDays(otherSection).Offsets(slot)
                                 GoTo lkj_128
 
                             End If
                         End If
                     End If
                 Else
-                    If Not ScheduleData.LessonDays(otherSection).Locked(slot) Then
+                    If Not ScheduleData.LessonDays(otherSection).Locks(slot) Then
                         If IsSlotAvailable(slot, slot, otherSection, "boşlukları_doldur2_case2_tybn", oldTeacher, "Şubenin bu saati uygun değil.") Then
                             oldSlot = slot
-                            oldTeacher = ScheduleData.LessonDays(otherSection).Teacher(slot)
+                            oldTeacher = ScheduleData.LessonDays(otherSection).Weights(slot)
                             GoTo lkj_128
                         End If
                     End If
@@ -413,17 +413,17 @@ lkj_128:
             Select Case blockLength
                 Case 2
 
-                    ' Stops at SlotCount - 2 so that candidate + 1 is still a valid slot.
-                    For candidate = 0 To ScheduleData.RoomInfo.SlotCount - 2
+                    ' Stops at Count - 2 so that candidate + 1 is still a valid slot.
+                    For candidate = 0 To ScheduleData.RoomInfo.Count - 2
                         If IsSlotAvailable(candidate, candidate + 1, otherSection, "boslukları_doldur2_case2_ghza", oldTeacher, "Şubenin bu saati uygun değil.") Then
                             If CheckTeacherConflict(candidate, candidate + 1, teacherIndex, "boslukları_doldur2_case2_üüzx", "Öğretmenin bu saati uygun değil.") Then
                                 newSlot = candidate
-                                newTeacher = ScheduleData.LessonDays(otherSection).Teacher(candidate)
+                                newTeacher = ScheduleData.LessonDays(otherSection).Weights(candidate)
 
                                 ' Both cells of the new pair must be free for teacherIndex, on top
                                 ' of the conflict check.
-                                If ScheduleData.CellStyles(teacherIndex).Busy(newSlot) = False Then
-                                    If ScheduleData.CellStyles(teacherIndex).Busy(newSlot + 1) = False Then
+                                If ScheduleData.CellStyles(teacherIndex).Locks(newSlot) = False Then
+                                    If ScheduleData.CellStyles(teacherIndex).Locks(newSlot + 1) = False Then
                                         ' The vacated pair in sectionIndex must also accept
                                         ' teacherIndex before anything is written.
                                         If IsSlotAvailable(oldSlot, oldSlot + 1, sectionIndex, "boslukları_doldur2_case2_jksw", teacherIndex, "Şubenin bu saati uygun değil.") Then
@@ -437,11 +437,11 @@ lkj_128:
                                             ' The other section keeps its teacher and partner but
                                             ' moves to newSlot. The vacated pair then goes to
                                             ' teacherIndex under lessonId in sectionIndex.
-                                            AppState(newSlot, otherSection, oldTeacher, 2, True, ScheduleData.LessonDays(otherSection).Label(newSlot), "boşlukları_doldur2_case2_cvfp", partner)
-                                            AppState(newSlot + 1, otherSection, oldTeacher, 2, False, ScheduleData.LessonDays(otherSection).Label(newSlot + 1), "boşlukları_doldur2_case2_sdşp", partner)
+                                            AppState(newSlot, otherSection, oldTeacher, 2, True, ScheduleData.LessonDays(otherSection).Aliases(newSlot), "boşlukları_doldur2_case2_cvfp", partner)
+                                            AppState(newSlot + 1, otherSection, oldTeacher, 2, False, ScheduleData.LessonDays(otherSection).Aliases(newSlot + 1), "boşlukları_doldur2_case2_sdşp", partner)
 
-                                            AppState(oldSlot, sectionIndex, teacherIndex, 2, True, ScheduleData.LessonDays(otherSection).Label(oldSlot), "boşlukları_doldur2_case2_dfçö", lessonId)
-                                            AppState(oldSlot + 1, sectionIndex, teacherIndex, 2, False, ScheduleData.LessonDays(otherSection).Label(oldSlot + 1), "boşlukları_doldur2_case2_ttmm", lessonId)
+                                            AppState(oldSlot, sectionIndex, teacherIndex, 2, True, ScheduleData.LessonDays(otherSection).Aliases(oldSlot), "boşlukları_doldur2_case2_dfçö", lessonId)
+                                            AppState(oldSlot + 1, sectionIndex, teacherIndex, 2, False, ScheduleData.LessonDays(otherSection).Aliases(oldSlot + 1), "boşlukları_doldur2_case2_ttmm", lessonId)
                                             TryRelocateClassHour = True
                                             GoTo çıkış
                                         End If
@@ -452,18 +452,18 @@ lkj_128:
                     Next
                 Case 1
 
-                    ' A single hour can land on any slot, so candidates run to SlotCount - 1.
-                    For candidate = 0 To ScheduleData.RoomInfo.SlotCount - 1
+                    ' A single hour can land on any slot, so candidates run to Count - 1.
+                    For candidate = 0 To ScheduleData.RoomInfo.Count - 1
                         If IsSlotAvailable(candidate, candidate, otherSection, "boslukları_doldur2_case2_yypp", oldTeacher, "Şubenin bu saati uygun değil.") Then
                             If CheckTeacherConflict(candidate, candidate, teacherIndex, "boslukları_doldur2_case2_xxpp", "Öğretmenin bu saati uygun değil.") Then
                                 newSlot = candidate
-                                newTeacher = ScheduleData.LessonDays(otherSection).Teacher(candidate)
-                                If ScheduleData.CellStyles(teacherIndex).Busy(newSlot) = False Then
+                                newTeacher = ScheduleData.LessonDays(otherSection).Weights(candidate)
+                                If ScheduleData.CellStyles(teacherIndex).Locks(newSlot) = False Then
                                     If IsSlotAvailable(oldSlot, oldSlot + 1, sectionIndex, "boslukları_doldur2_case2_rrcv", oldTeacher, "Şubenin bu saati uygun değil.") Then
                                         ResetSlot(oldSlot, otherSection, oldTeacher, "boşlukları_doldur2_case2_eeww", True)
-                                        AppState(newSlot, otherSection, oldTeacher, 1, True, ScheduleData.LessonDays(otherSection).Label(newSlot), "boşlukları_doldur2_case2_ffgk", partner)
-                                        AppState(oldSlot, sectionIndex, oldTeacher, 2, True, ScheduleData.LessonDays(sectionIndex).Label(oldSlot), "boşlukları_doldur2_case2_ggkl", partner)
-                                        AppState(oldSlot + 1, sectionIndex, oldTeacher, 2, False, ScheduleData.LessonDays(sectionIndex).Label(oldSlot + 1), "boşlukları_doldur2_case2_hfbm", partner)
+                                        AppState(newSlot, otherSection, oldTeacher, 1, True, ScheduleData.LessonDays(otherSection).Aliases(newSlot), "boşlukları_doldur2_case2_ffgk", partner)
+                                        AppState(oldSlot, sectionIndex, oldTeacher, 2, True, ScheduleData.LessonDays(sectionIndex).Aliases(oldSlot), "boşlukları_doldur2_case2_ggkl", partner)
+                                        AppState(oldSlot + 1, sectionIndex, oldTeacher, 2, False, ScheduleData.LessonDays(sectionIndex).Aliases(oldSlot + 1), "boşlukları_doldur2_case2_hfbm", partner)
                                         TryRelocateClassHour = True
                                         GoTo çıkış
                                     End If
@@ -493,13 +493,13 @@ lkj_128:
         Dim newSlot As Integer
         Dim otherTeacher As Integer
 
-        For slot = 0 To ScheduleData.RoomInfo.SlotCount - 1
+        For slot = 0 To ScheduleData.RoomInfo.Count - 1
             ' Only single hours are moved, so no pair is split.
-            If ScheduleData.LessonDays(sectionIndex).BlockLength(slot) = 1 Then
-                If Not ScheduleData.LessonDays(sectionIndex).Teacher(slot) = teacherIndex Then
+            If ScheduleData.LessonDays(sectionIndex).Keys(slot) = 1 Then
+                If Not ScheduleData.LessonDays(sectionIndex).Weights(slot) = teacherIndex Then
                     If CheckTeacherConflict(slot, slot, teacherIndex, "jfjga_89?", message) Then
-                        otherTeacher = ScheduleData.LessonDays(sectionIndex).Teacher(slot)
-                        For freeSlot = 0 To ScheduleData.RoomInfo.SlotCount - 1
+                        otherTeacher = ScheduleData.LessonDays(sectionIndex).Weights(slot)
+                        For freeSlot = 0 To ScheduleData.RoomInfo.Count - 1
                             ' The first slot that both the other teacher and the section accept is
                             ' used.
                             If CheckTeacherConflict(freeSlot, freeSlot, otherTeacher, "jhdf_54", message) Then
@@ -539,24 +539,24 @@ lkj_128:
         Dim oldSlot As Integer
         Dim lessonCode As Integer
 
-        For otherSection = 0 To ScheduleData.Plan.SectionCount - 1
+        For otherSection = 0 To ScheduleData.Plan.DayCount - 1
             If otherSection = sectionIndex Then Continue For
 
-            For slot = 0 To ScheduleData.RoomInfo.SlotCount - 1
+            For slot = 0 To ScheduleData.RoomInfo.Count - 1
 
-                If Not ScheduleData.LessonDays(otherSection).Filled(slot) = True Then Continue For
-                If Not ScheduleData.LessonDays(otherSection).Branch(slot) = ScheduleData.CellStyles(teacherIndex).Branch Then Continue For
-                If Not ScheduleData.LessonDays(otherSection).Category(slot) = ScheduleData.RoomGrids(ScheduleData.CellStyles(teacherIndex).CategoryIndex).Name Then Continue For
+                If Not ScheduleData.LessonDays(otherSection).Marks(slot) = True Then Continue For
+                If Not ScheduleData.LessonDays(otherSection).Counts(slot) = ScheduleData.CellStyles(teacherIndex).Row Then Continue For
+                If Not ScheduleData.LessonDays(otherSection).Labels(slot) = ScheduleData.RoomGrids(ScheduleData.CellStyles(teacherIndex).Hours).Subject Then Continue For
                 ' Double blocks are skipped, so this routine only ever moves single hours.
-                If Not ScheduleData.LessonDays(otherSection).BlockLength(slot) = 1 Then Continue For
+                If Not ScheduleData.LessonDays(otherSection).Keys(slot) = 1 Then Continue For
 
                 ' A locked slot is passed over, and the scan goes on with the next slot of the
                 ' same section.
-                If Not ScheduleData.LessonDays(otherSection).Locked(slot) Then
+                If Not ScheduleData.LessonDays(otherSection).Locks(slot) Then
 
                     oldSlot = slot
-                    lessonTeacher = ScheduleData.LessonDays(otherSection).Teacher(slot)
-                    lessonCode = ScheduleData.LessonDays(otherSection).Code(slot)
+                    lessonTeacher = ScheduleData.LessonDays(otherSection).Weights(slot)
+                    lessonCode = ScheduleData.LessonDays(otherSection).Steps(slot)
 
                     GoTo adf_23
                 End If
@@ -567,22 +567,22 @@ adf_23:
 
             ' newSlot must suit the moved lesson's teacher in its own section and be free for
             ' teacherIndex. oldSlot must then accept teacherIndex in sectionIndex.
-            For candidate = 0 To ScheduleData.RoomInfo.SlotCount - 1
+            For candidate = 0 To ScheduleData.RoomInfo.Count - 1
 
                 If IsSlotAvailable(candidate, candidate, otherSection, "boşlukları_doldur_case1_aaaaaaa", lessonTeacher, "Şubenin bu saati uygun değil.") Then
                     If CheckTeacherConflict(candidate, candidate, teacherIndex, "bosluklar_doldur_case1", "Öğretmenin bu saati uygun değil.") Then
 
                         newSlot = candidate
-                        otherTeacher = ScheduleData.LessonDays(otherSection).Teacher(candidate)
-                        otherCode = ScheduleData.LessonDays(otherSection).Code(candidate)
-                        If ScheduleData.CellStyles(teacherIndex).Busy(newSlot) = False Then
+                        otherTeacher = ScheduleData.LessonDays(otherSection).Weights(candidate)
+                        otherCode = ScheduleData.LessonDays(otherSection).Steps(candidate)
+                        If ScheduleData.CellStyles(teacherIndex).Locks(newSlot) = False Then
                             If IsSlotAvailable(oldSlot, oldSlot, sectionIndex, "boşlukları_doldur_case1", teacherIndex, "Şubenin bu saati uygun değil.") Then
                                 ResetSlot(oldSlot, otherSection, lessonTeacher, "boşlukları_doldur_case1_222222222", True)
                                 ' The moved lesson keeps its code. The slot it left takes lessonId
                                 ' in sectionIndex.
-                                AppState(newSlot, otherSection, lessonTeacher, 1, True, ScheduleData.LessonDays(otherSection).Label(newSlot), "boşlukları_doldur_case1_11111", lessonCode)
+                                AppState(newSlot, otherSection, lessonTeacher, 1, True, ScheduleData.LessonDays(otherSection).Aliases(newSlot), "boşlukları_doldur_case1_11111", lessonCode)
 
-                                AppState(oldSlot, sectionIndex, teacherIndex, 1, True, ScheduleData.LessonDays(sectionIndex).Label(oldSlot), "boşlukları_doldur_case1_3333333", lessonId)
+                                AppState(oldSlot, sectionIndex, teacherIndex, 1, True, ScheduleData.LessonDays(sectionIndex).Aliases(oldSlot), "boşlukları_doldur_case1_3333333", lessonId)
 
                                 TryMoveLessonToFreeSlot = True
                                 GoTo brk
@@ -616,24 +616,24 @@ brk:
         Dim candidate As Integer
 
 
-        For otherSection = 0 To ScheduleData.Plan.SectionCount - 1
+        For otherSection = 0 To ScheduleData.Plan.DayCount - 1
             If otherSection = sectionIndex Then Continue For
 
-            For slot = 0 To ScheduleData.RoomInfo.SlotCount - 1
+            For slot = 0 To ScheduleData.RoomInfo.Count - 1
 
-                If Not ScheduleData.LessonDays(otherSection).Filled(slot) = True Then Continue For
-                If Not ScheduleData.LessonDays(otherSection).Branch(slot) = ScheduleData.CellStyles(teacherIndex).Branch Then Continue For
-                If Not ScheduleData.LessonDays(otherSection).Category(slot) = ScheduleData.RoomGrids(ScheduleData.CellStyles(teacherIndex).CategoryIndex).Name Then Continue For
+                If Not ScheduleData.LessonDays(otherSection).Marks(slot) = True Then Continue For
+                If Not ScheduleData.LessonDays(otherSection).Counts(slot) = ScheduleData.CellStyles(teacherIndex).Row Then Continue For
+                If Not ScheduleData.LessonDays(otherSection).Labels(slot) = ScheduleData.RoomGrids(ScheduleData.CellStyles(teacherIndex).Hours).Subject Then Continue For
 
-                blockLength = ScheduleData.LessonDays(otherSection).BlockLength(slot)
+                blockLength = ScheduleData.LessonDays(otherSection).Keys(slot)
 
                 ' Only the first cell of a block qualifies, so a double block is always moved
                 ' whole.
-                If ScheduleData.LessonDays(otherSection).BlockStart(slot) Then
-                    If Not ScheduleData.LessonDays(otherSection).Locked(slot) Then
+                If ScheduleData.LessonDays(otherSection).BlockStarts(slot) Then
+                    If Not ScheduleData.LessonDays(otherSection).Locks(slot) Then
                         oldSlot = slot
-                        lessonTeacher = ScheduleData.LessonDays(otherSection).Teacher(slot)
-                        lessonCode = ScheduleData.LessonDays(otherSection).Code(slot)
+                        lessonTeacher = ScheduleData.LessonDays(otherSection).Weights(slot)
+                        lessonCode = ScheduleData.LessonDays(otherSection).Steps(slot)
                         GoTo klm
                     End If
                 End If
@@ -643,21 +643,21 @@ klm:
             Select Case blockLength
                 Case 1
 
-                    For candidate = 0 To ScheduleData.RoomInfo.SlotCount - 1
+                    For candidate = 0 To ScheduleData.RoomInfo.Count - 1
                         If IsSlotAvailable(candidate, candidate, otherSection, "boşlukları_doldur2_case1_uyt", lessonTeacher, "Şubenin bu saati uygun değil.") Then
                             If CheckTeacherConflict(candidate, candidate, teacherIndex, "boslukları_doldur2_case1_bvc", "Öğretmenin bu saati uygun değil.") Then
                                 newSlot = candidate
-                                otherTeacher = ScheduleData.LessonDays(otherSection).Teacher(candidate)
-                                otherCode = ScheduleData.LessonDays(otherSection).Code(candidate)
+                                otherTeacher = ScheduleData.LessonDays(otherSection).Weights(candidate)
+                                otherCode = ScheduleData.LessonDays(otherSection).Steps(candidate)
 
-                                If ScheduleData.CellStyles(teacherIndex).Busy(newSlot) = False Then
+                                If ScheduleData.CellStyles(teacherIndex).Locks(newSlot) = False Then
                                     If IsSlotAvailable(oldSlot, oldSlot, sectionIndex, "boşlukları_doldur2_case1_gfd", lessonTeacher, "Şubenin bu saati uygun değil.") Then
 
                                         ResetSlot(oldSlot, otherSection, lessonTeacher, "boşlukları_doldur2_case1_lkj", True)
 
-                                        AppState(newSlot, otherSection, lessonTeacher, 1, True, ScheduleData.LessonDays(otherSection).Label(newSlot), "boşlukları_doldur2_case1_tre", lessonCode)
+                                        AppState(newSlot, otherSection, lessonTeacher, 1, True, ScheduleData.LessonDays(otherSection).Aliases(newSlot), "boşlukları_doldur2_case1_tre", lessonCode)
 
-                                        AppState(oldSlot, sectionIndex, lessonTeacher, 1, True, ScheduleData.LessonDays(sectionIndex).Label(oldSlot), "boşlukları_doldur2_case1_mnbv", lessonCode)
+                                        AppState(oldSlot, sectionIndex, lessonTeacher, 1, True, ScheduleData.LessonDays(sectionIndex).Aliases(oldSlot), "boşlukları_doldur2_case1_mnbv", lessonCode)
 
                                         TryRescheduleBlockedLesson = True
                                         GoTo dsa
@@ -668,15 +668,15 @@ klm:
                     Next
                 Case 2
 
-                    ' Stops at SlotCount - 2 so that candidate + 1 is a valid slot.
-                    For candidate = 0 To ScheduleData.RoomInfo.SlotCount - 2
+                    ' Stops at Count - 2 so that candidate + 1 is a valid slot.
+                    For candidate = 0 To ScheduleData.RoomInfo.Count - 2
                         If IsSlotAvailable(candidate, candidate + 1, otherSection, "boşlukları_doldur2_case1_dsa", lessonTeacher, "Şubenin bu saati uygun değil.") Then
                             If IsSlotAvailable(candidate + 1, candidate + 1, otherSection, "boşlukları_doldur2_case1_şlk", lessonTeacher, "Şubenin bu saati uygun değil.") Then
                                 If CheckTeacherConflict(candidate, candidate + 1, teacherIndex, "boslukları_doldur2_case1_jhy", "Öğretmenin bu saati uygun değil.") Then
                                     newSlot = candidate
-                                    otherTeacher = ScheduleData.LessonDays(otherSection).Teacher(candidate)
-                                    otherCode = ScheduleData.LessonDays(otherSection).Code(candidate)
-                                    If ScheduleData.CellStyles(teacherIndex).Busy(newSlot) = False Then
+                                    otherTeacher = ScheduleData.LessonDays(otherSection).Weights(candidate)
+                                    otherCode = ScheduleData.LessonDays(otherSection).Steps(candidate)
+                                    If ScheduleData.CellStyles(teacherIndex).Locks(newSlot) = False Then
 
                                         If IsSlotAvailable(oldSlot, oldSlot, sectionIndex, "boşlukları_doldur2_case1_loe", lessonTeacher, "Şubenin bu saati uygun değil.") Then
 
@@ -686,10 +686,10 @@ klm:
                                             ResetSlot(oldSlot, otherSection, lessonTeacher, "boşlukları_doldur2_case1_ghop", False)
                                             ResetSlot(oldSlot + 1, otherSection, lessonTeacher, "boşlukları_doldur2_case1_ccqq", True)
 
-                                            AppState(newSlot, otherSection, lessonTeacher, 2, True, ScheduleData.LessonDays(otherSection).Label(newSlot), "boşlukları_doldur2_case1_llzz", lessonCode)
-                                            AppState(newSlot + 1, otherSection, lessonTeacher, 2, False, ScheduleData.LessonDays(otherSection).Label(newSlot + 1), "boşlukları_doldur2_case1_olza", lessonCode)
+                                            AppState(newSlot, otherSection, lessonTeacher, 2, True, ScheduleData.LessonDays(otherSection).Aliases(newSlot), "boşlukları_doldur2_case1_llzz", lessonCode)
+                                            AppState(newSlot + 1, otherSection, lessonTeacher, 2, False, ScheduleData.LessonDays(otherSection).Aliases(newSlot + 1), "boşlukları_doldur2_case1_olza", lessonCode)
 
-                                            AppState(oldSlot, sectionIndex, lessonTeacher, 1, True, ScheduleData.LessonDays(sectionIndex).Label(oldSlot), "boşlukları_doldur2_case1_ghpğ", lessonCode)
+                                            AppState(oldSlot, sectionIndex, lessonTeacher, 1, True, ScheduleData.LessonDays(sectionIndex).Aliases(oldSlot), "boşlukları_doldur2_case1_ghpğ", lessonCode)
 
                                             TryRescheduleBlockedLesson = True
                                             GoTo dsa
@@ -721,31 +721,31 @@ dsa:
         Dim slot As Integer
         Dim candidate As Integer
         Dim caller As String = "re_organise_case1"
-        For otherSection = 0 To ScheduleData.Plan.SectionCount - 1
+        For otherSection = 0 To ScheduleData.Plan.DayCount - 1
             If otherSection = sectionIndex Then Continue For
 
-            For slot = 0 To ScheduleData.RoomInfo.SlotCount - 1
-                If Not ScheduleData.LessonDays(otherSection).Filled(slot) = True Then Continue For
-                If Not ScheduleData.CellStyles(ScheduleData.LessonDays(otherSection).Teacher(slot)).CategoryIndex = ScheduleData.CellStyles(teacherIndex).CategoryIndex Then Continue For
-                If Not ScheduleData.LessonDays(otherSection).BlockLength(slot) = 1 Then Continue For
+            For slot = 0 To ScheduleData.RoomInfo.Count - 1
+                If Not ScheduleData.LessonDays(otherSection).Marks(slot) = True Then Continue For
+                If Not ScheduleData.CellStyles(ScheduleData.LessonDays(otherSection).Weights(slot)).Hours = ScheduleData.CellStyles(teacherIndex).Hours Then Continue For
+                If Not ScheduleData.LessonDays(otherSection).Keys(slot) = 1 Then Continue For
 
                 firstSlot = slot
-                firstTeacher = ScheduleData.LessonDays(otherSection).Teacher(slot)
-                firstCode = ScheduleData.LessonDays(otherSection).Code(slot)
+                firstTeacher = ScheduleData.LessonDays(otherSection).Weights(slot)
+                firstCode = ScheduleData.LessonDays(otherSection).Steps(slot)
                 GoTo klmn
             Next
             Continue For
 
 klmn:
-            For candidate = 0 To ScheduleData.RoomInfo.SlotCount - 1
-                If Not ScheduleData.LessonDays(otherSection).Filled(candidate) = True Then Continue For
+            For candidate = 0 To ScheduleData.RoomInfo.Count - 1
+                If Not ScheduleData.LessonDays(otherSection).Marks(candidate) = True Then Continue For
                 ' Because of this opposite category test, secondSlot can never be firstSlot.
-                If ScheduleData.CellStyles(ScheduleData.LessonDays(otherSection).Teacher(candidate)).CategoryIndex = ScheduleData.CellStyles(teacherIndex).CategoryIndex Then Continue For
-                If Not ScheduleData.LessonDays(otherSection).BlockLength(candidate) = 1 Then Continue For
+                If ScheduleData.CellStyles(ScheduleData.LessonDays(otherSection).Weights(candidate)).Hours = ScheduleData.CellStyles(teacherIndex).Hours Then Continue For
+                If Not ScheduleData.LessonDays(otherSection).Keys(candidate) = 1 Then Continue For
 
                 secondSlot = candidate
-                secondTeacher = ScheduleData.LessonDays(otherSection).Teacher(candidate)
-                secondCode = ScheduleData.LessonDays(otherSection).Code(candidate)
+                secondTeacher = ScheduleData.LessonDays(otherSection).Weights(candidate)
+                secondCode = ScheduleData.LessonDays(otherSection).Steps(candidate)
 
                 ' teacherIndex must be free at secondSlot, and secondTeacher free at firstSlot,
                 ' before anything changes.
@@ -760,12 +760,12 @@ klmn:
 
                             ResetSlot(secondSlot, otherSection, firstTeacher, "re_organise_case1_asd", True)
 
-                            AppState(secondSlot, otherSection, firstTeacher, 1, True, ScheduleData.LessonDays(otherSection).Label(secondSlot), "re_organise_case1_zxc", firstCode)
+                            AppState(secondSlot, otherSection, firstTeacher, 1, True, ScheduleData.LessonDays(otherSection).Aliases(secondSlot), "re_organise_case1_zxc", firstCode)
 
-                            AppState(firstSlot, otherSection, secondTeacher, 1, True, ScheduleData.LessonDays(otherSection).Label(firstSlot), "re_organise_case1_fgh", secondCode)
+                            AppState(firstSlot, otherSection, secondTeacher, 1, True, ScheduleData.LessonDays(otherSection).Aliases(firstSlot), "re_organise_case1_fgh", secondCode)
                             ' sectionIndex gets teacherIndex at firstSlot under lessonId. This is
                             ' the same time the swap gave to secondTeacher in the other section.
-                            AppState(firstSlot, sectionIndex, teacherIndex, 1, True, ScheduleData.LessonDays(otherSection).Label(firstSlot), "re_organise_case1_fgh", lessonId)
+                            AppState(firstSlot, sectionIndex, teacherIndex, 1, True, ScheduleData.LessonDays(otherSection).Aliases(firstSlot), "re_organise_case1_fgh", lessonId)
                             TryReorganiseLessons = True
                             GoTo rt
                         End If

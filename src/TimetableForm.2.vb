@@ -34,7 +34,7 @@ Partial Friend Class TimetableForm
 
         'This call is required by the Windows Form Designer.
         InitializeComponent()
-
+        ScheduleData.InitializeTables()
     End Sub
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

@@ -11,12 +11,12 @@ Partial Friend Class TimetableForm
     Public Function TryPlaceLessonWithShifts(ByVal subeno As Integer, ByVal altgun As Integer, ByVal fonk_no As Integer) As Boolean
         TryPlaceLessonWithShifts = False
         Dim iki_sonraki_ogretmen_indis, sonraki_ogrt_indis, kontrol_ogretmen As Integer
-        For iki_sonraki_ogretmen_indis = 0 To ScheduleData.RoomInfo.SlotCount - 1
+        For iki_sonraki_ogretmen_indis = 0 To ScheduleData.RoomInfo.Count - 1
             ' Both hours of the double lesson must lie in one day group. At a day boundary, i is
             ' skipped.
             If ScheduleData.FindGroupIndex(iki_sonraki_ogretmen_indis) = ScheduleData.FindGroupIndex(iki_sonraki_ogretmen_indis + 1) Then
-                If ScheduleData.LessonDays(subeno).IsFilled(iki_sonraki_ogretmen_indis) Then
-                    If ScheduleData.LessonDays(subeno).BlockLength(iki_sonraki_ogretmen_indis) = 1 Then
+                If ScheduleData.LessonDays(subeno).Marks(iki_sonraki_ogretmen_indis) Then
+                    If ScheduleData.LessonDays(subeno).Keys(iki_sonraki_ogretmen_indis) = 1 Then
 
                         ' Slot i+1 is tested against altgun's course because altgun will take it.
                         ' Slot i only needs to be vacated.
@@ -24,20 +24,20 @@ Partial Friend Class TimetableForm
                             ' These values are read before any AppState call, because slot i is
                             ' overwritten with altgun and the values go with the lesson to its new
                             ' hour.
-                            sonraki_ogrt_indis = ScheduleData.LessonDays(subeno).TeacherIndex(iki_sonraki_ogretmen_indis)
-                            kontrol_ogretmen = ScheduleData.LessonDays(subeno).SourceFunction(iki_sonraki_ogretmen_indis)
+                            sonraki_ogrt_indis = ScheduleData.LessonDays(subeno).Weights(iki_sonraki_ogretmen_indis)
+                            kontrol_ogretmen = ScheduleData.LessonDays(subeno).Steps(iki_sonraki_ogretmen_indis)
                             ' First search looks for a one-hour lesson at j whose next hour j+1 is
                             ' free. Example: i=3 holds A, 4 is free, j=7 holds B and 8 is free.
                             ' Then altgun gets 3 and 4, A goes to 7 and B to 8. The bound
-                            ' SlotCount-2 keeps j+1 inside the grid.
-                            For sonraki_sube_indis = 0 To ScheduleData.RoomInfo.SlotCount - 2
+                            ' Count-2 keeps j+1 inside the grid.
+                            For sonraki_sube_indis = 0 To ScheduleData.RoomInfo.Count - 2
                                 ' If j were equal to i, j+1 would be i+1, the hour altgun takes.
                                 If sonraki_sube_indis <> iki_sonraki_ogretmen_indis Then
-                                    If ScheduleData.LessonDays(subeno).IsFilled(sonraki_sube_indis) Then
-                                        If ScheduleData.LessonDays(subeno).BlockLength(sonraki_sube_indis) = 1 Then
+                                    If ScheduleData.LessonDays(subeno).Marks(sonraki_sube_indis) Then
+                                        If ScheduleData.LessonDays(subeno).Keys(sonraki_sube_indis) = 1 Then
 
-                                            Dim sonraki_ogretmen As Integer = ScheduleData.LessonDays(subeno).TeacherIndex(sonraki_sube_indis)
-                                            Dim kontrol_ogretmen2 As Integer = ScheduleData.LessonDays(subeno).SourceFunction(sonraki_sube_indis)
+                                            Dim sonraki_ogretmen As Integer = ScheduleData.LessonDays(subeno).Weights(sonraki_sube_indis)
+                                            Dim kontrol_ogretmen2 As Integer = ScheduleData.LessonDays(subeno).Steps(sonraki_sube_indis)
                                             ' The free hour j+1 is tested against the course of
                                             ' teacher sonraki_ogretmen, who moves there.
                                             If IsSlotAvailable(sonraki_sube_indis + 1, sonraki_sube_indis + 1, subeno, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_dfrt", sonraki_ogretmen) Then
@@ -50,18 +50,18 @@ Partial Friend Class TimetableForm
 
                                                             'buraya kadar 2 ogr icin kontroller yapildi.
 
-                                                            AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.LessonDays(subeno).History(iki_sonraki_ogretmen_indis), _
+                                                            AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_333333333", fonk_no)
                                                             ' The first hour of the double is written with True
                                                             ' and the second with False. Both carry block length
                                                             ' 2 and fonk_no.
-                                                            AppState(iki_sonraki_ogretmen_indis + 1, subeno, altgun, 2, False, ScheduleData.LessonDays(subeno).History(iki_sonraki_ogretmen_indis + 1), _
+                                                            AppState(iki_sonraki_ogretmen_indis + 1, subeno, altgun, 2, False, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis + 1), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_444444444444", fonk_no)
                                                             ' The moved lesson keeps its own SourceFunction
                                                             ' value, kontrol_ogretmen, instead of fonk_no.
-                                                            AppState(sonraki_sube_indis, subeno, sonraki_ogrt_indis, 1, True, ScheduleData.LessonDays(subeno).History(sonraki_sube_indis), _
+                                                            AppState(sonraki_sube_indis, subeno, sonraki_ogrt_indis, 1, True, ScheduleData.LessonDays(subeno).Aliases(sonraki_sube_indis), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_55555555555555", kontrol_ogretmen)
-                                                            AppState(sonraki_sube_indis + 1, subeno, sonraki_ogretmen, 1, True, ScheduleData.LessonDays(subeno).History(sonraki_sube_indis + 1), _
+                                                            AppState(sonraki_sube_indis + 1, subeno, sonraki_ogretmen, 1, True, ScheduleData.LessonDays(subeno).Aliases(sonraki_sube_indis + 1), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_66666666", kontrol_ogretmen2)
                                                             TryPlaceLessonWithShifts = True
                                                             Exit Function
@@ -80,14 +80,14 @@ Partial Friend Class TimetableForm
                             ' Second search, mirrored: a one-hour lesson at j+1 with a free hour j
                             ' before it. Example: i=3 holds A, j+1=7 holds B and 6 is free, so B
                             ' goes to 6 and A goes to 7.
-                            For sonraki_sube_indis = 0 To ScheduleData.RoomInfo.SlotCount - 2
+                            For sonraki_sube_indis = 0 To ScheduleData.RoomInfo.Count - 2
                                 ' Here j is the free hour, so it must not be i+1.
                                 If sonraki_sube_indis <> iki_sonraki_ogretmen_indis + 1 Then
-                                    If ScheduleData.LessonDays(subeno).IsFilled(sonraki_sube_indis + 1) Then
-                                        If ScheduleData.LessonDays(subeno).BlockLength(sonraki_sube_indis + 1) = 1 Then
+                                    If ScheduleData.LessonDays(subeno).Marks(sonraki_sube_indis + 1) Then
+                                        If ScheduleData.LessonDays(subeno).Keys(sonraki_sube_indis + 1) = 1 Then
 
-                                            Dim sonraki_ogretmen As Integer = ScheduleData.LessonDays(subeno).TeacherIndex(sonraki_sube_indis + 1)
-                                            Dim kontrol_ogretmen2 As Integer = ScheduleData.LessonDays(subeno).SourceFunction(sonraki_sube_indis + 1)
+                                            Dim sonraki_ogretmen As Integer = ScheduleData.LessonDays(subeno).Weights(sonraki_sube_indis + 1)
+                                            Dim kontrol_ogretmen2 As Integer = ScheduleData.LessonDays(subeno).Steps(sonraki_sube_indis + 1)
                                             ' The free hour j is tested against the course of the
                                             ' teacher at j+1, who moves there.
                                             If IsSlotAvailable(sonraki_sube_indis, sonraki_sube_indis, subeno, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_44fg", sonraki_ogretmen) Then
@@ -97,15 +97,15 @@ Partial Friend Class TimetableForm
 
                                                             'buraya kadar 2 ogr icin kontroller yapildi.
 
-                                                            AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.LessonDays(subeno).History(iki_sonraki_ogretmen_indis), _
+                                                            AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_we34", fonk_no)
-                                                            AppState(iki_sonraki_ogretmen_indis + 1, subeno, altgun, 2, False, ScheduleData.LessonDays(subeno).History(iki_sonraki_ogretmen_indis + 1), _
+                                                            AppState(iki_sonraki_ogretmen_indis + 1, subeno, altgun, 2, False, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis + 1), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_dfop", fonk_no)
 
 
-                                                            AppState(sonraki_sube_indis + 1, subeno, sonraki_ogrt_indis, 1, True, ScheduleData.LessonDays(subeno).History(sonraki_sube_indis + 1), _
+                                                            AppState(sonraki_sube_indis + 1, subeno, sonraki_ogrt_indis, 1, True, ScheduleData.LessonDays(subeno).Aliases(sonraki_sube_indis + 1), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_27uı", kontrol_ogretmen)
-                                                            AppState(sonraki_sube_indis, subeno, sonraki_ogretmen, 1, True, ScheduleData.LessonDays(subeno).History(sonraki_sube_indis), _
+                                                            AppState(sonraki_sube_indis, subeno, sonraki_ogretmen, 1, True, ScheduleData.LessonDays(subeno).Aliases(sonraki_sube_indis), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_bbb67", kontrol_ogretmen2)
                                                             TryPlaceLessonWithShifts = True
                                                             Exit Function
@@ -123,18 +123,18 @@ Partial Friend Class TimetableForm
                             Next
 
                             'burada 2 sonrakini kontrol ediyoruz.ama sonraki de iki saat coktan kontrol edildi.
-                            For sonraki_sube_indis = 0 To ScheduleData.RoomInfo.SlotCount - 3
+                            For sonraki_sube_indis = 0 To ScheduleData.RoomInfo.Count - 3
                                 ' Third search looks for a slot j with block length 2 and a free
                                 ' hour j+2. A takes j, the teacher at j moves to j+2, and j+1 is
                                 ' left as it is. The free hour j+2 must not be i+1. Example: j=10
                                 ' has block length 2 and 12 is free, so A goes to 10 and the
                                 ' teacher from 10 goes to 12.
                                 If sonraki_sube_indis + 2 <> iki_sonraki_ogretmen_indis + 1 Then 'EGER 2Sonraki zaten kontrol edilmis o tanecik ise bu islemi yapma
-                                    If ScheduleData.LessonDays(subeno).IsFilled(sonraki_sube_indis) Then
-                                        If ScheduleData.LessonDays(subeno).BlockLength(sonraki_sube_indis) = 2 Then
+                                    If ScheduleData.LessonDays(subeno).Marks(sonraki_sube_indis) Then
+                                        If ScheduleData.LessonDays(subeno).Keys(sonraki_sube_indis) = 2 Then
 
-                                            Dim sonraki_ogretmen As Integer = ScheduleData.LessonDays(subeno).TeacherIndex(sonraki_sube_indis)
-                                            Dim kontrol_ogretmen2 As Integer = ScheduleData.LessonDays(subeno).SourceFunction(sonraki_sube_indis)
+                                            Dim sonraki_ogretmen As Integer = ScheduleData.LessonDays(subeno).Weights(sonraki_sube_indis)
+                                            Dim kontrol_ogretmen2 As Integer = ScheduleData.LessonDays(subeno).Steps(sonraki_sube_indis)
                                             If IsSlotAvailable(sonraki_sube_indis + 2, sonraki_sube_indis + 2, subeno, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_gh77", sonraki_ogretmen) Then
                                                 If CheckTeacherConflict(sonraki_sube_indis, sonraki_sube_indis, sonraki_ogrt_indis, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_ssklş") Then ' ilk iki iki saati kontrol ediyor
                                                     If CheckTeacherConflict(iki_sonraki_ogretmen_indis, iki_sonraki_ogretmen_indis + 1, altgun, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_dfrty") Then
@@ -142,20 +142,20 @@ Partial Friend Class TimetableForm
 
                                                             'buraya kadar 2 ogr icin kontroller yapildi.
 
-                                                            AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.LessonDays(subeno).History(iki_sonraki_ogretmen_indis), _
+                                                            AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_ffvbn", fonk_no)
-                                                            AppState(iki_sonraki_ogretmen_indis + 1, subeno, altgun, 2, False, ScheduleData.LessonDays(subeno).History(iki_sonraki_ogretmen_indis + 1), _
+                                                            AppState(iki_sonraki_ogretmen_indis + 1, subeno, altgun, 2, False, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis + 1), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_16yhn", fonk_no)
-                                                            AppState(sonraki_sube_indis, subeno, sonraki_ogrt_indis, 1, True, ScheduleData.LessonDays(subeno).History(sonraki_sube_indis), _
+                                                            AppState(sonraki_sube_indis, subeno, sonraki_ogrt_indis, 1, True, ScheduleData.LessonDays(subeno).Aliases(sonraki_sube_indis), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_17ujm", kontrol_ogretmen)
 
 
-                                                            AppState(sonraki_sube_indis + 2, subeno, sonraki_ogretmen, 1, True, ScheduleData.LessonDays(subeno).History(sonraki_sube_indis + 2), _
+                                                            AppState(sonraki_sube_indis + 2, subeno, sonraki_ogretmen, 1, True, ScheduleData.LessonDays(subeno).Aliases(sonraki_sube_indis + 2), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_18erty", kontrol_ogretmen2)
                                                             ' Slot j+1 keeps its lesson and is flagged
-                                                            ' IsShifted. The fourth search does not move a
+                                                            ' BlockStarts. The fourth search does not move a
                                                             ' lesson out of a flagged slot.
-                                                            ScheduleData.LessonDays(subeno).IsShifted(sonraki_sube_indis + 1) = True
+                                                            ScheduleData.LessonDays(subeno).BlockStarts(sonraki_sube_indis + 1) = True
                                                             TryPlaceLessonWithShifts = True
                                                             Exit Function
                                                         End If
@@ -171,20 +171,20 @@ Partial Friend Class TimetableForm
                             Next
 
                             'burada 2 arkadan bakiyoruz.ikinci dah 1 kontrolu yapildi zaten bu nedenle bir onu almiyoruz.
-                            For sonraki_sube_indis = 0 To ScheduleData.RoomInfo.SlotCount - 3
+                            For sonraki_sube_indis = 0 To ScheduleData.RoomInfo.Count - 3
                                 ' Fourth search, mirrored: the block-length-2 lesson at j+2 moves
                                 ' back to the free hour j, and A takes j+2. The free hour j must
                                 ' not be i+1.
                                 If sonraki_sube_indis <> iki_sonraki_ogretmen_indis + 1 Then
-                                    If ScheduleData.LessonDays(subeno).IsFilled(sonraki_sube_indis + 2) Then
-                                        ' A slot flagged IsShifted is never used as the source
+                                    If ScheduleData.LessonDays(subeno).Marks(sonraki_sube_indis + 2) Then
+                                        ' A slot flagged BlockStarts is never used as the source
                                         ' here. ResetSlot clears the flag when the slot is
                                         ' emptied.
-                                        If Not ScheduleData.LessonDays(subeno).IsShifted(sonraki_sube_indis + 2) Then
-                                            If ScheduleData.LessonDays(subeno).BlockLength(sonraki_sube_indis + 2) = 2 Then
+                                        If Not ScheduleData.LessonDays(subeno).BlockStarts(sonraki_sube_indis + 2) Then
+                                            If ScheduleData.LessonDays(subeno).Keys(sonraki_sube_indis + 2) = 2 Then
 
-                                                Dim sonraki_ogretmen As Integer = ScheduleData.LessonDays(subeno).TeacherIndex(sonraki_sube_indis + 2)
-                                                Dim kontrol_ogretmen2 As Integer = ScheduleData.LessonDays(subeno).SourceFunction(sonraki_sube_indis + 2)
+                                                Dim sonraki_ogretmen As Integer = ScheduleData.LessonDays(subeno).Weights(sonraki_sube_indis + 2)
+                                                Dim kontrol_ogretmen2 As Integer = ScheduleData.LessonDays(subeno).Steps(sonraki_sube_indis + 2)
                                                 If IsSlotAvailable(sonraki_sube_indis, sonraki_sube_indis, subeno, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_55bb", sonraki_ogretmen) Then
                                                     If CheckTeacherConflict(sonraki_sube_indis + 2, sonraki_sube_indis + 2, sonraki_ogrt_indis, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_19www") Then ' ilk iki iki saati kontrol ediyor
                                                         If CheckTeacherConflict(iki_sonraki_ogretmen_indis, iki_sonraki_ogretmen_indis + 1, altgun, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_20") Then
@@ -192,20 +192,20 @@ Partial Friend Class TimetableForm
 
                                                                 'buraya kadar 2 ogr icin kontroller yapildi.
 
-                                                                AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.LessonDays(subeno).History(iki_sonraki_ogretmen_indis), _
+                                                                AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis), _
                                                                          "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_21zas", fonk_no)
-                                                                AppState(iki_sonraki_ogretmen_indis + 1, subeno, altgun, 2, False, ScheduleData.LessonDays(subeno).History(iki_sonraki_ogretmen_indis + 1), _
+                                                                AppState(iki_sonraki_ogretmen_indis + 1, subeno, altgun, 2, False, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis + 1), _
                                                                          "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_22efgh", fonk_no)
 
 
-                                                                AppState(sonraki_sube_indis + 2, subeno, sonraki_ogrt_indis, 1, True, ScheduleData.LessonDays(subeno).History(sonraki_sube_indis + 2), _
+                                                                AppState(sonraki_sube_indis + 2, subeno, sonraki_ogrt_indis, 1, True, ScheduleData.LessonDays(subeno).Aliases(sonraki_sube_indis + 2), _
                                                                          "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_23jkd", kontrol_ogretmen)
-                                                                AppState(sonraki_sube_indis, subeno, sonraki_ogretmen, 1, True, ScheduleData.LessonDays(subeno).History(sonraki_sube_indis), _
+                                                                AppState(sonraki_sube_indis, subeno, sonraki_ogretmen, 1, True, ScheduleData.LessonDays(subeno).Aliases(sonraki_sube_indis), _
                                                                          "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_24whk", kontrol_ogretmen2)
                                                                 ' Here the hour that received the moved lesson is
                                                                 ' flagged, while the third search flags the hour
                                                                 ' left behind.
-                                                                ScheduleData.LessonDays(subeno).IsShifted(sonraki_sube_indis) = True
+                                                                ScheduleData.LessonDays(subeno).BlockStarts(sonraki_sube_indis) = True
                                                                 TryPlaceLessonWithShifts = True
                                                                 Exit Function
                                                             End If
@@ -242,23 +242,23 @@ Partial Friend Class TimetableForm
         Dim ogr_i, saat As Integer
         Dim ogrt_no As Short
 
-        For ogr_i = 0 To ScheduleData.Plan.CourseCount - 1
+        For ogr_i = 0 To ScheduleData.Plan.Mode - 1
             ' Here saat is a grade, not an hour. It runs 5, 6, 7 and 8, and it also indexes
             ' GradeLimits.
             saat = 5
             Do
-                For ogrt_no = 0 To ScheduleData.Plan.SectionCount - 1
-                    ' CByte throws OverflowException when Grade - GradeOffset is below 0 or above
-                    ' 255. Example: Grade 7 with GradeOffset 2 gives 5, which matches in the first
+                For ogrt_no = 0 To ScheduleData.Plan.DayCount - 1
+                    ' CByte throws OverflowException when Grade - Version is below 0 or above
+                    ' 255. Example: Grade 7 with Version 2 gives 5, which matches in the first
                     ' pass.
-                    If CByte(ScheduleData.LessonDays(ogrt_no).Grade - ScheduleData.Plan.GradeOffset) = saat Then
+                    If CByte(ScheduleData.LessonDays(ogrt_no).Kind - ScheduleData.Plan.Version) = saat Then
                         ' Only a count strictly above the limit fails; a count equal to the limit
                         ' passes. The course name is converted to Integer on its way into
                         ' CountMatchingSlots.
-                        If CountMatchingSlots(ogrt_no, ScheduleData.DayGroups(ogr_i).CourseName) > ScheduleData.DayGroups(ogr_i).GradeLimits(saat) Then
+                        If CountMatchingSlots(ogrt_no, ScheduleData.DayGroups(ogr_i).Subject) > ScheduleData.DayGroups(ogr_i).Starts(saat) Then
                             ValidateLessonCounts = False
                             ScheduleData.RenderGrid(2, "ytrnhlk")  'fn ===22
-                            MsgBox("boşlukları_doldur_case1 fazlalık   " & ScheduleData.LessonDays(ogrt_no).Name & " " & ScheduleData.DayGroups(ogr_i).CourseName & bop & "  " & ScheduleData.LessonDays(sube_indis).Name & "  " & bop)
+                            MsgBox("boşlukları_doldur_case1 fazlalık   " & ScheduleData.LessonDays(ogrt_no).Title & " " & ScheduleData.DayGroups(ogr_i).Subject & bop & "  " & ScheduleData.LessonDays(sube_indis).Title & "  " & bop)
                             ' Nothing in this method clears Flag22, so it stays True after the
                             ' first exceeded limit.
                             Flag22 = True
@@ -276,10 +276,10 @@ Partial Friend Class TimetableForm
     Public Function CountMatchingSlots(ByVal sube_no As Integer, ByVal ogr_no As Integer) As Integer
         Dim i As Integer
         Dim ort As Short = 0
-        For i = 0 To ScheduleData.RoomInfo.SlotCount - 1
+        For i = 0 To ScheduleData.RoomInfo.Count - 1
             ' CDbl throws InvalidCastException on text that is not a number, including the empty
             ' string that ResetSlot writes. Every slot checked here must hold a numeric value.
-            If CDbl(ScheduleData.LessonDays(sube_no).CourseNames(i)) = ogr_no Then
+            If CDbl(ScheduleData.LessonDays(sube_no).Names(i)) = ogr_no Then
                 ort += 1
             End If
         Next
@@ -294,39 +294,39 @@ Partial Friend Class TimetableForm
 
         ' Pass -1 for an hour with no teacher; then only the section's own slot is cleared.
         If ogrt_no <> -1 Then
-            ScheduleData.CellStyles(ogrt_no).IsBusy(saat) = False
-            ScheduleData.CellStyles(ogrt_no).SectionAt(saat) = -1
+            ScheduleData.CellStyles(ogrt_no).Locks(saat) = False
+            ScheduleData.CellStyles(ogrt_no).Sizes(saat) = -1
             ' This is decremented on every call, so calling twice for one assignment undercounts
             ' the teacher's hours.
-            ScheduleData.CellStyles(ogrt_no).AssignedCount -= 1
+            ScheduleData.CellStyles(ogrt_no).Span -= 1
 
             ' The room is found through the teacher's RoomIndex, so it must be released together
             ' with the teacher.
-            ScheduleData.RoomGrids(ScheduleData.CellStyles(ogrt_no).RoomIndex).IsBusy(saat) = False
-            ScheduleData.RoomGrids(ScheduleData.CellStyles(ogrt_no).RoomIndex).TeacherAt(saat) = -1
+            ScheduleData.RoomGrids(ScheduleData.CellStyles(ogrt_no).Hours).Marks(saat) = False
+            ScheduleData.RoomGrids(ScheduleData.CellStyles(ogrt_no).Hours).Counts(saat) = -1
 
         End If
 
-        ScheduleData.LessonDays(sube_no).IsFilled(saat) = False
-        ScheduleData.LessonDays(sube_no).PairIndex(saat) = -1 'BU ÇOK ÖNEMLİ
-        ' The fourth search in TryPlaceLessonWithShifts refuses slots flagged IsShifted, so a
+        ScheduleData.LessonDays(sube_no).Marks(saat) = False
+        ScheduleData.LessonDays(sube_no).Offsets(saat) = -1 'BU ÇOK ÖNEMLİ
+        ' The fourth search in TryPlaceLessonWithShifts refuses slots flagged BlockStarts, so a
         ' stale flag left on an emptied slot would block it.
-        ScheduleData.LessonDays(sube_no).IsShifted(saat) = False 'BU DA ÖNEMLİ
+        ScheduleData.LessonDays(sube_no).BlockStarts(saat) = False 'BU DA ÖNEMLİ
 
 
-        ScheduleData.LessonDays(sube_no).BlockLength(saat) = 0
-        ScheduleData.LessonDays(sube_no).GroupIndex(saat) = -1
-        ScheduleData.LessonDays(sube_no).TeacherIndex(saat) = -1
-        ScheduleData.LessonDays(sube_no).CourseNames(saat) = ""
-        ScheduleData.LessonDays(sube_no).TeacherNames(saat) = ""
-        ScheduleData.LessonDays(sube_no).RoomNames(saat) = ""
+        ScheduleData.LessonDays(sube_no).Keys(saat) = 0
+        ScheduleData.LessonDays(sube_no).Counts(saat) = -1
+        ScheduleData.LessonDays(sube_no).Weights(saat) = -1
+        ScheduleData.LessonDays(sube_no).Names(saat) = ""
+        ScheduleData.LessonDays(sube_no).Codes(saat) = ""
+        ScheduleData.LessonDays(sube_no).Texts(saat) = ""
         ScheduleData.LessonDays(sube_no).Labels(saat) = ""
 
         ' History accumulates every action on this hour, while LastAction holds only the latest.
-        ScheduleData.LessonDays(sube_no).History(saat) = ScheduleData.LessonDays(sube_no).History(saat) & "  " & eyleme_gore
-        ScheduleData.LessonDays(sube_no).LastAction(saat) = eyleme_gore
-        ScheduleData.LessonDays(sube_no).PairIndex(saat) = -1
-        ScheduleData.LessonDays(sube_no).SourceFunction(saat) = -1
+        ScheduleData.LessonDays(sube_no).Aliases(saat) = ScheduleData.LessonDays(sube_no).Aliases(saat) & "  " & eyleme_gore
+        ScheduleData.LessonDays(sube_no).Tags(saat) = eyleme_gore
+        ScheduleData.LessonDays(sube_no).Offsets(saat) = -1
+        ScheduleData.LessonDays(sube_no).Steps(saat) = -1
         If silerken_sube_max_sifirla_ogr_max_sifirla = True Then
             ' This runs after all fields are cleared, so the check sees this hour as empty.
             CheckNextSlotFree(sube_no, saat, eyleme_gore)
@@ -346,26 +346,26 @@ Partial Friend Class TimetableForm
         ' searched. Only the starting hour's day is searched.
         If Flag25 Then
             For x = 0 To 9
-                If ScheduleData.LessonDays(sube_no).CourseNames(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = ScheduleData.DayGroups(ScheduleData.CellStyles(bunu_al).CourseIndex).CourseName Then
+                If ScheduleData.LessonDays(sube_no).Names(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = ScheduleData.DayGroups(ScheduleData.CellStyles(bunu_al).Row).Subject Then
                     IsSlotAvailable = False
-                    neden_musait_degil = ScheduleData.RoomInfo.DayNames(ScheduleData.FindGroupIndex(baslangic_saati)) & " günü " & ScheduleData.DayGroups(ScheduleData.CellStyles(bunu_al).CourseIndex).CourseName & " dersi zaten mevcut!"
+                    neden_musait_degil = ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(baslangic_saati)) & " günü " & ScheduleData.DayGroups(ScheduleData.CellStyles(bunu_al).Row).Subject & " dersi zaten mevcut!"
                     Exit Function
                 End If
             Next
         End If
         Dim saat As Integer
         For saat = baslangic_saati To bitis_saati
-            If ScheduleData.LessonDays(sube_no).IsFilled(saat) = True Then
+            If ScheduleData.LessonDays(sube_no).Marks(saat) = True Then
                 IsSlotAvailable = False
                 neden_musait_degil = "Bu saat dolu!"
                 Exit Function
             End If
-            If ScheduleData.LessonDays(sube_no).IsPreset(saat) Then
+            If ScheduleData.LessonDays(sube_no).Locks(saat) Then
                 IsSlotAvailable = False
                 neden_musait_degil = "Bu saat program başlamadan atanmış!"
                 Exit Function
             End If
-            If Not ScheduleData.LessonDays(sube_no).IsOpen(saat) Then
+            If Not ScheduleData.LessonDays(sube_no).Active(saat) Then
                 IsSlotAvailable = False
                 neden_musait_degil = "Şubenin bu saati açık değil!"
                 Exit Function
@@ -379,7 +379,7 @@ Partial Friend Class TimetableForm
             Dim sonsaatgun As Short = ScheduleData.FindGroupIndex(bitis_saati)
             If ilkgun <> sonsaatgun Then
                 IsSlotAvailable = False
-                neden_musait_degil = "Atamak istediğiniz dersin ikinci saati " & ScheduleData.RoomInfo.DayNames(ScheduleData.FindGroupIndex(bitis_saati)) & " gününe sarkmaktadır."
+                neden_musait_degil = "Atamak istediğiniz dersin ikinci saati " & ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(bitis_saati)) & " gününe sarkmaktadır."
                 Exit Function
             End If
 
@@ -401,17 +401,17 @@ Partial Friend Class TimetableForm
         ' Only the first slot of the day holding the same course decides the result. Every
         ' exception jumps to further and skips the rest of the day.
         For x = 0 To 9
-            eklenen_eylem = ScheduleData.LessonDays(sube_no).CourseNames(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x)
+            eklenen_eylem = ScheduleData.LessonDays(sube_no).Names(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x)
 
             ' The reason is set before the exceptions run, so it can hold text even when the
             ' result is True. Read it only on False.
-            If ScheduleData.LessonDays(sube_no).CourseNames(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = ScheduleData.DayGroups(ScheduleData.CellStyles(bunu_al).CourseIndex).CourseName Then
+            If ScheduleData.LessonDays(sube_no).Names(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = ScheduleData.DayGroups(ScheduleData.CellStyles(bunu_al).Row).Subject Then
                 CanAssignLesson = False
-                neden_musait_degil = ScheduleData.RoomInfo.DayNames(ScheduleData.FindGroupIndex(baslangic_saati)) & " günü " & ScheduleData.DayGroups(ScheduleData.CellStyles(bunu_al).CourseIndex).CourseName & " dersi zaten mevcut!"
+                neden_musait_degil = ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(baslangic_saati)) & " günü " & ScheduleData.DayGroups(ScheduleData.CellStyles(bunu_al).Row).Subject & " dersi zaten mevcut!"
                 ' One-hour assignment: a block-length-2 match is accepted at baslangic_saati - 1
                 ' or at baslangic_saati, or anywhere when Flag25 is off.
                 If hangi_iki_saat_atanacak = 1 Then 'eger icinde bu eylem olan bir saat bulunursa izin ver kontrollere o zaman istek al kontrolel goz ardi et.
-                    If ScheduleData.LessonDays(sube_no).BlockLength(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = 2 Then
+                    If ScheduleData.LessonDays(sube_no).Keys(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = 2 Then
                         If ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x = baslangic_saati - 1 Then
                             CanAssignLesson = True 'kopyalama yaparken
                             GoTo further
@@ -427,7 +427,7 @@ Partial Friend Class TimetableForm
                     End If
                     ' A same-day one-hour match is accepted anywhere except at baslangic_saati
                     ' itself, and this does not depend on Flag25.
-                    If ScheduleData.LessonDays(sube_no).BlockLength(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = 1 Then
+                    If ScheduleData.LessonDays(sube_no).Keys(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = 1 Then
 
                         CanAssignLesson = True
                         If ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x = baslangic_saati Then
@@ -443,7 +443,7 @@ Partial Friend Class TimetableForm
                 ' or + 1, and a one-hour match at baslangic_saati or + 1. Either is accepted
                 ' anywhere when Flag25 is off.
                 If hangi_iki_saat_atanacak = 2 Then 'eger icinde bu eylem olan bir saat bulunursa izin ver kontrollere o zaman istek al kontrolel goz ardi et.
-                    If ScheduleData.LessonDays(sube_no).BlockLength(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = 2 Then
+                    If ScheduleData.LessonDays(sube_no).Keys(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = 2 Then
                         If ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x = baslangic_saati - 1 Then
                             CanAssignLesson = True 'kopyalama yaparken
                             GoTo further
@@ -453,7 +453,7 @@ Partial Friend Class TimetableForm
                             GoTo further
                         End If
                     End If
-                    If ScheduleData.LessonDays(sube_no).BlockLength(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = 1 Then
+                    If ScheduleData.LessonDays(sube_no).Keys(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = 1 Then
 
                         If ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x = baslangic_saati Then
                             CanAssignLesson = True
@@ -478,12 +478,12 @@ Partial Friend Class TimetableForm
 ' Only preset and closed hours are refused here; IsFilled is not checked.
 further:
         For saat = baslangic_saati To bitis_saati
-            If ScheduleData.LessonDays(sube_no).IsPreset(saat) Then
+            If ScheduleData.LessonDays(sube_no).Locks(saat) Then
                 CanAssignLesson = False
                 neden_musait_degil = "Bu saat program başlamadan atanmış!"
                 Exit Function
             End If
-            If Not ScheduleData.LessonDays(sube_no).IsOpen(saat) Then
+            If Not ScheduleData.LessonDays(sube_no).Active(saat) Then
                 CanAssignLesson = False
                 neden_musait_degil = "Şubenin bu saati açık değil!"
                 Exit Function
@@ -495,7 +495,7 @@ further:
             Dim sonsaatgun As Short = ScheduleData.FindGroupIndex(bitis_saati)
             If ilkgun <> sonsaatgun Then
                 CanAssignLesson = False
-                neden_musait_degil = "Atamak istediğiniz dersin ikinci saati " & ScheduleData.RoomInfo.DayNames(ScheduleData.FindGroupIndex(bitis_saati)) & " gününe sarkmaktadır."
+                neden_musait_degil = "Atamak istediğiniz dersin ikinci saati " & ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(bitis_saati)) & " gününe sarkmaktadır."
                 Exit Function
             End If
 
@@ -512,7 +512,7 @@ further:
         IsRangeFree = True
         Dim saat As Integer
         For saat = baslangic_saati To bitis_saati
-            If ScheduleData.CellStyles(ogretmen_no).IsBusy(saat) Then
+            If ScheduleData.CellStyles(ogretmen_no).Locks(saat) Then
                 IsRangeFree = False
                 Exit For
             End If
@@ -529,17 +529,17 @@ further:
 
         FindScheduleConflicts = False
         Dim sube_i, saat, j As Integer
-        For sube_i = 0 To ScheduleData.Plan.SectionCount - 1
-            For saat = 0 To ScheduleData.RoomInfo.SlotCount - 1  'bu saat
+        For sube_i = 0 To ScheduleData.Plan.DayCount - 1
+            For saat = 0 To ScheduleData.RoomInfo.Count - 1  'bu saat
                 ' -1 marks an empty hour, so it is never reported as a clash.
-                If ScheduleData.LessonDays(sube_i).TeacherIndex(saat) <> -1 Then
-                    For j = 0 To ScheduleData.Plan.SectionCount - 1
+                If ScheduleData.LessonDays(sube_i).Weights(saat) <> -1 Then
+                    For j = 0 To ScheduleData.Plan.DayCount - 1
                         If sube_i <> j Then
-                            If ScheduleData.LessonDays(sube_i).TeacherIndex(saat) = ScheduleData.LessonDays(j).TeacherIndex(saat) Then
+                            If ScheduleData.LessonDays(sube_i).Weights(saat) = ScheduleData.LessonDays(j).Weights(saat) Then
                                 FindScheduleConflicts = True
                                 ' saat is the zero-based slot index, so the first hour of the grid
                                 ' prints as 0.
-                                MsgBox(ScheduleData.LessonDays(sube_i).Name & " şuesinin " & saat & ". dersi ile " & ScheduleData.LessonDays(j).Name & " şubesinin " & saat & ". dersi çakışıyor")
+                                MsgBox(ScheduleData.LessonDays(sube_i).Title & " şuesinin " & saat & ". dersi ile " & ScheduleData.LessonDays(j).Title & " şubesinin " & saat & ". dersi çakışıyor")
                                 Exit Function
                             End If
                         End If

@@ -6,8 +6,8 @@ Partial Friend Class TimetableForm
     ''' CellStyles, so it gives both the teacher (TeacherIndex) and the course. The method scores
     ''' every start hour and takes the cheapest pair that displaces at least one lesson. It removes
     ''' those lessons, writes the block, then re-places each removed lesson. It returns True only
-    ''' when every re-placement succeeded. Every exit except the two Flag26 ones clears InProgress
-    ''' and Tried for oakno_. eleman_ appears only in log text; sonyer_ is passed on unchanged to
+    ''' when every re-placement succeeded. Every exit except the two Flag26 ones clears IsOpen
+    ''' and Sunday for oakno_. eleman_ appears only in log text; sonyer_ is passed on unchanged to
     ''' the re-placement calls.
     ''' </summary>
     Private Function TryPlaceAtom(ByVal sube_ As Integer, ByVal ogretmen_ As Integer, ByVal oakno_ As Integer, ByVal eleman_ As Integer, ByVal sonyer_ As String) As Boolean
@@ -25,7 +25,7 @@ Partial Friend Class TimetableForm
         ' yy(k).Value holds the slot index (0–3) of the k-th lesson to re-place, in falling score
         ' order.
         Dim yy(3) As SlotState
-        ' One entry per start hour 0–49. The scan runs m up to HourCount − 2, so HourCount must
+        ' One entry per start hour 0–49. The scan runs m up to Count − 2, so Count must
         ' not exceed 51 or yz(m) runs past the end.
         Dim yz(49) As ScheduleData.WeekRecord
         Dim ilk_kez As Boolean
@@ -58,7 +58,7 @@ Partial Friend Class TimetableForm
         sayac = 0
         ' Reseeds on every call. Rnd returns a value in [0, 1), so after CInt rounding sayi_ is 0
         ' or 1; it only tags the ResetSlot and AppState strings.
-        Randomize(Timer)
+        Randomize(DateAndTime.Timer)
         Dim sayi_ As Integer
         sayi_ = CInt(Rnd(100))
 
@@ -85,11 +85,11 @@ Partial Friend Class TimetableForm
         ' data is changed.
         Application.DoEvents()
         If Flag26 Then GoTo çıkış
-        ' InProgress stays True across nested calls for this atom until an exit clears it together
-        ' with Tried; ilk_kez notes whether this call was the one that set it.
-        If ScheduleData.ClassRows(oakno_).InProgress = False Then
+        ' IsOpen stays True across nested calls for this atom until an exit clears it together
+        ' with Sunday; ilk_kez notes whether this call was the one that set it.
+        If ScheduleData.ClassRows(oakno_).IsOpen = False Then
             ilk_kez = True
-            ScheduleData.ClassRows(oakno_).InProgress = True
+            ScheduleData.ClassRows(oakno_).IsOpen = True
         End If
         sayac = Counter9
 
@@ -97,7 +97,7 @@ Partial Friend Class TimetableForm
         yanit = CStr(1)
         If CDbl(yanit) = 6 Then ShowFixedWarning()
         If Flag5 Then
-            Text3 = "Atom=" & oakno_ & " Yerleştirilemeyen " & Str(eleman_) & " " & Str(Counter9) & " " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).TeacherIndex).Name & " " & ScheduleData.LessonDays(sube_).Name & "_şubesi " & sayax & "_sırası  Case=2"
+            Text3 = "Atom=" & oakno_ & " Yerleştirilemeyen " & Str(eleman_) & " " & Str(Counter9) & " " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & " " & ScheduleData.LessonDays(sube_).Title & "_şubesi " & sayax & "_sırası  Case=2"
             WriteLine(1, TAB(), Text3)
         End If
         Counter9 = Counter9 + 1
@@ -109,9 +109,9 @@ Partial Friend Class TimetableForm
         If Counter9 > Counter17 Then
             Counter15 = 0
             successful = False
-            ScheduleData.ClassRows(oakno_).InProgress = False
+            ScheduleData.ClassRows(oakno_).IsOpen = False
             For k = 0 To 49
-                ScheduleData.ClassRows(oakno_).Tried(k) = False
+                ScheduleData.ClassRows(oakno_).Sunday(k) = False
             Next
             Counter5 = 0
             Counter9 = 0
@@ -120,8 +120,8 @@ Partial Friend Class TimetableForm
 
             GoTo çıkış
         End If
-        ot = ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).TeacherIndex).Name
-        st = ScheduleData.CellStyles(ogretmen_).CourseName
+        ot = ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject
+        st = ScheduleData.CellStyles(ogretmen_).Room
 
         ' Pairs that fail a check keep these values, so Total 2000000 and slot Id 500000000 show
         ' as-is in the debug listing.
@@ -151,25 +151,25 @@ Partial Friend Class TimetableForm
             zz.Days(n).Title = CStr(0)
             zz.Days(n).Span = -1
             zz.Days(n).StartRow = -1
-            zz.Days(n).IsUsed = False
+            zz.Days(n).IsSelected = False
         Next
         zz.Enabled = False
         zz.Level = 0
 
-        ' m is the first hour of the pair (m, m + 1). Stopping at HourCount − 2 keeps m + 1 in
+        ' m is the first hour of the pair (m, m + 1). Stopping at Count − 2 keeps m + 1 in
         ' range. Count keeps m so the chosen start hour can be read back from the record.
-        For m = 0 To ScheduleData.RoomInfo.HourCount - 2
+        For m = 0 To ScheduleData.RoomInfo.Count - 2
             yz(m).Count = CShort(m)
-            ' Start hours already marked Tried for this atom are skipped. The marks build up while
-            ' InProgress stays set; for an atom displaced earlier they include the start hour it
+            ' Start hours already marked Sunday for this atom are skipped. The marks build up while
+            ' IsOpen stays set; for an atom displaced earlier they include the start hour it
             ' was removed from.
-            If ScheduleData.ClassRows(oakno_).Tried(m) = False Then
+            If ScheduleData.ClassRows(oakno_).Sunday(m) = False Then
                 If CanAssignLesson(m, m, sube_, 2, "cosmos_case2_senaryo122", ogretmen_, sonuc) Then
-                    If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).TeacherIndex).Preassigned(m) = False Then
-                        If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).TeacherIndex).Preassigned(m + 1) = False Then
-                            If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).TeacherIndex).Available(m) Then
+                    If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Selected(m) = False Then
+                        If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Selected(m + 1) = False Then
+                            If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Flags(m) Then
                                 If m < 49 Then
-                                    If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).TeacherIndex).Available(m + 1) = False Then
+                                    If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Flags(m + 1) = False Then
                                         yz(m + 1).Note = "Öğretmenin bu saati açık değil"
                                         yz(m).Note = "Öğretmenin sonraki saati açık değil"
                                         GoTo nxt
@@ -181,8 +181,8 @@ Partial Friend Class TimetableForm
                                 psi = ScheduleData.FindGroupIndex(m)
                                 topla = ScheduleData.FindGroupIndex(m + 1)
                                 If psi = topla Then
-                                    If ScheduleData.LessonDays(sube_).Open(m) Then
-                                        If ScheduleData.LessonDays(sube_).Open(m + 1) Then
+                                    If ScheduleData.LessonDays(sube_).Active(m) Then
+                                        If ScheduleData.LessonDays(sube_).Active(m + 1) Then
                                             ' Enabled means the pair passed every check and was
                                             ' scored, not that it was chosen.
                                             yz(m).Enabled = True
@@ -203,112 +203,112 @@ Partial Friend Class TimetableForm
                                             ' (Level). Kind is 1 for a lesson in one hour and 2
                                             ' for one in Span and Span + 1. yz(m).Level counts how
                                             ' many slots were filled.
-                                            If ScheduleData.LessonDays(sube_).SlotKind(m) = 1 Then
+                                            If ScheduleData.LessonDays(sube_).Keys(m) = 1 Then
                                                 yz(m).Weeks(0).IsHidden = True
                                                 yz(m).Level = yz(m).Level + 1
-                                                yz(m).Weeks(0).StartColumn = ScheduleData.LessonDays(sube_).SlotCell(m)
+                                                yz(m).Weeks(0).StartColumn = ScheduleData.LessonDays(sube_).Weights(m)
                                                 yz(m).Weeks(0).Kind = 1
                                                 yz(m).Weeks(0).StartRow = sube_
                                                 yz(m).Weeks(0).Span = m
                                                 yz(m).Weeks(0).IsLocked = True
-                                                yz(m).Weeks(0).Level = ScheduleData.LessonDays(sube_).SlotAtom(m)
+                                                yz(m).Weeks(0).Level = ScheduleData.LessonDays(sube_).Steps(m)
                                                 yz(m).Weeks(0).Remark = "aaa"
-                                                If ScheduleData.LessonDays(sube_).SlotKind(m + 1) = 1 Then
+                                                If ScheduleData.LessonDays(sube_).Keys(m + 1) = 1 Then
                                                     yz(m).Weeks(1).IsHidden = True
                                                     yz(m).Level = yz(m).Level + 1
-                                                    yz(m).Weeks(1).StartColumn = ScheduleData.LessonDays(sube_).SlotCell(m + 1)
+                                                    yz(m).Weeks(1).StartColumn = ScheduleData.LessonDays(sube_).Weights(m + 1)
                                                     yz(m).Weeks(1).Kind = 1
                                                     yz(m).Weeks(1).StartRow = sube_
                                                     yz(m).Weeks(1).Span = m + 1
                                                     yz(m).Weeks(1).IsLocked = True
-                                                    yz(m).Weeks(1).Level = ScheduleData.LessonDays(sube_).SlotAtom(m + 1)
+                                                    yz(m).Weeks(1).Level = ScheduleData.LessonDays(sube_).Steps(m + 1)
                                                     yz(m).Weeks(1).Remark = "bbb"
                                                 End If
-                                                If ScheduleData.LessonDays(sube_).SlotKind(m + 1) = 2 Then
+                                                If ScheduleData.LessonDays(sube_).Keys(m + 1) = 2 Then
                                                     yz(m).Weeks(1).IsHidden = True
                                                     yz(m).Level = yz(m).Level + 1
-                                                    yz(m).Weeks(1).StartColumn = ScheduleData.LessonDays(sube_).SlotCell(m + 1)
+                                                    yz(m).Weeks(1).StartColumn = ScheduleData.LessonDays(sube_).Weights(m + 1)
                                                     yz(m).Weeks(1).Kind = 2
                                                     yz(m).Weeks(1).StartRow = sube_
                                                     yz(m).Weeks(1).Span = m + 1
                                                     yz(m).Weeks(1).IsLocked = True
-                                                    yz(m).Weeks(1).Level = ScheduleData.LessonDays(sube_).SlotAtom(m + 1)
+                                                    yz(m).Weeks(1).Level = ScheduleData.LessonDays(sube_).Steps(m + 1)
                                                     yz(m).Weeks(1).Remark = "ccc"
                                                 End If
                                             End If
-                                            If ScheduleData.LessonDays(sube_).SlotKind(m) = 2 Then
+                                            If ScheduleData.LessonDays(sube_).Keys(m) = 2 Then
                                                 ' A double starting at m also covers m + 1, so
                                                 ' Weeks(1) stays empty and the same lesson is not
                                                 ' recorded twice.
-                                                If ScheduleData.LessonDays(sube_).IsFirstHalf(m) Then
+                                                If ScheduleData.LessonDays(sube_).BlockStarts(m) Then
                                                     yz(m).Weeks(0).IsHidden = True
                                                     yz(m).Level = yz(m).Level + 1
-                                                    yz(m).Weeks(0).StartColumn = ScheduleData.LessonDays(sube_).SlotCell(m)
+                                                    yz(m).Weeks(0).StartColumn = ScheduleData.LessonDays(sube_).Weights(m)
                                                     yz(m).Weeks(0).Kind = 2
                                                     yz(m).Weeks(0).StartRow = sube_
                                                     yz(m).Weeks(0).Span = m
                                                     yz(m).Weeks(0).IsLocked = True
-                                                    yz(m).Weeks(0).Level = ScheduleData.LessonDays(sube_).SlotAtom(m)
+                                                    yz(m).Weeks(0).Level = ScheduleData.LessonDays(sube_).Steps(m)
                                                     yz(m).Weeks(0).Remark = "ddd"
                                                 End If
                                                 ' A double in its second hour started at m − 1, so
                                                 ' it is recorded from m − 1 and hour m + 1 is
                                                 ' checked on its own.
-                                                If ScheduleData.LessonDays(sube_).IsFirstHalf(m) = False Then
+                                                If ScheduleData.LessonDays(sube_).BlockStarts(m) = False Then
                                                     yz(m).Weeks(0).IsHidden = True
                                                     yz(m).Level = yz(m).Level + 1
-                                                    yz(m).Weeks(0).StartColumn = ScheduleData.LessonDays(sube_).SlotCell(m - 1)
+                                                    yz(m).Weeks(0).StartColumn = ScheduleData.LessonDays(sube_).Weights(m - 1)
                                                     yz(m).Weeks(0).Kind = 2
                                                     yz(m).Weeks(0).StartRow = sube_
                                                     yz(m).Weeks(0).Span = m - 1
                                                     yz(m).Weeks(0).IsLocked = False
-                                                    yz(m).Weeks(0).Level = ScheduleData.LessonDays(sube_).SlotAtom(m - 1)
+                                                    yz(m).Weeks(0).Level = ScheduleData.LessonDays(sube_).Steps(m - 1)
                                                     yz(m).Weeks(0).Remark = "eee"
-                                                    If ScheduleData.LessonDays(sube_).SlotKind(m + 1) = 1 Then
+                                                    If ScheduleData.LessonDays(sube_).Keys(m + 1) = 1 Then
                                                         yz(m).Weeks(1).IsHidden = True
                                                         yz(m).Level = yz(m).Level + 1
-                                                        yz(m).Weeks(1).StartColumn = ScheduleData.LessonDays(sube_).SlotCell(m + 1)
+                                                        yz(m).Weeks(1).StartColumn = ScheduleData.LessonDays(sube_).Weights(m + 1)
                                                         yz(m).Weeks(1).Kind = 1
                                                         yz(m).Weeks(1).StartRow = sube_
                                                         yz(m).Weeks(1).Span = m + 1
                                                         yz(m).Weeks(1).IsLocked = True
-                                                        yz(m).Weeks(1).Level = ScheduleData.LessonDays(sube_).SlotAtom(m + 1)
+                                                        yz(m).Weeks(1).Level = ScheduleData.LessonDays(sube_).Steps(m + 1)
                                                         yz(m).Weeks(1).Remark = "fff"
                                                     End If
-                                                    If ScheduleData.LessonDays(sube_).SlotKind(m + 1) = 2 Then
+                                                    If ScheduleData.LessonDays(sube_).Keys(m + 1) = 2 Then
                                                         yz(m).Weeks(1).IsHidden = True
                                                         yz(m).Level = yz(m).Level + 1
-                                                        yz(m).Weeks(1).StartColumn = ScheduleData.LessonDays(sube_).SlotCell(m + 1)
+                                                        yz(m).Weeks(1).StartColumn = ScheduleData.LessonDays(sube_).Weights(m + 1)
                                                         yz(m).Weeks(1).Kind = 2
                                                         yz(m).Weeks(1).StartRow = sube_
                                                         yz(m).Weeks(1).Span = m + 1
                                                         yz(m).Weeks(1).IsLocked = True
-                                                        yz(m).Weeks(1).Level = ScheduleData.LessonDays(sube_).SlotAtom(m + 1)
+                                                        yz(m).Weeks(1).Level = ScheduleData.LessonDays(sube_).Steps(m + 1)
                                                         yz(m).Weeks(1).Remark = "ggg"
                                                     End If
                                                 End If
                                             End If
-                                            If ScheduleData.LessonDays(sube_).SlotKind(m) = 0 Then
-                                                If ScheduleData.LessonDays(sube_).SlotKind(m + 1) = 1 Then
+                                            If ScheduleData.LessonDays(sube_).Keys(m) = 0 Then
+                                                If ScheduleData.LessonDays(sube_).Keys(m + 1) = 1 Then
                                                     yz(m).Weeks(1).IsHidden = True
                                                     yz(m).Level = yz(m).Level + 1
-                                                    yz(m).Weeks(1).StartColumn = ScheduleData.LessonDays(sube_).SlotCell(m + 1)
+                                                    yz(m).Weeks(1).StartColumn = ScheduleData.LessonDays(sube_).Weights(m + 1)
                                                     yz(m).Weeks(1).Kind = 1
                                                     yz(m).Weeks(1).StartRow = sube_
                                                     yz(m).Weeks(1).Span = m + 1
                                                     yz(m).Weeks(1).IsLocked = True
-                                                    yz(m).Weeks(1).Level = ScheduleData.LessonDays(sube_).SlotAtom(m + 1)
+                                                    yz(m).Weeks(1).Level = ScheduleData.LessonDays(sube_).Steps(m + 1)
                                                     yz(m).Weeks(1).Remark = "hhh"
                                                 End If
-                                                If ScheduleData.LessonDays(sube_).SlotKind(m + 1) = 2 Then
+                                                If ScheduleData.LessonDays(sube_).Keys(m + 1) = 2 Then
                                                     yz(m).Weeks(1).IsHidden = True
                                                     yz(m).Level = yz(m).Level + 1
-                                                    yz(m).Weeks(1).StartColumn = ScheduleData.LessonDays(sube_).SlotCell(m + 1)
+                                                    yz(m).Weeks(1).StartColumn = ScheduleData.LessonDays(sube_).Weights(m + 1)
                                                     yz(m).Weeks(1).Kind = 2
                                                     yz(m).Weeks(1).StartRow = sube_
                                                     yz(m).Weeks(1).Span = m + 1
                                                     yz(m).Weeks(1).IsLocked = True
-                                                    yz(m).Weeks(1).Level = ScheduleData.LessonDays(sube_).SlotAtom(m + 1)
+                                                    yz(m).Weeks(1).Level = ScheduleData.LessonDays(sube_).Steps(m + 1)
                                                     yz(m).Weeks(1).Remark = "iii"
                                                 End If
                                             End If
@@ -316,108 +316,108 @@ Partial Friend Class TimetableForm
                                             ' teacher in this same branch is already held in
                                             ' Weeks(0) or Weeks(1), so it is dropped from the
                                             ' teacher slots.
-                                            If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).TeacherIndex).HasLesson(m) Then
-                                                m1 = ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).TeacherIndex).LessonBranch(m)
+                                            If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Marks(m) Then
+                                                m1 = ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Counts(m)
                                             End If
                                             If m1 = sube_ Then
                                                 m1 = -1
                                             End If
                                             If m1 <> -1 Then
-                                                If ScheduleData.LessonDays(m1).SlotKind(m) = 1 Then
+                                                If ScheduleData.LessonDays(m1).Keys(m) = 1 Then
                                                     yz(m).Weeks(2).IsHidden = True
                                                     yz(m).Level = yz(m).Level + 1
-                                                    yz(m).Weeks(2).StartColumn = ScheduleData.LessonDays(m1).SlotCell(m)
+                                                    yz(m).Weeks(2).StartColumn = ScheduleData.LessonDays(m1).Weights(m)
                                                     yz(m).Weeks(2).Kind = 1
                                                     yz(m).Weeks(2).StartRow = m1
                                                     yz(m).Weeks(2).Span = m
                                                     yz(m).Weeks(2).IsLocked = True
-                                                    yz(m).Weeks(2).Level = ScheduleData.LessonDays(m1).SlotAtom(m)
+                                                    yz(m).Weeks(2).Level = ScheduleData.LessonDays(m1).Steps(m)
                                                     yz(m).Weeks(2).Remark = "jjj"
-                                                    If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).TeacherIndex).HasLesson(m + 1) Then
-                                                        m2 = ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).TeacherIndex).LessonBranch(m + 1)
+                                                    If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Marks(m + 1) Then
+                                                        m2 = ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Counts(m + 1)
                                                         If m2 <> sube_ Then
-                                                            If ScheduleData.LessonDays(m2).SlotKind(m + 1) = 1 Then
+                                                            If ScheduleData.LessonDays(m2).Keys(m + 1) = 1 Then
                                                                 yz(m).Weeks(3).IsHidden = True
                                                                 yz(m).Level = yz(m).Level + 1
-                                                                yz(m).Weeks(3).StartColumn = ScheduleData.LessonDays(m2).SlotCell(m + 1)
+                                                                yz(m).Weeks(3).StartColumn = ScheduleData.LessonDays(m2).Weights(m + 1)
                                                                 yz(m).Weeks(3).Kind = 1
                                                                 yz(m).Weeks(3).StartRow = m2
                                                                 yz(m).Weeks(3).Span = m + 1
                                                                 yz(m).Weeks(3).IsLocked = True
-                                                                yz(m).Weeks(3).Level = ScheduleData.LessonDays(m2).SlotAtom(m + 1)
+                                                                yz(m).Weeks(3).Level = ScheduleData.LessonDays(m2).Steps(m + 1)
                                                                 yz(m).Weeks(3).Remark = "kkk"
                                                             End If
-                                                            If ScheduleData.LessonDays(m2).SlotKind(m + 1) = 2 Then
+                                                            If ScheduleData.LessonDays(m2).Keys(m + 1) = 2 Then
                                                                 yz(m).Weeks(3).IsHidden = True
                                                                 yz(m).Level = yz(m).Level + 1
-                                                                yz(m).Weeks(3).StartColumn = ScheduleData.LessonDays(m2).SlotCell(m + 1)
+                                                                yz(m).Weeks(3).StartColumn = ScheduleData.LessonDays(m2).Weights(m + 1)
                                                                 yz(m).Weeks(3).Kind = 2
                                                                 yz(m).Weeks(3).StartRow = m2
                                                                 yz(m).Weeks(3).Span = m + 1
-                                                                yz(m).Weeks(3).Level = ScheduleData.LessonDays(m2).SlotAtom(m + 1)
+                                                                yz(m).Weeks(3).Level = ScheduleData.LessonDays(m2).Steps(m + 1)
                                                                 yz(m).Weeks(3).Remark = "lll"
                                                             End If
                                                         End If
                                                     End If
                                                 End If
-                                                If ScheduleData.LessonDays(m1).SlotKind(m) = 2 Then
+                                                If ScheduleData.LessonDays(m1).Keys(m) = 2 Then
                                                     ' As with the branch's own lesson, a double starting
                                                     ' at m covers m + 1, so Weeks(3) is left empty.
-                                                    If ScheduleData.LessonDays(m1).IsFirstHalf(m) Then
+                                                    If ScheduleData.LessonDays(m1).BlockStarts(m) Then
                                                         yz(m).Weeks(2).IsHidden = True
                                                         yz(m).Level = yz(m).Level + 1
 
-                                                        yanit = ScheduleData.CellStyles(ScheduleData.LessonDays(m1).SlotCell(m)).CourseName
+                                                        yanit = ScheduleData.CellStyles(ScheduleData.LessonDays(m1).Weights(m)).Room
 
-                                                        yz(m).Weeks(2).StartColumn = ScheduleData.LessonDays(m1).SlotCell(m)
+                                                        yz(m).Weeks(2).StartColumn = ScheduleData.LessonDays(m1).Weights(m)
                                                         yz(m).Weeks(2).Kind = 2
                                                         yz(m).Weeks(2).StartRow = m1
                                                         yz(m).Weeks(2).Span = m
                                                         yz(m).Weeks(2).IsLocked = True
-                                                        yz(m).Weeks(2).Level = ScheduleData.LessonDays(m1).SlotAtom(m)
+                                                        yz(m).Weeks(2).Level = ScheduleData.LessonDays(m1).Steps(m)
                                                         yz(m).Weeks(2).Remark = "mmm"
                                                     End If
-                                                    If ScheduleData.LessonDays(m1).IsFirstHalf(m) = False Then
+                                                    If ScheduleData.LessonDays(m1).BlockStarts(m) = False Then
                                                         yz(m).Weeks(2).IsHidden = True
                                                         yz(m).Level = yz(m).Level + 1
-                                                        yz(m).Weeks(2).StartColumn = ScheduleData.LessonDays(m1).SlotCell(m - 1)
+                                                        yz(m).Weeks(2).StartColumn = ScheduleData.LessonDays(m1).Weights(m - 1)
                                                         yz(m).Weeks(2).Kind = 2
                                                         yz(m).Weeks(2).StartRow = m1
                                                         yz(m).Weeks(2).Span = m - 1
                                                         yz(m).Weeks(2).IsLocked = True
-                                                        yz(m).Weeks(2).Level = ScheduleData.LessonDays(m1).SlotAtom(m - 1)
+                                                        yz(m).Weeks(2).Level = ScheduleData.LessonDays(m1).Steps(m - 1)
                                                         yz(m).Weeks(2).Remark = "nnn"
-                                                        If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).TeacherIndex).HasLesson(m + 1) Then
-                                                            yanit = ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).TeacherIndex).Name
+                                                        If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Marks(m + 1) Then
+                                                            yanit = ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject
 
-                                                            m2 = ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).TeacherIndex).LessonBranch(m + 1)
+                                                            m2 = ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Counts(m + 1)
                                                             ' Only on this path must the lesson at m + 1 also
                                                             ' belong to a cell whose teacher has this teacher's
                                                             ' name. And does not short-circuit, so
                                                             ' LessonDays(m2) is read even when m2 equals sube_.
-                                                            If m2 <> sube_ And yanit = ScheduleData.RoomGrids(ScheduleData.CellStyles(ScheduleData.LessonDays(m2).SlotCell(m + 1)).TeacherIndex).Name Then
-                                                                If ScheduleData.LessonDays(m2).SlotKind(m + 1) = 1 Then
+                                                            If m2 <> sube_ And yanit = ScheduleData.RoomGrids(ScheduleData.CellStyles(ScheduleData.LessonDays(m2).Weights(m + 1)).Hours).Subject Then
+                                                                If ScheduleData.LessonDays(m2).Keys(m + 1) = 1 Then
                                                                     yz(m).Weeks(3).IsHidden = True
                                                                     yz(m).Level = yz(m).Level + 1
-                                                                    yz(m).Weeks(3).StartColumn = ScheduleData.LessonDays(m2).SlotCell(m + 1)
+                                                                    yz(m).Weeks(3).StartColumn = ScheduleData.LessonDays(m2).Weights(m + 1)
                                                                     yz(m).Weeks(3).Kind = 1
                                                                     yz(m).Weeks(3).StartRow = m2
                                                                     yz(m).Weeks(3).Span = m + 1
                                                                     yz(m).Weeks(3).IsLocked = True
-                                                                    yz(m).Weeks(3).Level = ScheduleData.LessonDays(m2).SlotAtom(m + 1)
+                                                                    yz(m).Weeks(3).Level = ScheduleData.LessonDays(m2).Steps(m + 1)
                                                                     yz(m).Weeks(3).Remark = "ooo"
                                                                 End If
-                                                                If ScheduleData.LessonDays(m2).SlotKind(m + 1) = 2 Then
+                                                                If ScheduleData.LessonDays(m2).Keys(m + 1) = 2 Then
                                                                     yz(m).Weeks(3).IsHidden = True
                                                                     yz(m).Level = yz(m).Level + 1
-                                                                    yz(m).Weeks(3).StartColumn = ScheduleData.LessonDays(m2).SlotCell(m + 1)
+                                                                    yz(m).Weeks(3).StartColumn = ScheduleData.LessonDays(m2).Weights(m + 1)
                                                                     yz(m).Weeks(3).Kind = 2
                                                                     yz(m).Weeks(3).StartRow = m2
                                                                     yz(m).Weeks(3).Span = m + 1
 
                                                                     If yz(m).Weeks(3).Span = 49 Then ShowFixedWarning()
                                                                     yz(m).Weeks(3).IsLocked = True
-                                                                    yz(m).Weeks(3).Level = ScheduleData.LessonDays(m2).SlotAtom(m + 1)
+                                                                    yz(m).Weeks(3).Level = ScheduleData.LessonDays(m2).Steps(m + 1)
                                                                     yz(m).Weeks(3).Remark = "ööö"
                                                                 End If
                                                             End If
@@ -429,29 +429,29 @@ Partial Friend Class TimetableForm
                                             ' there; m + 1 is still checked for a lesson in
                                             ' another branch.
                                             If m1 = -1 Then
-                                                If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).TeacherIndex).HasLesson(m + 1) Then
-                                                    m2 = ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).TeacherIndex).LessonBranch(m + 1)
+                                                If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Marks(m + 1) Then
+                                                    m2 = ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Counts(m + 1)
                                                     If m2 <> sube_ And m2 <> -1 Then
-                                                        If ScheduleData.LessonDays(m2).SlotKind(m + 1) = 1 Then
+                                                        If ScheduleData.LessonDays(m2).Keys(m + 1) = 1 Then
                                                             yz(m).Weeks(3).IsHidden = True
                                                             yz(m).Level = yz(m).Level + 1
-                                                            yz(m).Weeks(3).StartColumn = ScheduleData.LessonDays(m2).SlotCell(m + 1)
+                                                            yz(m).Weeks(3).StartColumn = ScheduleData.LessonDays(m2).Weights(m + 1)
                                                             yz(m).Weeks(3).Kind = 1
                                                             yz(m).Weeks(3).StartRow = m2
                                                             yz(m).Weeks(3).Span = m + 1
                                                             yz(m).Weeks(3).IsLocked = True
-                                                            yz(m).Weeks(3).Level = ScheduleData.LessonDays(m2).SlotAtom(m + 1)
+                                                            yz(m).Weeks(3).Level = ScheduleData.LessonDays(m2).Steps(m + 1)
                                                             yz(m).Weeks(3).Remark = "ppp"
                                                         End If
-                                                        If ScheduleData.LessonDays(m2).SlotKind(m + 1) = 2 Then
+                                                        If ScheduleData.LessonDays(m2).Keys(m + 1) = 2 Then
                                                             yz(m).Weeks(3).IsHidden = True
                                                             yz(m).Level = yz(m).Level + 1
-                                                            yz(m).Weeks(3).StartColumn = ScheduleData.LessonDays(m2).SlotCell(m + 1)
+                                                            yz(m).Weeks(3).StartColumn = ScheduleData.LessonDays(m2).Weights(m + 1)
                                                             yz(m).Weeks(3).Kind = 2
                                                             yz(m).Weeks(3).StartRow = m2
                                                             yz(m).Weeks(3).Span = m + 1
                                                             yz(m).Weeks(3).IsLocked = True
-                                                            yz(m).Weeks(3).Level = ScheduleData.LessonDays(m2).SlotAtom(m + 1)
+                                                            yz(m).Weeks(3).Level = ScheduleData.LessonDays(m2).Steps(m + 1)
                                                             yz(m).Weeks(3).Remark = "rrr"
                                                         End If
                                                     End If
@@ -463,8 +463,8 @@ Partial Friend Class TimetableForm
                                             For sayx = 0 To 3
                                                 puan(sayx) = 0
                                                 If yz(m).Weeks(sayx).IsHidden = True Then
-                                                    ciftSayisi = CountAdjacentBranchSlots(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).TeacherIndex)
-                                                    bolen = CountOverlappingSlots(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).TeacherIndex)
+                                                    ciftSayisi = CountAdjacentBranchSlots(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Hours)
+                                                    bolen = CountOverlappingSlots(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Hours)
                                                     ' Dividing by zero would give Infinity and CInt
                                                     ' would raise OverflowException, so a zero count
                                                     ' divides by 1 instead.
@@ -474,29 +474,29 @@ Partial Friend Class TimetableForm
                                                         puan(sayx) = CInt(puan(sayx) - (Counter30 * ciftSayisi) / bolen)
                                                     End If
 
-                                                    ' The index Level − BaseLevel must lie within
+                                                    ' The index Level − Version must lie within
                                                     ' LessonCounts and the other per-level arrays, so
-                                                    ' each branch's Level must be at least BaseLevel.
-                                                    puan(sayx) = puan(sayx) - Counter29 * ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).GroupIndex).LessonCounts(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Level - ScheduleData.Plan.BaseLevel)
+                                                    ' each branch's Level must be at least Version.
+                                                    puan(sayx) = puan(sayx) - Counter29 * ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Ends(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version)
                                                     puan(sayx) = puan(sayx) + Counter28 * GetTotalHours(yz(m).Weeks(sayx).StartColumn)
 
-                                                    puan(sayx) = puan(sayx) + Counter26 * ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).GroupIndex).DoubleCounts(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Level - ScheduleData.Plan.BaseLevel)
+                                                    puan(sayx) = puan(sayx) + Counter26 * ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Starts(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version)
 
-                                                    puan(sayx) = puan(sayx) + Counter32 * CountOverlappingSlots(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).TeacherIndex)
+                                                    puan(sayx) = puan(sayx) + Counter32 * CountOverlappingSlots(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Hours)
 
                                                     ' GetTotalHours must not be 0 here: the division
                                                     ' would yield Infinity or NaN and CInt then raises
                                                     ' OverflowException. The same rule applies to the
                                                     ' LessonCounts divisor below and to the value of
                                                     ' CountLessons.
-                                                    oran = CountBlockedSlotsForBranch(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).TeacherIndex) / GetTotalHours(yz(m).Weeks(sayx).StartColumn)
+                                                    oran = CountBlockedSlotsForBranch(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Hours) / GetTotalHours(yz(m).Weeks(sayx).StartColumn)
                                                     puan(sayx) = CInt(puan(sayx) - Counter30 * oran)
 
-                                                    For n = 0 To ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).GroupIndex).LessonCounts(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Level - ScheduleData.Plan.BaseLevel) - 1
+                                                    For n = 0 To ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Ends(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version) - 1
                                                     Next
                                                     ikiliSayisi = 0
-                                                    For bz = 0 To ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).GroupIndex).LessonCounts(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Level - ScheduleData.Plan.BaseLevel) - 1
-                                                        If ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).GroupIndex).Patterns(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Level - ScheduleData.Plan.BaseLevel).Kinds(bz) = 2 Then
+                                                    For bz = 0 To ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Ends(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version) - 1
+                                                        If ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Days(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version).Flags(bz) = 2 Then
                                                             ikiliSayisi = ikiliSayisi + 1
                                                         End If
                                                     Next
@@ -505,12 +505,12 @@ Partial Friend Class TimetableForm
                                                     ' Example: Counter27 = 10, DoubleCounts = 3 and
                                                     ' LessonCounts = 4 add CInt(30 / 4) = CInt(7.5) = 8,
                                                     ' since CInt rounds halves to even.
-                                                    puan(sayx) = CInt(puan(sayx) + (Counter27 * ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).GroupIndex).DoubleCounts(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Level - ScheduleData.Plan.BaseLevel)) / ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).GroupIndex).LessonCounts(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Level - ScheduleData.Plan.BaseLevel))
+                                                    puan(sayx) = CInt(puan(sayx) + (Counter27 * ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Starts(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version)) / ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Ends(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version))
                                                     acikSayisi = 0
-                                                    For n = 0 To ScheduleData.RoomInfo.HourCount - 1
-                                                        If ScheduleData.RoomGrids(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).TeacherIndex).Available(n) Then acikSayisi = acikSayisi + 1
+                                                    For n = 0 To ScheduleData.RoomInfo.Count - 1
+                                                        If ScheduleData.RoomGrids(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Hours).Flags(n) Then acikSayisi = acikSayisi + 1
                                                     Next
-                                                    puan(sayx) = CInt(puan(sayx) - Counter24 * (acikSayisi / CountLessons(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).TeacherIndex, dersToplam)))
+                                                    puan(sayx) = CInt(puan(sayx) - Counter24 * (acikSayisi / CountLessons(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Hours, dersToplam)))
 
                                                     puan(sayx) = puan(sayx) + CountDoubleHoursByte(yz(m).Weeks(sayx).StartRow) * Counter23
 
@@ -519,8 +519,8 @@ Partial Friend Class TimetableForm
                                                     puan(sayx) = CInt(Int(puan(sayx) / Counter25))
 
                                                     subeAcik = 0
-                                                    For n = 0 To ScheduleData.RoomInfo.HourCount - 1
-                                                        If ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Open(n) Then
+                                                    For n = 0 To ScheduleData.RoomInfo.Count - 1
+                                                        If ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Active(n) Then
                                                             subeAcik = subeAcik + 1
                                                         End If
                                                     Next
@@ -610,10 +610,10 @@ nxt:
             sua = ""
             RowRecords2.Initialize()
             For kk = 0 To 49
-                RowRecords2(0).Cells(kk).Marked = False
-                RowRecords2(0).Cells(kk).Valid = False
-                RowRecords2(1).Cells(kk).Marked = False
-                RowRecords2(1).Cells(kk).Valid = False
+                RowRecords2(0).Entries(kk).IsBusy = False
+                RowRecords2(0).Entries(kk).IsFixed = False
+                RowRecords2(1).Entries(kk).IsBusy = False
+                RowRecords2(1).Entries(kk).IsFixed = False
             Next
             For kk = 0 To 49
                 sua = sua & yz(kk).Count & "  " & yz(kk).Enabled & "  " & yz(kk).Total & "     " & yz(kk).Note & " yerinden oacakların sayısı: " & yz(kk).Level & vbCr
@@ -623,8 +623,8 @@ nxt:
                     yanlis = yanlis + 1
                 End If
                 If kk Mod 10 = 7 Then sua = sua & "-----------------" & vbCr
-                RowRecords2(0).Cells(kk).Score = yz(kk).Total
-                RowRecords2(0).Cells(kk).Valid = yz(kk).Enabled
+                RowRecords2(0).Entries(kk).Index = yz(kk).Total
+                RowRecords2(0).Entries(kk).IsFixed = yz(kk).Enabled
             Next
             sua = sua & sayax & "  " & ilksonuc_ & "     "
             sua = sua & "Doğru Sayısı= " & dogru & "     "
@@ -637,13 +637,13 @@ nxt:
                     ScheduleGrid.set_TextMatrix(sat + 1, 1, sat & ". Saat")
                 Next
                 If BranchColumnRadio.Checked Then
-                    For m = 0 To ScheduleData.Plan.BranchCount - 1
+                    For m = 0 To ScheduleData.Plan.DayCount - 1
                         ScheduleGrid.set_TextMatrix(0, 2 + m, ScheduleData.LessonDays(m).Title)
                     Next
                 End If
                 If ByTeacherRadio.Checked Then
-                    For m = 0 To ScheduleData.Plan.TeacherCount - 1
-                        ScheduleGrid.set_TextMatrix(0, 2 + m, ScheduleData.RoomGrids(m).ShortName)
+                    For m = 0 To ScheduleData.Plan.StartPeriod - 1
+                        ScheduleGrid.set_TextMatrix(0, 2 + m, ScheduleData.RoomGrids(m).Teacher)
                     Next
                 End If
                 ScheduleData.RenderGrid(1, "belekli")
@@ -663,10 +663,10 @@ nxt:
             If CDbl(yanit) = 6 Then ShowFixedWarning()
         End If
 
-        ' Marking the chosen start stops a later call for the same atom, while InProgress holds,
+        ' Marking the chosen start stops a later call for the same atom, while IsOpen holds,
         ' from choosing it again.
         If sayax <> -1 Then
-            ScheduleData.ClassRows(oakno_).Tried(sayax) = True
+            ScheduleData.ClassRows(oakno_).Sunday(sayax) = True
         End If
 
         ' With no candidate, the attempt ends with False and the same state and counter reset as
@@ -675,7 +675,7 @@ nxt:
             If Flag7 Then
                 sua = ""
                 For kk = 0 To 49
-                    sua = sua & kk & "  " & ScheduleData.ClassRows(oakno_).Tried(kk) & vbCr
+                    sua = sua & kk & "  " & ScheduleData.ClassRows(oakno_).Sunday(kk) & vbCr
                 Next
                 sua = sua & vbCr
                 yanit = CStr(MsgBox(sua, MsgBoxStyle.YesNoCancel))
@@ -683,9 +683,9 @@ nxt:
             End If
             Counter15 = 0
             successful = False
-            ScheduleData.ClassRows(oakno_).InProgress = False
+            ScheduleData.ClassRows(oakno_).IsOpen = False
             For k = 0 To 49
-                ScheduleData.ClassRows(oakno_).Tried(k) = False
+                ScheduleData.ClassRows(oakno_).Sunday(k) = False
             Next
             Counter5 = 0
             Counter9 = 0
@@ -695,7 +695,7 @@ nxt:
             GoTo çıkış
         End If
 
-        ' zz takes a copy of the winning candidate; IsUsed is cleared for the ordering pass below.
+        ' zz takes a copy of the winning candidate; IsSelected is cleared for the ordering pass below.
         For k = 0 To 3
             If sayax <> -1 Then
                 zz.Days(k).IsHidden = yz(sayax).Weeks(k).IsHidden
@@ -707,7 +707,7 @@ nxt:
                 zz.Days(k).Span = yz(sayax).Weeks(k).Span
                 zz.Days(k).StartRow = yz(sayax).Weeks(k).StartRow
                 zz.Days(k).Id = yz(sayax).Weeks(k).Id
-                zz.Days(k).IsUsed = False
+                zz.Days(k).IsSelected = False
                 zz.Level = yz(sayax).Level
             End If
         Next
@@ -722,14 +722,14 @@ nxt:
         For r = 0 To 3
             If zz.Days(r).IsHidden Then
                 If Flag5 Then
-                    Text3 = "Atom=" & oakno_ & " Yerinden_Olanları_İptal_Et " & Str(eleman_) & " " & Str(Counter9) & " " & ScheduleData.RoomGrids(ScheduleData.CellStyles(zz.Days(r).StartColumn).TeacherIndex).Name & " " & ScheduleData.LessonDays(zz.Days(r).StartRow).Name & "_şubesi " & zz.Days(r).Span & "_sırası  Case=" & zz.Days(r).Kind
+                    Text3 = "Atom=" & oakno_ & " Yerinden_Olanları_İptal_Et " & Str(eleman_) & " " & Str(Counter9) & " " & ScheduleData.RoomGrids(ScheduleData.CellStyles(zz.Days(r).StartColumn).Hours).Subject & " " & ScheduleData.LessonDays(zz.Days(r).StartRow).Title & "_şubesi " & zz.Days(r).Span & "_sırası  Case=" & zz.Days(r).Kind
                     WriteLine(1, TAB(), Text3)
                 End If
-                ' The removed lesson's atom is marked Tried at its old start hour, so when this
+                ' The removed lesson's atom is marked Sunday at its old start hour, so when this
                 ' method handles that atom its scan skips that hour.
-                ScheduleData.ClassRows(zz.Days(r).Level).Tried(zz.Days(r).Span) = True
+                ScheduleData.ClassRows(zz.Days(r).Level).Sunday(zz.Days(r).Span) = True
 
-                If Flag7 Then cevapE = CShort(MsgBox("forever=" & Counter9 & "   " & ScheduleData.LessonDays(zz.Days(r).StartRow).Name & " şubesi " & zz.Days(r).Span & " yerine " & ScheduleData.CellStyles(zz.Days(r).StartColumn).CourseName & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(zz.Days(r).StartColumn).TeacherIndex).Name & " yerinden olacak... Case====" & zz.Days(r).Kind & "Atom=" & zz.Days(r).Level, MsgBoxStyle.YesNoCancel))
+                If Flag7 Then cevapE = CShort(MsgBox("forever=" & Counter9 & "   " & ScheduleData.LessonDays(zz.Days(r).StartRow).Title & " şubesi " & zz.Days(r).Span & " yerine " & ScheduleData.CellStyles(zz.Days(r).StartColumn).Room & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(zz.Days(r).StartColumn).Hours).Subject & " yerinden olacak... Case====" & zz.Days(r).Kind & "Atom=" & zz.Days(r).Level, MsgBoxStyle.YesNoCancel))
                 If cevapE = 6 Then ShowFixedWarning()
                 ' A Kind 2 lesson frees Span and Span + 1. The last argument is True only on the
                 ' final ResetSlot call for a lesson.
@@ -747,22 +747,22 @@ nxt:
         Next
         If Flag7 Then yanit = CStr(MsgBox("Yerinden olanlar tamammmmm...", MsgBoxStyle.YesNoCancel))
         If cevapC = 6 Then ShowFixedWarning()
-        If Flag7 Then yanit = CStr(MsgBox("forever=" & Counter9 & "   " & ScheduleData.LessonDays(sube_).Name & " şubesi " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).TeacherIndex).Name & "  " & ScheduleData.CellStyles(ogretmen_).CourseName, MsgBoxStyle.YesNoCancel))
+        If Flag7 Then yanit = CStr(MsgBox("forever=" & Counter9 & "   " & ScheduleData.LessonDays(sube_).Title & " şubesi " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & "  " & ScheduleData.CellStyles(ogretmen_).Room, MsgBoxStyle.YesNoCancel))
         If cevapD = 6 Then ShowFixedWarning()
 
         ' The block takes zz.Count and zz.Count + 1; the fifth argument is True for the first hour
         ' and False for the second.
-        AppState(zz.Count, sube_, ogretmen_, 2, True, CStr(ScheduleData.LessonDays(sube_).SlotValue(zz.Count)), "case2_senaryo122_eee_" & Str(sayi_), oakno_)
-        AppState(zz.Count + 1, sube_, ogretmen_, 2, False, CStr(ScheduleData.LessonDays(sube_).SlotValue(zz.Count + 1)), "case2_senaryo122_fff_" & Str(sayi_), oakno_)
+        AppState(zz.Count, sube_, ogretmen_, 2, True, CStr(ScheduleData.LessonDays(sube_).Locks(zz.Count)), "case2_senaryo122_eee_" & Str(sayi_), oakno_)
+        AppState(zz.Count + 1, sube_, ogretmen_, 2, False, CStr(ScheduleData.LessonDays(sube_).Locks(zz.Count + 1)), "case2_senaryo122_fff_" & Str(sayi_), oakno_)
 
         If Flag5 Then
-            Text3 = "Atom=" & oakno_ & " Yerleştirilmeye_Çalışılanı_Yerleştir " & Str(eleman_) & " " & Str(Counter9) & " " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).TeacherIndex).Name & " " & ScheduleData.LessonDays(sube_).Name & "_şubesi " & sayax & "_sırası  Case=2"
+            Text3 = "Atom=" & oakno_ & " Yerleştirilmeye_Çalışılanı_Yerleştir " & Str(eleman_) & " " & Str(Counter9) & " " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & " " & ScheduleData.LessonDays(sube_).Title & "_şubesi " & sayax & "_sırası  Case=2"
 
             WriteLine(1, TAB(), Text3)
         End If
         Counter5 = Counter5 - 1
 
-        If Flag7 Then yanit = CStr(MsgBox("forever=" & Counter9 & "   " & ScheduleData.LessonDays(sube_).Name & " şubesi " & ScheduleData.CellStyles(ogretmen_).CourseName & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).TeacherIndex).Name & " yerleştirilemedi. Case====222atom= " & oakno_, MsgBoxStyle.YesNoCancel))
+        If Flag7 Then yanit = CStr(MsgBox("forever=" & Counter9 & "   " & ScheduleData.LessonDays(sube_).Title & " şubesi " & ScheduleData.CellStyles(ogretmen_).Room & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & " yerleştirilemedi. Case====222atom= " & oakno_, MsgBoxStyle.YesNoCancel))
         ' Each round takes the unused occupied slot with the highest Id, so re-placement runs from
         ' the highest score down. Because the test is >=, a later slot wins a tie. If fewer than
         ' four slots are occupied, later rounds find nothing and repeat the previous round's
@@ -770,7 +770,7 @@ nxt:
         For k = 0 To 3
             ortayavurulancaenozmindeger = -3200000
             For j = 0 To 3
-                If zz.Days(j).IsUsed = False Then
+                If zz.Days(j).IsSelected = False Then
                     If zz.Days(j).IsHidden Then
                         If zz.Days(j).Id >= ortayavurulancaenozmindeger Then
                             ortayavurulancaenozmindeger = zz.Days(j).Id
@@ -781,7 +781,7 @@ nxt:
             Next
             yy(k).Value = tmp_gelden_tekrar_yerinden_oacak
             yy(k).IsMarked = True
-            zz.Days(tmp_gelden_tekrar_yerinden_oacak).IsUsed = True
+            zz.Days(tmp_gelden_tekrar_yerinden_oacak).IsSelected = True
         Next
         ' al(r) starts True, so a slot with nothing to re-place counts as placed.
         al(0) = True
@@ -797,21 +797,21 @@ nxt:
                             ' Doubles go through ResolveCaseTwo and singles through
                             ' TryPlaceLesson; each success is logged with LogPlacement.
                             al(r) = ResolveCaseTwo(yz(sayax).Weeks(r).StartRow, yz(sayax).Weeks(r).StartColumn, yz(sayax).Weeks(r).Level, sonyer_)
-                            If al(r) Then LogPlacement(ScheduleData.LessonDays(yz(sayax).Weeks(r).StartRow).Name, ScheduleData.RoomGrids(ScheduleData.CellStyles(yz(sayax).Weeks(r).StartColumn).TeacherIndex).Name, ScheduleData.CellStyles(yz(sayax).Weeks(r).StartColumn).CourseName, 3, yz(sayax).Weeks(r).Span, yz(sayax).Weeks(r).Kind)
+                            If al(r) Then LogPlacement(ScheduleData.LessonDays(yz(sayax).Weeks(r).StartRow).Title, ScheduleData.RoomGrids(ScheduleData.CellStyles(yz(sayax).Weeks(r).StartColumn).Hours).Subject, ScheduleData.CellStyles(yz(sayax).Weeks(r).StartColumn).Room, 3, yz(sayax).Weeks(r).Span, yz(sayax).Weeks(r).Kind)
                             If cevapF = 6 Then ShowFixedWarning()
                         End If
                         If yz(sayax).Weeks(r).Kind = 1 Then
                             al(r) = TryPlaceLesson(yz(sayax).Weeks(r).StartColumn, yz(sayax).Weeks(r).StartRow, yz(sayax).Weeks(r).Level, sonyer_)
-                            If al(r) Then LogPlacement(ScheduleData.LessonDays(yz(sayax).Weeks(r).StartRow).Name, ScheduleData.RoomGrids(ScheduleData.CellStyles(yz(sayax).Weeks(r).StartColumn).TeacherIndex).Name, ScheduleData.CellStyles(yz(sayax).Weeks(r).StartColumn).CourseName, 3, yz(sayax).Weeks(r).Span, yz(sayax).Weeks(r).Kind)
+                            If al(r) Then LogPlacement(ScheduleData.LessonDays(yz(sayax).Weeks(r).StartRow).Title, ScheduleData.RoomGrids(ScheduleData.CellStyles(yz(sayax).Weeks(r).StartColumn).Hours).Subject, ScheduleData.CellStyles(yz(sayax).Weeks(r).StartColumn).Room, 3, yz(sayax).Weeks(r).Span, yz(sayax).Weeks(r).Kind)
                             If cevapG = 6 Then ShowFixedWarning()
                         End If
                         ' The first failed re-placement ends the call with False and clears this
-                        ' atom's InProgress and Tried.
+                        ' atom's IsOpen and Sunday.
                         If al(r) = False Then
                             successful = False
-                            ScheduleData.ClassRows(oakno_).InProgress = False
+                            ScheduleData.ClassRows(oakno_).IsOpen = False
                             For k = 0 To 49
-                                ScheduleData.ClassRows(oakno_).Tried(k) = False
+                                ScheduleData.ClassRows(oakno_).Sunday(k) = False
                             Next
 
                             GoTo çıkış
@@ -828,44 +828,44 @@ nxt:
                     If al(3) Then
                         successful = True
                         Counter9 = Counter9 - 1
-                        ScheduleData.ClassRows(oakno_).InProgress = False
+                        ScheduleData.ClassRows(oakno_).IsOpen = False
                         For k = 0 To 49
-                            ScheduleData.ClassRows(oakno_).Tried(k) = False
+                            ScheduleData.ClassRows(oakno_).Sunday(k) = False
                         Next
 
                     Else
                         successful = False
                         Counter15 = 0
-                        ScheduleData.ClassRows(oakno_).InProgress = False
+                        ScheduleData.ClassRows(oakno_).IsOpen = False
                         For k = 0 To 49
-                            ScheduleData.ClassRows(oakno_).Tried(k) = False
+                            ScheduleData.ClassRows(oakno_).Sunday(k) = False
                         Next
 
                     End If
                 Else
                     successful = False
                     Counter15 = 0
-                    ScheduleData.ClassRows(oakno_).InProgress = False
+                    ScheduleData.ClassRows(oakno_).IsOpen = False
                     For k = 0 To 49
-                        ScheduleData.ClassRows(oakno_).Tried(k) = False
+                        ScheduleData.ClassRows(oakno_).Sunday(k) = False
                     Next
 
                 End If
             Else
                 Counter15 = 0
                 successful = False
-                ScheduleData.ClassRows(oakno_).InProgress = False
+                ScheduleData.ClassRows(oakno_).IsOpen = False
                 For k = 0 To 49
-                    ScheduleData.ClassRows(oakno_).Tried(k) = False
+                    ScheduleData.ClassRows(oakno_).Sunday(k) = False
                 Next
 
             End If
         Else
             Counter15 = 0
             successful = False
-            ScheduleData.ClassRows(oakno_).InProgress = False
+            ScheduleData.ClassRows(oakno_).IsOpen = False
             For k = 0 To 49
-                ScheduleData.ClassRows(oakno_).Tried(k) = False
+                ScheduleData.ClassRows(oakno_).Sunday(k) = False
             Next
 
         End If

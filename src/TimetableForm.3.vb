@@ -41,9 +41,9 @@ Partial Friend Class TimetableForm
             For slot = 0 To 9
                 If ScheduleData.FindGroupIndex(slotIndex) * 8 + slot <> slotIndex Then
                     If used(slot) = False Then
-                        If ScheduleData.LessonDays(dayIndex).r(ScheduleData.FindGroupIndex(slotIndex) * 8 + slot) = True Then
-                            If ScheduleData.LessonDays(dayIndex).aa(ScheduleData.FindGroupIndex(slotIndex) * 8 + slot) < lowest Then
-                                lowest = ScheduleData.LessonDays(dayIndex).aa(ScheduleData.FindGroupIndex(slotIndex) * 8 + slot)
+                        If ScheduleData.LessonDays(dayIndex).Marks(ScheduleData.FindGroupIndex(slotIndex) * 8 + slot) = True Then
+                            If ScheduleData.LessonDays(dayIndex).Bytes(ScheduleData.FindGroupIndex(slotIndex) * 8 + slot) < lowest Then
+                                lowest = ScheduleData.LessonDays(dayIndex).Bytes(ScheduleData.FindGroupIndex(slotIndex) * 8 + slot)
                                 best = slot
                                 used(slot) = True
                             End If
@@ -52,7 +52,7 @@ Partial Friend Class TimetableForm
                 End If
             Next
             If lowest <> 9 Then
-                ScheduleData.LessonDays(dayIndex).aa(ScheduleData.FindGroupIndex(slotIndex) * 8 + best) = pass
+                ScheduleData.LessonDays(dayIndex).Bytes(ScheduleData.FindGroupIndex(slotIndex) * 8 + best) = pass
                 If pass > highest Then highest = pass
             End If
         Next pass
@@ -63,50 +63,50 @@ Partial Friend Class TimetableForm
         Dim slot As Short
         Dim index As Short
         Dim filled As Short
-        For index = 0 To ScheduleData.Plan.e - 1
-            If ScheduleData.CellStyles(index).o = True Then
+        For index = 0 To ScheduleData.Plan.PeriodCount - 1
+            If ScheduleData.CellStyles(index).Visible = True Then
                 filled = 0
-                For slot = 0 To ScheduleData.RoomInfo.d - 1
-                    If ScheduleData.CellStyles(index).m(slot) = True Then
+                For slot = 0 To ScheduleData.RoomInfo.Count - 1
+                    If ScheduleData.CellStyles(index).Locks(slot) = True Then
                         filled = filled + 1
                     End If
                 Next slot
-                If filled < ScheduleData.CellStyles(index).h Then
-                    MsgBox(prefix & "   " & ScheduleData.RoomGrids(ScheduleData.CellStyles(index).e).d & " altprogramında bir sorun var gibi görünüyor.")
+                If filled < ScheduleData.CellStyles(index).Column Then
+                    MsgBox(prefix & "   " & ScheduleData.RoomGrids(ScheduleData.CellStyles(index).Hours).Subject & " altprogramında bir sorun var gibi görünüyor.")
                 End If
             End If
         Next
     End Sub
 
     Public Sub AppState(ByVal slot As Integer, ByVal dayIndex As Integer, ByVal styleIndex As Integer, ByVal length As Integer, ByVal isFixed As Boolean, ByVal caption As String, ByVal assignment As String, ByVal groupNo As Integer)
-        ScheduleData.LessonDays(dayIndex).r(slot) = True
-        ScheduleData.LessonDays(dayIndex).u(slot) = -1
-        ScheduleData.LessonDays(dayIndex).bpw(slot) = isFixed
-        ScheduleData.LessonDays(dayIndex).x(slot) = length
-        ScheduleData.LessonDays(dayIndex).o(slot) = ScheduleData.CellStyles(styleIndex).e
-        ScheduleData.LessonDays(dayIndex).p(slot) = ScheduleData.CellStyles(styleIndex).g
-        ScheduleData.LessonDays(dayIndex).q(slot) = styleIndex
-        ScheduleData.LessonDays(dayIndex).k(slot) = ScheduleData.CellStyles(styleIndex).f
-        ScheduleData.LessonDays(dayIndex).m(slot) = ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).d
-        ScheduleData.LessonDays(dayIndex).n(slot) = ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).e
-        ScheduleData.LessonDays(dayIndex).y(slot) = "," & assignment
-        ScheduleData.LessonDays(dayIndex).aa(slot) = ComputeMinimalColor(dayIndex, slot)
-        ScheduleData.LessonDays(dayIndex).ab(slot) = groupNo
-        ScheduleData.LessonDays(dayIndex).l(slot) = ScheduleData.DayGroups(ScheduleData.CellStyles(styleIndex).g).e
-        ScheduleData.CellStyles(styleIndex).m(slot) = True
-        ScheduleData.CellStyles(styleIndex).k(slot) = ScheduleData.LessonDays(dayIndex).b
-        ScheduleData.CellStyles(styleIndex).i = ScheduleData.CellStyles(styleIndex).i + 1
-        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).m(slot) = True
-        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).p(slot) = dayIndex
-        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).i(slot) = ScheduleData.LessonDays(ScheduleData.CellStyles(styleIndex).k(slot)).c
-        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).k(slot) = ScheduleData.DayGroups(ScheduleData.CellStyles(styleIndex).g).d
-        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).l(slot) = ScheduleData.DayGroups(ScheduleData.CellStyles(styleIndex).g).e
-        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).i(slot) = ScheduleData.LessonDays(ScheduleData.CellStyles(styleIndex).k(slot)).c
-        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).j(slot) = ScheduleData.LessonDays(ScheduleData.CellStyles(styleIndex).k(slot)).d
+        ScheduleData.LessonDays(dayIndex).Marks(slot) = True
+        ScheduleData.LessonDays(dayIndex).Offsets(slot) = -1
+        ScheduleData.LessonDays(dayIndex).BlockStarts(slot) = isFixed
+        ScheduleData.LessonDays(dayIndex).Keys(slot) = length
+        ScheduleData.LessonDays(dayIndex).Hours(slot) = ScheduleData.CellStyles(styleIndex).Hours
+        ScheduleData.LessonDays(dayIndex).Counts(slot) = ScheduleData.CellStyles(styleIndex).Row
+        ScheduleData.LessonDays(dayIndex).Weights(slot) = styleIndex
+        ScheduleData.LessonDays(dayIndex).Names(slot) = ScheduleData.CellStyles(styleIndex).Room
+        ScheduleData.LessonDays(dayIndex).Labels(slot) = ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Subject
+        ScheduleData.LessonDays(dayIndex).Texts(slot) = ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Teacher
+        ScheduleData.LessonDays(dayIndex).Aliases(slot) = "," & assignment
+        ScheduleData.LessonDays(dayIndex).Bytes(slot) = ComputeMinimalColor(dayIndex, slot)
+        ScheduleData.LessonDays(dayIndex).Steps(slot) = groupNo
+        ScheduleData.LessonDays(dayIndex).Codes(slot) = ScheduleData.DayGroups(ScheduleData.CellStyles(styleIndex).Row).Teacher
+        ScheduleData.CellStyles(styleIndex).Locks(slot) = True
+        ScheduleData.CellStyles(styleIndex).Sizes(slot) = ScheduleData.LessonDays(dayIndex).Index
+        ScheduleData.CellStyles(styleIndex).Span = ScheduleData.CellStyles(styleIndex).Span + 1
+        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Marks(slot) = True
+        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Counts(slot) = dayIndex
+        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Names(slot) = ScheduleData.LessonDays(ScheduleData.CellStyles(styleIndex).Sizes(slot)).Title
+        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Labels(slot) = ScheduleData.DayGroups(ScheduleData.CellStyles(styleIndex).Row).Subject
+        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Texts(slot) = ScheduleData.DayGroups(ScheduleData.CellStyles(styleIndex).Row).Teacher
+        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Names(slot) = ScheduleData.LessonDays(ScheduleData.CellStyles(styleIndex).Sizes(slot)).Title
+        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Codes(slot) = ScheduleData.LessonDays(ScheduleData.CellStyles(styleIndex).Sizes(slot)).Subject
         If OverrideCheckBox.CheckState = CheckState.Checked Then ScheduleData.RenderGrid(2, "şubeye_ve_öğretmene_atama_yap")
         If ScheduleData.IsEditing = True Then
-            DetectAndReportConflicts(assignment, ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).e).d, ScheduleData.CellStyles(styleIndex).f)
-            ValidateLessonCounts(assignment, dayIndex, ScheduleData.CellStyles(styleIndex).h, styleIndex, slot)
+            DetectAndReportConflicts(assignment, ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Subject, ScheduleData.CellStyles(styleIndex).Room)
+            ValidateLessonCounts(assignment, dayIndex, ScheduleData.CellStyles(styleIndex).Column, styleIndex, slot)
             If HasPendingRestrictions(assignment) = True Then
                 If OverrideCheckBox.CheckState = CheckState.Checked Then ScheduleData.RenderGrid(2, "şubeye_ve_öğretmene_atama_yap")
             End If
@@ -125,119 +125,119 @@ Partial Friend Class TimetableForm
             ScheduleGrid.set_TextMatrix(0, 0, "      ALNENOR")
             ScheduleGrid.MergeCells = MSFlexGridLib.MergeCellsSettings.flexMergeFree
             For dayNo As Integer = 0 To 4
-                For hour As Integer = 0 To ScheduleData.Plan.ab - 1
-                    ScheduleGrid.set_TextMatrix(dayNo * ScheduleData.Plan.ab + hour + 1, 1, CStr(hour + 1) & ". Saat")
+                For hour As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
+                    ScheduleGrid.set_TextMatrix(dayNo * ScheduleData.Plan.MaxLoad + hour + 1, 1, CStr(hour + 1) & ". Saat")
                     ScheduleGrid.set_MergeRow(hour + 1, True)
-                    ScheduleGrid.set_TextMatrix(dayNo * ScheduleData.Plan.ab + hour + 1, 0, ScheduleData.RoomInfo.b(dayNo))
+                    ScheduleGrid.set_TextMatrix(dayNo * ScheduleData.Plan.MaxLoad + hour + 1, 0, ScheduleData.RoomInfo.Names(dayNo))
                 Next
             Next
         End If
-        For dayIdx As Integer = 0 To ScheduleData.Plan.d - 1
-            For slotIdx As Short = 0 To ScheduleData.RoomInfo.d - 1
-                If ScheduleData.LessonDays(dayIdx).s(slotIdx) = False Then
-                    ScheduleData.LessonDays(dayIdx).ab(slotIdx) = -1
+        For dayIdx As Integer = 0 To ScheduleData.Plan.DayCount - 1
+            For slotIdx As Short = 0 To ScheduleData.RoomInfo.Count - 1
+                If ScheduleData.LessonDays(dayIdx).Locks(slotIdx) = False Then
+                    ScheduleData.LessonDays(dayIdx).Steps(slotIdx) = -1
                     ResetSlot(slotIdx, dayIdx, 0, " + sıfırla_asdf", False)
-                    ScheduleData.LessonDays(dayIdx).x(slotIdx) = 0
-                    ScheduleData.LessonDays(dayIdx).r(slotIdx) = False
-                    ScheduleData.LessonDays(dayIdx).o(slotIdx) = -1
-                    ScheduleData.LessonDays(dayIdx).p(slotIdx) = -1
-                    ScheduleData.LessonDays(dayIdx).q(slotIdx) = -1
-                    ScheduleData.LessonDays(dayIdx).k(slotIdx) = ""
-                    ScheduleData.LessonDays(dayIdx).l(slotIdx) = ""
-                    ScheduleData.LessonDays(dayIdx).m(slotIdx) = ""
-                    ScheduleData.LessonDays(dayIdx).n(slotIdx) = ""
-                    ScheduleData.LessonDays(dayIdx).s(slotIdx) = False
+                    ScheduleData.LessonDays(dayIdx).Keys(slotIdx) = 0
+                    ScheduleData.LessonDays(dayIdx).Marks(slotIdx) = False
+                    ScheduleData.LessonDays(dayIdx).Hours(slotIdx) = -1
+                    ScheduleData.LessonDays(dayIdx).Counts(slotIdx) = -1
+                    ScheduleData.LessonDays(dayIdx).Weights(slotIdx) = -1
+                    ScheduleData.LessonDays(dayIdx).Names(slotIdx) = ""
+                    ScheduleData.LessonDays(dayIdx).Codes(slotIdx) = ""
+                    ScheduleData.LessonDays(dayIdx).Labels(slotIdx) = ""
+                    ScheduleData.LessonDays(dayIdx).Texts(slotIdx) = ""
+                    ScheduleData.LessonDays(dayIdx).Locks(slotIdx) = False
                 Else
                     If resetFixed = True Then
                         ResetSlot(slotIdx, dayIdx, 0, " + sıfırla_ghjk", False)
-                        ScheduleData.LessonDays(dayIdx).x(slotIdx) = 0
-                        ScheduleData.LessonDays(dayIdx).r(slotIdx) = False
-                        ScheduleData.LessonDays(dayIdx).o(slotIdx) = -1
-                        ScheduleData.LessonDays(dayIdx).p(slotIdx) = -1
-                        ScheduleData.LessonDays(dayIdx).q(slotIdx) = -1
-                        ScheduleData.LessonDays(dayIdx).k(slotIdx) = ""
-                        ScheduleData.LessonDays(dayIdx).l(slotIdx) = ""
-                        ScheduleData.LessonDays(dayIdx).m(slotIdx) = ""
-                        ScheduleData.LessonDays(dayIdx).n(slotIdx) = ""
-                        ScheduleData.LessonDays(dayIdx).s(slotIdx) = False
+                        ScheduleData.LessonDays(dayIdx).Keys(slotIdx) = 0
+                        ScheduleData.LessonDays(dayIdx).Marks(slotIdx) = False
+                        ScheduleData.LessonDays(dayIdx).Hours(slotIdx) = -1
+                        ScheduleData.LessonDays(dayIdx).Counts(slotIdx) = -1
+                        ScheduleData.LessonDays(dayIdx).Weights(slotIdx) = -1
+                        ScheduleData.LessonDays(dayIdx).Names(slotIdx) = ""
+                        ScheduleData.LessonDays(dayIdx).Codes(slotIdx) = ""
+                        ScheduleData.LessonDays(dayIdx).Labels(slotIdx) = ""
+                        ScheduleData.LessonDays(dayIdx).Texts(slotIdx) = ""
+                        ScheduleData.LessonDays(dayIdx).Locks(slotIdx) = False
                     End If
                 End If
             Next
         Next
         If resetFixed = True Then
-            For itemIdx As Integer = 0 To ScheduleData.Plan.e - 1
-                For slotIdx As Short = 0 To ScheduleData.RoomInfo.d - 1
-                    ScheduleData.CellStyles(itemIdx).k(slotIdx) = -1
-                    ScheduleData.CellStyles(itemIdx).m(slotIdx) = False
-                    ScheduleData.CellStyles(itemIdx).l(slotIdx) = False
+            For itemIdx As Integer = 0 To ScheduleData.Plan.PeriodCount - 1
+                For slotIdx As Short = 0 To ScheduleData.RoomInfo.Count - 1
+                    ScheduleData.CellStyles(itemIdx).Sizes(slotIdx) = -1
+                    ScheduleData.CellStyles(itemIdx).Locks(slotIdx) = False
+                    ScheduleData.CellStyles(itemIdx).Marks(slotIdx) = False
                 Next
-                ScheduleData.CellStyles(itemIdx).i = 0
-                ScheduleData.CellStyles(itemIdx).j = 0
-                ScheduleData.CellStyles(itemIdx).o = False
+                ScheduleData.CellStyles(itemIdx).Span = 0
+                ScheduleData.CellStyles(itemIdx).Kind = 0
+                ScheduleData.CellStyles(itemIdx).Visible = False
             Next
         Else
-            For itemIdx As Integer = 0 To ScheduleData.Plan.e - 1
-                For slotIdx As Short = 0 To ScheduleData.RoomInfo.d - 1
-                    If ScheduleData.CellStyles(itemIdx).l(slotIdx) = True Then
-                        ScheduleData.CellStyles(itemIdx).k(slotIdx) = -1
+            For itemIdx As Integer = 0 To ScheduleData.Plan.PeriodCount - 1
+                For slotIdx As Short = 0 To ScheduleData.RoomInfo.Count - 1
+                    If ScheduleData.CellStyles(itemIdx).Marks(slotIdx) = True Then
+                        ScheduleData.CellStyles(itemIdx).Sizes(slotIdx) = -1
                     Else
-                        ScheduleData.CellStyles(itemIdx).k(slotIdx) = -1
-                        ScheduleData.CellStyles(itemIdx).m(slotIdx) = False
-                        ScheduleData.CellStyles(itemIdx).l(slotIdx) = False
+                        ScheduleData.CellStyles(itemIdx).Sizes(slotIdx) = -1
+                        ScheduleData.CellStyles(itemIdx).Locks(slotIdx) = False
+                        ScheduleData.CellStyles(itemIdx).Marks(slotIdx) = False
                     End If
                 Next
-                ScheduleData.CellStyles(itemIdx).o = False
-                ScheduleData.CellStyles(itemIdx).i = ScheduleData.CellStyles(itemIdx).j
+                ScheduleData.CellStyles(itemIdx).Visible = False
+                ScheduleData.CellStyles(itemIdx).Span = ScheduleData.CellStyles(itemIdx).Kind
             Next
         End If
         If resetFixed = True Then
-            For itemIdx As Integer = 0 To ScheduleData.Plan.f - 1
-                For slotIdx As Short = 0 To ScheduleData.RoomInfo.d - 1
-                    ScheduleData.RoomGrids(itemIdx).i(slotIdx) = ""
-                    ScheduleData.RoomGrids(itemIdx).j(slotIdx) = ""
-                    ScheduleData.RoomGrids(itemIdx).k(slotIdx) = ""
-                    ScheduleData.RoomGrids(itemIdx).l(slotIdx) = ""
-                    ScheduleData.RoomGrids(itemIdx).m(slotIdx) = False
-                    ScheduleData.RoomGrids(itemIdx).p(slotIdx) = -1
-                    ScheduleData.RoomGrids(itemIdx).o(slotIdx) = False
+            For itemIdx As Integer = 0 To ScheduleData.Plan.StartPeriod - 1
+                For slotIdx As Short = 0 To ScheduleData.RoomInfo.Count - 1
+                    ScheduleData.RoomGrids(itemIdx).Names(slotIdx) = ""
+                    ScheduleData.RoomGrids(itemIdx).Codes(slotIdx) = ""
+                    ScheduleData.RoomGrids(itemIdx).Labels(slotIdx) = ""
+                    ScheduleData.RoomGrids(itemIdx).Texts(slotIdx) = ""
+                    ScheduleData.RoomGrids(itemIdx).Marks(slotIdx) = False
+                    ScheduleData.RoomGrids(itemIdx).Counts(slotIdx) = -1
+                    ScheduleData.RoomGrids(itemIdx).Selected(slotIdx) = False
                 Next
             Next
         Else
-            For itemIdx As Integer = 0 To ScheduleData.Plan.f - 1
-                For slotIdx As Short = 0 To ScheduleData.RoomInfo.d - 1
-                    If ScheduleData.RoomGrids(itemIdx).o(slotIdx) = False Then
-                        ScheduleData.RoomGrids(itemIdx).i(slotIdx) = ""
-                        ScheduleData.RoomGrids(itemIdx).j(slotIdx) = ""
-                        ScheduleData.RoomGrids(itemIdx).k(slotIdx) = ""
-                        ScheduleData.RoomGrids(itemIdx).l(slotIdx) = ""
-                        ScheduleData.RoomGrids(itemIdx).m(slotIdx) = False
-                        ScheduleData.RoomGrids(itemIdx).p(slotIdx) = -1
-                        ScheduleData.RoomGrids(itemIdx).o(slotIdx) = False
+            For itemIdx As Integer = 0 To ScheduleData.Plan.StartPeriod - 1
+                For slotIdx As Short = 0 To ScheduleData.RoomInfo.Count - 1
+                    If ScheduleData.RoomGrids(itemIdx).Selected(slotIdx) = False Then
+                        ScheduleData.RoomGrids(itemIdx).Names(slotIdx) = ""
+                        ScheduleData.RoomGrids(itemIdx).Codes(slotIdx) = ""
+                        ScheduleData.RoomGrids(itemIdx).Labels(slotIdx) = ""
+                        ScheduleData.RoomGrids(itemIdx).Texts(slotIdx) = ""
+                        ScheduleData.RoomGrids(itemIdx).Marks(slotIdx) = False
+                        ScheduleData.RoomGrids(itemIdx).Counts(slotIdx) = -1
+                        ScheduleData.RoomGrids(itemIdx).Selected(slotIdx) = False
                     End If
                 Next
             Next
         End If
-        For buttonIdx As Integer = 0 To ScheduleData.RoomInfo.d - 1
+        For buttonIdx As Integer = 0 To ScheduleData.RoomInfo.Count - 1
             SlotButtons(buttonIdx + 1).Text = ""
             ButtonGroup(buttonIdx + 1).Text = ""
         Next
         mode = 2
-        For dayIdx As Integer = 0 To ScheduleData.Plan.d - 1
+        For dayIdx As Integer = 0 To ScheduleData.Plan.DayCount - 1
             slot = 0
             Do
                 If mode = 2 Then
-                    If ScheduleData.LessonDays(dayIdx).s(slot) = True Then
-                        Instance.ScheduleGrid.set_TextMatrix(slot + 1, dayIdx + 2, ScheduleData.LessonDays(dayIdx).n(slot))
+                    If ScheduleData.LessonDays(dayIdx).Locks(slot) = True Then
+                        Instance.ScheduleGrid.set_TextMatrix(slot + 1, dayIdx + 2, ScheduleData.LessonDays(dayIdx).Texts(slot))
                     End If
                 End If
                 If mode = 1 Then
-                    If ScheduleData.LessonDays(dayIdx).s(slot) = True Then
-                        Instance.ScheduleGrid.set_TextMatrix(slot + 1, dayIdx + 2, ScheduleData.LessonDays(dayIdx).k(slot))
+                    If ScheduleData.LessonDays(dayIdx).Locks(slot) = True Then
+                        Instance.ScheduleGrid.set_TextMatrix(slot + 1, dayIdx + 2, ScheduleData.LessonDays(dayIdx).Names(slot))
                     End If
                 End If
                 If mode = 3 Then
-                    If ScheduleData.LessonDays(dayIdx).s(slot) = True Then
-                        Instance.ScheduleGrid.set_TextMatrix(slot + 1, dayIdx + 2, CStr(ScheduleData.LessonDays(dayIdx).r(slot)))
+                    If ScheduleData.LessonDays(dayIdx).Locks(slot) = True Then
+                        Instance.ScheduleGrid.set_TextMatrix(slot + 1, dayIdx + 2, CStr(ScheduleData.LessonDays(dayIdx).Marks(slot)))
                     End If
                 End If
                 slot = slot + 1
@@ -261,96 +261,96 @@ Partial Friend Class TimetableForm
         Next
 
         If ScheduleData.IsPrinting Then
-            For index = 0 To ScheduleData.Plan.d - 1
-                For slot = 0 To ScheduleData.RoomInfo.d - 1
-                    If ScheduleData.LessonDays(index).r(slot) = True Then
-                        ScheduleData.LessonDays(index).y(slot) = ",Atama Yok"
-                        ScheduleData.LessonDays(index).z(slot) = ",Iptal Yok"
-                        ScheduleData.LessonDays(index).aa(slot) = 0
-                        ScheduleData.LessonDays(index).bpw(slot) = False
-                        ScheduleData.LessonDays(index).x(slot) = 0
+            For index = 0 To ScheduleData.Plan.DayCount - 1
+                For slot = 0 To ScheduleData.RoomInfo.Count - 1
+                    If ScheduleData.LessonDays(index).Marks(slot) = True Then
+                        ScheduleData.LessonDays(index).Aliases(slot) = ",Atama Yok"
+                        ScheduleData.LessonDays(index).Tags(slot) = ",Iptal Yok"
+                        ScheduleData.LessonDays(index).Bytes(slot) = 0
+                        ScheduleData.LessonDays(index).BlockStarts(slot) = False
+                        ScheduleData.LessonDays(index).Keys(slot) = 0
                     Else
-                        ScheduleData.LessonDays(index).y(slot) = ",Atama Yok"
-                        ScheduleData.LessonDays(index).z(slot) = ",Iptal Yok"
-                        ScheduleData.LessonDays(index).aa(slot) = 0
-                        ScheduleData.LessonDays(index).r(slot) = False
-                        ScheduleData.LessonDays(index).bpw(slot) = False
-                        ScheduleData.LessonDays(index).q(slot) = -1
-                        ScheduleData.LessonDays(index).x(slot) = 0
-                        ScheduleData.LessonDays(index).m(slot) = ""
-                        ScheduleData.LessonDays(index).k(slot) = ""
-                        ScheduleData.LessonDays(index).o(slot) = -1
-                        ScheduleData.LessonDays(index).p(slot) = -1
+                        ScheduleData.LessonDays(index).Aliases(slot) = ",Atama Yok"
+                        ScheduleData.LessonDays(index).Tags(slot) = ",Iptal Yok"
+                        ScheduleData.LessonDays(index).Bytes(slot) = 0
+                        ScheduleData.LessonDays(index).Marks(slot) = False
+                        ScheduleData.LessonDays(index).BlockStarts(slot) = False
+                        ScheduleData.LessonDays(index).Weights(slot) = -1
+                        ScheduleData.LessonDays(index).Keys(slot) = 0
+                        ScheduleData.LessonDays(index).Labels(slot) = ""
+                        ScheduleData.LessonDays(index).Names(slot) = ""
+                        ScheduleData.LessonDays(index).Hours(slot) = -1
+                        ScheduleData.LessonDays(index).Counts(slot) = -1
                     End If
-                    If ScheduleData.LessonDays(index).r(slot) = False Then
+                    If ScheduleData.LessonDays(index).Marks(slot) = False Then
                         ResetSlot(slot, index, -1, "ilk_sıfırla_kjazp", False)
                     End If
                 Next slot
             Next index
         Else
-            For index = 0 To ScheduleData.Plan.d - 1
-                For slot = 0 To ScheduleData.RoomInfo.d - 1
-                    If ScheduleData.LessonDays(index).s(slot) = True Then
-                        ScheduleData.LessonDays(index).y(slot) = ",Atama Yok"
-                        ScheduleData.LessonDays(index).z(slot) = ",Iptal Yok"
-                        ScheduleData.LessonDays(index).aa(slot) = 0
-                        ScheduleData.LessonDays(index).bpw(slot) = False
-                        ScheduleData.LessonDays(index).x(slot) = 0
-                        ScheduleData.LessonDays(index).o(slot) = -1
-                        ScheduleData.LessonDays(index).p(slot) = -1
-                        ScheduleData.LessonDays(index).x(slot) = 0
+            For index = 0 To ScheduleData.Plan.DayCount - 1
+                For slot = 0 To ScheduleData.RoomInfo.Count - 1
+                    If ScheduleData.LessonDays(index).Locks(slot) = True Then
+                        ScheduleData.LessonDays(index).Aliases(slot) = ",Atama Yok"
+                        ScheduleData.LessonDays(index).Tags(slot) = ",Iptal Yok"
+                        ScheduleData.LessonDays(index).Bytes(slot) = 0
+                        ScheduleData.LessonDays(index).BlockStarts(slot) = False
+                        ScheduleData.LessonDays(index).Keys(slot) = 0
+                        ScheduleData.LessonDays(index).Hours(slot) = -1
+                        ScheduleData.LessonDays(index).Counts(slot) = -1
+                        ScheduleData.LessonDays(index).Keys(slot) = 0
                     Else
-                        ScheduleData.LessonDays(index).y(slot) = ",Atama Yok"
-                        ScheduleData.LessonDays(index).z(slot) = ",Iptal Yok"
-                        ScheduleData.LessonDays(index).aa(slot) = 0
-                        ScheduleData.LessonDays(index).r(slot) = False
-                        ScheduleData.LessonDays(index).bpw(slot) = False
-                        ScheduleData.LessonDays(index).q(slot) = -1
-                        ScheduleData.LessonDays(index).x(slot) = 0
-                        ScheduleData.LessonDays(index).m(slot) = ""
-                        ScheduleData.LessonDays(index).k(slot) = ""
-                        ScheduleData.LessonDays(index).o(slot) = -1
-                        ScheduleData.LessonDays(index).p(slot) = -1
-                        ScheduleData.LessonDays(index).y(slot) = ",Atama Yok"
-                        ScheduleData.LessonDays(index).z(slot) = ",Iptal Yok"
-                        ScheduleData.LessonDays(index).r(slot) = False
-                        ScheduleData.LessonDays(index).x(slot) = 0
-                        ScheduleData.LessonDays(index).s(slot) = False
+                        ScheduleData.LessonDays(index).Aliases(slot) = ",Atama Yok"
+                        ScheduleData.LessonDays(index).Tags(slot) = ",Iptal Yok"
+                        ScheduleData.LessonDays(index).Bytes(slot) = 0
+                        ScheduleData.LessonDays(index).Marks(slot) = False
+                        ScheduleData.LessonDays(index).BlockStarts(slot) = False
+                        ScheduleData.LessonDays(index).Weights(slot) = -1
+                        ScheduleData.LessonDays(index).Keys(slot) = 0
+                        ScheduleData.LessonDays(index).Labels(slot) = ""
+                        ScheduleData.LessonDays(index).Names(slot) = ""
+                        ScheduleData.LessonDays(index).Hours(slot) = -1
+                        ScheduleData.LessonDays(index).Counts(slot) = -1
+                        ScheduleData.LessonDays(index).Aliases(slot) = ",Atama Yok"
+                        ScheduleData.LessonDays(index).Tags(slot) = ",Iptal Yok"
+                        ScheduleData.LessonDays(index).Marks(slot) = False
+                        ScheduleData.LessonDays(index).Keys(slot) = 0
+                        ScheduleData.LessonDays(index).Locks(slot) = False
                         ResetSlot(slot, index, -1, "ilk_sıfırla_hhggaq", False)
                     End If
                 Next slot
             Next index
         End If
 
-        For index = 0 To ScheduleData.Plan.e - 1
-            ScheduleData.CellStyles(index).o = False
-            ScheduleData.CellStyles(index).i = 0
+        For index = 0 To ScheduleData.Plan.PeriodCount - 1
+            ScheduleData.CellStyles(index).Visible = False
+            ScheduleData.CellStyles(index).Span = 0
         Next index
 
         If ScheduleData.IsPrinting Then
-            For index = 0 To ScheduleData.Plan.f - 1
-                For slot = 0 To ScheduleData.RoomInfo.d - 1
-                    If ScheduleData.RoomGrids(index).m(slot) = False Then
-                        ScheduleData.RoomGrids(index).i(slot) = ""
-                        ScheduleData.RoomGrids(index).m(slot) = False
-                        ScheduleData.RoomGrids(index).p(slot) = -1
-                        ScheduleData.RoomGrids(index).o(slot) = False
+            For index = 0 To ScheduleData.Plan.StartPeriod - 1
+                For slot = 0 To ScheduleData.RoomInfo.Count - 1
+                    If ScheduleData.RoomGrids(index).Marks(slot) = False Then
+                        ScheduleData.RoomGrids(index).Names(slot) = ""
+                        ScheduleData.RoomGrids(index).Marks(slot) = False
+                        ScheduleData.RoomGrids(index).Counts(slot) = -1
+                        ScheduleData.RoomGrids(index).Selected(slot) = False
                     End If
                 Next slot
             Next index
         Else
-            For index = 0 To ScheduleData.Plan.f - 1
-                For slot = 0 To ScheduleData.RoomInfo.d - 1
-                    If ScheduleData.RoomGrids(index).o(slot) = True Then
-                        ScheduleData.RoomGrids(index).p(slot) = -1
+            For index = 0 To ScheduleData.Plan.StartPeriod - 1
+                For slot = 0 To ScheduleData.RoomInfo.Count - 1
+                    If ScheduleData.RoomGrids(index).Selected(slot) = True Then
+                        ScheduleData.RoomGrids(index).Counts(slot) = -1
                     Else
-                        ScheduleData.RoomGrids(index).i(slot) = ""
-                        ScheduleData.RoomGrids(index).j(slot) = ""
-                        ScheduleData.RoomGrids(index).k(slot) = ""
-                        ScheduleData.RoomGrids(index).l(slot) = ""
-                        ScheduleData.RoomGrids(index).m(slot) = False
-                        ScheduleData.RoomGrids(index).p(slot) = -1
-                        ScheduleData.RoomGrids(index).o(slot) = False
+                        ScheduleData.RoomGrids(index).Names(slot) = ""
+                        ScheduleData.RoomGrids(index).Codes(slot) = ""
+                        ScheduleData.RoomGrids(index).Labels(slot) = ""
+                        ScheduleData.RoomGrids(index).Texts(slot) = ""
+                        ScheduleData.RoomGrids(index).Marks(slot) = False
+                        ScheduleData.RoomGrids(index).Counts(slot) = -1
+                        ScheduleData.RoomGrids(index).Selected(slot) = False
                     End If
                 Next slot
             Next index
@@ -376,33 +376,33 @@ Partial Friend Class TimetableForm
 
         counter = 0
 
-        For i As Integer = 0 To ScheduleData.RoomInfo.d - 1
+        For i As Integer = 0 To ScheduleData.RoomInfo.Count - 1
             ButtonGroup(i + 1).Text = ""
         Next
 
         teacherIndex = TeacherComboBox.SelectedIndex
 
-        For sst As Integer = 0 To ScheduleData.RoomInfo.d - 1
+        For sst As Integer = 0 To ScheduleData.RoomInfo.Count - 1
 
-            If ScheduleData.RoomGrids(teacherIndex).m(sst) = True Then
+            If ScheduleData.RoomGrids(teacherIndex).Marks(sst) = True Then
 
                 counter = counter + 1
 
                 If OptionCheckBox1.Checked = True And OptionCheckBox2.Checked = True Then
-                    ButtonGroup(sst + 1).Text = ScheduleData.RoomGrids(teacherIndex).i(sst) & vbCrLf & ScheduleData.RoomGrids(teacherIndex).k(sst)
+                    ButtonGroup(sst + 1).Text = ScheduleData.RoomGrids(teacherIndex).Names(sst) & vbCrLf & ScheduleData.RoomGrids(teacherIndex).Labels(sst)
                 End If
 
                 If OptionCheckBox1.Checked = True And OptionCheckBox2.Checked = False Then
-                    ButtonGroup(sst + 1).Text = ScheduleData.RoomGrids(teacherIndex).k(sst)
+                    ButtonGroup(sst + 1).Text = ScheduleData.RoomGrids(teacherIndex).Labels(sst)
                 End If
 
                 If OptionCheckBox1.Checked = False And OptionCheckBox2.Checked = True Then
-                    ButtonGroup(sst + 1).Text = ScheduleData.RoomGrids(teacherIndex).i(sst)
+                    ButtonGroup(sst + 1).Text = ScheduleData.RoomGrids(teacherIndex).Names(sst)
                 End If
 
             End If
 
-            If ScheduleData.RoomGrids(teacherIndex).n(sst) = True Then
+            If ScheduleData.RoomGrids(teacherIndex).Flags(sst) = True Then
                 ButtonGroup(sst + 1).BackColor = ColorTranslator.FromOle(QBColor(14))
             Else
                 ButtonGroup(sst + 1).BackColor = ColorTranslator.FromOle(QBColor(1))
@@ -425,22 +425,22 @@ Partial Friend Class TimetableForm
     Private Sub OnSectionSelected(eventSender As Object, eventArgs As EventArgs) Handles BranchComboBox2.SelectedIndexChanged
         Dim hour As Int16
 
-        For hour = 0 To ScheduleData.RoomInfo.d - 1
+        For hour = 0 To ScheduleData.RoomInfo.Count - 1
 
             SlotButtons(hour + 1).Text = ""
 
-            If ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).r(hour) = True Then
+            If ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Marks(hour) = True Then
                 If OptionCheckBox4.Checked = True And OptionCheckBox3.Checked = True Then
-                    SlotButtons(hour + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).k(hour) & vbCrLf & ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).m(hour)
+                    SlotButtons(hour + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Names(hour) & vbCrLf & ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Labels(hour)
                 End If
                 If OptionCheckBox4.Checked = True And OptionCheckBox3.Checked = False Then
-                    SlotButtons(hour + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).k(hour)
+                    SlotButtons(hour + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Names(hour)
                 End If
                 If OptionCheckBox4.Checked = False And OptionCheckBox3.Checked = True Then
-                    SlotButtons(hour + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).m(hour)
+                    SlotButtons(hour + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Labels(hour)
                 End If
             End If
-            If ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).w(hour) = True Then
+            If ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Active(hour) = True Then
                 SlotButtons(hour + 1).BackColor = ColorTranslator.FromOle(QBColor(14))
             Else
                 SlotButtons(hour + 1).BackColor = ColorTranslator.FromOle(QBColor(1))
@@ -460,11 +460,11 @@ Partial Friend Class TimetableForm
 
         For hour As Short = 0 To totalHours - usedHours
 
-            If hour > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).h Then
+            If hour > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).Capacity Then
                 Exit For
             End If
 
-            If hour + lessonCount > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).h Then
+            If hour + lessonCount > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).Capacity Then
                 Exit For
             End If
 
@@ -487,11 +487,11 @@ Partial Friend Class TimetableForm
 
         For hour As Short = 0 To totalHours - usedHours
 
-            If hour > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).h Then
+            If hour > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).Capacity Then
                 Exit For
             End If
 
-            If hour + lessonCount > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).h Then
+            If hour + lessonCount > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).Capacity Then
                 Exit For
             End If
 
@@ -510,16 +510,16 @@ Partial Friend Class TimetableForm
 
         ComboBox2.Items.Clear()
 
-        For styleIdx As Integer = 0 To ScheduleData.Plan.e - 1
-            If ScheduleData.CellStyles(styleIdx).f = CourseComboBox.SelectedItem Then
-                usedHours = usedHours + ScheduleData.CellStyles(styleIdx).h
+        For styleIdx As Integer = 0 To ScheduleData.Plan.PeriodCount - 1
+            If ScheduleData.CellStyles(styleIdx).Room = CourseComboBox.SelectedItem Then
+                usedHours = usedHours + ScheduleData.CellStyles(styleIdx).Column
             End If
         Next
 
-        For groupIdx As Integer = 0 To ScheduleData.Plan.g - 1
-            For dayIdx As Int16 = 0 To ScheduleData.Plan.d - 1
-                If ScheduleData.DayGroups(groupIdx).d = CourseComboBox.SelectedItem Then
-                    availableHours = availableHours + ScheduleData.DayGroups(groupIdx).f(CByte(ScheduleData.LessonDays(dayIdx).e - ScheduleData.Plan.r))
+        For groupIdx As Integer = 0 To ScheduleData.Plan.Mode - 1
+            For dayIdx As Int16 = 0 To ScheduleData.Plan.DayCount - 1
+                If ScheduleData.DayGroups(groupIdx).Subject = CourseComboBox.SelectedItem Then
+                    availableHours = availableHours + ScheduleData.DayGroups(groupIdx).Starts(CByte(ScheduleData.LessonDays(dayIdx).Kind - ScheduleData.Plan.Version))
                 End If
             Next
         Next
@@ -529,11 +529,11 @@ Partial Friend Class TimetableForm
 
         For hour As Integer = 0 To availableHours - usedHours
 
-            If hour > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).h Then
+            If hour > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).Capacity Then
                 Exit For
             End If
 
-            If hour + lessonCount > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).h Then
+            If hour + lessonCount > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).Capacity Then
                 Exit For
             End If
 
@@ -552,16 +552,16 @@ Partial Friend Class TimetableForm
         Dim availableHours As Int32
         Dim usedHours As Int32
 
-        For styleIdx As Integer = 0 To ScheduleData.Plan.e - 1
-            If ScheduleData.CellStyles(styleIdx).f = CourseComboBox.SelectedItem Then
-                usedHours = usedHours + ScheduleData.CellStyles(styleIdx).h
+        For styleIdx As Integer = 0 To ScheduleData.Plan.PeriodCount - 1
+            If ScheduleData.CellStyles(styleIdx).Room = CourseComboBox.SelectedItem Then
+                usedHours = usedHours + ScheduleData.CellStyles(styleIdx).Column
             End If
         Next
 
-        For groupIdx As Integer = 0 To ScheduleData.Plan.g - 1
-            For dayIdx As Int16 = 0 To ScheduleData.Plan.d - 1
-                If ScheduleData.DayGroups(groupIdx).d = CourseComboBox.SelectedItem Then
-                    availableHours = availableHours + ScheduleData.DayGroups(groupIdx).f(CByte(ScheduleData.LessonDays(dayIdx).e - ScheduleData.Plan.r))
+        For groupIdx As Integer = 0 To ScheduleData.Plan.Mode - 1
+            For dayIdx As Int16 = 0 To ScheduleData.Plan.DayCount - 1
+                If ScheduleData.DayGroups(groupIdx).Subject = CourseComboBox.SelectedItem Then
+                    availableHours = availableHours + ScheduleData.DayGroups(groupIdx).Starts(CByte(ScheduleData.LessonDays(dayIdx).Kind - ScheduleData.Plan.Version))
                 End If
             Next
         Next
@@ -571,11 +571,11 @@ Partial Friend Class TimetableForm
 
         For hour As Integer = 0 To availableHours - usedHours
 
-            If hour > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).h Then
+            If hour > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).Capacity Then
                 Exit For
             End If
 
-            If hour + selectedLessonCount > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).h Then
+            If hour + selectedLessonCount > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).Capacity Then
                 Exit For
             End If
 

@@ -7,29 +7,29 @@ Partial Friend Class TimetableForm
         Dim i As Integer
         Dim k As Integer
         k = BranchListView.SelectedItems(0).Index
-        BranchCodeBox.Text = (ScheduleData.LessonDays(k).Code)
-        BranchNameBox.Text = (ScheduleData.LessonDays(k).Name)
-        SelectMatchingItem(BranchComboBox, ScheduleData.LessonDays(k).Grade & ". Sınıf")
-        SelectMatchingItem(AreaBox, ScheduleData.LessonDays(k).Area)
+        BranchCodeBox.Text = (ScheduleData.LessonDays(k).Title)
+        BranchNameBox.Text = (ScheduleData.LessonDays(k).Subject)
+        SelectMatchingItem(BranchComboBox, ScheduleData.LessonDays(k).Kind & ". Sınıf")
+        SelectMatchingItem(AreaBox, ScheduleData.LessonDays(k).Remark)
         AssignmentListView.Items.Clear()
         Dim ax As String
         Dim say = 0
-        For i = 0 To ScheduleData.Plan.ClassCount - 1
+        For i = 0 To ScheduleData.Plan.Mode - 1
             ' The Hours column for a course is its grade minus the plan's first grade. Only
             ' classes with at least one hour for this course are listed.
-            If (ScheduleData.DayGroups(i).Hours(ScheduleData.LessonDays(k).Grade - ScheduleData.Plan.FirstGrade)) > 0 Then
+            If (ScheduleData.DayGroups(i).Starts(ScheduleData.LessonDays(k).Kind - ScheduleData.Plan.Version)) > 0 Then
                 ' The row index comes from say rather than i, so skipped classes leave no gaps in
                 ' the list.
                 AssignmentListView.Items.Add(say + 1)
-                AssignmentListView.Items(say).SubItems.Add(ScheduleData.LessonDays(k).Code)
-                AssignmentListView.Items(say).SubItems.Add(ScheduleData.DayGroups(i).Name)
-                AssignmentListView.Items(say).SubItems.Add(ScheduleData.DayGroups(i).Hours(ScheduleData.LessonDays(k).Grade - ScheduleData.Plan.FirstGrade))
+                AssignmentListView.Items(say).SubItems.Add(ScheduleData.LessonDays(k).Title)
+                AssignmentListView.Items(say).SubItems.Add(ScheduleData.DayGroups(i).Subject)
+                AssignmentListView.Items(say).SubItems.Add(ScheduleData.DayGroups(i).Starts(ScheduleData.LessonDays(k).Kind - ScheduleData.Plan.Version))
                 ' Only the first assignment of this class that selects course k adds a teacher
                 ' column. If none matches, the row has no teacher cell.
-                For j = 0 To ScheduleData.Plan.AssignmentCount - 1
-                    If ScheduleData.CellStyles(j).ClassName = ScheduleData.DayGroups(i).Name Then
-                        If ScheduleData.CellStyles(j).Selected(k) = True Then
-                            ax = ScheduleData.RoomGrids(ScheduleData.CellStyles(j).TeacherIndex).Name
+                For j = 0 To ScheduleData.Plan.PeriodCount - 1
+                    If ScheduleData.CellStyles(j).Room = ScheduleData.DayGroups(i).Subject Then
+                        If ScheduleData.CellStyles(j).Hides(k) = True Then
+                            ax = ScheduleData.RoomGrids(ScheduleData.CellStyles(j).Hours).Subject
                             AssignmentListView.Items(say).SubItems.Add(ax)
                             Exit For
                         End If
@@ -46,16 +46,16 @@ Partial Friend Class TimetableForm
         k = AssignmentList.SelectedItems(0).Index
         ' AssignmentList rows are read in CellStyles order, so the selected row index is the
         ' assignment index.
-        SelectMatchingItem(ClassComboBox, ScheduleData.RoomGrids(ScheduleData.CellStyles(k).TeacherIndex).Name)
-        SelectMatchingItem(CourseComboBox, ScheduleData.DayGroups(ScheduleData.CellStyles(k).ClassIndex).Name)
+        SelectMatchingItem(ClassComboBox, ScheduleData.RoomGrids(ScheduleData.CellStyles(k).Hours).Subject)
+        SelectMatchingItem(CourseComboBox, ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Subject)
         If (ComboBox2.Items.Count <> 0) Then
             ComboBox2.SelectedIndex = 0
         End If
         Dim j As Integer
-        ' SlotList must hold one item per course, in course order, because Selected(j) maps
+        ' SlotList must hold one item per branch, in LessonDays order, because Selected(j) maps
         ' directly onto SlotList.Items(j).
-        For j = 0 To ScheduleData.Plan.CourseCount - 1
-            If ScheduleData.CellStyles(k).Selected(j) = True Then
+        For j = 0 To ScheduleData.Plan.DayCount - 1
+            If ScheduleData.CellStyles(k).Hides(j) = True Then
                 SlotList.Items(j).Checked = True
             Else
                 SlotList.Items(j).Checked = False
@@ -63,18 +63,18 @@ Partial Friend Class TimetableForm
         Next
         Dim i As Integer
         Dim hocanin_ders_sayisi As Integer
-        For i = 0 To ScheduleData.Plan.AssignmentCount - 1
-            If ScheduleData.CellStyles(i).ClassName = Me.CourseComboBox.SelectedItem Then
-                hocanin_ders_sayisi = hocanin_ders_sayisi + ScheduleData.CellStyles(i).Hours
+        For i = 0 To ScheduleData.Plan.PeriodCount - 1
+            If ScheduleData.CellStyles(i).Room = Me.CourseComboBox.SelectedItem Then
+                hocanin_ders_sayisi = hocanin_ders_sayisi + ScheduleData.CellStyles(i).Column
             End If
         Next i
         Dim toplam_kapasite As Integer
         Dim a As Integer
         Dim b As Short
-        For a = 0 To ScheduleData.Plan.ClassCount - 1
-            For b = 0 To ScheduleData.Plan.CourseCount - 1
-                If ScheduleData.DayGroups(a).Name = Me.CourseComboBox.SelectedItem Then
-                    toplam_kapasite = toplam_kapasite + ScheduleData.DayGroups(a).Hours(ScheduleData.LessonDays(b).Grade - ScheduleData.Plan.FirstGrade)
+        For a = 0 To ScheduleData.Plan.Mode - 1
+            For b = 0 To ScheduleData.Plan.DayCount - 1
+                If ScheduleData.DayGroups(a).Subject = Me.CourseComboBox.SelectedItem Then
+                    toplam_kapasite = toplam_kapasite + ScheduleData.DayGroups(a).Starts(ScheduleData.LessonDays(b).Kind - ScheduleData.Plan.Version)
                 End If
             Next b
         Next a
@@ -85,21 +85,21 @@ Partial Friend Class TimetableForm
             ComboBox2.Items.Add(i)
         Next
         If ComboBox2.Items.Count <> 0 Then
-            SelectMatchingItem(ComboBox2, ScheduleData.CellStyles(AssignmentList.SelectedItems(0).Index).Hours)
+            SelectMatchingItem(ComboBox2, ScheduleData.CellStyles(AssignmentList.SelectedItems(0).Index).Column)
         End If
         Dim dz As Integer
         ' The label reads asama after this call. It stays 0 unless CountLessons sets it through a
         ' ByRef parameter.
-        dz = CountLessons(ScheduleData.CellStyles(AssignmentList.SelectedItems(0).Index).TeacherIndex, asama)
-        Label18.Text = ScheduleData.RoomGrids(ScheduleData.CellStyles(AssignmentList.SelectedItems(0).Index).TeacherIndex).Name & "'a  " & asama & "  dersten toplam  " & dz & " saat atandı. İkili ders öbek sayısı  " & CountOverlappingSlots(ScheduleData.CellStyles(AssignmentList.SelectedItems(0).Index).TeacherIndex)
+        dz = CountLessons(ScheduleData.CellStyles(AssignmentList.SelectedItems(0).Index).Hours, asama)
+        Label18.Text = ScheduleData.RoomGrids(ScheduleData.CellStyles(AssignmentList.SelectedItems(0).Index).Hours).Subject & "'a  " & asama & "  dersten toplam  " & dz & " saat atandı. İkili ders öbek sayısı  " & CountOverlappingSlots(ScheduleData.CellStyles(AssignmentList.SelectedItems(0).Index).Hours)
     End Sub
 
     Private Sub ShowTeacherDetails(sender As Object, e As EventArgs) Handles ResultsListView.ItemActivate
         ' ResultsListView rows are read in RoomGrids order, so the row index is the teacher index.
-        FullNameBox.Text = (ScheduleData.RoomGrids(ResultsListView.SelectedItems(0).Index).Name)
-        ClassNameBox.Text = (ScheduleData.RoomGrids(ResultsListView.SelectedItems(0).Index).Code)
-        AreaCombo.Text = (ScheduleData.RoomGrids(ResultsListView.SelectedItems(0).Index).Area)
-        SelectMatchingItem(MaxCourseCombo, ScheduleData.RoomGrids(ResultsListView.SelectedItems(0).Index).MaxCount)
+        FullNameBox.Text = (ScheduleData.RoomGrids(ResultsListView.SelectedItems(0).Index).Subject)
+        ClassNameBox.Text = (ScheduleData.RoomGrids(ResultsListView.SelectedItems(0).Index).Teacher)
+        AreaCombo.Text = (ScheduleData.RoomGrids(ResultsListView.SelectedItems(0).Index).Location)
+        SelectMatchingItem(MaxCourseCombo, ScheduleData.RoomGrids(ResultsListView.SelectedItems(0).Index).Capacity)
     End Sub
 
     Private Sub SetCommentSubject(sender As Object, e As EventArgs) Handles CommenterTitleBox.TextChanged
@@ -125,10 +125,10 @@ Partial Friend Class TimetableForm
                         CommentBrowser.Document.GetElementById("TextBox1").InnerText = CommenterNameBox.Text
                         CommentBrowser.Document.GetElementById("TextBox2").InnerText = CommenterSurnameBox.Text
                         CommentBrowser.Document.GetElementById("TextBox3").InnerText = CommentTextBox.Text
-                        CommentBrowser.Document.GetElementById("TextBox4").InnerText = ScheduleData.ContactCache.Sender
+                        CommentBrowser.Document.GetElementById("TextBox4").InnerText = ScheduleData.ContactCache.Note
                         ' The page receives the term, department, class name and department number
                         ' as one space-separated line.
-                        CommentBrowser.Document.GetElementById("TextBox5").InnerText = ScheduleData.Plan.Term & " " & ScheduleData.Plan.Department & " " & ScheduleData.Plan.ClassName & " ( " & ScheduleData.Plan.DepartmentNumber & " )"
+                        CommentBrowser.Document.GetElementById("TextBox5").InnerText = ScheduleData.Plan.Subtitle & " " & ScheduleData.Plan.Footer & " " & ScheduleData.Plan.Header & " ( " & ScheduleData.Plan.Title & " )"
                         CommentBrowser.Document.GetElementById("Button1").InvokeMember("Click")
                         ' The inputs are cleared only after the page's button has been clicked
                         ' without error. After a failure, the typed text stays for another
@@ -286,22 +286,22 @@ Partial Friend Class TimetableForm
         Dim hocaninbolamk As Integer
         Dim i, k As Integer
         Dim kelimece As String
-        For i = 0 To ScheduleData.Plan.CourseCount - 1
+        For i = 0 To ScheduleData.Plan.DayCount - 1
             k = 0
             hocaninbolamk = 0
-            For j = 0 To ScheduleData.Plan.ClassCount - 1
+            For j = 0 To ScheduleData.Plan.Mode - 1
                 ' This adds up the hours every class needs for course i, using the same grade
                 ' offset as the class details list.
-                k = k + ScheduleData.DayGroups(j).Hours(ScheduleData.LessonDays(i).Grade - ScheduleData.Plan.FirstGrade)
+                k = k + ScheduleData.DayGroups(j).Starts(ScheduleData.LessonDays(i).Kind - ScheduleData.Plan.Version)
             Next
             ' Only slots marked open for this course count toward the number of hours it can take.
-            For z = 0 To ScheduleData.RoomInfo.SlotCount - 1
-                If ScheduleData.LessonDays(i).OpenSlots(z) Then
+            For z = 0 To ScheduleData.RoomInfo.Count - 1
+                If ScheduleData.LessonDays(i).Active(z) Then
                     hocaninbolamk = hocaninbolamk + 1
                 End If
             Next z
             If k > hocaninbolamk Then
-                kelimece = ScheduleData.LessonDays(i).Code & "  şubesine açık saat sayısından daha fazla ders atanmış."
+                kelimece = ScheduleData.LessonDays(i).Title & "  şubesine açık saat sayısından daha fazla ders atanmış."
                 Exit For
             End If
         Next i
@@ -311,7 +311,7 @@ Partial Friend Class TimetableForm
     Private Sub ShowMessage(fır As String)
         ' The report text is set before the form is shown, so the form opens with the message
         ' already in place.
-        OptionsForm.ReportForm.ReportTextBox.Text = fır
-        ShowForm(OptionsForm.ReportForm, 1, Nothing)
+        My.Forms.ReportForm.ReportTextBox.Text = fır
+        ShowForm(My.Forms.ReportForm, 1, Nothing)
     End Sub
 End Class

@@ -35,11 +35,11 @@ Partial Friend Class TimetableForm
         Dim sonuc As Boolean
         Dim brs As Boolean
 
-        g.HasChanges = False
-        g.TitleText = GenerateRandomCode(1) & ".txt"
+        ScheduleData.HasChanges = False
+        ScheduleData.TitleText = GenerateRandomCode(1) & ".txt"
 
         Counter9 = 0
-        g.IsReadOnly = False
+        ScheduleData.IsReadOnly = False
 
         Counter10 = 0
         Counter11 = 0
@@ -47,7 +47,7 @@ Partial Friend Class TimetableForm
         Flag14 = False
         n = 0
 
-        brs = g.IsLoaded
+        brs = ScheduleData.IsLoaded
         If brs = True Then
             'en az birinin atanmış olması lazım
             brt = 0
@@ -65,10 +65,10 @@ Partial Friend Class TimetableForm
             Flag6 = False
             Flag25 = AutoSaveCheckBox2.Checked
             Flag24 = CheckBox1.Checked
-            g.IsDirty = OptionCheckBox5.Checked
+            ScheduleData.IsDirty = OptionCheckBox5.Checked
 
-            If g.Plan.e Then
-                If Not (g.IsPrinting = False Or a = False) Then
+            If ScheduleData.Plan.PeriodCount Then
+                If Not (ScheduleData.IsPrinting = False Or a = False) Then
                     GoTo kk8
                 End If
 kk3:
@@ -80,36 +80,36 @@ kk3:
                     End If
                 End If
                 'İkili ders öbeklerinde kısıtlama var mı kontrol edildi
-                For tmp3 = 0 To g.Plan.d - 1
+                For tmp3 = 0 To ScheduleData.Plan.DayCount - 1
                     If CountDoubleHours(tmp3) > CountAdjacentSlots(tmp3) Then
-                        MsgBox(g.LessonDays(tmp3).c & " şubesinin ikili ders öbekleri alanlarında daralma bulunmakta. Bu şubenin açık-kapalı saatlerini kontrol ediniz")
+                        MsgBox(ScheduleData.LessonDays(tmp3).Title & " şubesinin ikili ders öbekleri alanlarında daralma bulunmakta. Bu şubenin açık-kapalı saatlerini kontrol ediniz")
                         GoTo kk4
                     End If
                 Next
                 'Atanan öğretmenlerde sorun yok mu kontrol edildi
-                For tmp3 = 0 To g.Plan.f - 1
+                For tmp3 = 0 To ScheduleData.Plan.StartPeriod - 1
                     tmp6 = CountLessons(tmp3, 1)
                     tmp4 = CountBlockedSlotsForBranch(tmp3)
                     If tmp6 > tmp4 Then
-                        MsgBox(g.RoomGrids(tmp3).d & "  öğretmenine açık saat sayısından daha fazla ders atanmış. Bu öğretmenin açık-kapalı saatlerini kontrol ediniz.")
+                        MsgBox(ScheduleData.RoomGrids(tmp3).Subject & "  öğretmenine açık saat sayısından daha fazla ders atanmış. Bu öğretmenin açık-kapalı saatlerini kontrol ediniz.")
                         GoTo kk4
                     End If
                 Next
 
                 'Atanan şubelerde sorun yok mu kontrol edildi
-                For tmp2 = 0 To g.Plan.d - 1
+                For tmp2 = 0 To ScheduleData.Plan.DayCount - 1
                     tmp6 = 0
-                    For tmp5 = 0 To g.Plan.g - 1
-                        tmp6 = tmp6 + g.DayGroups(tmp5).f(g.LessonDays(tmp2).e - g.Plan.r)
+                    For tmp5 = 0 To ScheduleData.Plan.Mode - 1
+                        tmp6 = tmp6 + ScheduleData.DayGroups(tmp5).Starts(ScheduleData.LessonDays(tmp2).Kind - ScheduleData.Plan.Version)
                     Next
                     tmp4 = 0
-                    For tmp5 = 0 To g.RoomInfo.d - 1
-                        If g.LessonDays(tmp2).w(tmp5) Then
+                    For tmp5 = 0 To ScheduleData.RoomInfo.Count - 1
+                        If ScheduleData.LessonDays(tmp2).Active(tmp5) Then
                             tmp4 = tmp4 + 1
                         End If
                     Next
                     If tmp6 > tmp4 Then
-                        MsgBox(g.LessonDays(tmp2).c & "  şubesine açık saat sayısından daha fazla ders atanmış.")
+                        MsgBox(ScheduleData.LessonDays(tmp2).Title & "  şubesine açık saat sayısından daha fazla ders atanmış.")
                         GoTo kk4
                     End If
                 Next
@@ -121,19 +121,19 @@ kk3:
                 sinir = 300000
 
                 If b = "main" Then
-                    g.DefaultSpan = 10000
-                    My.Forms.x.dn.Enabled = True
-                    My.Forms.x.df.Enabled = True
+                    ScheduleData.DefaultSpan = 10000
+                    TimetableForm.Instance.dn.Enabled = True
+                    TimetableForm.Instance.df.Enabled = True
                 End If
 
                 brq = False
 
-                g.IsEditing = AutoSaveCheckBox.Checked
+                ScheduleData.IsEditing = AutoSaveCheckBox.Checked
                 Flag9 = True
                 Flag10 = True
                 Flag11 = False
                 Flag12 = False
-                g.IsEditing = False
+                ScheduleData.IsEditing = False
 
                 Counter29 = 2 'ikili ders tutma önemli (her seferinde kazandıracak)
                 Counter28 = 7 'kontrolde gerçek değeri göstermez 10 iken
@@ -158,13 +158,13 @@ kk3:
                 InputTextBox7.Text = Counter32
                 InputTextBox8.Text = Counter23
 
-                For grp = 0 To g.Plan.g - 1
+                For grp = 0 To ScheduleData.Plan.Mode - 1
                     For tmp1 = 0 To 3
-                        For tmp = 0 To g.DayGroups(grp).g(tmp1) - 1
-                            If g.DayGroups(grp).h(tmp1).bpq(tmp) = 2 Then
-                                For sb = 0 To g.Plan.d - 1
-                                    If g.LessonDays(sb).e - g.Plan.r = tmp1 Then
-                                        g.LessonDays(sb).f = g.LessonDays(sb).f + 1
+                        For tmp = 0 To ScheduleData.DayGroups(grp).Ends(tmp1) - 1
+                            If ScheduleData.DayGroups(grp).Days(tmp1).Flags(tmp) = 2 Then
+                                For sb = 0 To ScheduleData.Plan.DayCount - 1
+                                    If ScheduleData.LessonDays(sb).Kind - ScheduleData.Plan.Version = tmp1 Then
+                                        ScheduleData.LessonDays(sb).Span = ScheduleData.LessonDays(sb).Span + 1
                                     End If
                                 Next sb
                             End If
@@ -209,19 +209,19 @@ kk3:
                                         If ValidateDoubleLessons() Then
                                             ClearUnlockedCells()
                                             IncludeTeachersCheckBox.Checked = True
-                                            For k = 0 To g.Plan.d - 1
+                                            For k = 0 To ScheduleData.Plan.DayCount - 1
                                                 tmp6 = 0
-                                                For tmp5 = 0 To g.Plan.g - 1
-                                                    tmp6 = tmp6 + g.DayGroups(tmp5).f(g.LessonDays(k).e - g.Plan.r)
+                                                For tmp5 = 0 To ScheduleData.Plan.Mode - 1
+                                                    tmp6 = tmp6 + ScheduleData.DayGroups(tmp5).Starts(ScheduleData.LessonDays(k).Kind - ScheduleData.Plan.Version)
                                                 Next
                                                 tmp4 = 0
-                                                For tmp5 = 0 To g.RoomInfo.d - 1
-                                                    If g.LessonDays(k).w(tmp5) Then
+                                                For tmp5 = 0 To ScheduleData.RoomInfo.Count - 1
+                                                    If ScheduleData.LessonDays(k).Active(tmp5) Then
                                                         tmp4 = tmp4 + 1
                                                     End If
                                                 Next
                                                 If tmp6 > tmp4 Then
-                                                    MsgBox(g.LessonDays(k).c & "  şubesinin ders sayisi ile acik ders sayisi esit değil")
+                                                    MsgBox(ScheduleData.LessonDays(k).Title & "  şubesinin ders sayisi ile acik ders sayisi esit değil")
                                                     GoTo kk4
                                                 End If
                                             Next
@@ -256,10 +256,10 @@ kk3:
 kk1:
                                             If brz > brt Then
                                                 brt = brz
-                                                ExportOptions1.a = g.RoomGrids(g.CellStyles(k).e).d
-                                                ExportOptions1.c = g.DayGroups(g.CellStyles(k).g).d
-                                                ExportOptions1.b = g.LessonDays(uc).c
-                                                ExportOptions1.d = p
+                                                ExportOptions1.Code = ScheduleData.RoomGrids(ScheduleData.CellStyles(k).Hours).Subject
+                                                ExportOptions1.Teacher = ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Subject
+                                                ExportOptions1.Name = ScheduleData.LessonDays(uc).Title
+                                                ExportOptions1.Credits = p
                                             End If
                                             brz = 0
                                             Counter19 = 0
@@ -291,7 +291,7 @@ kk1:
                                             Counter1 = m
                                             If brv Then
                                                 tmp = m
-                                                g.CurrentSemester = "Hazırlanılıyor..."
+                                                ScheduleData.CurrentSemester = "Hazırlanılıyor..."
                                                 InfoLabel1.Text = "Hazırlanılıyor..."
                                                 brv = False
                                             Else
@@ -309,15 +309,15 @@ kk1:
                                                     System.Windows.Forms.Application.DoEvents()
                                                     If Flag26 Then GoTo kk4
 
-                                                    If g.CellStyles(k).o = False Then
+                                                    If ScheduleData.CellStyles(k).Visible = False Then
                                                         uc = i
                                                         Do
                                                             If Flag26 Then GoTo kk4
                                                             System.Windows.Forms.Application.DoEvents()
                                                             If Flag26 Then GoTo kk4
 
-                                                            If g.CheckQuota(kotaA, kotaB, uc, g.CellStyles(k).g, g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(o), bry) = False Then
-                                                                If g.CellStyles(k).n(uc) = True Then
+                                                            If ScheduleData.CheckQuota(kotaA, kotaB, uc, ScheduleData.CellStyles(k).Row, ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o), bry) = False Then
+                                                                If ScheduleData.CellStyles(k).Hides(uc) = True Then
 
                                                                     p = ilkP
                                                                     Do
@@ -332,78 +332,78 @@ kk1:
                                                                             If Flag26 Then GoTo kk4
 
                                                                             If Flag16 = False Then
-                                                                                cevap = MsgBox("kp   : " & p & "   k3 :  " & o & "   saatler(k3) :  " & g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(o), MsgBoxStyle.YesNo)
+                                                                                cevap = MsgBox("kp   : " & p & "   k3 :  " & o & "   saatler(k3) :  " & ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o), MsgBoxStyle.YesNo)
                                                                             End If
                                                                             If cevap = vbYes Then Flag16 = True
 
                                                                             If Flag15 = False Then
-                                                                                cevap = MsgBox(" saatler(k3)   " & g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(o) & "  şubeler_k1).hangi_5678-5  " & (g.LessonDays(uc).e - g.Plan.r) & "  şubeler_k1).subenin_adi_zxc  " & g.LessonDays(uc).c, MsgBoxStyle.YesNo)
+                                                                                cevap = MsgBox(" saatler(k3)   " & ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o) & "  şubeler_k1).hangi_5678-5  " & (ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version) & "  şubeler_k1).subenin_adi_zxc  " & ScheduleData.LessonDays(uc).Title, MsgBoxStyle.YesNo)
                                                                             End If
                                                                             If cevap = vbYes Then Flag15 = True
 
-                                                                            If g.RoomGrids(g.CellStyles(k).e).d = "Ayşe KARA" Then
+                                                                            If ScheduleData.RoomGrids(ScheduleData.CellStyles(k).Hours).Subject = "Ayşe KARA" Then
                                                                                 Counter6 = Counter7
                                                                             End If
 
                                                                             m2 = 0
 
-                                                                            x4 = CountAdjacentBranchSlots(g.CellStyles(k).e)
-                                                                            x3 = CountOverlappingSlots(g.CellStyles(k).e)
+                                                                            x4 = CountAdjacentBranchSlots(ScheduleData.CellStyles(k).Hours)
+                                                                            x3 = CountOverlappingSlots(ScheduleData.CellStyles(k).Hours)
                                                                             If x3 = 0 Then
                                                                                 m2 = m2 - Counter30 * x4 / 1 - Counter30
                                                                             Else
                                                                                 m2 = m2 - (Counter30 * x4) / x3
                                                                             End If
-                                                                            m2 = m2 + Counter29 * g.DayGroups(g.CellStyles(k).g).g(g.LessonDays(uc).e - g.Plan.r)
+                                                                            m2 = m2 + Counter29 * ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Ends(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version)
                                                                             m2 = m2 + Counter28 * GetTotalHours(k)
-                                                                            oran = CountBlockedSlotsForBranch(g.CellStyles(k).e) / GetTotalHours(k)
+                                                                            oran = CountBlockedSlotsForBranch(ScheduleData.CellStyles(k).Hours) / GetTotalHours(k)
                                                                             m2 = m2 - Counter30 * oran
 
                                                                             y4 = 0
-                                                                            For yz = 0 To g.DayGroups(g.CellStyles(k).g).g(g.LessonDays(uc).e - g.Plan.r) - 1
-                                                                                If g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(yz) = 2 Then
+                                                                            For yz = 0 To ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Ends(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version) - 1
+                                                                                If ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(yz) = 2 Then
                                                                                     y4 = y4 + 1
                                                                                 End If
                                                                             Next
 
                                                                             m2 = m2 + Counter27 * y4
 
-                                                                            m2 = m2 + Counter27 * g.DayGroups(g.CellStyles(k).g).f(g.LessonDays(uc).e - g.Plan.r) / g.DayGroups(g.CellStyles(k).g).g(g.LessonDays(uc).e - g.Plan.r)
-                                                                            m2 = m2 + Counter26 * g.DayGroups(g.CellStyles(k).g).f(g.LessonDays(uc).e - g.Plan.r)
-                                                                            m2 = m2 + Counter32 * CountOverlappingSlots(g.CellStyles(k).e)
+                                                                            m2 = m2 + Counter27 * ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Starts(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version) / ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Ends(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version)
+                                                                            m2 = m2 + Counter26 * ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Starts(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version)
+                                                                            m2 = m2 + Counter32 * CountOverlappingSlots(ScheduleData.CellStyles(k).Hours)
 
                                                                             z9 = 0
-                                                                            For yw = 0 To g.RoomInfo.d - 1
-                                                                                If g.RoomGrids(g.CellStyles(k).e).n(yw) Then
+                                                                            For yw = 0 To ScheduleData.RoomInfo.Count - 1
+                                                                                If ScheduleData.RoomGrids(ScheduleData.CellStyles(k).Hours).Flags(yw) Then
                                                                                     z9 = z9 + 1
                                                                                 End If
                                                                             Next
-                                                                            m2 = m2 - Counter24 * (z9 / CountLessons(g.CellStyles(k).e, refSayi))
+                                                                            m2 = m2 - Counter24 * (z9 / CountLessons(ScheduleData.CellStyles(k).Hours, refSayi))
                                                                             m2 = m2 + CountDoubleHoursByte(uc) * Counter23
-                                                                            m2 = m2 + Counter22 * g.CellStyles(k).h
+                                                                            m2 = m2 + Counter22 * ScheduleData.CellStyles(k).Column
                                                                             m2 = Int(m2 / Counter25)
 
                                                                             y3 = 0
-                                                                            For yw = 0 To g.RoomInfo.d - 1
-                                                                                If g.LessonDays(uc).w(yw) Then
+                                                                            For yw = 0 To ScheduleData.RoomInfo.Count - 1
+                                                                                If ScheduleData.LessonDays(uc).Active(yw) Then
                                                                                     y3 = y3 + 1
                                                                                 End If
                                                                             Next
 
-                                                                            If g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(o) = 1 Then
+                                                                            If ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o) = 1 Then
                                                                                 m2 = m2 - y3 * Counter34
                                                                             End If
-                                                                            If g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(o) = 2 Then
+                                                                            If ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o) = 2 Then
                                                                                 m2 = m2 - (y3 * Counter34 / 2)
                                                                             End If
 
-                                                                            If m2 = tmp And g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(o) = p Then
+                                                                            If m2 = tmp And ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o) = p Then
 
-                                                                                InfoLabel1.Text = g.RoomGrids(g.CellStyles(k).e).d & "  " & g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(o) & " saat " & g.DayGroups(g.CellStyles(k).g).d & " " & g.LessonDays(uc).c & " şubesine atanıyor."
+                                                                                InfoLabel1.Text = ScheduleData.RoomGrids(ScheduleData.CellStyles(k).Hours).Subject & "  " & ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o) & " saat " & ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Subject & " " & ScheduleData.LessonDays(uc).Title & " şubesine atanıyor."
                                                                                 If brw = True Then
                                                                                     brw = False
 
-                                                                                    g.CurrentSemester = "Dağıtılıyor..."
+                                                                                    ScheduleData.CurrentSemester = "Dağıtılıyor..."
                                                                                     InfoLabel1.Text = "Dağıtılıyor..."
                                                                                     brx = m2 + 1
                                                                                 End If
@@ -413,30 +413,30 @@ kk1:
                                                                                 AssignmentProgress.Value = brz
                                                                                 If Flag26 Then GoTo kk4
 
-                                                                                g.ClassRows(brz).t = False
-                                                                                g.ClassRows(brz).u = False
+                                                                                ScheduleData.ClassRows(brz).IsOpen = False
+                                                                                ScheduleData.ClassRows(brz).IsVisible = False
                                                                                 For xz3 = 0 To 49
-                                                                                    g.ClassRows(brz).m(xz3) = False
+                                                                                    ScheduleData.ClassRows(brz).Sunday(xz3) = False
                                                                                 Next xz3
                                                                                 DetailLabel.Text = brz
                                                                                 If OverrideCheckBox.CheckState = CheckState.Checked Then
-                                                                                    g.RenderGrid(2, "poıuvbn")
+                                                                                    ScheduleData.RenderGrid(2, "poıuvbn")
                                                                                 End If
 
-                                                                                If g.CellStyles(k).i < g.CellStyles(k).h Then
-                                                                                    If g.CheckQuota(kotaA, kotaB, uc, g.CellStyles(k).g, g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(o), bry) = False Then
+                                                                                If ScheduleData.CellStyles(k).Span < ScheduleData.CellStyles(k).Column Then
+                                                                                    If ScheduleData.CheckQuota(kotaA, kotaB, uc, ScheduleData.CellStyles(k).Row, ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o), bry) = False Then
 
-                                                                                        Select Case g.DayGroups(g.CellStyles(k).g).h(g.LessonDays(uc).e - g.Plan.r).bpq(o)
+                                                                                        Select Case ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o)
 
                                                                                             Case 1
 
                                                                                                 If TryPlaceLesson(k, uc, brz, "Command12_Click") Then
-                                                                                                    If g.HasChanges Then WriteLine(112, "JAM______1111111 " & Counter9)
+                                                                                                    If ScheduleData.HasChanges Then WriteLine(112, "JAM______1111111 " & Counter9)
                                                                                                 Else
                                                                                                     If Flag26 Then GoTo kk4
                                                                                                     If brz > sinir Then
-                                                                                                        g.RenderGrid(2, "hghgdshgbv")
-                                                                                                        MsgBox(g.LessonDays(uc).c & "  " & g.RoomGrids(g.CellStyles(k).e).d & "  " & g.CellStyles(k).f & "  yerleştirilemedi devam_etttt3 Case 1")
+                                                                                                        ScheduleData.RenderGrid(2, "hghgdshgbv")
+                                                                                                        MsgBox(ScheduleData.LessonDays(uc).Title & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(k).Hours).Subject & "  " & ScheduleData.CellStyles(k).Room & "  yerleştirilemedi devam_etttt3 Case 1")
                                                                                                     End If
                                                                                                     GoTo kk1
                                                                                                 End If
@@ -448,12 +448,12 @@ kk1:
                                                                                                 _pendingMode = 2
 
                                                                                                 If ResolveCaseTwo(uc, k, brz, "#motor") Then
-                                                                                                    If g.HasChanges Then WriteLine(112, "JAM______2222222 " & Counter9)
+                                                                                                    If ScheduleData.HasChanges Then WriteLine(112, "JAM______2222222 " & Counter9)
                                                                                                 Else
                                                                                                     If Flag26 Then GoTo kk4
                                                                                                     If brz > sinir Then
-                                                                                                        g.RenderGrid(2, "oosghagds")
-                                                                                                        MsgBox(g.LessonDays(Counter13).c & "  " & g.RoomGrids(g.CellStyles(Counter12).e).d & "  yerleştirilemedi devam_etttt3 Case" & _pendingMode)
+                                                                                                        ScheduleData.RenderGrid(2, "oosghagds")
+                                                                                                        MsgBox(ScheduleData.LessonDays(Counter13).Title & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(Counter12).Hours).Subject & "  yerleştirilemedi devam_etttt3 Case" & _pendingMode)
                                                                                                     End If
                                                                                                     GoTo kk1
                                                                                                 End If
@@ -464,7 +464,7 @@ kk1:
                                                                             End If
 
                                                                             o = o + 1
-                                                                            If o > g.DayGroups(g.CellStyles(k).g).g(g.LessonDays(uc).e - g.Plan.r) + 1 Then
+                                                                            If o > ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Ends(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version) + 1 Then
                                                                                 j = 0
                                                                                 Exit Do
                                                                             End If
@@ -477,14 +477,14 @@ kk1:
                                                                     Loop
                                                                 End If
 
-                                                                If g.CellStyles(k).i = g.CellStyles(k).h Then
-                                                                    g.CellStyles(k).o = True
+                                                                If ScheduleData.CellStyles(k).Span = ScheduleData.CellStyles(k).Column Then
+                                                                    ScheduleData.CellStyles(k).Visible = True
                                                                     Exit Do
                                                                 End If
                                                             End If
 
                                                             uc = uc + 1
-                                                            If uc > g.Plan.d - 1 Then
+                                                            If uc > ScheduleData.Plan.DayCount - 1 Then
                                                                 i = 0
                                                                 Exit Do
                                                             End If
@@ -494,13 +494,13 @@ kk1:
                                                         System.Windows.Forms.Application.DoEvents()
                                                         If Flag26 Then GoTo kk4
 
-                                                        If g.CellStyles(k).i = g.CellStyles(k).h Then
-                                                            g.CellStyles(k).o = True
+                                                        If ScheduleData.CellStyles(k).Span = ScheduleData.CellStyles(k).Column Then
+                                                            ScheduleData.CellStyles(k).Visible = True
                                                         End If
                                                     End If
 
                                                     k = k + 1
-                                                    If k > g.Plan.e - 1 Then
+                                                    If k > ScheduleData.Plan.PeriodCount - 1 Then
                                                         ilkDers = 0
                                                         Exit Do
                                                     End If
@@ -509,15 +509,15 @@ kk1:
                                                         Flag27 = False
                                                         If ActionButton.Text = "Durdur" Then
                                                             ActionButton.Text = "Durduruluyor..."
-                                                            If g.Plan.ae Then
+                                                            If ScheduleData.Plan.IsPrinted Then
                                                                 LoadDataFile(False, False)
-                                                                FinishDeployment(False, g.DefaultSpan)
+                                                                FinishDeployment(False, ScheduleData.DefaultSpan)
                                                                 ShowMessage("Başarılı en son dağıtım geri yüklendi.")
-                                                                If g.IsReadOnly Then
+                                                                If ScheduleData.IsReadOnly Then
                                                                     CheckConflicts(True)
-                                                                    g.IsReadOnly = False
+                                                                    ScheduleData.IsReadOnly = False
                                                                 End If
-                                                                If g.ShowNotes = False Then GoTo kk4
+                                                                If ScheduleData.ShowNotes = False Then GoTo kk4
                                                                 ResumeDeployment(False)
                                                                 Flag26 = False
                                                                 brt = 0
@@ -529,7 +529,7 @@ kk1:
                                                                 CancelDeployment(0, "Button2_Click_ghfgas", False, False)
                                                             End If
                                                         End If
-                                                        If g.ShowNotes = False Then
+                                                        If ScheduleData.ShowNotes = False Then
                                                             Flag26 = True
                                                             GoTo kk4
                                                         End If
@@ -545,7 +545,7 @@ kk1:
                                                     sonuc = CheckConflicts(False)
                                                     If sonuc = True Then
 
-                                                        If g.IsDirty = True Then
+                                                        If ScheduleData.IsDirty = True Then
                                                             My.Computer.Audio.Play(Application.StartupPath & "\Sounds\zapsplat_multimedia_musical_tone_goodbye_logout_00.wav")
                                                         End If
 
@@ -554,10 +554,10 @@ kk1:
                                                         BranchesCheckBox.Checked = True
 
                                                     End If
-                                                    g.RenderGrid(2, "dkhfj")
+                                                    ScheduleData.RenderGrid(2, "dkhfj")
                                                     ApplyAssignments()
 
-                                                    AppendLog("Program başarıyla oluşturuldu. Veri Dosyası: " & g.FilePath)
+                                                    AppendLog("Program başarıyla oluşturuldu. Veri Dosyası: " & ScheduleData.FilePath)
                                                     If brq = True Then
                                                         ResumeDeployment(False)
                                                     ElseIf sonuc = True Then
@@ -581,14 +581,14 @@ kk1:
                                                         brz = 0
                                                     End If
 
-                                                    If g.IsReadOnly = True Then
+                                                    If ScheduleData.IsReadOnly = True Then
                                                         CheckConflicts(True)
-                                                        g.IsReadOnly = False
+                                                        ScheduleData.IsReadOnly = False
                                                     End If
 
                                                     If brq = False Then
 
-                                                        If g.ShowNotes = False Then GoTo kk4
+                                                        If ScheduleData.ShowNotes = False Then GoTo kk4
 
                                                         ResumeDeployment(False)
 
@@ -620,7 +620,7 @@ kk9:
                 MsgBox("Ders ataması yapılmadı! Ders Dağılımı sekmesinden ders ataması yapabilirsiniz.")
             End If
         Else
-            MsgBox(g.SlotLabels(0))
+            MsgBox(ScheduleData.SlotLabels(0))
         End If
 kk4:
 

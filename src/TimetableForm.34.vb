@@ -17,7 +17,7 @@ Partial Friend Class TimetableForm
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub ShowMainSection(ByVal sender As Object, ByVal e As EventArgs) Handles agl.Click
+    Private Sub ShowMainSection(ByVal sender As Object, ByVal e As EventArgs) Handles StartButton.Click
         RunDistribution(True, "main")
     End Sub
 
@@ -28,7 +28,7 @@ Partial Friend Class TimetableForm
     Private Function ValidatePassword() As Boolean
         Dim isValid As Boolean = True
         ErrorList.Items.Clear()
-        If CurrentPasswordBox.Text <> ScheduleData.ContactCache.d Then
+        If CurrentPasswordBox.Text <> ScheduleData.ContactCache.Room Then
             ErrorList.Items.Add("Güncel parolanızı giriniz.")
             isValid = False
         End If
@@ -71,27 +71,27 @@ Partial Friend Class TimetableForm
         Dim dayIndex As Byte
         Dim cellText As String
         For rowDay = 0 To 4
-            For rowHour = 0 To ScheduleData.Plan.ab - 1
-                ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.ab + rowHour + 1, 1, CStr(rowHour + 1) & ". Saat")
-                ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.ab + rowHour + 1, 0, ScheduleData.RoomInfo.b(rowDay))
+            For rowHour = 0 To ScheduleData.Plan.MaxLoad - 1
+                ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 1, CStr(rowHour + 1) & ". Saat")
+                ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 0, ScheduleData.RoomInfo.Names(rowDay))
             Next
         Next
-        For headerIndex = 0 To ScheduleData.Plan.f - 1
+        For headerIndex = 0 To ScheduleData.Plan.StartPeriod - 1
             ScheduleGrid.set_TextMatrix(0, 2 + headerIndex, ScheduleData.RoomGrids(headerIndex).Teacher)
         Next
         If FilterCombo.SelectedIndex = 0 Then
             If Instance.IncludeTeachersCheckBox.Checked And Not Instance.BranchesCheckBox.Checked Then
-                For teacherIndex = 0 To ScheduleData.Plan.f - 1
+                For teacherIndex = 0 To ScheduleData.Plan.StartPeriod - 1
                     For dayIndex = 0 To 4
-                        For hourIndex = 0 To ScheduleData.Plan.ab - 1
+                        For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
                             cellText = ""
-                            cellText = ScheduleData.RoomGrids(teacherIndex).Texts(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex)
-                            If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex) Then
-                                Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.ab + hourIndex + 1, teacherIndex + 2, cellText)
+                            cellText = ScheduleData.RoomGrids(teacherIndex).Texts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
+                            If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then
+                                Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1, teacherIndex + 2, cellText)
                                 If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                     Instance.ScheduleGrid.Col = teacherIndex + 2
-                                    Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.ab + hourIndex + 1
-                                    Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex)).p(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex)).bpx
+                                    Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1
+                                    Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
                                 End If
                             End If
                         Next
@@ -99,17 +99,17 @@ Partial Friend Class TimetableForm
                 Next
             End If
             If Not Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
-                For teacherIndex = 0 To ScheduleData.Plan.f - 1
+                For teacherIndex = 0 To ScheduleData.Plan.StartPeriod - 1
                     For dayIndex = 0 To 4
-                        For hourIndex = 0 To ScheduleData.Plan.ab - 1
+                        For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
                             cellText = ""
-                            cellText &= ScheduleData.RoomGrids(teacherIndex).Codes(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex)
-                            If ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex) <> -1 Then
-                                Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.ab + hourIndex + 1, teacherIndex + 2, cellText)
+                            cellText &= ScheduleData.RoomGrids(teacherIndex).Codes(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
+                            If ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) <> -1 Then
+                                Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1, teacherIndex + 2, cellText)
                                 If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                     Instance.ScheduleGrid.Col = teacherIndex + 2
-                                    Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.ab + hourIndex + 1
-                                    Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex)).bpv
+                                    Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1
+                                    Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
                                 End If
                             End If
                         Next
@@ -117,18 +117,18 @@ Partial Friend Class TimetableForm
                 Next
             End If
             If Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
-                For teacherIndex = 0 To ScheduleData.Plan.f - 1
+                For teacherIndex = 0 To ScheduleData.Plan.StartPeriod - 1
                     For dayIndex = 0 To 4
-                        For hourIndex = 0 To ScheduleData.Plan.ab - 1
-                            If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex) Then
+                        For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
+                            If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then
                                 cellText = ""
-                                cellText &= ScheduleData.RoomGrids(teacherIndex).Codes(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex)
+                                cellText &= ScheduleData.RoomGrids(teacherIndex).Codes(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
                                 cellText &= "-"
-                                cellText &= ScheduleData.RoomGrids(teacherIndex).Texts(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex)
-                                Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.ab + hourIndex + 1, teacherIndex + 2, cellText)
+                                cellText &= ScheduleData.RoomGrids(teacherIndex).Texts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
+                                Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1, teacherIndex + 2, cellText)
                                 Instance.ScheduleGrid.Col = teacherIndex + 2
-                                Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.ab + hourIndex + 1
-                                If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex) Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex)).q(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex)).bpu
+                                Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1
+                                If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Weights(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
                             End If
                         Next
                     Next
@@ -136,18 +136,18 @@ Partial Friend Class TimetableForm
             End If
         Else
             If Instance.IncludeTeachersCheckBox.Checked And Not Instance.BranchesCheckBox.Checked Then
-                For teacherIndex = 0 To ScheduleData.Plan.f - 1
+                For teacherIndex = 0 To ScheduleData.Plan.StartPeriod - 1
                     If ScheduleData.RoomGrids(teacherIndex).Subject = Instance.FilterCombo.SelectedItem Then
                         For dayIndex = 0 To 4
-                            For hourIndex = 0 To ScheduleData.Plan.ab - 1
+                            For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
                                 cellText = ""
-                                cellText = ScheduleData.RoomGrids(teacherIndex).Texts(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex)
-                                If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex) Then
-                                    Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.ab + hourIndex + 1, teacherIndex + 2, cellText)
+                                cellText = ScheduleData.RoomGrids(teacherIndex).Texts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
+                                If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then
+                                    Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1, teacherIndex + 2, cellText)
                                     If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                         Instance.ScheduleGrid.Col = teacherIndex + 2
-                                        Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.ab + hourIndex + 1
-                                        Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex)).p(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex)).bpx
+                                        Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1
+                                        Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
                                     End If
                                 End If
                             Next
@@ -156,18 +156,18 @@ Partial Friend Class TimetableForm
                 Next
             End If
             If Not Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
-                For teacherIndex = 0 To ScheduleData.Plan.f - 1
+                For teacherIndex = 0 To ScheduleData.Plan.StartPeriod - 1
                     If ScheduleData.RoomGrids(teacherIndex).Subject = Instance.FilterCombo.SelectedItem Then
                         For dayIndex = 0 To 4
-                            For hourIndex = 0 To ScheduleData.Plan.ab - 1
+                            For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
                                 cellText = ""
-                                cellText &= ScheduleData.RoomGrids(teacherIndex).Codes(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex)
-                                If ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex) <> -1 Then
-                                    Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.ab + hourIndex + 1, teacherIndex + 2, cellText)
+                                cellText &= ScheduleData.RoomGrids(teacherIndex).Codes(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
+                                If ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) <> -1 Then
+                                    Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1, teacherIndex + 2, cellText)
                                     If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                         Instance.ScheduleGrid.Col = teacherIndex + 2
-                                        Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.ab + hourIndex + 1
-                                        Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex)).bpv
+                                        Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1
+                                        Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
                                     End If
                                 End If
                             Next
@@ -176,19 +176,19 @@ Partial Friend Class TimetableForm
                 Next
             End If
             If Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
-                For teacherIndex = 0 To ScheduleData.Plan.f - 1
+                For teacherIndex = 0 To ScheduleData.Plan.StartPeriod - 1
                     If ScheduleData.RoomGrids(teacherIndex).Subject = Instance.FilterCombo.SelectedItem Then
                         For dayIndex = 0 To 4
-                            For hourIndex = 0 To ScheduleData.Plan.ab - 1
-                                If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex) Then
+                            For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
+                                If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then
                                     cellText = ""
-                                    cellText &= ScheduleData.RoomGrids(teacherIndex).Codes(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex)
+                                    cellText &= ScheduleData.RoomGrids(teacherIndex).Codes(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
                                     cellText &= "-"
-                                    cellText &= ScheduleData.RoomGrids(teacherIndex).Texts(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex)
-                                    Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.ab + hourIndex + 1, teacherIndex + 2, cellText)
+                                    cellText &= ScheduleData.RoomGrids(teacherIndex).Texts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
+                                    Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1, teacherIndex + 2, cellText)
                                     Instance.ScheduleGrid.Col = teacherIndex + 2
-                                    Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.ab + hourIndex + 1
-                                    If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex) Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex)).q(dayIndex * ScheduleData.Plan.ab + hourIndex + (10 - ScheduleData.Plan.ab) * dayIndex)).bpu
+                                    Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1
+                                    If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Weights(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
                                 End If
                             Next
                         Next
@@ -214,26 +214,26 @@ Partial Friend Class TimetableForm
         End If
     End Sub
 
-    Private Sub BuildGridHeaders(ByVal sender As Object, ByVal e As EventArgs) Handles aek.SelectedIndexChanged
+    Private Sub BuildGridHeaders(ByVal sender As Object, ByVal e As EventArgs) Handles BranchFilterComboBox.SelectedIndexChanged
         ScheduleGrid.Clear()
         ScheduleGrid.set_TextMatrix(0, 0, "      ALNENOR")
         Dim rowHour As Integer
         Dim rowDay As Integer
         Dim columnIndex As Short
         For rowDay = 0 To 4
-            For rowHour = 0 To ScheduleData.Plan.ab - 1
-                ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.ab + rowHour + 1, 1, CStr(rowHour + 1) & ". Saat")
-                ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.ab + rowHour + 1, 0, ScheduleData.RoomInfo.b(rowDay))
+            For rowHour = 0 To ScheduleData.Plan.MaxLoad - 1
+                ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 1, CStr(rowHour + 1) & ". Saat")
+                ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 0, ScheduleData.RoomInfo.Names(rowDay))
             Next
         Next
         ScheduleGrid.set_MergeCol(0, True)
         If BranchColumnRadio.Checked Then
-            For columnIndex = 0 To ScheduleData.Plan.d - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + columnIndex, ScheduleData.LessonDays(columnIndex).d)
+            For columnIndex = 0 To ScheduleData.Plan.DayCount - 1
+                ScheduleGrid.set_TextMatrix(0, 2 + columnIndex, ScheduleData.LessonDays(columnIndex).Subject)
             Next
         End If
         If ByTeacherRadio.Checked Then
-            For columnIndex = 0 To ScheduleData.Plan.f - 1
+            For columnIndex = 0 To ScheduleData.Plan.StartPeriod - 1
                 ScheduleGrid.set_TextMatrix(0, 2 + columnIndex, ScheduleData.RoomGrids(columnIndex).Teacher)
             Next
         End If
@@ -244,10 +244,10 @@ Partial Friend Class TimetableForm
         Try
             FormBrowser.Document.GetElementById("TextBox1").InnerText = CStr(Now)
             FormBrowser.Document.GetElementById("TextBox2").InnerText = CStr(Now)
-            FormBrowser.Document.GetElementById("TextBox3").InnerText = ba()
+            FormBrowser.Document.GetElementById("TextBox3").InnerText = GetProcessorIds()
             FormBrowser.Document.GetElementById("TextBox4").InnerText = Dns.GetHostName()
             FormBrowser.Document.GetElementById("TextBox5").InnerText = ""
-            FormBrowser.Document.GetElementById("TextBox6").InnerText = ScheduleData.ContactCache.c
+            FormBrowser.Document.GetElementById("TextBox6").InnerText = ScheduleData.ContactCache.Teacher
             FormBrowser.Document.GetElementById("TextBox7").InnerText = aw()
             FormBrowser.Document.GetElementById("TextBox8").InnerText = Environment.UserName
             FormBrowser.Document.GetElementById("Button1").InvokeMember("Click")
@@ -268,7 +268,7 @@ Partial Friend Class TimetableForm
         InfoLabel1.Text = ScheduleData.CurrentSemester
     End Sub
 
-    Private Sub OnRefreshTick(ByVal sender As Object, ByVal e As EventArgs) Handles amg.Tick
+    Private Sub OnRefreshTick(ByVal sender As Object, ByVal e As EventArgs) Handles DistributionTimer.Tick
         Counter18 += 1
         ElapsedTimeLabel.Text = FormatClock(Counter18)
     End Sub
@@ -288,29 +288,29 @@ Partial Friend Class TimetableForm
             ScheduleGrid.Clear()
             ScheduleGrid.set_TextMatrix(0, 0, "      ALNENOR")
             For rowDay = 0 To 4
-                For rowHour = 0 To ScheduleData.Plan.ab - 1
-                    ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.ab + rowHour + 1, 1, CStr(rowHour + 1) & ". Saat")
-                    ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.ab + rowHour + 1, 0, ScheduleData.RoomInfo.b(rowDay))
+                For rowHour = 0 To ScheduleData.Plan.MaxLoad - 1
+                    ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 1, CStr(rowHour + 1) & ". Saat")
+                    ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 0, ScheduleData.RoomInfo.Names(rowDay))
                 Next
             Next
             ScheduleGrid.set_MergeCol(0, True)
         End If
         If BranchColumnRadio.Checked Then
-            For index = 0 To ScheduleData.Plan.d - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + index, ScheduleData.LessonDays(index).d)
+            For index = 0 To ScheduleData.Plan.DayCount - 1
+                ScheduleGrid.set_TextMatrix(0, 2 + index, ScheduleData.LessonDays(index).Subject)
             Next
         End If
         If ByTeacherRadio.Checked Then
-            For index = 0 To ScheduleData.Plan.f - 1
+            For index = 0 To ScheduleData.Plan.StartPeriod - 1
                 ScheduleGrid.set_TextMatrix(0, 2 + index, ScheduleData.RoomGrids(index).Teacher)
             Next
         End If
         If Not OverrideCheckBox.Checked Then
-            For teacherIndex = 0 To ScheduleData.Plan.d - 1
+            For teacherIndex = 0 To ScheduleData.Plan.DayCount - 1
                 For index = 0 To 49
                     If dayIndex = 3 Then
-                        If ScheduleData.LessonDays(index).s(dayIndex) Then
-                            Instance.ScheduleGrid.set_TextMatrix(hourIndex + 1, teacherIndex + 2, CStr(ScheduleData.LessonDays(teacherIndex).r(hourIndex)))
+                        If ScheduleData.LessonDays(index).Locks(dayIndex) Then
+                            Instance.ScheduleGrid.set_TextMatrix(hourIndex + 1, teacherIndex + 2, CStr(ScheduleData.LessonDays(teacherIndex).Marks(hourIndex)))
                         End If
                     End If
                 Next
@@ -328,7 +328,7 @@ Partial Friend Class TimetableForm
                 InfoLabel1.Text = "Lütfen bekleyiniz..."
                 InfoLabel1.Refresh()
                 ResetTimetable(True, "")
-                ScheduleData.Plan.ae = False
+                ScheduleData.Plan.IsPrinted = False
                 AppendLog("Program sıfırlandı...")
                 StopDeployment(0, "Button2_Click", False, False)
                 ScheduleData.RenderGrid(2, "oppopoassh")
@@ -357,25 +357,25 @@ Partial Friend Class TimetableForm
         Dim branchIndex, slotIndex As Integer
         Dim headerIndex As Short
         For rowDay = 0 To 4
-            For rowHour = 0 To ScheduleData.Plan.ab - 1
-                ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.ab + rowHour + 1, 1, CStr(rowHour + 1) & ". Saat")
-                ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.ab + rowHour + 1, 0, ScheduleData.RoomInfo.b(rowDay))
+            For rowHour = 0 To ScheduleData.Plan.MaxLoad - 1
+                ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 1, CStr(rowHour + 1) & ". Saat")
+                ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 0, ScheduleData.RoomInfo.Names(rowDay))
             Next
         Next
-        For headerIndex = 0 To ScheduleData.Plan.d - 1
-            ScheduleGrid.set_TextMatrix(0, 2 + headerIndex, ScheduleData.LessonDays(headerIndex).c)
+        For headerIndex = 0 To ScheduleData.Plan.DayCount - 1
+            ScheduleGrid.set_TextMatrix(0, 2 + headerIndex, ScheduleData.LessonDays(headerIndex).Title)
         Next
         If FilterCombo.SelectedIndex = 0 Then
-            For branchIndex = 0 To ScheduleData.Plan.d - 1
-                For slotIndex = 0 To ScheduleData.RoomInfo.d - 1
-                    ScheduleGrid.set_TextMatrix(slotIndex + 1, branchIndex + 2, ScheduleData.LessonDays(branchIndex).m(slotIndex))
+            For branchIndex = 0 To ScheduleData.Plan.DayCount - 1
+                For slotIndex = 0 To ScheduleData.RoomInfo.Count - 1
+                    ScheduleGrid.set_TextMatrix(slotIndex + 1, branchIndex + 2, ScheduleData.LessonDays(branchIndex).Labels(slotIndex))
                 Next
             Next
         Else
-            For branchIndex = 0 To ScheduleData.Plan.d - 1
-                For slotIndex = 0 To ScheduleData.RoomInfo.d - 1
-                    If ScheduleData.LessonDays(branchIndex).n(slotIndex) = FilterCombo.SelectedItem Then
-                        ScheduleGrid.set_TextMatrix(slotIndex + 1, branchIndex + 2, ScheduleData.LessonDays(branchIndex).m(slotIndex))
+            For branchIndex = 0 To ScheduleData.Plan.DayCount - 1
+                For slotIndex = 0 To ScheduleData.RoomInfo.Count - 1
+                    If ScheduleData.LessonDays(branchIndex).Texts(slotIndex) = FilterCombo.SelectedItem Then
+                        ScheduleGrid.set_TextMatrix(slotIndex + 1, branchIndex + 2, ScheduleData.LessonDays(branchIndex).Labels(slotIndex))
                     End If
                 Next
             Next
@@ -384,42 +384,42 @@ Partial Friend Class TimetableForm
 
     Private Sub DeleteAllTeachers(ByVal sender As Object, ByVal e As EventArgs) Handles aip.Click
         If ScheduleData.IsLoaded Then
-            If ScheduleData.Plan.e > 0 Then
+            If ScheduleData.Plan.PeriodCount > 0 Then
                 MsgBox("Ders Dağılımı sekmesinden bütün atamaları sildikten sonra bu işlemi gerçekleştirebilirsiniz.", MsgBoxStyle.Information)
             Else
                 If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
-                    If ScheduleData.Plan.f > 0 Then
+                    If ScheduleData.Plan.StartPeriod > 0 Then
                         Dim recordIndex As Integer
                         Dim answer As Short = MsgBox("Kayıtlı bütün öğretmenleri silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
                         If answer = MsgBoxResult.Yes Then
                             If ScheduleData.IsPrinting Then
                                 If MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
-                                ScheduleData.Plan.ae = False
+                                ScheduleData.Plan.IsPrinted = False
                                 CancelDeployment(0, "", False, False)
                             End If
                             FileOpen(1, ScheduleData.FilePath, OpenMode.Random, OpenAccess.Default, OpenShare.Default, 5000)
-                            FileGet(1, ScheduleData.box, 1)
-                            ScheduleData.Plan.f = CByte(ScheduleData.box.Names(0))
-                            If ScheduleData.Plan.f <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.f - 1)
-                            If ScheduleData.Plan.f <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.f - 1)
+                            FileGet(1, ScheduleData.CodeList, 1)
+                            ScheduleData.Plan.StartPeriod = CByte(ScheduleData.CodeList.Names(0))
+                            If ScheduleData.Plan.StartPeriod <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.StartPeriod - 1)
+                            If ScheduleData.Plan.StartPeriod <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.StartPeriod - 1)
                             FilterCombo.Items.Add("Tümü")
                             recordIndex = 1
                             Do Until EOF(1)
-                                FileGet(1, ScheduleData.box, recordIndex)
-                                If ScheduleData.box.Names(41) = "Öğretmen" And ScheduleData.box.Names(42) = "True" Then
-                                    ScheduleData.box.Names(0) = ""
-                                    ScheduleData.box.Names(1) = ""
-                                    ScheduleData.box.Names(2) = ""
-                                    ScheduleData.box.Names(3) = ""
-                                    ScheduleData.box.Names(42) = CStr(False)
-                                    FilePut(1, ScheduleData.box, recordIndex)
-                                    ScheduleData.box.Names(0) = CStr(0)
-                                    ScheduleData.box.Names(1) = CStr(ScheduleData.Plan.g)
-                                    ScheduleData.box.Names(2) = CStr(ScheduleData.Plan.d)
-                                    ScheduleData.box.Names(3) = CStr(ScheduleData.Plan.e)
-                                    ScheduleData.box.Names(41) = "Sayılar"
-                                    ScheduleData.box.Names(42) = CStr(True)
-                                    FilePut(1, ScheduleData.box, 1)
+                                FileGet(1, ScheduleData.CodeList, recordIndex)
+                                If ScheduleData.CodeList.Names(41) = "Öğretmen" And ScheduleData.CodeList.Names(42) = "True" Then
+                                    ScheduleData.CodeList.Names(0) = ""
+                                    ScheduleData.CodeList.Names(1) = ""
+                                    ScheduleData.CodeList.Names(2) = ""
+                                    ScheduleData.CodeList.Names(3) = ""
+                                    ScheduleData.CodeList.Names(42) = CStr(False)
+                                    FilePut(1, ScheduleData.CodeList, recordIndex)
+                                    ScheduleData.CodeList.Names(0) = CStr(0)
+                                    ScheduleData.CodeList.Names(1) = CStr(ScheduleData.Plan.Mode)
+                                    ScheduleData.CodeList.Names(2) = CStr(ScheduleData.Plan.DayCount)
+                                    ScheduleData.CodeList.Names(3) = CStr(ScheduleData.Plan.PeriodCount)
+                                    ScheduleData.CodeList.Names(41) = "Sayılar"
+                                    ScheduleData.CodeList.Names(42) = CStr(True)
+                                    FilePut(1, ScheduleData.CodeList, 1)
                                 End If
                                 recordIndex += 1
                             Loop

@@ -4,11 +4,11 @@ Partial Class TimetableForm
 
     Private Sub DeleteAllCourses(a As Object, b As EventArgs) Handles DeleteCoursesButton.Click
         If IsLoaded Then
-            If Plan.AssignmentCount > 0 Then
+            If Plan.PeriodCount > 0 Then
                 MsgBox("Ders Dağılımı sekmesinden bütün atamaları sildikten sonra bu işlemi gerçekleştirebilirsiniz.", MsgBoxStyle.Information)
             Else
                 If CurrentSemester <> "Hazırlanılıyor..." And CurrentSemester <> "Dağıtılıyor..." Then
-                    If Plan.CourseCount > 0 Then
+                    If Plan.Mode > 0 Then
                         Dim secim As Integer
                         secim = MsgBox("Kayıtlı bütün dersleri silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
                         If secim = 6 Then
@@ -16,7 +16,7 @@ Partial Class TimetableForm
                                 If MsgBox(SlotLabels(3), MsgBoxStyle.OkCancel) = 2 Then
                                     Exit Sub
                                 Else
-                                    Plan.IsDistributed = False
+                                    Plan.IsPrinted = False
                                     CancelDeployment(0, "", False, False)
                                 End If
                             End If
@@ -24,56 +24,56 @@ Partial Class TimetableForm
                             Dim kayitno As Short
                             kayitno = 1
                             Do Until EOF(1) = True
-                                FileGet(1, box, kayitno)
-                                If box.Names(41) = "Ders" And box.Names(42) = "True" Then
-                                    box.Names(0) = CourseName.Text
-                                    box.Names(1) = CourseBox.Text
-                                    box.Names(2) = CourseCode.Text
-                                    box.Names(2) = Val(ClassWeeklyHoursCombo.Text)
-                                    box.Names(3) = Val(ClassCountComboBox.Text)
-                                    box.Names(4) = Val(ClassComboBox2.Text)
-                                    box.Names(5) = Val(ClassCombo.Text)
-                                    box.Names(6) = Val(ClassPeriodCombos(0).Text)
-                                    box.Names(7) = Val(ClassPeriodCombos(1).Text)
-                                    box.Names(8) = Val(ClassPeriodCombos(2).Text)
-                                    box.Names(9) = Val(ClassPeriodCombos(3).Text)
-                                    box.Names(10) = Val(ClassPeriodCombos(4).Text)
-                                    box.Names(11) = Val(ClassPeriodCombos(5).Text)
-                                    box.Names(12) = Val(ClassPeriodCombos(6).Text)
-                                    box.Names(13) = Val(ClassPeriodCombos(0).Text)
-                                    box.Names(14) = Val(ClassPeriodCombos(1).Text)
-                                    box.Names(15) = Val(ClassPeriodCombos(2).Text)
-                                    box.Names(16) = Val(ClassPeriodCombos(3).Text)
-                                    box.Names(17) = Val(ClassPeriodCombos(4).Text)
-                                    box.Names(18) = Val(ClassPeriodCombos(5).Text)
-                                    box.Names(19) = Val(ClassPeriodCombos(6).Text)
-                                    box.Names(20) = Val(ClassPeriodCombos(0).Text)
-                                    box.Names(21) = Val(ClassPeriodCombos(1).Text)
-                                    box.Names(22) = Val(ClassPeriodCombos(2).Text)
-                                    box.Names(23) = Val(ClassPeriodCombos(3).Text)
-                                    box.Names(24) = Val(ClassPeriodCombos(4).Text)
-                                    box.Names(25) = Val(ClassPeriodCombos(5).Text)
-                                    box.Names(26) = Val(ClassPeriodCombos(6).Text)
-                                    box.Names(27) = Val(ClassPeriodCombos(0).Text)
-                                    box.Names(28) = Val(ClassPeriodCombos(1).Text)
-                                    box.Names(29) = Val(ClassPeriodCombos(2).Text)
-                                    box.Names(30) = Val(ClassPeriodCombos(3).Text)
-                                    box.Names(31) = Val(ClassPeriodCombos(4).Text)
-                                    box.Names(32) = Val(ClassPeriodCombos(5).Text)
-                                    box.Names(33) = Val(ClassPeriodCombos(6).Text)
-                                    box.Names(35) = Val(ExtraValue1.Text)
-                                    box.Names(36) = Val(ElectiveHours.Text)
-                                    box.Names(37) = Val(ActivityHours.Text)
-                                    box.Names(38) = Val(ExtraValue4.Text)
-                                    box.Names(42) = "False"
-                                    FilePut(1, box, kayitno)
-                                    box.Names(0) = Plan.TeacherCount
-                                    box.Names(1) = 0
-                                    box.Names(2) = Plan.BranchCount
-                                    box.Names(3) = Plan.AssignmentCount
-                                    box.Names(41) = "Sayılar"
-                                    box.Names(42) = True
-                                    FilePut(1, box, 1)
+                                FileGet(1, CodeList, kayitno)
+                                If CodeList.Names(41) = "Ders" And CodeList.Names(42) = "True" Then
+                                    CodeList.Names(0) = CourseName.Text
+                                    CodeList.Names(1) = CourseBox.Text
+                                    CodeList.Names(2) = CourseCode.Text
+                                    CodeList.Names(2) = Val(ClassWeeklyHoursCombo.Text)
+                                    CodeList.Names(3) = Val(ClassCountComboBox.Text)
+                                    CodeList.Names(4) = Val(ClassComboBox2.Text)
+                                    CodeList.Names(5) = Val(ClassCombo.Text)
+                                    CodeList.Names(6) = Val(ClassPeriodCombos(0).Text)
+                                    CodeList.Names(7) = Val(ClassPeriodCombos(1).Text)
+                                    CodeList.Names(8) = Val(ClassPeriodCombos(2).Text)
+                                    CodeList.Names(9) = Val(ClassPeriodCombos(3).Text)
+                                    CodeList.Names(10) = Val(ClassPeriodCombos(4).Text)
+                                    CodeList.Names(11) = Val(ClassPeriodCombos(5).Text)
+                                    CodeList.Names(12) = Val(ClassPeriodCombos(6).Text)
+                                    CodeList.Names(13) = Val(ClassPeriodCombos(0).Text)
+                                    CodeList.Names(14) = Val(ClassPeriodCombos(1).Text)
+                                    CodeList.Names(15) = Val(ClassPeriodCombos(2).Text)
+                                    CodeList.Names(16) = Val(ClassPeriodCombos(3).Text)
+                                    CodeList.Names(17) = Val(ClassPeriodCombos(4).Text)
+                                    CodeList.Names(18) = Val(ClassPeriodCombos(5).Text)
+                                    CodeList.Names(19) = Val(ClassPeriodCombos(6).Text)
+                                    CodeList.Names(20) = Val(ClassPeriodCombos(0).Text)
+                                    CodeList.Names(21) = Val(ClassPeriodCombos(1).Text)
+                                    CodeList.Names(22) = Val(ClassPeriodCombos(2).Text)
+                                    CodeList.Names(23) = Val(ClassPeriodCombos(3).Text)
+                                    CodeList.Names(24) = Val(ClassPeriodCombos(4).Text)
+                                    CodeList.Names(25) = Val(ClassPeriodCombos(5).Text)
+                                    CodeList.Names(26) = Val(ClassPeriodCombos(6).Text)
+                                    CodeList.Names(27) = Val(ClassPeriodCombos(0).Text)
+                                    CodeList.Names(28) = Val(ClassPeriodCombos(1).Text)
+                                    CodeList.Names(29) = Val(ClassPeriodCombos(2).Text)
+                                    CodeList.Names(30) = Val(ClassPeriodCombos(3).Text)
+                                    CodeList.Names(31) = Val(ClassPeriodCombos(4).Text)
+                                    CodeList.Names(32) = Val(ClassPeriodCombos(5).Text)
+                                    CodeList.Names(33) = Val(ClassPeriodCombos(6).Text)
+                                    CodeList.Names(35) = Val(ExtraValue1.Text)
+                                    CodeList.Names(36) = Val(ElectiveHours.Text)
+                                    CodeList.Names(37) = Val(ActivityHours.Text)
+                                    CodeList.Names(38) = Val(ExtraValue4.Text)
+                                    CodeList.Names(42) = "False"
+                                    FilePut(1, CodeList, kayitno)
+                                    CodeList.Names(0) = Plan.StartPeriod
+                                    CodeList.Names(1) = 0
+                                    CodeList.Names(2) = Plan.DayCount
+                                    CodeList.Names(3) = Plan.PeriodCount
+                                    CodeList.Names(41) = "Sayılar"
+                                    CodeList.Names(42) = True
+                                    FilePut(1, CodeList, 1)
                                 End If
                                 kayitno += 1
                             Loop
@@ -97,7 +97,7 @@ Partial Class TimetableForm
 
     Private Sub DeleteAllBranches(a As Object, b As EventArgs) Handles DeleteBranchesButton.Click
         If IsLoaded Then
-            If Plan.AssignmentCount > 0 Then
+            If Plan.PeriodCount > 0 Then
                 MsgBox("Ders Dağılımı sekmesinden bütün atamaları sildikten sonra bu işlemi gerçekleştirebilirsiniz.", MsgBoxStyle.Information)
             Else
                 If CurrentSemester <> "Hazırlanılıyor..." And CurrentSemester <> "Dağıtılıyor..." Then
@@ -109,7 +109,7 @@ Partial Class TimetableForm
                                 If MsgBox(SlotLabels(3), MsgBoxStyle.OkCancel) = 2 Then
                                     Exit Sub
                                 Else
-                                    Plan.IsDistributed = False
+                                    Plan.IsPrinted = False
                                     CancelDeployment(0, "", False, False)
                                 End If
                             End If
@@ -117,23 +117,23 @@ Partial Class TimetableForm
                             Dim kayitno As Integer
                             kayitno = 1
                             Do Until EOF(1) = True
-                                FileGet(1, box, kayitno)
-                                If box.Names(41) = "Şube" And box.Names(42) = "True" Then
-                                    box.Names(0) = BranchCodeBox.Text
-                                    box.Names(1) = BranchNameBox.Text
-                                    box.Names(2) = BranchComboBox.SelectedItem
-                                    box.Names(42) = False
-                                    FilePut(1, box, kayitno)
+                                FileGet(1, CodeList, kayitno)
+                                If CodeList.Names(41) = "Şube" And CodeList.Names(42) = "True" Then
+                                    CodeList.Names(0) = BranchCodeBox.Text
+                                    CodeList.Names(1) = BranchNameBox.Text
+                                    CodeList.Names(2) = BranchComboBox.SelectedItem
+                                    CodeList.Names(42) = False
+                                    FilePut(1, CodeList, kayitno)
                                 End If
                                 kayitno += 1
                             Loop
-                            box.Names(0) = Plan.TeacherCount
-                            box.Names(1) = Plan.CourseCount
-                            box.Names(2) = 0
-                            box.Names(3) = Plan.AssignmentCount
-                            box.Names(41) = "Sayılar"
-                            box.Names(42) = True
-                            FilePut(1, box, 1)
+                            CodeList.Names(0) = Plan.StartPeriod
+                            CodeList.Names(1) = Plan.Mode
+                            CodeList.Names(2) = 0
+                            CodeList.Names(3) = Plan.PeriodCount
+                            CodeList.Names(41) = "Sayılar"
+                            CodeList.Names(42) = True
+                            FilePut(1, CodeList, 1)
                             FileClose(1)
                             OnBranchCountChanged()
                         Else
@@ -154,7 +154,7 @@ Partial Class TimetableForm
 
     Private Sub ShowCredentialFields(a As Object, b As EventArgs)
         CommenterNameBox.Text = ContactCache.Name
-        CommenterSurnameBox.Text = ContactCache.Surname
+        CommenterSurnameBox.Text = ContactCache.Term
     End Sub
 
     Private Sub OnHeaderPaintEmpty(a As Object, b As EventArgs)
@@ -165,11 +165,11 @@ Partial Class TimetableForm
 
     End Sub
 
-    Private Sub OnDeleteCoursesRequested(a As Object, b As EventArgs) Handles DeleteCoursesPasswordBox.TextChanged
+    Private Sub OnDeleteCoursesRequested(a As Object, b As EventArgs) Handles NameTextBox2.TextChanged
         ValidatePassword()
     End Sub
 
-    Private Sub OnDeleteBranchesRequested(a As Object, b As EventArgs) Handles DeleteBranchesPasswordBox.TextChanged
+    Private Sub OnDeleteBranchesRequested(a As Object, b As EventArgs) Handles CodeTextBox.TextChanged
         ValidatePassword()
     End Sub
 
@@ -204,63 +204,63 @@ Partial Class TimetableForm
             Dim sayaç As Short
             Dim seciliçöküntüsiralı As Short
             seciliçöküntüsiralı = AssignmentList2.SelectedItems(0).Index
-            CourseCode.Text = DayGroups(seciliçöküntüsiralı).Code
-            CourseName.Text = DayGroups(seciliçöküntüsiralı).Name
-            CourseBox.Text = DayGroups(seciliçöküntüsiralı).Abbreviation
-            ClassWeeklyHoursCombo.SelectedIndex = DayGroups(seciliçöküntüsiralı).Levels(0)
-            ClassCountComboBox.SelectedIndex = DayGroups(seciliçöküntüsiralı).Levels(1)
-            ClassComboBox2.SelectedIndex = DayGroups(seciliçöküntüsiralı).Levels(2)
-            ClassCombo.SelectedIndex = DayGroups(seciliçöküntüsiralı).Levels(3)
+            CourseCode.Text = DayGroups(seciliçöküntüsiralı).Title
+            CourseName.Text = DayGroups(seciliçöküntüsiralı).Subject
+            CourseBox.Text = DayGroups(seciliçöküntüsiralı).Teacher
+            ClassWeeklyHoursCombo.SelectedIndex = DayGroups(seciliçöküntüsiralı).Starts(0)
+            ClassCountComboBox.SelectedIndex = DayGroups(seciliçöküntüsiralı).Starts(1)
+            ClassComboBox2.SelectedIndex = DayGroups(seciliçöküntüsiralı).Starts(2)
+            ClassCombo.SelectedIndex = DayGroups(seciliçöküntüsiralı).Starts(3)
             For x = 0 To 6
                 ClassPeriodCombos(x).Items.Clear()
-                For sayaç = 0 To DayGroups(seciliçöküntüsiralı).Slots(0).Counts(x)
+                For sayaç = 0 To DayGroups(seciliçöküntüsiralı).Days(0).Flags(x)
                     ClassPeriodCombos(x).Items.Add(CStr(sayaç))
                 Next
                 CategorySelectors(x).Items.Clear()
-                For sayaç = 0 To DayGroups(seciliçöküntüsiralı).Slots(1).Counts(x)
+                For sayaç = 0 To DayGroups(seciliçöküntüsiralı).Days(1).Flags(x)
                     CategorySelectors(x).Items.Add(CStr(sayaç))
                 Next
                 Grade3Days(x).Items.Clear()
-                For sayaç = 0 To DayGroups(seciliçöküntüsiralı).Slots(2).Counts(x)
+                For sayaç = 0 To DayGroups(seciliçöküntüsiralı).Days(2).Flags(x)
                     Grade3Days(x).Items.Add(CStr(sayaç))
                 Next
                 Grade4Days(x).Items.Clear()
-                For sayaç = 0 To DayGroups(seciliçöküntüsiralı).Slots(3).Counts(x)
+                For sayaç = 0 To DayGroups(seciliçöküntüsiralı).Days(3).Flags(x)
                     Grade4Days(x).Items.Add(CStr(sayaç))
                 Next
-                SelectMatchingItem(ClassPeriodCombos(x), DayGroups(seciliçöküntüsiralı).Slots(0).Counts(x))
-                SelectMatchingItem(CategorySelectors(x), DayGroups(seciliçöküntüsiralı).Slots(1).Counts(x))
-                SelectMatchingItem(Grade3Days(x), DayGroups(seciliçöküntüsiralı).Slots(2).Counts(x))
-                SelectMatchingItem(Grade4Days(x), DayGroups(seciliçöküntüsiralı).Slots(3).Counts(x))
+                SelectMatchingItem(ClassPeriodCombos(x), DayGroups(seciliçöküntüsiralı).Days(0).Flags(x))
+                SelectMatchingItem(CategorySelectors(x), DayGroups(seciliçöküntüsiralı).Days(1).Flags(x))
+                SelectMatchingItem(Grade3Days(x), DayGroups(seciliçöküntüsiralı).Days(2).Flags(x))
+                SelectMatchingItem(Grade4Days(x), DayGroups(seciliçöküntüsiralı).Days(3).Flags(x))
             Next
-            ExtraValue1.Text = DayGroups(seciliçöküntüsiralı).Hours(0)
-            ElectiveHours.Text = DayGroups(seciliçöküntüsiralı).Hours(1)
-            ActivityHours.Text = DayGroups(seciliçöküntüsiralı).Hours(2)
-            ExtraValue4.Text = DayGroups(seciliçöküntüsiralı).Hours(3)
-            If DayGroups(seciliçöküntüsiralı).Hours(0) = 0 Then ClassScheduleSummaryBox.Text = "0"
-            If DayGroups(seciliçöküntüsiralı).Hours(1) = 0 Then Group1SummaryBox.Text = "0"
-            If DayGroups(seciliçöküntüsiralı).Hours(2) = 0 Then Group2SummaryBox.Text = "0"
-            If DayGroups(seciliçöküntüsiralı).Hours(3) = 0 Then CodeTextBox2.Text = "0"
+            ExtraValue1.Text = DayGroups(seciliçöküntüsiralı).Ends(0)
+            ElectiveHours.Text = DayGroups(seciliçöküntüsiralı).Ends(1)
+            ActivityHours.Text = DayGroups(seciliçöküntüsiralı).Ends(2)
+            ExtraValue4.Text = DayGroups(seciliçöküntüsiralı).Ends(3)
+            If DayGroups(seciliçöküntüsiralı).Ends(0) = 0 Then ClassScheduleSummaryBox.Text = "0"
+            If DayGroups(seciliçöküntüsiralı).Ends(1) = 0 Then Group1SummaryBox.Text = "0"
+            If DayGroups(seciliçöküntüsiralı).Ends(2) = 0 Then Group2SummaryBox.Text = "0"
+            If DayGroups(seciliçöküntüsiralı).Ends(3) = 0 Then CodeTextBox2.Text = "0"
         End If
     End Sub
 
-    Private Sub OnValidatedEmpty(a As Object, b As EventArgs) Handles MainTabControl.Click
+    Private Sub OnValidatedEmpty(a As Object, b As EventArgs) Handles MainTabs.Click
 
     End Sub
 
-    Private Sub OnLeaveEmpty(a As Object, b As EventArgs) Handles MainTabControl.Enter
+    Private Sub OnLeaveEmpty(a As Object, b As EventArgs) Handles MainTabs.Enter
 
     End Sub
 
-    Private Sub OnTabSelectingEmpty(a As Object, b As TabControlCancelEventArgs) Handles MainTabControl.Selecting
+    Private Sub OnTabSelectingEmpty(a As Object, b As TabControlCancelEventArgs) Handles MainTabs.Selecting
 
     End Sub
 
-    Private Sub OnTabSelectedEmpty(a As Object, b As TabControlEventArgs) Handles MainTabControl.Selected
+    Private Sub OnTabSelectedEmpty(a As Object, b As TabControlEventArgs) Handles MainTabs.Selected
 
     End Sub
 
-    Private Sub OnResizeEmpty(a As Object, b As EventArgs) Handles MainTabControl.GotFocus
+    Private Sub OnResizeEmpty(a As Object, b As EventArgs) Handles MainTabs.GotFocus
 
     End Sub
 
@@ -272,19 +272,19 @@ Partial Class TimetableForm
 
     End Sub
 
-    Private Sub SetOkButtonAsAccept(a As Object, b As EventArgs) Handles StartTabPage.Enter
+    Private Sub SetOkButtonAsAccept(a As Object, b As EventArgs) Handles TwelfthTab.Enter
         Me.AcceptButton = Me.StartButton
     End Sub
 
-    Private Sub OnLoadEmpty(a As Object, b As EventArgs) Handles OverviewTabPage.Enter
+    Private Sub OnLoadEmpty(a As Object, b As EventArgs) Handles FirstTab.Enter
 
     End Sub
 
-    Private Sub SetCancelButtonAsAccept(a As Object, b As EventArgs) Handles CancelTabPage.Enter
+    Private Sub SetCancelButtonAsAccept(a As Object, b As EventArgs) Handles EleventhTab.Enter
         Me.AcceptButton = Me.CancelButton2
     End Sub
 
-    Private Sub SetSaveButtonAsAccept(a As Object, b As EventArgs) Handles ExportTabPage.Enter
+    Private Sub SetSaveButtonAsAccept(a As Object, b As EventArgs) Handles TenthTab.Enter
         Me.AcceptButton = Me.ExportButton
     End Sub
 

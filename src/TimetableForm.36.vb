@@ -18,12 +18,12 @@ Partial Friend Class TimetableForm
             VTFilePath = SaveDialog.FileName
             ' Only the bare file name is kept here; it is passed to the upload together with the
             ' full path.
-            ScheduleData.SchoolSettings.XlDosyaAdı = System.IO.Path.GetFileName(SaveDialog.FileName)
+            ScheduleData.Plan.Teacher = System.IO.Path.GetFileName(SaveDialog.FileName)
             Dim i As Int16 = 7
 
             ' i is the number of lesson hours per day. Every row count, row offset and slot index
             ' below depends on it.
-            i = ScheduleData.SchoolSettings.HaftalıkDersSaati
+            i = ScheduleData.Plan.MaxLoad
             Dim misValue As Object = System.Reflection.Missing.Value
             Dim excelApp As New Microsoft.Office.Interop.Excel.Application()
             ' The new workbook starts with Excel's default blank sheets; every exported sheet is
@@ -37,15 +37,15 @@ Partial Friend Class TimetableForm
                 ' Walks the list from last to first, and every new sheet is inserted before sheet
                 ' 1. The class at list index 0 therefore ends up leftmost, and the tabs follow the
                 ' list order.
-                For d = ReportSelectionForm.lstSınıflar_Sınıflar.Items.Count - 1 To 0 Step -1 'sınıfların programı
-                    If ReportSelectionForm.lstSınıflar_Sınıflar.GetItemChecked(d) = False Then Continue For
+                For d = My.Forms.form_export.BranchListBox.Items.Count - 1 To 0 Step -1 'sınıfların programı
+                    If My.Forms.form_export.BranchListBox.GetItemChecked(d) = False Then Continue For
                     Dim sayfaAdi As String
                     Dim j1, kw As Int16
                     With excelBook.Worksheets
                         Dim yeniSayfa As Object = CType(.Add(.Item(1), Type.Missing, Type.Missing, Type.Missing), Excel.Worksheet)
                         ' Excel requires sheet names to be unique in the workbook; assigning a
                         ' name that is already taken raises an error.
-                        sayfaAdi = StripPathWildcards(ScheduleData.LessonDays(d).Sinif)
+                        sayfaAdi = StripPathWildcards(ScheduleData.LessonDays(d).Title)
                         yeniSayfa.Name = sayfaAdi
                     End With
                     ' The sheet is looked up again by the name just assigned, so both must match
@@ -57,9 +57,9 @@ Partial Friend Class TimetableForm
 
                     excelSheet.Cells(1, 4) = "T.C."
                     excelSheet.Cells(2, 2) = "MİLLİ EĞİTİM BAKANLIĞI"
-                    excelSheet.Cells(3, 2) = ScheduleData.SchoolSettings.Okuladi & " " & ScheduleData.SchoolSettings.OkulAdi2 & " " & ScheduleData.SchoolSettings.Semt & " ( " & ScheduleData.SchoolSettings.Sehir & " )"
-                    excelSheet.Cells(4, 2) = " " & ScheduleData.LessonDays(d).Sinif
-                    excelSheet.Cells(5, 2) = ScheduleData.SchoolSettings.EgitimYili & " Egitim-Ögretim yılında uygulanacak olan programda haftalık ders çizelgeniz aşağıya çıkarılmıstır."
+                    excelSheet.Cells(3, 2) = ScheduleData.Plan.Subtitle & " " & ScheduleData.Plan.Footer & " " & ScheduleData.Plan.Header & " ( " & ScheduleData.Plan.Title & " )"
+                    excelSheet.Cells(4, 2) = " " & ScheduleData.LessonDays(d).Title
+                    excelSheet.Cells(5, 2) = ScheduleData.Plan.Notes & " Egitim-Ögretim yılında uygulanacak olan programda haftalık ders çizelgeniz aşağıya çıkarılmıstır."
 
                     xUsedRange = excelSheet.Range("b1")
                     xUsedRange.Font.Size = 14
@@ -154,9 +154,9 @@ Partial Friend Class TimetableForm
                             ' Each day owns a block of ten slots, so the index is day * 10 + hour.
                             ' For example, Wednesday (sutun 2) in the 4th hour (saat 3) is slot
                             ' 23. An hour count above 10 would read slots from the next day.
-                            If ScheduleData.LessonDays(d).Kildi(sutun * 10 + saat) = True Then
+                            If ScheduleData.LessonDays(d).Marks(sutun * 10 + saat) = True Then
                                 ' The cell shows the lesson, with the teacher on a second line.
-                                excelSheet.Cells(saat + 7, 3 + sutun) = ScheduleData.LessonDays(d).Ders(sutun * 10 + saat) & vbNewLine & ScheduleData.LessonDays(d).DersOgretmeni(sutun * 10 + saat)
+                                excelSheet.Cells(saat + 7, 3 + sutun) = ScheduleData.LessonDays(d).Names(sutun * 10 + saat) & vbNewLine & ScheduleData.LessonDays(d).Labels(sutun * 10 + saat)
                             Else
                                 ' An empty slot gets a single space, so the cell still holds a
                                 ' value.
@@ -181,8 +181,8 @@ Partial Friend Class TimetableForm
 
                     'Saat Aralığı-----------
                     For j = 0 To i - 1
-                        ' SaatBaslangic and SaatBitis must each hold at least i entries.
-                        excelSheet.Cells(j + 7, 2) = (j + 1) & ". Saat" & vbNewLine & "(" & ScheduleData.SchoolSettings.SaatBaslangic(j) & "-" & ScheduleData.SchoolSettings.SaatBitis(j) & ")"
+                        ' Lines and AltLines must each hold at least i entries.
+                        excelSheet.Cells(j + 7, 2) = (j + 1) & ". Saat" & vbNewLine & "(" & ScheduleData.Plan.Lines(j) & "-" & ScheduleData.Plan.AltLines(j) & ")"
                     Next
 
                     xUsedRange = excelSheet.Range("b6", "g6")
@@ -198,43 +198,43 @@ Partial Friend Class TimetableForm
                     ' The signature block sits two rows below the last hour row; this equals 6 + i
                     ' + 2 because i was read from the same setting. For example, i = 8 gives rows
                     ' 16 and 17.
-                    excelSheet.Cells(6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 2, 3) = ScheduleData.LessonDays(d).Oğr
-                    xUsedRange = excelSheet.Range("c" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 2)
+                    excelSheet.Cells(6 + ScheduleData.Plan.MaxLoad + 2, 3) = ScheduleData.LessonDays(d).Remark
+                    xUsedRange = excelSheet.Range("c" & 6 + ScheduleData.Plan.MaxLoad + 2)
                     xUsedRange.Font.Size = 16
                     xUsedRange.HorizontalAlignment = Excel.Constants.xlCenter
                     xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                    With excelSheet.Range("c" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 2, "d" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 2)
+                    With excelSheet.Range("c" & 6 + ScheduleData.Plan.MaxLoad + 2, "d" & 6 + ScheduleData.Plan.MaxLoad + 2)
                         .Merge()
                     End With
-                    excelSheet.Cells(6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 3, 3) = "Müdür Yardımcısı"
-                    xUsedRange = excelSheet.Range("c" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 3)
+                    excelSheet.Cells(6 + ScheduleData.Plan.MaxLoad + 3, 3) = "Müdür Yardımcısı"
+                    xUsedRange = excelSheet.Range("c" & 6 + ScheduleData.Plan.MaxLoad + 3)
                     xUsedRange.Font.Size = 16
                     xUsedRange.HorizontalAlignment = Excel.Constants.xlCenter
                     xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                    With excelSheet.Range("c" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 3, "d" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 3)
+                    With excelSheet.Range("c" & 6 + ScheduleData.Plan.MaxLoad + 3, "d" & 6 + ScheduleData.Plan.MaxLoad + 3)
                         .Merge()
                     End With
 
-                    excelSheet.Cells(6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 2, 6) = ScheduleData.SchoolSettings.OkulMdr
-                    xUsedRange = excelSheet.Range("f" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 2)
+                    excelSheet.Cells(6 + ScheduleData.Plan.MaxLoad + 2, 6) = ScheduleData.Plan.Caption
+                    xUsedRange = excelSheet.Range("f" & 6 + ScheduleData.Plan.MaxLoad + 2)
                     xUsedRange.Font.Size = 16
                     xUsedRange.HorizontalAlignment = Excel.Constants.xlCenter
                     xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                    With excelSheet.Range("f" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 2, "g" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 2)
+                    With excelSheet.Range("f" & 6 + ScheduleData.Plan.MaxLoad + 2, "g" & 6 + ScheduleData.Plan.MaxLoad + 2)
                         .Merge()
                     End With
-                    excelSheet.Cells(6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 3, 6) = "Okul Müdürü"
-                    xUsedRange = excelSheet.Range("f" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 3)
+                    excelSheet.Cells(6 + ScheduleData.Plan.MaxLoad + 3, 6) = "Okul Müdürü"
+                    xUsedRange = excelSheet.Range("f" & 6 + ScheduleData.Plan.MaxLoad + 3)
                     xUsedRange.Font.Size = 16
                     xUsedRange.HorizontalAlignment = Excel.Constants.xlCenter
                     xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                    With excelSheet.Range("f" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 3, "g" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 3)
+                    With excelSheet.Range("f" & 6 + ScheduleData.Plan.MaxLoad + 3, "g" & 6 + ScheduleData.Plan.MaxLoad + 3)
                         .Merge()
                     End With
 
                     ' The footer goes one row below the signature titles, at row 6 + i + 4.
-                    excelSheet.Cells(6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 4, 2) = "Bridarix Schedule Maker"
-                    xUsedRange = excelSheet.Range("b" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 4)
+                    excelSheet.Cells(6 + ScheduleData.Plan.MaxLoad + 4, 2) = "Bridarix Schedule Maker"
+                    xUsedRange = excelSheet.Range("b" & 6 + ScheduleData.Plan.MaxLoad + 4)
                     xUsedRange.Font.Size = 16
                     xUsedRange.HorizontalAlignment = Excel.Constants.xlLeft
                     xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
@@ -265,26 +265,26 @@ Partial Friend Class TimetableForm
 
                 ' Runs after the class loop and also inserts before sheet 1, so the teacher sheets
                 ' end up ahead of the class sheets in the workbook.
-                For d = ReportSelectionForm.lstBölümler_Bölüm.Items.Count - 1 To 0 Step -1 'öğretmenlerin programı
-                    If ReportSelectionForm.lstBölümler_Bölüm.GetItemChecked(d) = False Then Continue For
+                For d = My.Forms.form_export.TeacherListBox.Items.Count - 1 To 0 Step -1 'öğretmenlerin programı
+                    If My.Forms.form_export.TeacherListBox.GetItemChecked(d) = False Then Continue For
                     Dim j1, kw As Int16
                     With excelBook.Worksheets
                         Dim yeniSayfa As Object = CType(.Add(.Item(1), Type.Missing, Type.Missing, Type.Missing), Excel.Worksheet)
                         ' The teacher name is used as the sheet name, so it must not repeat
                         ' another teacher's name or any class sheet's name.
-                        yeniSayfa.Name = ScheduleData.RoomGrids(d).Ad
+                        yeniSayfa.Name = ScheduleData.RoomGrids(d).Subject
                     End With
-                    excelSheet = CType(excelBook.Sheets(ScheduleData.RoomGrids(d).Ad), Excel.Worksheet)
+                    excelSheet = CType(excelBook.Sheets(ScheduleData.RoomGrids(d).Subject), Excel.Worksheet)
                     excelSheet.PageSetup.Orientation = Excel.XlPageOrientation.xlLandscape
                     For j = 0 To SlotList.Columns.Count - 1
                     Next
 
                     excelSheet.Cells(1, 4) = "T.C."
                     excelSheet.Cells(2, 2) = "MİLLİ EĞİTİM BAKANLIĞI"
-                    excelSheet.Cells(3, 2) = ScheduleData.SchoolSettings.Okuladi & " " & ScheduleData.SchoolSettings.OkulAdi2 & " " & ScheduleData.SchoolSettings.Semt & " ( " & ScheduleData.SchoolSettings.Sehir & " )"
+                    excelSheet.Cells(3, 2) = ScheduleData.Plan.Subtitle & " " & ScheduleData.Plan.Footer & " " & ScheduleData.Plan.Header & " ( " & ScheduleData.Plan.Title & " )"
                     ' The teacher sheet addresses the teacher by name.
-                    excelSheet.Cells(4, 2) = "Sayın. " & ScheduleData.RoomGrids(d).Ad
-                    excelSheet.Cells(5, 2) = ScheduleData.SchoolSettings.EgitimYili & " Egitim-Ögretim yılında uygulanacak olan programda haftalık ders çizelgeniz aşağıya çıkarılmıstır."
+                    excelSheet.Cells(4, 2) = "Sayın. " & ScheduleData.RoomGrids(d).Subject
+                    excelSheet.Cells(5, 2) = ScheduleData.Plan.Notes & " Egitim-Ögretim yılında uygulanacak olan programda haftalık ders çizelgeniz aşağıya çıkarılmıstır."
 
                     xUsedRange = excelSheet.Range("b1")
                     xUsedRange.Font.Size = 14
@@ -371,9 +371,9 @@ Partial Friend Class TimetableForm
                                 .LineStyle = Excel.XlLineStyle.xlContinuous
                                 .Weight = 2.0R
                             End With
-                            If ScheduleData.RoomGrids(d).Kildi(sutun * 10 + saat) = True Then
+                            If ScheduleData.RoomGrids(d).Marks(sutun * 10 + saat) = True Then
                                 ' The cell shows the lesson, with the class on a second line.
-                                excelSheet.Cells(saat + 7, 3 + sutun) = ScheduleData.RoomGrids(d).Ders(sutun * 10 + saat) & vbNewLine & ScheduleData.RoomGrids(d).Sinif(sutun * 10 + saat)
+                                excelSheet.Cells(saat + 7, 3 + sutun) = ScheduleData.RoomGrids(d).Labels(sutun * 10 + saat) & vbNewLine & ScheduleData.RoomGrids(d).Names(sutun * 10 + saat)
                             Else
                                 excelSheet.Cells(saat + 7, 3 + sutun) = " "
                             End If
@@ -393,7 +393,7 @@ Partial Friend Class TimetableForm
 
                     'Saat Aralığı-----------
                     For j = 0 To i - 1
-                        excelSheet.Cells(j + 7, 2) = (j + 1) & ". Saat" & vbNewLine & "(" & ScheduleData.SchoolSettings.SaatBaslangic(j) & "-" & ScheduleData.SchoolSettings.SaatBitis(j) & ")"
+                        excelSheet.Cells(j + 7, 2) = (j + 1) & ". Saat" & vbNewLine & "(" & ScheduleData.Plan.Lines(j) & "-" & ScheduleData.Plan.AltLines(j) & ")"
                     Next
 
                     xUsedRange = excelSheet.Range("b6", "g6")
@@ -406,25 +406,25 @@ Partial Friend Class TimetableForm
                     xUsedRange.Font.Size = 10
 
                     ' Teacher sheets carry only the principal's signature.
-                    excelSheet.Cells(6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 2, 6) = ScheduleData.SchoolSettings.OkulMdr
-                    xUsedRange = excelSheet.Range("f" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 2)
+                    excelSheet.Cells(6 + ScheduleData.Plan.MaxLoad + 2, 6) = ScheduleData.Plan.Caption
+                    xUsedRange = excelSheet.Range("f" & 6 + ScheduleData.Plan.MaxLoad + 2)
                     xUsedRange.Font.Size = 16
                     xUsedRange.HorizontalAlignment = Excel.Constants.xlCenter
                     xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                    With excelSheet.Range("f" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 2, "g" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 2)
+                    With excelSheet.Range("f" & 6 + ScheduleData.Plan.MaxLoad + 2, "g" & 6 + ScheduleData.Plan.MaxLoad + 2)
                         .Merge()
                     End With
-                    excelSheet.Cells(6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 3, 6) = "Okul Müdürü"
-                    xUsedRange = excelSheet.Range("f" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 3)
+                    excelSheet.Cells(6 + ScheduleData.Plan.MaxLoad + 3, 6) = "Okul Müdürü"
+                    xUsedRange = excelSheet.Range("f" & 6 + ScheduleData.Plan.MaxLoad + 3)
                     xUsedRange.Font.Size = 16
                     xUsedRange.HorizontalAlignment = Excel.Constants.xlCenter
                     xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                    With excelSheet.Range("f" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 3, "g" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 3)
+                    With excelSheet.Range("f" & 6 + ScheduleData.Plan.MaxLoad + 3, "g" & 6 + ScheduleData.Plan.MaxLoad + 3)
                         .Merge()
                     End With
 
-                    excelSheet.Cells(6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 4, 2) = "Bridarix Schedule Maker"
-                    xUsedRange = excelSheet.Range("b" & 6 + ScheduleData.SchoolSettings.HaftalıkDersSaati + 4)
+                    excelSheet.Cells(6 + ScheduleData.Plan.MaxLoad + 4, 2) = "Bridarix Schedule Maker"
+                    xUsedRange = excelSheet.Range("b" & 6 + ScheduleData.Plan.MaxLoad + 4)
                     xUsedRange.Font.Size = 16
                     xUsedRange.HorizontalAlignment = Excel.Constants.xlLeft
                     xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
@@ -453,12 +453,12 @@ Partial Friend Class TimetableForm
 
             ' Overview of all sections. There is one column per class, and rows run through 5 days
             ' × i hours, all below one merged school-name cell.
-            If ReportSelectionForm.ltsşb.Checked = True Then
+            If My.Forms.form_export.BranchGeneralProgramCheckBox.Checked = True Then
                 Dim sayi, j1, gunNo As Int16
                 Dim ix As Long
                 ' Number of class columns on the overview. LessonDays must have at least this many
                 ' entries.
-                sayi = ScheduleData.SchoolSettings.BranşSıraSayısı
+                sayi = ScheduleData.Plan.DayCount
 
                 With excelBook.Worksheets
                     ' Fixed name; the assignment fails if a class or teacher sheet already has
@@ -472,7 +472,7 @@ Partial Friend Class TimetableForm
                 For j = 0 To SlotList.Columns.Count - 1
                 Next
 
-                excelSheet.Cells(2, 2) = ScheduleData.SchoolSettings.Okuladi & " " & ScheduleData.SchoolSettings.OkulAdi2 & " " & ScheduleData.SchoolSettings.Semt & " ( " & ScheduleData.SchoolSettings.Sehir & " )"
+                excelSheet.Cells(2, 2) = ScheduleData.Plan.Subtitle & " " & ScheduleData.Plan.Footer & " " & ScheduleData.Plan.Header & " ( " & ScheduleData.Plan.Title & " )"
                 xUsedRange = excelSheet.Range("B2")
                 ' Rotates the text 90 degrees so the long school name fits down the merged column
                 ' B.
@@ -540,7 +540,7 @@ Partial Friend Class TimetableForm
                 ' example, 20 classes gives 6.95 each.
                 For j1 = 1 To sayi
                     xrng = xUsedRange.Cells(1, 1 + j1)
-                    xrng.ColumnWidth = 139 / ScheduleData.SchoolSettings.BranşSıraSayısı
+                    xrng.ColumnWidth = 139 / ScheduleData.Plan.DayCount
                 Next
                 ' The day rows share 690 points of height. For example, i = 8 gives 690 / 41 ≈
                 ' 16.8 points per row.
@@ -593,24 +593,24 @@ Partial Friend Class TimetableForm
                 'Saat Aralığı-----------
                 For j1 = 0 To 4
                     For sutun = 0 To i - 1
-                        ' The hour labels repeat for every day block in column D. SaatBaslangic
-                        ' and SaatBitis need at least i entries.
-                        excelSheet.Cells(j1 * i + sutun + 3, 4) = (sutun + 1) & ". Saat--(" & ScheduleData.SchoolSettings.SaatBaslangic(sutun) & "-" & ScheduleData.SchoolSettings.SaatBitis(sutun) & ")"
+                        ' The hour labels repeat for every day block in column D. Lines
+                        ' and AltLines need at least i entries.
+                        excelSheet.Cells(j1 * i + sutun + 3, 4) = (sutun + 1) & ". Saat--(" & ScheduleData.Plan.Lines(sutun) & "-" & ScheduleData.Plan.AltLines(sutun) & ")"
                     Next
                 Next
 
                 For j1 = 0 To sayi - 1
                     ' The class headers run along row 2, starting at column E.
-                    excelSheet.Cells(2, 5 + j1) = ScheduleData.LessonDays(j1).Sinif
+                    excelSheet.Cells(2, 5 + j1) = ScheduleData.LessonDays(j1).Title
                 Next
 
                 For gunNo = 0 To 4
                     For j1 = 0 To i - 1
-                        For sutun = 0 To ScheduleData.SchoolSettings.BranşSıraSayısı - 1
-                            If ScheduleData.LessonDays(sutun).Kildi(gunNo * 10 + j1) = True Then
+                        For sutun = 0 To ScheduleData.Plan.DayCount - 1
+                            If ScheduleData.LessonDays(sutun).Marks(gunNo * 10 + j1) = True Then
                                 ' Overview cells use the short lesson and short teacher forms to
                                 ' fit the narrow class columns.
-                                excelSheet.Cells(3 + gunNo * i + j1, 5 + sutun) = ScheduleData.LessonDays(sutun).DersKisa(gunNo * 10 + j1) & "-" & ScheduleData.LessonDays(sutun).OgretmenKisa(gunNo * 10 + j1)
+                                excelSheet.Cells(3 + gunNo * i + j1, 5 + sutun) = ScheduleData.LessonDays(sutun).Codes(gunNo * 10 + j1) & "-" & ScheduleData.LessonDays(sutun).Texts(gunNo * 10 + j1)
                             Else
                                 excelSheet.Cells(3 + gunNo * i + j1, 5 + sutun) = "-"
                             End If
@@ -654,71 +654,71 @@ Partial Friend Class TimetableForm
                     Next
                 Next
 
-                excelSheet.Cells(ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 4, 4) = ""
-                xUsedRange = excelSheet.Range("d" & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 4)
+                excelSheet.Cells(ScheduleData.Plan.MaxLoad * 5 + 4, 4) = ""
+                xUsedRange = excelSheet.Range("d" & ScheduleData.Plan.MaxLoad * 5 + 4)
                 xUsedRange.Font.Size = 16
                 xUsedRange.HorizontalAlignment = Excel.Constants.xlCenter
                 xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                With excelSheet.Range("d" & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 4, "e" & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 4)
+                With excelSheet.Range("d" & ScheduleData.Plan.MaxLoad * 5 + 4, "e" & ScheduleData.Plan.MaxLoad * 5 + 4)
                     .Merge()
                 End With
-                excelSheet.Cells(ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 5, 4) = "Müdür Yardımcısı"
-                xUsedRange = excelSheet.Range("d" & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 5)
+                excelSheet.Cells(ScheduleData.Plan.MaxLoad * 5 + 5, 4) = "Müdür Yardımcısı"
+                xUsedRange = excelSheet.Range("d" & ScheduleData.Plan.MaxLoad * 5 + 5)
                 xUsedRange.Font.Size = 16
                 xUsedRange.HorizontalAlignment = Excel.Constants.xlCenter
                 xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                With excelSheet.Range("d" & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 5, "e" & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 5)
+                With excelSheet.Range("d" & ScheduleData.Plan.MaxLoad * 5 + 5, "e" & ScheduleData.Plan.MaxLoad * 5 + 5)
                     .Merge()
                 End With
 
                 ' The principal's column is about three quarters of the way across the class
                 ' columns. For example, 20 classes gives 4 + 20 / 4 * 3 = 19. With 10 classes the
                 ' value is fractional: 11.5.
-                excelSheet.Cells(ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 4, 4 + ScheduleData.SchoolSettings.BranşSıraSayısı / 4 * 3) = ScheduleData.SchoolSettings.OkulMdr
-                xUsedRange = excelSheet.Range(harferibul(4 + ScheduleData.SchoolSettings.BranşSıraSayısı / 4 * 3) & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 4)
+                excelSheet.Cells(ScheduleData.Plan.MaxLoad * 5 + 4, 4 + ScheduleData.Plan.DayCount / 4 * 3) = ScheduleData.Plan.Caption
+                xUsedRange = excelSheet.Range(harferibul(4 + ScheduleData.Plan.DayCount / 4 * 3) & ScheduleData.Plan.MaxLoad * 5 + 4)
                 xUsedRange.Font.Size = 16
                 xUsedRange.HorizontalAlignment = Excel.Constants.xlCenter
                 xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                With excelSheet.Range(harferibul(4 + ScheduleData.SchoolSettings.BranşSıraSayısı / 4 * 3) & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 4, harferibul(4 + ScheduleData.SchoolSettings.BranşSıraSayısı / 4 * 3) & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 4)
+                With excelSheet.Range(harferibul(4 + ScheduleData.Plan.DayCount / 4 * 3) & ScheduleData.Plan.MaxLoad * 5 + 4, harferibul(4 + ScheduleData.Plan.DayCount / 4 * 3) & ScheduleData.Plan.MaxLoad * 5 + 4)
                     .Merge()
                 End With
 
                 ' "/" is floating-point division, and storing the result in a Long rounds it to a
                 ' whole column. For example, 20 classes gives 4 + 15 = column 19.
-                ix = 4 + ScheduleData.SchoolSettings.BranşSıraSayısı / 4 * 3
-                excelSheet.Cells(ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 5, Int(ix)) = "Okul Müdürü"
-                xUsedRange = excelSheet.Range(harferibul(4 + ScheduleData.SchoolSettings.BranşSıraSayısı / 4 * 3) & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 5)
+                ix = 4 + ScheduleData.Plan.DayCount / 4 * 3
+                excelSheet.Cells(ScheduleData.Plan.MaxLoad * 5 + 5, Int(ix)) = "Okul Müdürü"
+                xUsedRange = excelSheet.Range(harferibul(4 + ScheduleData.Plan.DayCount / 4 * 3) & ScheduleData.Plan.MaxLoad * 5 + 5)
                 xUsedRange.Font.Size = 16
                 xUsedRange.HorizontalAlignment = Excel.Constants.xlCenter
                 xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                With excelSheet.Range(harferibul(4 + ScheduleData.SchoolSettings.BranşSıraSayısı / 4 * 3) & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 5, harferibul(4 + ScheduleData.SchoolSettings.BranşSıraSayısı / 4 * 3) & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 5)
+                With excelSheet.Range(harferibul(4 + ScheduleData.Plan.DayCount / 4 * 3) & ScheduleData.Plan.MaxLoad * 5 + 5, harferibul(4 + ScheduleData.Plan.DayCount / 4 * 3) & ScheduleData.Plan.MaxLoad * 5 + 5)
                     .Merge()
                 End With
 
                 'En sağa alınan tarih yazısı -----------------------
-                excelSheet.Cells(1, ScheduleData.SchoolSettings.BranşSıraSayısı + 3) = Now.ToString
-                xUsedRange = excelSheet.Range(harferibul(ScheduleData.SchoolSettings.BranşSıraSayısı + 3) & 1, harferibul(ScheduleData.SchoolSettings.BranşSıraSayısı + 4) & 1)
+                excelSheet.Cells(1, ScheduleData.Plan.DayCount + 3) = Now.ToString
+                xUsedRange = excelSheet.Range(harferibul(ScheduleData.Plan.DayCount + 3) & 1, harferibul(ScheduleData.Plan.DayCount + 4) & 1)
                 xUsedRange.Font.Size = 12
                 xUsedRange.HorizontalAlignment = Excel.Constants.xlLeft
                 xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                With excelSheet.Range(harferibul(ScheduleData.SchoolSettings.BranşSıraSayısı + 3) & 1, harferibul(ScheduleData.SchoolSettings.BranşSıraSayısı + 4) & 1)
+                With excelSheet.Range(harferibul(ScheduleData.Plan.DayCount + 3) & 1, harferibul(ScheduleData.Plan.DayCount + 4) & 1)
                     .Merge()
                 End With
 
                 ' Applied last over the whole grid so that text in the narrow columns wraps inside
                 ' the fixed widths.
-                xUsedRange = excelSheet.Range("A1", harferibul(4 + ScheduleData.SchoolSettings.BranşSıraSayısı) & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 2)
+                xUsedRange = excelSheet.Range("A1", harferibul(4 + ScheduleData.Plan.DayCount) & ScheduleData.Plan.MaxLoad * 5 + 2)
                 xUsedRange.WrapText = True  '<--- EN ÖNEMLİSİ
             End If
 
             ' Overview of all teachers. It uses the same layout as the sections overview, with one
             ' column per teacher.
-            If ReportSelectionForm.latösğrtmnlr.Checked = True Then
+            If My.Forms.form_export.TeacherGeneralProgramCheckBox.Checked = True Then
                 Dim sayi, j1, gunNo As Int16
                 Dim ix As Long
                 ' Number of teacher columns on the overview. RoomGrids must have at least this
                 ' many entries.
-                sayi = ScheduleData.SchoolSettings.HaftalıkSınıfSayısı
+                sayi = ScheduleData.Plan.StartPeriod
 
                 With excelBook.Worksheets
                     Dim yeniSayfa As Object = CType(.Add(.Item(1), Type.Missing, Type.Missing, Type.Missing), Excel.Worksheet)
@@ -732,7 +732,7 @@ Partial Friend Class TimetableForm
                 For j = 0 To SlotList.Columns.Count - 1
                 Next
 
-                excelSheet.Cells(2, 2) = ScheduleData.SchoolSettings.Okuladi & " " & ScheduleData.SchoolSettings.OkulAdi2 & " " & ScheduleData.SchoolSettings.Semt & " ( " & ScheduleData.SchoolSettings.Sehir & " )"
+                excelSheet.Cells(2, 2) = ScheduleData.Plan.Subtitle & " " & ScheduleData.Plan.Footer & " " & ScheduleData.Plan.Header & " ( " & ScheduleData.Plan.Title & " )"
                 xUsedRange = excelSheet.Range("B2")
                 xUsedRange.Rows.Orientation = 90
                 xUsedRange.Font.Color = ColorTranslator.ToOle(Color.White)
@@ -791,7 +791,7 @@ Partial Friend Class TimetableForm
                 ' 30 teachers gives (155 - 15) / 30 ≈ 4.67 each.
                 For j1 = 1 To sayi
                     xrng = xUsedRange.Cells(1, 1 + j1)
-                    xrng.ColumnWidth = (155 - Int(ScheduleData.SchoolSettings.HaftalıkSınıfSayısı / 2)) / ScheduleData.SchoolSettings.HaftalıkSınıfSayısı
+                    xrng.ColumnWidth = (155 - Int(ScheduleData.Plan.StartPeriod / 2)) / ScheduleData.Plan.StartPeriod
                 Next
                 For j1 = 1 To 5 * i + 2
                     xrng = xUsedRange.Cells(j1, 1)
@@ -834,19 +834,19 @@ Partial Friend Class TimetableForm
                 'Saat Aralığı-----------
                 For j1 = 0 To 4
                     For sutun = 0 To i - 1
-                        excelSheet.Cells(j1 * i + sutun + 3, 4) = (sutun + 1) & ". Saat--(" & ScheduleData.SchoolSettings.SaatBaslangic(sutun) & "-" & ScheduleData.SchoolSettings.SaatBitis(sutun) & ")"
+                        excelSheet.Cells(j1 * i + sutun + 3, 4) = (sutun + 1) & ". Saat--(" & ScheduleData.Plan.Lines(sutun) & "-" & ScheduleData.Plan.AltLines(sutun) & ")"
                     Next
                 Next
 
                 For j1 = 0 To sayi - 1
-                    excelSheet.Cells(2, 5 + j1) = ScheduleData.RoomGrids(j1).KisaAd
+                    excelSheet.Cells(2, 5 + j1) = ScheduleData.RoomGrids(j1).Teacher
                 Next
 
                 For gunNo = 0 To 4
                     For j1 = 0 To i - 1
-                        For sutun = 0 To ScheduleData.SchoolSettings.HaftalıkSınıfSayısı - 1
-                            If ScheduleData.RoomGrids(sutun).Kildi(gunNo * 10 + j1) = True Then
-                                excelSheet.Cells(3 + gunNo * i + j1, 5 + sutun) = ScheduleData.RoomGrids(sutun).Ders(gunNo * 10 + j1) & "-" & ScheduleData.RoomGrids(sutun).SinifKisa(gunNo * 10 + j1)
+                        For sutun = 0 To ScheduleData.Plan.StartPeriod - 1
+                            If ScheduleData.RoomGrids(sutun).Marks(gunNo * 10 + j1) = True Then
+                                excelSheet.Cells(3 + gunNo * i + j1, 5 + sutun) = ScheduleData.RoomGrids(sutun).Labels(gunNo * 10 + j1) & "-" & ScheduleData.RoomGrids(sutun).Codes(gunNo * 10 + j1)
                             Else
                                 excelSheet.Cells(3 + gunNo * i + j1, 5 + sutun) = "-"
                             End If
@@ -888,57 +888,57 @@ Partial Friend Class TimetableForm
                     Next
                 Next
 
-                excelSheet.Cells(ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 4, 4) = ""
-                xUsedRange = excelSheet.Range("d" & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 4)
+                excelSheet.Cells(ScheduleData.Plan.MaxLoad * 5 + 4, 4) = ""
+                xUsedRange = excelSheet.Range("d" & ScheduleData.Plan.MaxLoad * 5 + 4)
                 xUsedRange.Font.Size = 16
                 xUsedRange.HorizontalAlignment = Excel.Constants.xlCenter
                 xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                With excelSheet.Range("d" & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 4, "e" & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 4)
+                With excelSheet.Range("d" & ScheduleData.Plan.MaxLoad * 5 + 4, "e" & ScheduleData.Plan.MaxLoad * 5 + 4)
                     .Merge()
                 End With
-                excelSheet.Cells(ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 5, 4) = "Müdür Yardımcısı"
-                xUsedRange = excelSheet.Range("d" & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 5)
+                excelSheet.Cells(ScheduleData.Plan.MaxLoad * 5 + 5, 4) = "Müdür Yardımcısı"
+                xUsedRange = excelSheet.Range("d" & ScheduleData.Plan.MaxLoad * 5 + 5)
                 xUsedRange.Font.Size = 16
                 xUsedRange.HorizontalAlignment = Excel.Constants.xlCenter
                 xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                With excelSheet.Range("d" & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 5, "e" & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 5)
+                With excelSheet.Range("d" & ScheduleData.Plan.MaxLoad * 5 + 5, "e" & ScheduleData.Plan.MaxLoad * 5 + 5)
                     .Merge()
                 End With
 
                 ' "/" is floating-point division, and storing the result in a Long rounds it to
                 ' even. For example, 30 teachers gives 4 + 22.5 = 26.5, which becomes column 26.
-                ix = 4 + ScheduleData.SchoolSettings.HaftalıkSınıfSayısı / 4 * 3
-                excelSheet.Cells(ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 4, ix) = ScheduleData.SchoolSettings.OkulMdr
-                xUsedRange = excelSheet.Range(harferibul(ix) & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 4)
+                ix = 4 + ScheduleData.Plan.StartPeriod / 4 * 3
+                excelSheet.Cells(ScheduleData.Plan.MaxLoad * 5 + 4, ix) = ScheduleData.Plan.Caption
+                xUsedRange = excelSheet.Range(harferibul(ix) & ScheduleData.Plan.MaxLoad * 5 + 4)
                 xUsedRange.Font.Size = 16
                 xUsedRange.HorizontalAlignment = Excel.Constants.xlCenter
                 xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                With excelSheet.Range(harferibul(ix) & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 4, harferibul(ix) & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 4)
+                With excelSheet.Range(harferibul(ix) & ScheduleData.Plan.MaxLoad * 5 + 4, harferibul(ix) & ScheduleData.Plan.MaxLoad * 5 + 4)
                     .Merge()
                 End With
 
-                excelSheet.Cells(ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 5, Int(ix)) = "Okul Müdürü"
-                xUsedRange = excelSheet.Range(harferibul(ix) & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 5)
+                excelSheet.Cells(ScheduleData.Plan.MaxLoad * 5 + 5, Int(ix)) = "Okul Müdürü"
+                xUsedRange = excelSheet.Range(harferibul(ix) & ScheduleData.Plan.MaxLoad * 5 + 5)
                 xUsedRange.Font.Size = 16
                 xUsedRange.HorizontalAlignment = Excel.Constants.xlCenter
                 xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                With excelSheet.Range(harferibul(ix) & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 5, harferibul(ix) & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 5)
+                With excelSheet.Range(harferibul(ix) & ScheduleData.Plan.MaxLoad * 5 + 5, harferibul(ix) & ScheduleData.Plan.MaxLoad * 5 + 5)
                     .Merge()
                 End With
 
                 'En sağa alınan tarih yazısı -----------------------
-                excelSheet.Cells(1, ScheduleData.SchoolSettings.HaftalıkSınıfSayısı + 3) = Now.ToString
-                xUsedRange = excelSheet.Range(harferibul(ScheduleData.SchoolSettings.HaftalıkSınıfSayısı + 3) & 1, harferibul(ScheduleData.SchoolSettings.HaftalıkSınıfSayısı + 4) & 1)
+                excelSheet.Cells(1, ScheduleData.Plan.StartPeriod + 3) = Now.ToString
+                xUsedRange = excelSheet.Range(harferibul(ScheduleData.Plan.StartPeriod + 3) & 1, harferibul(ScheduleData.Plan.StartPeriod + 4) & 1)
                 xUsedRange.Font.Size = 12
                 xUsedRange.HorizontalAlignment = Excel.Constants.xlLeft
                 xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                With excelSheet.Range(harferibul(ScheduleData.SchoolSettings.HaftalıkSınıfSayısı + 3) & 1, harferibul(ScheduleData.SchoolSettings.HaftalıkSınıfSayısı + 4) & 1)
+                With excelSheet.Range(harferibul(ScheduleData.Plan.StartPeriod + 3) & 1, harferibul(ScheduleData.Plan.StartPeriod + 4) & 1)
                     .Merge()
                 End With
 
                 ' Applied last over the whole grid so that text in the narrow columns wraps inside
                 ' the fixed widths.
-                xUsedRange = excelSheet.Range("A1", harferibul(4 + ScheduleData.SchoolSettings.HaftalıkSınıfSayısı) & ScheduleData.SchoolSettings.HaftalıkDersSaati * 5 + 2)
+                xUsedRange = excelSheet.Range("A1", harferibul(4 + ScheduleData.Plan.StartPeriod) & ScheduleData.Plan.MaxLoad * 5 + 2)
                 xUsedRange.WrapText = True  '<--- EN ÖNEMLİSİ
             End If
 
@@ -953,8 +953,8 @@ Partial Friend Class TimetableForm
             KillExcel(excelSheet)
             ' Uses the full saved path and the bare file name stored earlier. This runs only if
             ' everything above completed without an exception.
-            UploadExcelFile(VTFilePath, ScheduleData.SchoolSettings.XlDosyaAdı)
-            UploadHkksFile(ScheduleData.FilePath, ScheduleData.SchoolSettings.KomisyonXLDosyaAdı)
+            UploadExcelFile(VTFilePath, ScheduleData.Plan.Teacher)
+            UploadHkksFile(ScheduleData.FilePath, ScheduleData.Plan.Subject)
             MsgBox("Kaydedilen klasör : " & vbCrLf & SaveDialog.FileName, MsgBoxStyle.Information, "Excel'e Aktarıldı")
         End If
     End Sub

@@ -8,18 +8,18 @@ Partial Friend Class TimetableForm
 
     ''' <summary>
     ''' Rebuilds the grid whenever BranchesCheckBox changes. Row 0 holds column titles, column 0 the
-    ''' day name and column 1 the hour label, and each day takes HoursPerDay rows from row 1 on. The
-    ''' grid must already have 1 + 5 * HoursPerDay rows and enough columns, or the cell writes fail.
+    ''' day name and column 1 the hour label, and each day takes MaxLoad rows from row 1 on. The
+    ''' grid must already have 1 + 5 * MaxLoad rows and enough columns, or the cell writes fail.
     ''' </summary>
     Private Sub RefreshGrid(ByVal sender As Object, ByVal e As EventArgs) Handles BranchesCheckBox.CheckedChanged
         ScheduleGrid.Clear()
         ScheduleGrid.set_TextMatrix(0, 0, "      ALNENOR")
 
         For i As Integer = 0 To 4
-            For l As Integer = 0 To ScheduleData.Plan.HoursPerDay - 1
+            For l As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
                 ' With 8 hours per day, day index 1 and hour index 2 land on row 11.
-                ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.HoursPerDay) + l + 1, 1, l + 1 & ". Saat")
-                ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.HoursPerDay) + l + 1, 0, ScheduleData.RoomInfo.DayNames(i))
+                ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 1, l + 1 & ". Saat")
+                ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.RoomInfo.Names(i))
             Next l
         Next i
         ' Lets equal day names down column 0 merge into one cell per day.
@@ -27,8 +27,8 @@ Partial Friend Class TimetableForm
 
         If BranchColumnRadio.Checked Then
             ' Columns here are classes, one per LessonDays entry, starting at column 2.
-            For sutun As Int16 = 0 To ScheduleData.Plan.ClassCount - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Name)
+            For sutun As Int16 = 0 To ScheduleData.Plan.DayCount - 1
+                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Title)
             Next sutun
             ScheduleData.RenderGrid(1, "qwpozm")
         End If
@@ -44,13 +44,13 @@ Partial Friend Class TimetableForm
             ScheduleGrid.set_TextMatrix(0, 0, "      ALNENOR")
             ScheduleGrid.set_MergeCol(0, True)
             For i As Integer = 0 To 4
-                For l As Integer = 0 To ScheduleData.Plan.HoursPerDay - 1
-                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.HoursPerDay) + l + 1, 1, l + 1 & ". Saat")
-                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.HoursPerDay) + l + 1, 0, ScheduleData.RoomInfo.DayNames(i))
+                For l As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
+                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 1, l + 1 & ". Saat")
+                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.RoomInfo.Names(i))
                 Next l
             Next i
             ' Columns here are rooms, one per RoomGrids entry, at column room + 2.
-            For sutun As Int16 = 0 To ScheduleData.Plan.RoomCount - 1
+            For sutun As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
                 ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Title)
             Next sutun
 
@@ -62,27 +62,27 @@ Partial Friend Class TimetableForm
                 ' both cleared no cell is filled and only the headers remain. This one shows the
                 ' lesson, coloured by its day group.
                 If Instance.IncludeTeachersCheckBox.Checked And Not Instance.BranchesCheckBox.Checked Then
-                    For room As Integer = 0 To ScheduleData.Plan.RoomCount - 1
+                    For room As Integer = 0 To ScheduleData.Plan.StartPeriod - 1
                         For gun As Byte = 0 To 4
-                            For saat As Integer = 0 To ScheduleData.Plan.HoursPerDay - 1
-                                ' Slots in the data arrays advance 10 per day whatever HoursPerDay
+                            For saat As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
+                                ' Slots in the data arrays advance 10 per day whatever MaxLoad
                                 ' is, so this reduces to gun * 10 + saat, while the grid row below
-                                ' advances HoursPerDay per day. With 8 hours, day 2 hour 3 reads
+                                ' advances MaxLoad per day. With 8 hours, day 2 hour 3 reads
                                 ' slot 23 and writes grid row 20. Days stay apart only while
-                                ' HoursPerDay is at most 10.
-                                slot = CShort(gun * ScheduleData.Plan.HoursPerDay) + saat + (10 - ScheduleData.Plan.HoursPerDay) * gun
+                                ' MaxLoad is at most 10.
+                                slot = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + (10 - ScheduleData.Plan.MaxLoad) * gun
                                 cellText = ""
-                                cellText = ScheduleData.RoomGrids(room).Lessons(slot)
+                                cellText = ScheduleData.RoomGrids(room).Texts(slot)
                                 ' An occupied slot must carry a valid ClassIndex, since it indexes
                                 ' LessonDays for the colour.
-                                If ScheduleData.RoomGrids(room).Occupied(slot) Then
-                                    Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.HoursPerDay) + saat + 1, room + 2, cellText)
+                                If ScheduleData.RoomGrids(room).Marks(slot) Then
+                                    Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1, room + 2, cellText)
                                     If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                         ' CellBackColor applies to the current cell, so Col and
                                         ' Row have to be set first.
                                         Instance.ScheduleGrid.Col = room + 2
-                                        Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.HoursPerDay) + saat + 1
-                                        Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).ClassIndex(slot)).GroupIndex(slot)).BackColor
+                                        Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1
+                                        Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Counts(slot)).Tint
                                     End If
                                 End If
                             Next saat
@@ -92,19 +92,19 @@ Partial Friend Class TimetableForm
                 ' BranchesCheckBox alone shows the teacher, coloured with the class's own colour.
                 ' Here a ClassIndex of -1 marks a free slot instead of Occupied.
                 If Not Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
-                    For room As Integer = 0 To ScheduleData.Plan.RoomCount - 1
+                    For room As Integer = 0 To ScheduleData.Plan.StartPeriod - 1
                         For gun As Byte = 0 To 4
-                            For saat As Integer = 0 To ScheduleData.Plan.HoursPerDay - 1
+                            For saat As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
                                 ' Same slot mapping as the first pass: gun * 10 + saat.
-                                slot = CShort(gun * ScheduleData.Plan.HoursPerDay) + saat + (10 - ScheduleData.Plan.HoursPerDay) * gun
+                                slot = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + (10 - ScheduleData.Plan.MaxLoad) * gun
                                 cellText = ""
-                                cellText &= ScheduleData.RoomGrids(room).Teachers(slot)
-                                If Not ScheduleData.RoomGrids(room).ClassIndex(slot) = -1 Then
-                                    Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.HoursPerDay) + saat + 1, room + 2, cellText)
+                                cellText &= ScheduleData.RoomGrids(room).Codes(slot)
+                                If Not ScheduleData.RoomGrids(room).Counts(slot) = -1 Then
+                                    Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1, room + 2, cellText)
                                     If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                         Instance.ScheduleGrid.Col = room + 2
-                                        Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.HoursPerDay) + saat + 1
-                                        Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(room).ClassIndex(slot)).Color
+                                        Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1
+                                        Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Tint
                                     End If
                                 End If
                             Next saat
@@ -114,19 +114,19 @@ Partial Friend Class TimetableForm
                 ' With both boxes checked a cell reads teacher, a dash, then lesson, coloured from
                 ' CellStyles through StyleIndex.
                 If Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
-                    For room As Integer = 0 To ScheduleData.Plan.RoomCount - 1
+                    For room As Integer = 0 To ScheduleData.Plan.StartPeriod - 1
                         For gun As Byte = 0 To 4
-                            For saat As Integer = 0 To ScheduleData.Plan.HoursPerDay - 1
-                                slot = CShort(gun * ScheduleData.Plan.HoursPerDay) + saat + (10 - ScheduleData.Plan.HoursPerDay) * gun
-                                If ScheduleData.RoomGrids(room).Occupied(slot) Then
+                            For saat As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
+                                slot = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + (10 - ScheduleData.Plan.MaxLoad) * gun
+                                If ScheduleData.RoomGrids(room).Marks(slot) Then
                                     cellText = ""
-                                    cellText &= ScheduleData.RoomGrids(room).Teachers(slot)
+                                    cellText &= ScheduleData.RoomGrids(room).Codes(slot)
                                     cellText &= "-"
-                                    cellText &= ScheduleData.RoomGrids(room).Lessons(slot)
-                                    Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.HoursPerDay) + saat + 1, room + 2, cellText)
+                                    cellText &= ScheduleData.RoomGrids(room).Texts(slot)
+                                    Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1, room + 2, cellText)
                                     Instance.ScheduleGrid.Col = room + 2
-                                    Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.HoursPerDay) + saat + 1
-                                    If ScheduleData.RoomGrids(room).Occupied(slot) Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).ClassIndex(slot)).StyleIndex(slot)).BackColor
+                                    Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1
+                                    If ScheduleData.RoomGrids(room).Marks(slot) Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Weights(slot)).Tint
                                 End If
                             Next saat
                         Next gun
@@ -135,19 +135,19 @@ Partial Friend Class TimetableForm
             Else
                 ' Same three combinations as above, limited to rooms of the selected branch.
                 If Instance.IncludeTeachersCheckBox.Checked And Not Instance.BranchesCheckBox.Checked Then
-                    For room As Integer = 0 To ScheduleData.Plan.RoomCount - 1
-                        If ScheduleData.RoomGrids(room).Branch = Instance.FilterCombo.SelectedItem Then
+                    For room As Integer = 0 To ScheduleData.Plan.StartPeriod - 1
+                        If ScheduleData.RoomGrids(room).Subject = Instance.FilterCombo.SelectedItem Then
                             For gun As Byte = 0 To 4
-                                For saat As Integer = 0 To ScheduleData.Plan.HoursPerDay - 1
-                                    slot = CShort(gun * ScheduleData.Plan.HoursPerDay) + saat + (10 - ScheduleData.Plan.HoursPerDay) * gun
+                                For saat As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
+                                    slot = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + (10 - ScheduleData.Plan.MaxLoad) * gun
                                     cellText = ""
-                                    cellText = ScheduleData.RoomGrids(room).Lessons(slot)
-                                    If ScheduleData.RoomGrids(room).Occupied(slot) Then
-                                        Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.HoursPerDay) + saat + 1, room + 2, cellText)
+                                    cellText = ScheduleData.RoomGrids(room).Texts(slot)
+                                    If ScheduleData.RoomGrids(room).Marks(slot) Then
+                                        Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1, room + 2, cellText)
                                         If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                             Instance.ScheduleGrid.Col = room + 2
-                                            Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.HoursPerDay) + saat + 1
-                                            Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).ClassIndex(slot)).GroupIndex(slot)).BackColor
+                                            Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1
+                                            Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Counts(slot)).Tint
                                         End If
                                     End If
                                 Next saat
@@ -156,19 +156,19 @@ Partial Friend Class TimetableForm
                     Next room
                 End If
                 If Not Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
-                    For room As Integer = 0 To ScheduleData.Plan.RoomCount - 1
-                        If ScheduleData.RoomGrids(room).Branch = Instance.FilterCombo.SelectedItem Then
+                    For room As Integer = 0 To ScheduleData.Plan.StartPeriod - 1
+                        If ScheduleData.RoomGrids(room).Subject = Instance.FilterCombo.SelectedItem Then
                             For gun As Byte = 0 To 4
-                                For saat As Integer = 0 To ScheduleData.Plan.HoursPerDay - 1
-                                    slot = CShort(gun * ScheduleData.Plan.HoursPerDay) + saat + (10 - ScheduleData.Plan.HoursPerDay) * gun
+                                For saat As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
+                                    slot = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + (10 - ScheduleData.Plan.MaxLoad) * gun
                                     cellText = ""
-                                    cellText &= ScheduleData.RoomGrids(room).Teachers(slot)
-                                    If Not ScheduleData.RoomGrids(room).ClassIndex(slot) = -1 Then
-                                        Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.HoursPerDay) + saat + 1, room + 2, cellText)
+                                    cellText &= ScheduleData.RoomGrids(room).Codes(slot)
+                                    If Not ScheduleData.RoomGrids(room).Counts(slot) = -1 Then
+                                        Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1, room + 2, cellText)
                                         If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                             Instance.ScheduleGrid.Col = room + 2
-                                            Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.HoursPerDay) + saat + 1
-                                            Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(room).ClassIndex(slot)).Color
+                                            Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1
+                                            Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Tint
                                         End If
                                     End If
                                 Next saat
@@ -177,20 +177,20 @@ Partial Friend Class TimetableForm
                     Next room
                 End If
                 If Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
-                    For room As Integer = 0 To ScheduleData.Plan.RoomCount - 1
-                        If ScheduleData.RoomGrids(room).Branch = Instance.FilterCombo.SelectedItem Then
+                    For room As Integer = 0 To ScheduleData.Plan.StartPeriod - 1
+                        If ScheduleData.RoomGrids(room).Subject = Instance.FilterCombo.SelectedItem Then
                             For gun As Byte = 0 To 4
-                                For saat As Integer = 0 To ScheduleData.Plan.HoursPerDay - 1
-                                    slot = CShort(gun * ScheduleData.Plan.HoursPerDay) + saat + (10 - ScheduleData.Plan.HoursPerDay) * gun
-                                    If ScheduleData.RoomGrids(room).Occupied(slot) Then
+                                For saat As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
+                                    slot = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + (10 - ScheduleData.Plan.MaxLoad) * gun
+                                    If ScheduleData.RoomGrids(room).Marks(slot) Then
                                         cellText = ""
-                                        cellText &= ScheduleData.RoomGrids(room).Teachers(slot)
+                                        cellText &= ScheduleData.RoomGrids(room).Codes(slot)
                                         cellText &= "-"
-                                        cellText &= ScheduleData.RoomGrids(room).Lessons(slot)
-                                        Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.HoursPerDay) + saat + 1, room + 2, cellText)
+                                        cellText &= ScheduleData.RoomGrids(room).Texts(slot)
+                                        Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1, room + 2, cellText)
                                         Instance.ScheduleGrid.Col = room + 2
-                                        Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.HoursPerDay) + saat + 1
-                                        If ScheduleData.RoomGrids(room).Occupied(slot) Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).ClassIndex(slot)).StyleIndex(slot)).BackColor
+                                        Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1
+                                        If ScheduleData.RoomGrids(room).Marks(slot) Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Weights(slot)).Tint
                                     End If
                                 Next saat
                             Next gun
@@ -219,19 +219,19 @@ Partial Friend Class TimetableForm
         ScheduleGrid.set_TextMatrix(0, 0, "      ALNENOR")
 
         For i As Integer = 0 To 4
-            For l As Integer = 0 To ScheduleData.Plan.HoursPerDay - 1
-                ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.HoursPerDay) + l + 1, 1, l + 1 & ". Saat")
-                ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.HoursPerDay) + l + 1, 0, ScheduleData.RoomInfo.DayNames(i))
+            For l As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
+                ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 1, l + 1 & ". Saat")
+                ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.RoomInfo.Names(i))
             Next l
         Next i
         ScheduleGrid.set_MergeCol(0, True)
         If BranchColumnRadio.Checked Then
-            For sutun As Int16 = 0 To ScheduleData.Plan.ClassCount - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Name)
+            For sutun As Int16 = 0 To ScheduleData.Plan.DayCount - 1
+                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Title)
             Next sutun
         End If
         If ByTeacherRadio.Checked Then
-            For sutun As Int16 = 0 To ScheduleData.Plan.RoomCount - 1
+            For sutun As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
                 ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Title)
             Next sutun
         End If
@@ -250,16 +250,16 @@ Partial Friend Class TimetableForm
         ' With nothing selected the click does nothing.
         If Not BranchComboBox2.SelectedIndex = -1 Then
             Dim ogret As Boolean = False
-            ' Setting HoursPerDay to 10 makes gun * HoursPerDay below match the 10-per-day slot
+            ' Setting MaxLoad to 10 makes gun * MaxLoad below match the 10-per-day slot
             ' stride of the data arrays. The change is not undone, so every later grid layout uses
             ' 10 rows per day.
-            ScheduleData.Plan.HoursPerDay = 10
+            ScheduleData.Plan.MaxLoad = 10
             ' The combo position is used directly as the LessonDays index, so the combo items must
             ' be listed in LessonDays order.
             Dim sth As Short = BranchComboBox2.SelectedIndex
             For gun As Int16 = 0 To 4
                 ' Only the first hour of each day is checked.
-                If ScheduleData.LessonDays(sth).Blocked((gun * ScheduleData.Plan.HoursPerDay) + 0) = True Then
+                If ScheduleData.LessonDays(sth).Active((gun * ScheduleData.Plan.MaxLoad) + 0) = True Then
                     ogret = True
                     Exit For
                 End If
@@ -268,15 +268,15 @@ Partial Friend Class TimetableForm
             ' only when no first hour was blocked.
             If ogret = True Then
                 For mig As Int16 = 0 To 4
-                    UpdateBranchField(ScheduleData.LessonDays(sth).Code, (mig * ScheduleData.Plan.HoursPerDay) + 0, False)
+                    UpdateBranchField(ScheduleData.LessonDays(sth).Title, (mig * ScheduleData.Plan.MaxLoad) + 0, False)
                     ' The buttons are numbered from 1, so the first hour of day mig is button mig
                     ' * 10 + 1. Colour 1 marks the False state and colour 14 the True state.
-                    SlotButtons((mig * ScheduleData.Plan.HoursPerDay) + 1).BackColor = ColorTranslator.FromOle(QBColor(1))
+                    SlotButtons((mig * ScheduleData.Plan.MaxLoad) + 1).BackColor = ColorTranslator.FromOle(QBColor(1))
                 Next
             Else
                 For mig As Int16 = 0 To 4
-                    UpdateBranchField(ScheduleData.LessonDays(sth).Code, (mig * ScheduleData.Plan.HoursPerDay) + 0, True)
-                    SlotButtons((mig * ScheduleData.Plan.HoursPerDay) + 1).BackColor = ColorTranslator.FromOle(QBColor(14))
+                    UpdateBranchField(ScheduleData.LessonDays(sth).Title, (mig * ScheduleData.Plan.MaxLoad) + 0, True)
+                    SlotButtons((mig * ScheduleData.Plan.MaxLoad) + 1).BackColor = ColorTranslator.FromOle(QBColor(14))
                 Next
             End If
         End If
@@ -297,19 +297,19 @@ Partial Friend Class TimetableForm
 
         If mode = 0 Then
             For i As Integer = 0 To 4
-                For l As Integer = 0 To ScheduleData.Plan.HoursPerDay - 1
-                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.HoursPerDay) + l + 1, 1, l + 1 & ". Saat")
-                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.HoursPerDay) + l + 1, 0, ScheduleData.RoomInfo.DayNames(i))
+                For l As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
+                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 1, l + 1 & ". Saat")
+                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.RoomInfo.Names(i))
                 Next l
             Next i
             ScheduleGrid.set_MergeCol(0, True)
             If BranchColumnRadio.Checked Then
-                For sutun As Int16 = 0 To ScheduleData.Plan.ClassCount - 1
-                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Name)
+                For sutun As Int16 = 0 To ScheduleData.Plan.DayCount - 1
+                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Title)
                 Next sutun
             End If
             If ByTeacherRadio.Checked Then
-                For sutun As Int16 = 0 To ScheduleData.Plan.RoomCount - 1
+                For sutun As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
                     ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Title)
                 Next sutun
             End If
@@ -317,14 +317,14 @@ Partial Friend Class TimetableForm
         End If
         If mode = 4 Then
             For i As Integer = 0 To 4
-                For l As Integer = 0 To ScheduleData.Plan.HoursPerDay - 1
-                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.HoursPerDay) + l + 1, 1, l + 1 & ". Saat")
-                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.HoursPerDay) + l + 1, 0, ScheduleData.RoomInfo.DayNames(i))
+                For l As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
+                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 1, l + 1 & ". Saat")
+                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.RoomInfo.Names(i))
                 Next l
             Next i
             ScheduleGrid.set_MergeCol(0, True)
-            For sutun As Int16 = 0 To ScheduleData.Plan.ClassCount - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Name)
+            For sutun As Int16 = 0 To ScheduleData.Plan.DayCount - 1
+                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Title)
             Next sutun
             ' Setting these boxes raises CheckedChanged when a value actually changes; a change to
             ' BranchesCheckBox runs RefreshGrid, which renders through RenderGrid(1, ...) before
@@ -338,7 +338,7 @@ Partial Friend Class TimetableForm
         ' when ByTeacherRadio is checked.
         If mode = 2 Then
             If ByTeacherRadio.Checked Then
-                For sutun As Int16 = 0 To ScheduleData.Plan.RoomCount - 1
+                For sutun As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
                     ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Title)
                 Next sutun
             End If
@@ -359,19 +359,19 @@ Partial Friend Class TimetableForm
 
         If mode = 0 Then
             For i As Integer = 0 To 4
-                For l As Integer = 0 To ScheduleData.Plan.HoursPerDay - 1
-                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.HoursPerDay) + l + 1, 1, l + 1 & ". Saat")
-                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.HoursPerDay) + l + 1, 0, ScheduleData.RoomInfo.DayNames(i))
+                For l As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
+                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 1, l + 1 & ". Saat")
+                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.RoomInfo.Names(i))
                 Next l
             Next i
             ScheduleGrid.set_MergeCol(0, True)
             If BranchColumnRadio.Checked Then
-                For sutun As Int16 = 0 To ScheduleData.Plan.ClassCount - 1
-                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Name)
+                For sutun As Int16 = 0 To ScheduleData.Plan.DayCount - 1
+                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Title)
                 Next sutun
             End If
             If ByTeacherRadio.Checked Then
-                For sutun As Int16 = 0 To ScheduleData.Plan.RoomCount - 1
+                For sutun As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
                     ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Title)
                 Next sutun
             End If
@@ -379,14 +379,14 @@ Partial Friend Class TimetableForm
         End If
         If mode = 4 Then
             For i As Integer = 0 To 4
-                For l As Integer = 0 To ScheduleData.Plan.HoursPerDay - 1
-                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.HoursPerDay) + l + 1, 1, l + 1 & ". Saat")
-                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.HoursPerDay) + l + 1, 0, ScheduleData.RoomInfo.DayNames(i))
+                For l As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
+                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 1, l + 1 & ". Saat")
+                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.RoomInfo.Names(i))
                 Next l
             Next i
             ScheduleGrid.set_MergeCol(0, True)
-            For sutun As Int16 = 0 To ScheduleData.Plan.ClassCount - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Name)
+            For sutun As Int16 = 0 To ScheduleData.Plan.DayCount - 1
+                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Title)
             Next sutun
             Instance.OverrideCheckBox.Checked = True
             Instance.IncludeTeachersCheckBox.Checked = True
@@ -395,7 +395,7 @@ Partial Friend Class TimetableForm
         End If
         If mode = 2 Then
             If ByTeacherRadio.Checked Then
-                For sutun As Int16 = 0 To ScheduleData.Plan.RoomCount - 1
+                For sutun As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
                     ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Title)
                 Next sutun
             End If

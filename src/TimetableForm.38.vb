@@ -15,24 +15,24 @@ Partial Friend Class TimetableForm
 		If BranchComboBox2.SelectedIndex = -1 Then Exit Sub
 		Dim kk As Short
 		' Slot kk is drawn on button kk + 1 because the button array starts at 1. SlotButtons must
-		' therefore hold items 1 through RoomInfo.d.
-		For kk = 0 To ScheduleData.RoomInfo.d - 1
+		' therefore hold items 1 through RoomInfo.Count.
+		For kk = 0 To ScheduleData.RoomInfo.Count - 1
 			' The caption is cleared first so that slots with r false, or with neither box ticked,
 			' end up blank.
 			SlotButtons.Item(kk + 1).Text = ""
-			If ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).r(kk) Then
+			If ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Marks(kk) Then
 				If OptionCheckBox4.Checked = True And OptionCheckBox3.Checked = True Then
-					SlotButtons.Item(kk + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).k(kk) & vbCrLf & ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).m(kk)
+					SlotButtons.Item(kk + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Names(kk) & vbCrLf & ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Labels(kk)
 				End If
 				If OptionCheckBox4.Checked = True And OptionCheckBox3.Checked = False Then
-					SlotButtons.Item(kk + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).k(kk)
+					SlotButtons.Item(kk + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Names(kk)
 				End If
 				If OptionCheckBox4.Checked = False And OptionCheckBox3.Checked = True Then
-					SlotButtons.Item(kk + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).m(kk)
+					SlotButtons.Item(kk + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Labels(kk)
 				End If
 			End If
 			
-			If (ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).w(kk)) Then
+			If (ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Active(kk)) Then
 				SlotButtons.Item(kk + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Else
 				SlotButtons.Item(kk + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
@@ -47,21 +47,21 @@ Partial Friend Class TimetableForm
 	Private Sub RefreshEntryTextAndColor(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OptionCheckBox3.CheckedChanged
 		If BranchComboBox2.SelectedIndex = -1 Then Exit Sub
 		Dim ij As Short
-		For ij = 0 To ScheduleData.RoomInfo.d - 1
+		For ij = 0 To ScheduleData.RoomInfo.Count - 1
 			SlotButtons.Item(ij + 1).Text = ""
-			If ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).r(ij) Then
+			If ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Marks(ij) Then
 				If OptionCheckBox4.Checked = True And OptionCheckBox3.Checked = True Then
-					SlotButtons.Item(ij + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).k(ij) & vbCrLf & ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).m(ij)
+					SlotButtons.Item(ij + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Names(ij) & vbCrLf & ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Labels(ij)
 				End If
 				If OptionCheckBox4.Checked = True And OptionCheckBox3.Checked = False Then
-					SlotButtons.Item(ij + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).k(ij)
+					SlotButtons.Item(ij + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Names(ij)
 				End If
 				If OptionCheckBox4.Checked = False And OptionCheckBox3.Checked = True Then
-					SlotButtons.Item(ij + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).m(ij)
+					SlotButtons.Item(ij + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Labels(ij)
 				End If
 			End If
 			
-			If (ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).w(ij)) Then
+			If (ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Active(ij)) Then
 				SlotButtons.Item(ij + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Else
 				SlotButtons.Item(ij + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
@@ -87,12 +87,12 @@ Partial Friend Class TimetableForm
 		' A slot index is day * ab + lesson. The block handlers use literal offsets of 10, so they
 		' match that layout only while ab is 10. This line overwrites the shared value on every
 		' click.
-		ScheduleData.Plan.ab = 10
+		ScheduleData.Plan.MaxLoad = 10
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		' Stops at the first set slot, since only whether any slot is set decides the direction.
 		For k = 0 To 9
-			If ScheduleData.RoomGrids(selected).n(k + 10) = True Then
+			If ScheduleData.RoomGrids(selected).Flags(k + 10) = True Then
 				d = True
 				Exit For
 			End If
@@ -101,12 +101,12 @@ Partial Friend Class TimetableForm
 		If d Then
 			For kk = 0 To 9
 				' Each button's colour is set right after its update rather than re-read from n.
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(10 + kk), False)
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(10 + kk), False)
 				ButtonGroup.Item(11 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 9
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(10 + kk), True)
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(10 + kk), True)
 				ButtonGroup.Item(11 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -121,11 +121,11 @@ Partial Friend Class TimetableForm
 		End If
 		Dim d As Boolean
 		d = False
-		ScheduleData.Plan.ab = 10
+		ScheduleData.Plan.MaxLoad = 10
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 9
-			If ScheduleData.RoomGrids(selected).n(k + 20) = True Then
+			If ScheduleData.RoomGrids(selected).Flags(k + 20) = True Then
 				d = True
 				Exit For
 			End If
@@ -133,12 +133,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 9
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(20 + kk), False)
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(20 + kk), False)
 				ButtonGroup.Item(21 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 9
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(20 + kk), True)
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(20 + kk), True)
 				ButtonGroup.Item(21 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -153,11 +153,11 @@ Partial Friend Class TimetableForm
 		End If
 		Dim d As Boolean
 		d = False
-		ScheduleData.Plan.ab = 10
+		ScheduleData.Plan.MaxLoad = 10
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 9
-			If ScheduleData.RoomGrids(selected).n(k + 30) = True Then
+			If ScheduleData.RoomGrids(selected).Flags(k + 30) = True Then
 				d = True
 				Exit For
 			End If
@@ -165,12 +165,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 9
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(30 + kk), False)
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(30 + kk), False)
 				ButtonGroup.Item(31 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 9
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(30 + kk), True)
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(30 + kk), True)
 				ButtonGroup.Item(31 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -186,11 +186,11 @@ Partial Friend Class TimetableForm
 		End If
 		Dim d As Boolean
 		d = False
-		ScheduleData.Plan.ab = 10
+		ScheduleData.Plan.MaxLoad = 10
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 9
-			If ScheduleData.RoomGrids(selected).n(k + 40) = True Then
+			If ScheduleData.RoomGrids(selected).Flags(k + 40) = True Then
 				d = True
 				Exit For
 			End If
@@ -198,12 +198,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 9
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(40 + kk), False)
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(40 + kk), False)
 				ButtonGroup.Item(41 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 9
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(40 + kk), True)
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(40 + kk), True)
 				ButtonGroup.Item(41 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -220,11 +220,11 @@ Partial Friend Class TimetableForm
 		End If
 		Dim d As Boolean
 		d = False
-		ScheduleData.Plan.ab = 10
+		ScheduleData.Plan.MaxLoad = 10
 		Dim k As Short
 		Dim selected As Short = BranchComboBox2.SelectedIndex
 		For k = 0 To 9
-			If ScheduleData.LessonDays(selected).w(k + 10) = True Then
+			If ScheduleData.LessonDays(selected).Active(k + 10) = True Then
 				d = True
 				Exit For
 			End If
@@ -232,12 +232,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 9
-				UpdateBranchField(ScheduleData.LessonDays(selected).c, CShort(10 + kk), False)
+				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(10 + kk), False)
 				SlotButtons.Item(11 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 9
-				UpdateBranchField(ScheduleData.LessonDays(selected).c, CShort(10 + kk), True)
+				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(10 + kk), True)
 				SlotButtons.Item(11 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -252,11 +252,11 @@ Partial Friend Class TimetableForm
 		End If
 		Dim d As Boolean
 		d = False
-		ScheduleData.Plan.ab = 10
+		ScheduleData.Plan.MaxLoad = 10
 		Dim k As Short
 		Dim selected As Short = BranchComboBox2.SelectedIndex
 		For k = 0 To 9
-			If ScheduleData.LessonDays(selected).w(k + 20) = True Then
+			If ScheduleData.LessonDays(selected).Active(k + 20) = True Then
 				d = True
 				Exit For
 			End If
@@ -264,12 +264,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 9
-				UpdateBranchField(ScheduleData.LessonDays(selected).c, CShort(20 + kk), False)
+				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(20 + kk), False)
 				SlotButtons.Item(21 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 9
-				UpdateBranchField(ScheduleData.LessonDays(selected).c, CShort(20 + kk), True)
+				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(20 + kk), True)
 				SlotButtons.Item(21 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -284,11 +284,11 @@ Partial Friend Class TimetableForm
 		End If
 		Dim d As Boolean
 		d = False
-		ScheduleData.Plan.ab = 10
+		ScheduleData.Plan.MaxLoad = 10
 		Dim k As Short
 		Dim selected As Short = BranchComboBox2.SelectedIndex
 		For k = 0 To 9
-			If ScheduleData.LessonDays(selected).w(k + 30) = True Then
+			If ScheduleData.LessonDays(selected).Active(k + 30) = True Then
 				d = True
 				Exit For
 			End If
@@ -296,12 +296,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 9
-				UpdateBranchField(ScheduleData.LessonDays(selected).c, CShort(30 + kk), False)
+				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(30 + kk), False)
 				SlotButtons.Item(31 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 9
-				UpdateBranchField(ScheduleData.LessonDays(selected).c, CShort(30 + kk), True)
+				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(30 + kk), True)
 				SlotButtons.Item(31 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -316,11 +316,11 @@ Partial Friend Class TimetableForm
 		End If
 		Dim d As Boolean
 		d = False
-		ScheduleData.Plan.ab = 10
+		ScheduleData.Plan.MaxLoad = 10
 		Dim k As Short
 		Dim selected As Short = BranchComboBox2.SelectedIndex
 		For k = 0 To 9
-			If ScheduleData.LessonDays(selected).w(k + 40) = True Then
+			If ScheduleData.LessonDays(selected).Active(k + 40) = True Then
 				d = True
 				Exit For
 			End If
@@ -328,12 +328,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 9
-				UpdateBranchField(ScheduleData.LessonDays(selected).c, CShort(40 + kk), False)
+				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(40 + kk), False)
 				SlotButtons.Item(41 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 9
-				UpdateBranchField(ScheduleData.LessonDays(selected).c, CShort(40 + kk), True)
+				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(40 + kk), True)
 				SlotButtons.Item(41 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -351,13 +351,13 @@ Partial Friend Class TimetableForm
 		Dim d As Boolean
 		d = False
 		' Here ab is read back in the index arithmetic, so it must be set before either loop runs.
-		ScheduleData.Plan.ab = 10
+		ScheduleData.Plan.MaxLoad = 10
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 4
 			' Example for lesson 3 in ShowGroupSlot3: k = 2 gives 2 * 10 + 3 = slot 23, drawn on
 			' button 24.
-			If ScheduleData.RoomGrids(selected).n(k * ScheduleData.Plan.ab + 0) = True Then
+			If ScheduleData.RoomGrids(selected).Flags(k * ScheduleData.Plan.MaxLoad + 0) = True Then
 				d = True
 				Exit For
 			End If
@@ -365,13 +365,13 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(kk * ScheduleData.Plan.ab + 0), False)
-				ButtonGroup.Item(kk * ScheduleData.Plan.ab + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 0), False)
+				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(kk * ScheduleData.Plan.ab + 0), True)
-				ButtonGroup.Item(kk * ScheduleData.Plan.ab + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 0), True)
+				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
 	End Sub
@@ -385,11 +385,11 @@ Partial Friend Class TimetableForm
 		End If
 		Dim d As Boolean
 		d = False
-		ScheduleData.Plan.ab = 10
+		ScheduleData.Plan.MaxLoad = 10
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.RoomGrids(selected).n(k * ScheduleData.Plan.ab + 1) = True Then
+			If ScheduleData.RoomGrids(selected).Flags(k * ScheduleData.Plan.MaxLoad + 1) = True Then
 				d = True
 				Exit For
 			End If
@@ -397,13 +397,13 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(kk * ScheduleData.Plan.ab + 1), False)
-				ButtonGroup.Item(kk * ScheduleData.Plan.ab + 2).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 1), False)
+				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 2).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(kk * ScheduleData.Plan.ab + 1), True)
-				ButtonGroup.Item(kk * ScheduleData.Plan.ab + 2).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 1), True)
+				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 2).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
 	End Sub
@@ -417,11 +417,11 @@ Partial Friend Class TimetableForm
 		End If
 		Dim d As Boolean
 		d = False
-		ScheduleData.Plan.ab = 10
+		ScheduleData.Plan.MaxLoad = 10
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.RoomGrids(selected).n(k * ScheduleData.Plan.ab + 2) = True Then
+			If ScheduleData.RoomGrids(selected).Flags(k * ScheduleData.Plan.MaxLoad + 2) = True Then
 				d = True
 				Exit For
 			End If
@@ -429,13 +429,13 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(kk * ScheduleData.Plan.ab + 2), False)
-				ButtonGroup.Item(kk * ScheduleData.Plan.ab + 3).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 2), False)
+				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 3).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(kk * ScheduleData.Plan.ab + 2), True)
-				ButtonGroup.Item(kk * ScheduleData.Plan.ab + 3).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 2), True)
+				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 3).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
 	End Sub
@@ -449,11 +449,11 @@ Partial Friend Class TimetableForm
 		End If
 		Dim d As Boolean
 		d = False
-		ScheduleData.Plan.ab = 10
+		ScheduleData.Plan.MaxLoad = 10
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.RoomGrids(selected).n(k * ScheduleData.Plan.ab + 3) = True Then
+			If ScheduleData.RoomGrids(selected).Flags(k * ScheduleData.Plan.MaxLoad + 3) = True Then
 				d = True
 				Exit For
 			End If
@@ -461,13 +461,13 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(kk * ScheduleData.Plan.ab + 3), False)
-				ButtonGroup.Item(kk * ScheduleData.Plan.ab + 4).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 3), False)
+				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 4).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(kk * ScheduleData.Plan.ab + 3), True)
-				ButtonGroup.Item(kk * ScheduleData.Plan.ab + 4).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 3), True)
+				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 4).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
 	End Sub
@@ -481,11 +481,11 @@ Partial Friend Class TimetableForm
 		End If
 		Dim d As Boolean
 		d = False
-		ScheduleData.Plan.ab = 10
+		ScheduleData.Plan.MaxLoad = 10
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.RoomGrids(selected).n(k * ScheduleData.Plan.ab + 4) = True Then
+			If ScheduleData.RoomGrids(selected).Flags(k * ScheduleData.Plan.MaxLoad + 4) = True Then
 				d = True
 				Exit For
 			End If
@@ -493,13 +493,13 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(kk * ScheduleData.Plan.ab + 4), False)
-				ButtonGroup.Item(kk * ScheduleData.Plan.ab + 5).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 4), False)
+				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 5).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(kk * ScheduleData.Plan.ab + 4), True)
-				ButtonGroup.Item(kk * ScheduleData.Plan.ab + 5).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 4), True)
+				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 5).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
 	End Sub
@@ -513,11 +513,11 @@ Partial Friend Class TimetableForm
 		End If
 		Dim d As Boolean
 		d = False
-		ScheduleData.Plan.ab = 10
+		ScheduleData.Plan.MaxLoad = 10
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.RoomGrids(selected).n(k * ScheduleData.Plan.ab + 5) = True Then
+			If ScheduleData.RoomGrids(selected).Flags(k * ScheduleData.Plan.MaxLoad + 5) = True Then
 				d = True
 				Exit For
 			End If
@@ -525,13 +525,13 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(kk * ScheduleData.Plan.ab + 5), False)
-				ButtonGroup.Item(kk * ScheduleData.Plan.ab + 6).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 5), False)
+				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 6).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(kk * ScheduleData.Plan.ab + 5), True)
-				ButtonGroup.Item(kk * ScheduleData.Plan.ab + 6).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 5), True)
+				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 6).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
 	End Sub
@@ -545,11 +545,11 @@ Partial Friend Class TimetableForm
 		End If
 		Dim d As Boolean
 		d = False
-		ScheduleData.Plan.ab = 10
+		ScheduleData.Plan.MaxLoad = 10
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.RoomGrids(selected).n(k * ScheduleData.Plan.ab + 6) = True Then
+			If ScheduleData.RoomGrids(selected).Flags(k * ScheduleData.Plan.MaxLoad + 6) = True Then
 				d = True
 				Exit For
 			End If
@@ -557,13 +557,13 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(kk * ScheduleData.Plan.ab + 6), False)
-				ButtonGroup.Item(kk * ScheduleData.Plan.ab + 7).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 6), False)
+				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 7).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(kk * ScheduleData.Plan.ab + 6), True)
-				ButtonGroup.Item(kk * ScheduleData.Plan.ab + 7).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 6), True)
+				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 7).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
 	End Sub
@@ -577,11 +577,11 @@ Partial Friend Class TimetableForm
 		End If
 		Dim d As Boolean
 		d = False
-		ScheduleData.Plan.ab = 10
+		ScheduleData.Plan.MaxLoad = 10
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.RoomGrids(selected).n(k * ScheduleData.Plan.ab + 7) = True Then
+			If ScheduleData.RoomGrids(selected).Flags(k * ScheduleData.Plan.MaxLoad + 7) = True Then
 				d = True
 				Exit For
 			End If
@@ -589,13 +589,13 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(kk * ScheduleData.Plan.ab + 7), False)
-				ButtonGroup.Item(kk * ScheduleData.Plan.ab + 8).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 7), False)
+				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 8).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(kk * ScheduleData.Plan.ab + 7), True)
-				ButtonGroup.Item(kk * ScheduleData.Plan.ab + 8).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 7), True)
+				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 8).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
 	End Sub
@@ -609,11 +609,11 @@ Partial Friend Class TimetableForm
 		End If
 		Dim d As Boolean
 		d = False
-		ScheduleData.Plan.ab = 10
+		ScheduleData.Plan.MaxLoad = 10
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.RoomGrids(selected).n(k * ScheduleData.Plan.ab + 8) = True Then
+			If ScheduleData.RoomGrids(selected).Flags(k * ScheduleData.Plan.MaxLoad + 8) = True Then
 				d = True
 				Exit For
 			End If
@@ -621,13 +621,13 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(kk * ScheduleData.Plan.ab + 8), False)
-				ButtonGroup.Item(kk * ScheduleData.Plan.ab + 9).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 8), False)
+				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 9).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).d, CShort(kk * ScheduleData.Plan.ab + 8), True)
-				ButtonGroup.Item(kk * ScheduleData.Plan.ab + 9).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
+				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 8), True)
+				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 9).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
 	End Sub
@@ -642,11 +642,11 @@ Partial Friend Class TimetableForm
 		End If
 		Dim d As Boolean
 		d = False
-		ScheduleData.Plan.ab = 10
+		ScheduleData.Plan.MaxLoad = 10
 		Dim k As Short
 		Dim selected As Short = BranchComboBox2.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.LessonDays(selected).w(k * ScheduleData.Plan.ab + 1) = True Then
+			If ScheduleData.LessonDays(selected).Active(k * ScheduleData.Plan.MaxLoad + 1) = True Then
 				d = True
 				Exit For
 			End If
@@ -654,13 +654,13 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateBranchField(ScheduleData.LessonDays(selected).c, CShort(kk * ScheduleData.Plan.ab + 1), False)
-				SlotButtons.Item(kk * ScheduleData.Plan.ab + 2).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
+				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(kk * ScheduleData.Plan.MaxLoad + 1), False)
+				SlotButtons.Item(kk * ScheduleData.Plan.MaxLoad + 2).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateBranchField(ScheduleData.LessonDays(selected).c, CShort(kk * ScheduleData.Plan.ab + 1), True)
-				SlotButtons.Item(kk * ScheduleData.Plan.ab + 2).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
+				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(kk * ScheduleData.Plan.MaxLoad + 1), True)
+				SlotButtons.Item(kk * ScheduleData.Plan.MaxLoad + 2).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
 	End Sub
@@ -674,11 +674,11 @@ Partial Friend Class TimetableForm
 		End If
 		Dim d As Boolean
 		d = False
-		ScheduleData.Plan.ab = 10
+		ScheduleData.Plan.MaxLoad = 10
 		Dim k As Short
 		Dim selected As Short = BranchComboBox2.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.LessonDays(selected).w(k * ScheduleData.Plan.ab + 2) = True Then
+			If ScheduleData.LessonDays(selected).Active(k * ScheduleData.Plan.MaxLoad + 2) = True Then
 				d = True
 				Exit For
 			End If
@@ -686,13 +686,13 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateBranchField(ScheduleData.LessonDays(selected).c, CShort(kk * ScheduleData.Plan.ab + 2), False)
-				SlotButtons.Item(kk * ScheduleData.Plan.ab + 3).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
+				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(kk * ScheduleData.Plan.MaxLoad + 2), False)
+				SlotButtons.Item(kk * ScheduleData.Plan.MaxLoad + 3).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateBranchField(ScheduleData.LessonDays(selected).c, CShort(kk * ScheduleData.Plan.ab + 2), True)
-				SlotButtons.Item(kk * ScheduleData.Plan.ab + 3).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
+				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(kk * ScheduleData.Plan.MaxLoad + 2), True)
+				SlotButtons.Item(kk * ScheduleData.Plan.MaxLoad + 3).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
 	End Sub

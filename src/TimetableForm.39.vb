@@ -24,21 +24,21 @@ Partial Friend Class TimetableForm
 
     ''' <summary>
     ''' Toggles period 3 for the chosen class on all five weekdays at once. A flag sits at dayIndex
-    ''' * PeriodsPerDay + 3, so with 10 periods a day the flags are 3, 13, 23, 33 and 43.
+    ''' * MaxLoad + 3, so with 10 periods a day the flags are 3, 13, 23, 33 and 43.
     ''' </summary>
     Private Sub RefreshSlotColors3(ByVal sender As Object, ByVal e As System.EventArgs) Handles PeriodButton3.Click
         ' A SelectedIndex of -1 means no class is chosen, so there is no LessonDays row to read or
         ' update.
         If Me.BranchComboBox2.SelectedIndex = -1 Then Exit Sub
         Dim found As Boolean = False
-        ' Every handler writes 10 to PeriodsPerDay before computing any index. The flag table
+        ' Every handler writes 10 to MaxLoad before computing any index. The flag table
         ' (Flags(49), i.e. 5 days x 10 periods) only fits that value, and code elsewhere that
-        ' reads PeriodsPerDay sees 10 after any click.
-        ScheduleData.Plan.PeriodsPerDay = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
+        ' reads MaxLoad sees 10 after any click.
+        ScheduleData.Plan.MaxLoad = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
         Dim dayIndex As Int16
         For dayIndex = 0 To 4 : With ScheduleData.LessonDays(branchIndex)
             ' Stops at the first set day. Only "at least one set" matters for the decision.
-            If .SlotFlags(dayIndex * ScheduleData.Plan.PeriodsPerDay + 3) Then found = True : Exit For
+            If .Active(dayIndex * ScheduleData.Plan.MaxLoad + 3) Then found = True : Exit For
         End With : Next
         ' If any one of the five days has the period set, all five are cleared. They are all set
         ' only when none was set before. A partly set period therefore clears on the first click
@@ -48,13 +48,13 @@ Partial Friend Class TimetableForm
                 ' The button index is always the flag index plus one. Flag 23 (Wednesday, period
                 ' 3) colours button 24. The other handlers keep the same offset, which makes
                 ' period 9 on day 4 use flag 49 and button 50.
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Key, dayIndex * ScheduleData.Plan.PeriodsPerDay + 3, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.PeriodsPerDay + 4).BackColor = ColorTranslator.FromOle(QBColor(1))
+                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 3, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 4).BackColor = ColorTranslator.FromOle(QBColor(1))
             Next
         Else
             For dayIndex = 0 To 4
                 ' The new state is passed as the text "True" or "False" that CStr gives for a
                 ' Boolean. QBColor(14) is the standard light yellow and marks a lesson slot.
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Key, dayIndex * ScheduleData.Plan.PeriodsPerDay + 3, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.PeriodsPerDay + 4).BackColor = ColorTranslator.FromOle(QBColor(14))
+                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 3, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 4).BackColor = ColorTranslator.FromOle(QBColor(14))
             Next
         End If
     End Sub
@@ -66,18 +66,18 @@ Partial Friend Class TimetableForm
     Private Sub RefreshSlotColors4(ByVal sender As Object, ByVal e As System.EventArgs) Handles PeriodButton4.Click
         If Me.BranchComboBox2.SelectedIndex = -1 Then Exit Sub
         Dim found As Boolean = False
-        ScheduleData.Plan.PeriodsPerDay = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
+        ScheduleData.Plan.MaxLoad = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
         Dim dayIndex As Int16
         For dayIndex = 0 To 4 : With ScheduleData.LessonDays(branchIndex)
-            If .SlotFlags(dayIndex * ScheduleData.Plan.PeriodsPerDay + 4) Then found = True : Exit For
+            If .Active(dayIndex * ScheduleData.Plan.MaxLoad + 4) Then found = True : Exit For
         End With : Next
         If found Then
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Key, dayIndex * ScheduleData.Plan.PeriodsPerDay + 4, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.PeriodsPerDay + 5).BackColor = ColorTranslator.FromOle(QBColor(1))
+                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 4, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 5).BackColor = ColorTranslator.FromOle(QBColor(1))
             Next
         Else
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Key, dayIndex * ScheduleData.Plan.PeriodsPerDay + 4, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.PeriodsPerDay + 5).BackColor = ColorTranslator.FromOle(QBColor(14))
+                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 4, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 5).BackColor = ColorTranslator.FromOle(QBColor(14))
             Next
         End If
     End Sub
@@ -89,18 +89,18 @@ Partial Friend Class TimetableForm
     Private Sub RefreshSlotColors5(ByVal sender As Object, ByVal e As System.EventArgs) Handles PeriodButton5.Click
         If Me.BranchComboBox2.SelectedIndex = -1 Then Exit Sub
         Dim found As Boolean = False
-        ScheduleData.Plan.PeriodsPerDay = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
+        ScheduleData.Plan.MaxLoad = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
         Dim dayIndex As Int16
         For dayIndex = 0 To 4 : With ScheduleData.LessonDays(branchIndex)
-            If .SlotFlags(dayIndex * ScheduleData.Plan.PeriodsPerDay + 5) Then found = True : Exit For
+            If .Active(dayIndex * ScheduleData.Plan.MaxLoad + 5) Then found = True : Exit For
         End With : Next
         If found Then
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Key, dayIndex * ScheduleData.Plan.PeriodsPerDay + 5, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.PeriodsPerDay + 6).BackColor = ColorTranslator.FromOle(QBColor(1))
+                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 5, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 6).BackColor = ColorTranslator.FromOle(QBColor(1))
             Next
         Else
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Key, dayIndex * ScheduleData.Plan.PeriodsPerDay + 5, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.PeriodsPerDay + 6).BackColor = ColorTranslator.FromOle(QBColor(14))
+                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 5, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 6).BackColor = ColorTranslator.FromOle(QBColor(14))
             Next
         End If
     End Sub
@@ -112,18 +112,18 @@ Partial Friend Class TimetableForm
     Private Sub RefreshSlotColors6(ByVal sender As Object, ByVal e As System.EventArgs) Handles PeriodButton6.Click
         If Me.BranchComboBox2.SelectedIndex = -1 Then Exit Sub
         Dim found As Boolean = False
-        ScheduleData.Plan.PeriodsPerDay = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
+        ScheduleData.Plan.MaxLoad = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
         Dim dayIndex As Int16
         For dayIndex = 0 To 4 : With ScheduleData.LessonDays(branchIndex)
-            If .SlotFlags(dayIndex * ScheduleData.Plan.PeriodsPerDay + 6) Then found = True : Exit For
+            If .Active(dayIndex * ScheduleData.Plan.MaxLoad + 6) Then found = True : Exit For
         End With : Next
         If found Then
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Key, dayIndex * ScheduleData.Plan.PeriodsPerDay + 6, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.PeriodsPerDay + 7).BackColor = ColorTranslator.FromOle(QBColor(1))
+                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 6, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 7).BackColor = ColorTranslator.FromOle(QBColor(1))
             Next
         Else
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Key, dayIndex * ScheduleData.Plan.PeriodsPerDay + 6, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.PeriodsPerDay + 7).BackColor = ColorTranslator.FromOle(QBColor(14))
+                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 6, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 7).BackColor = ColorTranslator.FromOle(QBColor(14))
             Next
         End If
     End Sub
@@ -135,18 +135,18 @@ Partial Friend Class TimetableForm
     Private Sub RefreshSlotColors7(ByVal sender As Object, ByVal e As System.EventArgs) Handles PeriodButton7.Click
         If Me.BranchComboBox2.SelectedIndex = -1 Then Exit Sub
         Dim found As Boolean = False
-        ScheduleData.Plan.PeriodsPerDay = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
+        ScheduleData.Plan.MaxLoad = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
         Dim dayIndex As Int16
         For dayIndex = 0 To 4 : With ScheduleData.LessonDays(branchIndex)
-            If .SlotFlags(dayIndex * ScheduleData.Plan.PeriodsPerDay + 7) Then found = True : Exit For
+            If .Active(dayIndex * ScheduleData.Plan.MaxLoad + 7) Then found = True : Exit For
         End With : Next
         If found Then
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Key, dayIndex * ScheduleData.Plan.PeriodsPerDay + 7, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.PeriodsPerDay + 8).BackColor = ColorTranslator.FromOle(QBColor(1))
+                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 7, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 8).BackColor = ColorTranslator.FromOle(QBColor(1))
             Next
         Else
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Key, dayIndex * ScheduleData.Plan.PeriodsPerDay + 7, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.PeriodsPerDay + 8).BackColor = ColorTranslator.FromOle(QBColor(14))
+                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 7, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 8).BackColor = ColorTranslator.FromOle(QBColor(14))
             Next
         End If
     End Sub
@@ -158,18 +158,18 @@ Partial Friend Class TimetableForm
     Private Sub RefreshSlotColors8(ByVal sender As Object, ByVal e As System.EventArgs) Handles PeriodButton8.Click
         If Me.BranchComboBox2.SelectedIndex = -1 Then Exit Sub
         Dim found As Boolean = False
-        ScheduleData.Plan.PeriodsPerDay = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
+        ScheduleData.Plan.MaxLoad = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
         Dim dayIndex As Int16
         For dayIndex = 0 To 4 : With ScheduleData.LessonDays(branchIndex)
-            If .SlotFlags(dayIndex * ScheduleData.Plan.PeriodsPerDay + 8) Then found = True : Exit For
+            If .Active(dayIndex * ScheduleData.Plan.MaxLoad + 8) Then found = True : Exit For
         End With : Next
         If found Then
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Key, dayIndex * ScheduleData.Plan.PeriodsPerDay + 8, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.PeriodsPerDay + 9).BackColor = ColorTranslator.FromOle(QBColor(1))
+                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 8, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 9).BackColor = ColorTranslator.FromOle(QBColor(1))
             Next
         Else
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Key, dayIndex * ScheduleData.Plan.PeriodsPerDay + 8, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.PeriodsPerDay + 9).BackColor = ColorTranslator.FromOle(QBColor(14))
+                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 8, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 9).BackColor = ColorTranslator.FromOle(QBColor(14))
             Next
         End If
     End Sub
@@ -181,18 +181,18 @@ Partial Friend Class TimetableForm
     Private Sub RefreshSlotColors9(ByVal sender As Object, ByVal e As System.EventArgs) Handles PeriodButton9.Click
         If Me.BranchComboBox2.SelectedIndex = -1 Then Exit Sub
         Dim found As Boolean = False
-        ScheduleData.Plan.PeriodsPerDay = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
+        ScheduleData.Plan.MaxLoad = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
         Dim dayIndex As Int16
         For dayIndex = 0 To 4 : With ScheduleData.LessonDays(branchIndex)
-            If .SlotFlags(dayIndex * ScheduleData.Plan.PeriodsPerDay + 9) Then found = True : Exit For
+            If .Active(dayIndex * ScheduleData.Plan.MaxLoad + 9) Then found = True : Exit For
         End With : Next
         If found Then
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Key, dayIndex * ScheduleData.Plan.PeriodsPerDay + 9, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.PeriodsPerDay + 10).BackColor = ColorTranslator.FromOle(QBColor(1))
+                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 9, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 10).BackColor = ColorTranslator.FromOle(QBColor(1))
             Next
         Else
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Key, dayIndex * ScheduleData.Plan.PeriodsPerDay + 9, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.PeriodsPerDay + 10).BackColor = ColorTranslator.FromOle(QBColor(14))
+                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 9, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 10).BackColor = ColorTranslator.FromOle(QBColor(14))
             Next
         End If
     End Sub

@@ -54,11 +54,11 @@ Partial Class TimetableForm
                 'ilk kayıttaki sayılardan öğretmen sayısını al
                 FileOpen(1, FilePath, OpenMode.Random, OpenAccess.Default, OpenShare.Default, 5000)
 
-                FileGet(1, Record, 1)
-                Plan.TeacherCount = Record.Names(0)
+                FileGet(1, CodeList, 1)
+                Plan.StartPeriod = CodeList.Names(0)
 
-                If Plan.TeacherCount <> 0 Then
-                    ReDim RoomGrids(Plan.TeacherCount - 1)
+                If Plan.StartPeriod <> 0 Then
+                    ReDim RoomGrids(Plan.StartPeriod - 1)
                 End If
 
                 FilterCombo.Items.Add("Tümü")
@@ -68,9 +68,9 @@ Partial Class TimetableForm
                 'dosyada var olan bütün öğretmenleri oku
                 'tek tek ad soyadlarını karşılaştır
                 Do Until EOF(1)
-                    FileGet(1, Record, recordNo)
-                    If Record.Names(41) = "Öğretmen" And Record.Names(42) = "True" Then
-                        If Record.Names(0) = FullNameBox.Text Then 'ad soyad
+                    FileGet(1, CodeList, recordNo)
+                    If CodeList.Names(41) = "Öğretmen" And CodeList.Names(42) = "True" Then
+                        If CodeList.Names(0) = FullNameBox.Text Then 'ad soyad
                             MsgBox("Bu öğretmen mevcut!")
                             FileClose(1)
                             Exit Sub
@@ -84,9 +84,9 @@ Partial Class TimetableForm
                 'tek tek kısa adlarını karşılaştır
                 recordNo = 1
                 Do Until EOF(1)
-                    FileGet(1, Record, recordNo)
-                    If Record.Names(41) = "Öğretmen" And Record.Names(42) = "True" Then
-                        If Record.Names(1) = ClassNameBox.Text Then 'kısa ad
+                    FileGet(1, CodeList, recordNo)
+                    If CodeList.Names(41) = "Öğretmen" And CodeList.Names(42) = "True" Then
+                        If CodeList.Names(1) = ClassNameBox.Text Then 'kısa ad
                             MsgBox("Bu kısa ada sahip öğretmen mevcut!")
                             FileClose(1)
                             Exit Sub
@@ -106,22 +106,22 @@ Partial Class TimetableForm
                         Exit Do
                     End If
 
-                    FileGet(1, Record, recordNo)
-                    If Record.Names(41) = "Öğretmen" And Record.Names(42) = "False" Then
-                        Record.Names(0) = FullNameBox.Text       'ad soyad
-                        Record.Names(1) = ClassNameBox.Text       'kısakod
-                        Record.Names(2) = AreaCombo.Text       'alan
-                        Record.Names(3) = MaxCourseCombo.SelectedItem      'sayı
-                        Record.Names(42) = True
-                        FilePut(1, Record, recordNo)
+                    FileGet(1, CodeList, recordNo)
+                    If CodeList.Names(41) = "Öğretmen" And CodeList.Names(42) = "False" Then
+                        CodeList.Names(0) = FullNameBox.Text       'ad soyad
+                        CodeList.Names(1) = ClassNameBox.Text       'kısakod
+                        CodeList.Names(2) = AreaCombo.Text       'alan
+                        CodeList.Names(3) = MaxCourseCombo.SelectedItem      'sayı
+                        CodeList.Names(42) = True
+                        FilePut(1, CodeList, recordNo)
 
-                        Record.Names(0) = Plan.TeacherCount + 1
-                        Record.Names(1) = Plan.ResultReport
-                        Record.Names(2) = Plan.DayCount
-                        Record.Names(3) = Plan.AssignmentCount
-                        Record.Names(41) = "Sayılar" 'tipi
-                        Record.Names(42) = True
-                        FilePut(1, Record, 1)
+                        CodeList.Names(0) = Plan.StartPeriod + 1
+                        CodeList.Names(1) = Plan.Mode
+                        CodeList.Names(2) = Plan.DayCount
+                        CodeList.Names(3) = Plan.PeriodCount
+                        CodeList.Names(41) = "Sayılar" 'tipi
+                        CodeList.Names(42) = True
+                        FilePut(1, CodeList, 1)
 
                         Exit Do
                     End If
@@ -162,20 +162,20 @@ Partial Class TimetableForm
                 xPos = 8600 - 2100
                 yPos = yPos + 800
             End If
-            SlotList.Items.Add(LessonDays(index).Name)
+            SlotList.Items.Add(LessonDays(index).Title)
         Next
 
     End Sub
 
     Private Sub DeleteTeacher(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteTeacherButton.Click
         If IsLoaded = True Then
-            If Plan.AssignmentCount > 0 Then
+            If Plan.PeriodCount > 0 Then
                 MsgBox("Ders Dağılımı sekmesinden bütün atamaları sildikten sonra bu işlemi gerçekleştirebilirsiniz.", MsgBoxStyle.Information)
                 Exit Sub
             End If
 
             If CurrentSemester <> "Hazırlanılıyor..." And CurrentSemester <> "Dağıtılıyor..." Then
-                If Plan.TeacherCount > 0 Then 'başlığın altı boş ise kayıt bulunmamıştır uyarısı yap
+                If Plan.StartPeriod > 0 Then 'başlığın altı boş ise kayıt bulunmamıştır uyarısı yap
                     If ResultsListView.SelectedItems.Count <> 0 Then
                         If IsPrinting = True Then
                             If MsgBox(SlotLabels(3), MsgBoxStyle.OkCancel) = vbCancel Then
@@ -189,15 +189,15 @@ Partial Class TimetableForm
                         If MsgBox(ResultsListView.SelectedItems(0).SubItems(1).Text & "'i silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                             FileOpen(1, FilePath, OpenMode.Random, OpenAccess.Default, OpenShare.Default, 5000)
 
-                            FileGet(1, Record, 1)
-                            Plan.TeacherCount = Record.Names(0)
+                            FileGet(1, CodeList, 1)
+                            Plan.StartPeriod = CodeList.Names(0)
 
-                            If Plan.TeacherCount <> 0 Then
-                                ReDim RoomGrids(Plan.TeacherCount - 1)
+                            If Plan.StartPeriod <> 0 Then
+                                ReDim RoomGrids(Plan.StartPeriod - 1)
                             End If
 
-                            If Plan.TeacherCount <> 0 Then
-                                ReDim RoomGrids(Plan.TeacherCount - 1)
+                            If Plan.StartPeriod <> 0 Then
+                                ReDim RoomGrids(Plan.StartPeriod - 1)
                             End If
 
 
@@ -205,24 +205,24 @@ Partial Class TimetableForm
 
                             Dim i As Integer = 1
                             Do Until EOF(1)
-                                FileGet(1, Record, i)
-                                If Record.Names(41) = "Öğretmen" And Record.Names(42) = "True" Then
+                                FileGet(1, CodeList, i)
+                                If CodeList.Names(41) = "Öğretmen" And CodeList.Names(42) = "True" Then
 
-                                    If Record.Names(0) = ResultsListView.SelectedItems(0).SubItems(1).Text Then 'ad soyad
-                                        Record.Names(0) = ""    'ad soyad
-                                        Record.Names(1) = ""    'kısakod
-                                        Record.Names(2) = ""    'alan
-                                        Record.Names(3) = ""    'ders sayısı
-                                        Record.Names(42) = False
-                                        FilePut(1, Record, i)
+                                    If CodeList.Names(0) = ResultsListView.SelectedItems(0).SubItems(1).Text Then 'ad soyad
+                                        CodeList.Names(0) = ""    'ad soyad
+                                        CodeList.Names(1) = ""    'kısakod
+                                        CodeList.Names(2) = ""    'alan
+                                        CodeList.Names(3) = ""    'ders sayısı
+                                        CodeList.Names(42) = False
+                                        FilePut(1, CodeList, i)
 
-                                        Record.Names(0) = Plan.TeacherCount - 1
-                                        Record.Names(1) = Plan.ResultReport
-                                        Record.Names(2) = Plan.DayCount
-                                        Record.Names(3) = Plan.AssignmentCount
-                                        Record.Names(41) = "Sayılar"
-                                        Record.Names(42) = True
-                                        FilePut(1, Record, 1)
+                                        CodeList.Names(0) = Plan.StartPeriod - 1
+                                        CodeList.Names(1) = Plan.Mode
+                                        CodeList.Names(2) = Plan.DayCount
+                                        CodeList.Names(3) = Plan.PeriodCount
+                                        CodeList.Names(41) = "Sayılar"
+                                        CodeList.Names(42) = True
+                                        FilePut(1, CodeList, 1)
                                         FileClose(1)
 
                                         RefreshCounters()
@@ -281,9 +281,9 @@ Partial Class TimetableForm
                     i = 1
 
                     Do Until EOF(1)
-                        FileGet(1, Record, i)
-                        If Record.Names(41) = "Öğretmen" And Record.Names(42) = "True" Then
-                            If Record.Names(0) = FullNameBox.Text Then 'ad soyad
+                        FileGet(1, CodeList, i)
+                        If CodeList.Names(41) = "Öğretmen" And CodeList.Names(42) = "True" Then
+                            If CodeList.Names(0) = FullNameBox.Text Then 'ad soyad
                                 MsgBox("Bu öğretmen mevcut!")
                                 FileClose(1)
                                 Exit Sub
@@ -300,16 +300,16 @@ Partial Class TimetableForm
 
                     Do Until EOF(1)
 
-                        FileGet(1, Record, recordNo)
+                        FileGet(1, CodeList, recordNo)
 
-                        If Record.Names(41) = "Öğretmen" And Record.Names(42) = "True" Then
-                            If Record.Names(0) = ResultsListView.SelectedItems(0).SubItems(1).Text Then 'ad soyad
-                                Record.Names(0) = FullNameBox.Text       'ad soyad
-                                Record.Names(1) = ClassNameBox.Text       'kısakod
-                                Record.Names(2) = AreaCombo.SelectedItem       'alan
-                                Record.Names(3) = MaxCourseCombo.SelectedItem       'sayı
-                                Record.Names(42) = True
-                                FilePut(1, Record, recordNo)
+                        If CodeList.Names(41) = "Öğretmen" And CodeList.Names(42) = "True" Then
+                            If CodeList.Names(0) = ResultsListView.SelectedItems(0).SubItems(1).Text Then 'ad soyad
+                                CodeList.Names(0) = FullNameBox.Text       'ad soyad
+                                CodeList.Names(1) = ClassNameBox.Text       'kısakod
+                                CodeList.Names(2) = AreaCombo.SelectedItem       'alan
+                                CodeList.Names(3) = MaxCourseCombo.SelectedItem       'sayı
+                                CodeList.Names(42) = True
+                                FilePut(1, CodeList, recordNo)
                                 FileClose(1)
 
                                 RefreshCounters()

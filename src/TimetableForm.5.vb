@@ -23,13 +23,13 @@ Partial Friend Class TimetableForm
                             End If
                         Next
                         If banz < Val(ClassWeeklyHoursCombo.Text) Then
-                            If ScheduleData.Plan.SchoolLevel = "İlkokul" Then
+                            If ScheduleData.Plan.Footnote = "İlkokul" Then
                                 MsgBox("1. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
                             End If
-                            If ScheduleData.Plan.SchoolLevel = "Ortaokul" Then
+                            If ScheduleData.Plan.Footnote = "Ortaokul" Then
                                 MsgBox("5. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
                             End If
-                            If ScheduleData.Plan.SchoolLevel = "Lise" Then
+                            If ScheduleData.Plan.Footnote = "Lise" Then
                                 MsgBox("9. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
                             End If
                         Else
@@ -48,13 +48,13 @@ Partial Friend Class TimetableForm
                             End If
                             If banz < Val(ClassCountComboBox.Text) Then
 
-                                If ScheduleData.Plan.SchoolLevel = "İlkokul" Then
+                                If ScheduleData.Plan.Footnote = "İlkokul" Then
                                     MsgBox("2. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
                                 End If
-                                If ScheduleData.Plan.SchoolLevel = "Ortaokul" Then
+                                If ScheduleData.Plan.Footnote = "Ortaokul" Then
                                     MsgBox("6. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
                                 End If
-                                If ScheduleData.Plan.SchoolLevel = "Lise" Then
+                                If ScheduleData.Plan.Footnote = "Lise" Then
                                     MsgBox("10. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
                                 End If
                             Else
@@ -66,13 +66,13 @@ Partial Friend Class TimetableForm
                                 Next
                                 If banz < Val(ClassComboBox2.Text) Then
 
-                                    If ScheduleData.Plan.SchoolLevel = "İlkokul" Then
+                                    If ScheduleData.Plan.Footnote = "İlkokul" Then
                                         MsgBox("3. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
                                     End If
-                                    If ScheduleData.Plan.SchoolLevel = "Ortaokul" Then
+                                    If ScheduleData.Plan.Footnote = "Ortaokul" Then
                                         MsgBox("7. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
                                     End If
-                                    If ScheduleData.Plan.SchoolLevel = "Lise" Then
+                                    If ScheduleData.Plan.Footnote = "Lise" Then
                                         MsgBox("11. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
                                     End If
                                 Else
@@ -85,64 +85,64 @@ Partial Friend Class TimetableForm
                                     Next
                                     If banz < Val(ClassCombo.Text) Then
 
-                                        If ScheduleData.Plan.SchoolLevel = "İlkokul" Then
+                                        If ScheduleData.Plan.Footnote = "İlkokul" Then
                                             MsgBox("4. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
                                         End If
-                                        If ScheduleData.Plan.SchoolLevel = "Ortaokul" Then
+                                        If ScheduleData.Plan.Footnote = "Ortaokul" Then
                                             MsgBox("8. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
                                         End If
-                                        If ScheduleData.Plan.SchoolLevel = "Lise" Then
+                                        If ScheduleData.Plan.Footnote = "Lise" Then
                                             MsgBox("12. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
                                         End If
                                     Else
                                         FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
                                         Dim yd As Short = 1
                                         Do Until EOF(1)
-                                            FileGet(1, ScheduleData.CurrentRecord, yd)
-                                            If ScheduleData.CurrentRecord.Names(41) = "Ders" And ScheduleData.CurrentRecord.Names(42) = "True" Then
-                                                If ScheduleData.CurrentRecord.Names(1) = AssignmentList2.SelectedItems(0).SubItems(1).Text Then
+                                            FileGet(1, ScheduleData.CodeList, yd)
+                                            If ScheduleData.CodeList.Names(41) = "Ders" And ScheduleData.CodeList.Names(42) = "True" Then
+                                                If ScheduleData.CodeList.Names(1) = AssignmentList2.SelectedItems(0).SubItems(1).Text Then
 
-                                                    ScheduleData.CurrentRecord.Names(0) = CourseCode.Text
-                                                    ScheduleData.CurrentRecord.Names(1) = CourseName.Text
-                                                    ScheduleData.CurrentRecord.Names(2) = CourseBox.Text
-                                                    ScheduleData.CurrentRecord.Names(3) = Val(ClassWeeklyHoursCombo.Text)
-                                                    ScheduleData.CurrentRecord.Names(4) = Val(ClassCountComboBox.Text)
-                                                    ScheduleData.CurrentRecord.Names(5) = Val(ClassComboBox2.Text)
-                                                    ScheduleData.CurrentRecord.Names(6) = Val(ClassCombo.Text)
-                                                    ScheduleData.CurrentRecord.Names(7) = Val(ClassPeriodCombos.Item(0).Text)
-                                                    ScheduleData.CurrentRecord.Names(8) = Val(ClassPeriodCombos.Item(1).Text)
-                                                    ScheduleData.CurrentRecord.Names(9) = Val(ClassPeriodCombos.Item(2).Text)
-                                                    ScheduleData.CurrentRecord.Names(10) = Val(ClassPeriodCombos.Item(3).Text)
-                                                    ScheduleData.CurrentRecord.Names(11) = Val(ClassPeriodCombos.Item(4).Text)
-                                                    ScheduleData.CurrentRecord.Names(12) = Val(ClassPeriodCombos.Item(5).Text)
-                                                    ScheduleData.CurrentRecord.Names(13) = Val(ClassPeriodCombos.Item(6).Text)
-                                                    ScheduleData.CurrentRecord.Names(14) = Val(CategorySelectors.Item(0).Text)
-                                                    ScheduleData.CurrentRecord.Names(15) = Val(CategorySelectors.Item(1).Text)
-                                                    ScheduleData.CurrentRecord.Names(16) = Val(CategorySelectors.Item(2).Text)
-                                                    ScheduleData.CurrentRecord.Names(17) = Val(CategorySelectors.Item(3).Text)
-                                                    ScheduleData.CurrentRecord.Names(18) = Val(CategorySelectors.Item(4).Text)
-                                                    ScheduleData.CurrentRecord.Names(19) = Val(CategorySelectors.Item(5).Text)
-                                                    ScheduleData.CurrentRecord.Names(20) = Val(CategorySelectors.Item(6).Text)
-                                                    ScheduleData.CurrentRecord.Names(21) = Val(Grade3Days.Item(0).Text)
-                                                    ScheduleData.CurrentRecord.Names(22) = Val(Grade3Days.Item(1).Text)
-                                                    ScheduleData.CurrentRecord.Names(23) = Val(Grade3Days.Item(2).Text)
-                                                    ScheduleData.CurrentRecord.Names(24) = Val(Grade3Days.Item(3).Text)
-                                                    ScheduleData.CurrentRecord.Names(25) = Val(Grade3Days.Item(4).Text)
-                                                    ScheduleData.CurrentRecord.Names(26) = Val(Grade3Days.Item(5).Text)
-                                                    ScheduleData.CurrentRecord.Names(27) = Val(Grade3Days.Item(6).Text)
-                                                    ScheduleData.CurrentRecord.Names(28) = Val(Grade4Days.Item(0).Text)
-                                                    ScheduleData.CurrentRecord.Names(29) = Val(Grade4Days.Item(1).Text)
-                                                    ScheduleData.CurrentRecord.Names(30) = Val(Grade4Days.Item(2).Text)
-                                                    ScheduleData.CurrentRecord.Names(31) = Val(Grade4Days.Item(3).Text)
-                                                    ScheduleData.CurrentRecord.Names(32) = Val(Grade4Days.Item(4).Text)
-                                                    ScheduleData.CurrentRecord.Names(33) = Val(Grade4Days.Item(5).Text)
-                                                    ScheduleData.CurrentRecord.Names(34) = Val(Grade4Days.Item(6).Text)
-                                                    ScheduleData.CurrentRecord.Names(36) = Val(ExtraValue1.Text)
-                                                    ScheduleData.CurrentRecord.Names(37) = Val(ElectiveHours.Text)
-                                                    ScheduleData.CurrentRecord.Names(38) = Val(ActivityHours.Text)
-                                                    ScheduleData.CurrentRecord.Names(39) = Val(ExtraValue4.Text)
-                                                    ScheduleData.CurrentRecord.Names(42) = True
-                                                    FilePut(1, ScheduleData.CurrentRecord, yd)
+                                                    ScheduleData.CodeList.Names(0) = CourseCode.Text
+                                                    ScheduleData.CodeList.Names(1) = CourseName.Text
+                                                    ScheduleData.CodeList.Names(2) = CourseBox.Text
+                                                    ScheduleData.CodeList.Names(3) = Val(ClassWeeklyHoursCombo.Text)
+                                                    ScheduleData.CodeList.Names(4) = Val(ClassCountComboBox.Text)
+                                                    ScheduleData.CodeList.Names(5) = Val(ClassComboBox2.Text)
+                                                    ScheduleData.CodeList.Names(6) = Val(ClassCombo.Text)
+                                                    ScheduleData.CodeList.Names(7) = Val(ClassPeriodCombos.Item(0).Text)
+                                                    ScheduleData.CodeList.Names(8) = Val(ClassPeriodCombos.Item(1).Text)
+                                                    ScheduleData.CodeList.Names(9) = Val(ClassPeriodCombos.Item(2).Text)
+                                                    ScheduleData.CodeList.Names(10) = Val(ClassPeriodCombos.Item(3).Text)
+                                                    ScheduleData.CodeList.Names(11) = Val(ClassPeriodCombos.Item(4).Text)
+                                                    ScheduleData.CodeList.Names(12) = Val(ClassPeriodCombos.Item(5).Text)
+                                                    ScheduleData.CodeList.Names(13) = Val(ClassPeriodCombos.Item(6).Text)
+                                                    ScheduleData.CodeList.Names(14) = Val(CategorySelectors.Item(0).Text)
+                                                    ScheduleData.CodeList.Names(15) = Val(CategorySelectors.Item(1).Text)
+                                                    ScheduleData.CodeList.Names(16) = Val(CategorySelectors.Item(2).Text)
+                                                    ScheduleData.CodeList.Names(17) = Val(CategorySelectors.Item(3).Text)
+                                                    ScheduleData.CodeList.Names(18) = Val(CategorySelectors.Item(4).Text)
+                                                    ScheduleData.CodeList.Names(19) = Val(CategorySelectors.Item(5).Text)
+                                                    ScheduleData.CodeList.Names(20) = Val(CategorySelectors.Item(6).Text)
+                                                    ScheduleData.CodeList.Names(21) = Val(Grade3Days.Item(0).Text)
+                                                    ScheduleData.CodeList.Names(22) = Val(Grade3Days.Item(1).Text)
+                                                    ScheduleData.CodeList.Names(23) = Val(Grade3Days.Item(2).Text)
+                                                    ScheduleData.CodeList.Names(24) = Val(Grade3Days.Item(3).Text)
+                                                    ScheduleData.CodeList.Names(25) = Val(Grade3Days.Item(4).Text)
+                                                    ScheduleData.CodeList.Names(26) = Val(Grade3Days.Item(5).Text)
+                                                    ScheduleData.CodeList.Names(27) = Val(Grade3Days.Item(6).Text)
+                                                    ScheduleData.CodeList.Names(28) = Val(Grade4Days.Item(0).Text)
+                                                    ScheduleData.CodeList.Names(29) = Val(Grade4Days.Item(1).Text)
+                                                    ScheduleData.CodeList.Names(30) = Val(Grade4Days.Item(2).Text)
+                                                    ScheduleData.CodeList.Names(31) = Val(Grade4Days.Item(3).Text)
+                                                    ScheduleData.CodeList.Names(32) = Val(Grade4Days.Item(4).Text)
+                                                    ScheduleData.CodeList.Names(33) = Val(Grade4Days.Item(5).Text)
+                                                    ScheduleData.CodeList.Names(34) = Val(Grade4Days.Item(6).Text)
+                                                    ScheduleData.CodeList.Names(36) = Val(ExtraValue1.Text)
+                                                    ScheduleData.CodeList.Names(37) = Val(ElectiveHours.Text)
+                                                    ScheduleData.CodeList.Names(38) = Val(ActivityHours.Text)
+                                                    ScheduleData.CodeList.Names(39) = Val(ExtraValue4.Text)
+                                                    ScheduleData.CodeList.Names(42) = True
+                                                    FilePut(1, ScheduleData.CodeList, yd)
 
                                                     FileClose(1)
                                                     OnSubjectCountChanged()

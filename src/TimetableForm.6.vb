@@ -14,9 +14,9 @@ Partial Friend Class TimetableForm
                     If ClassPeriodCombos.Item(i).Enabled Then toplam = toplam + Val(ClassPeriodCombos.Item(i).Text)
                 Next
                 If toplam < Val(ClassWeeklyHoursCombo.Text) Then
-                    If ScheduleData.Plan.SchoolLevel = "İlkokul" Then MsgBox("1. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
-                    If ScheduleData.Plan.SchoolLevel = "Ortaokul" Then MsgBox("5. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
-                    If ScheduleData.Plan.SchoolLevel = "Lise" Then MsgBox("9. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
+                    If ScheduleData.Plan.Footnote = "İlkokul" Then MsgBox("1. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
+                    If ScheduleData.Plan.Footnote = "Ortaokul" Then MsgBox("5. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
+                    If ScheduleData.Plan.Footnote = "Lise" Then MsgBox("9. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
                     Exit Sub
                 End If
                 toplam = 0
@@ -31,9 +31,9 @@ Partial Friend Class TimetableForm
                     Exit Sub
                 End If
                 If toplam < Val(ClassCountComboBox.Text) Then
-                    If ScheduleData.Plan.SchoolLevel = "İlkokul" Then MsgBox("2. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
-                    If ScheduleData.Plan.SchoolLevel = "Ortaokul" Then MsgBox("6. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
-                    If ScheduleData.Plan.SchoolLevel = "Lise" Then MsgBox("10. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
+                    If ScheduleData.Plan.Footnote = "İlkokul" Then MsgBox("2. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
+                    If ScheduleData.Plan.Footnote = "Ortaokul" Then MsgBox("6. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
+                    If ScheduleData.Plan.Footnote = "Lise" Then MsgBox("10. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
                     Exit Sub
                 End If
                 toplam = 0
@@ -41,9 +41,9 @@ Partial Friend Class TimetableForm
                     If Grade3Days.Item(i).Enabled Then toplam = toplam + Val(Grade3Days.Item(i).Text)
                 Next
                 If toplam < Val(ClassComboBox2.Text) Then
-                    If ScheduleData.Plan.SchoolLevel = "İlkokul" Then MsgBox("3. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
-                    If ScheduleData.Plan.SchoolLevel = "Ortaokul" Then MsgBox("7. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
-                    If ScheduleData.Plan.SchoolLevel = "Lise" Then MsgBox("11. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
+                    If ScheduleData.Plan.Footnote = "İlkokul" Then MsgBox("3. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
+                    If ScheduleData.Plan.Footnote = "Ortaokul" Then MsgBox("7. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
+                    If ScheduleData.Plan.Footnote = "Lise" Then MsgBox("11. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
                     Exit Sub
                 End If
                 toplam = 0
@@ -51,9 +51,9 @@ Partial Friend Class TimetableForm
                     If Grade4Days.Item(i).Enabled Then toplam = toplam + Val(Grade4Days.Item(i).Text)
                 Next
                 If toplam < Val(ClassCombo.Text) Then
-                    If ScheduleData.Plan.SchoolLevel = "İlkokul" Then MsgBox("4. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
-                    If ScheduleData.Plan.SchoolLevel = "Ortaokul" Then MsgBox("8. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
-                    If ScheduleData.Plan.SchoolLevel = "Lise" Then MsgBox("12. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
+                    If ScheduleData.Plan.Footnote = "İlkokul" Then MsgBox("4. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
+                    If ScheduleData.Plan.Footnote = "Ortaokul" Then MsgBox("8. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
+                    If ScheduleData.Plan.Footnote = "Lise" Then MsgBox("12. Sınıflar için düzgün ders dağılımı yapınız!", MsgBoxStyle.Information)
                     Exit Sub
                 End If
                 If CourseName.Text = "" Then
@@ -71,16 +71,16 @@ Partial Friend Class TimetableForm
                     CancelDeployment(0, "", False, False)
                 End If
                 FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
-                FileGet(1, ScheduleData.Record, 1)
-                ScheduleData.Plan.CourseCount = ScheduleData.Record.Names(1)
-                If ScheduleData.Plan.CourseCount <> 0 Then ReDim ScheduleData.DayGroups(ScheduleData.Plan.CourseCount - 1)
+                FileGet(1, ScheduleData.CodeList, 1)
+                ScheduleData.Plan.Mode = ScheduleData.CodeList.Names(1)
+                If ScheduleData.Plan.Mode <> 0 Then ReDim ScheduleData.DayGroups(ScheduleData.Plan.Mode - 1)
                 FilterCombo.Items.Add("Tümü")
                 Dim dn As Short
                 dn = 1
                 Do Until EOF(1)
-                    FileGet(1, ScheduleData.Record, dn)
-                    If ScheduleData.Record.Names(41) = "Ders" And ScheduleData.Record.Names(42) = "True" Then
-                        If ScheduleData.Record.Names(1) = CourseName.Text Then
+                    FileGet(1, ScheduleData.CodeList, dn)
+                    If ScheduleData.CodeList.Names(41) = "Ders" And ScheduleData.CodeList.Names(42) = "True" Then
+                        If ScheduleData.CodeList.Names(1) = CourseName.Text Then
                             MsgBox("Bu ders mevcut!")
                             FileClose(1)
                             Exit Sub
@@ -91,9 +91,9 @@ Partial Friend Class TimetableForm
                 Seek(1, 1)
                 dn = 1
                 Do Until EOF(1)
-                    FileGet(1, ScheduleData.Record, dn)
-                    If ScheduleData.Record.Names(41) = "Ders" And ScheduleData.Record.Names(42) = "True" Then
-                        If ScheduleData.Record.Names(2) = CourseBox.Text Then
+                    FileGet(1, ScheduleData.CodeList, dn)
+                    If ScheduleData.CodeList.Names(41) = "Ders" And ScheduleData.CodeList.Names(42) = "True" Then
+                        If ScheduleData.CodeList.Names(2) = CourseBox.Text Then
                             MsgBox("Bu kısa ada sahip ders mevcut!")
                             FileClose(1)
                             Exit Sub
@@ -108,57 +108,57 @@ Partial Friend Class TimetableForm
                         MsgBox("Ders Sayısı sınırı 100'dür!")
                         Exit Do
                     End If
-                    FileGet(1, ScheduleData.Record, dn)
-                    If ScheduleData.Record.Names(41) = "Ders" And ScheduleData.Record.Names(42) = "False" Then
-                        ScheduleData.Record.Names(0) = CourseCode.Text
-                        ScheduleData.Record.Names(1) = CourseName.Text
-                        ScheduleData.Record.Names(2) = CourseBox.Text
-                        ScheduleData.Record.Names(3) = Val(ClassWeeklyHoursCombo.Text)
-                        ScheduleData.Record.Names(4) = Val(ClassCountComboBox.Text)
-                        ScheduleData.Record.Names(5) = Val(ClassComboBox2.Text)
-                        ScheduleData.Record.Names(6) = Val(ClassCombo.Text)
-                        ScheduleData.Record.Names(7) = Val(ClassPeriodCombos.Item(0).Text)
-                        ScheduleData.Record.Names(8) = Val(ClassPeriodCombos.Item(1).Text)
-                        ScheduleData.Record.Names(9) = Val(ClassPeriodCombos.Item(2).Text)
-                        ScheduleData.Record.Names(10) = Val(ClassPeriodCombos.Item(3).Text)
-                        ScheduleData.Record.Names(11) = Val(ClassPeriodCombos.Item(4).Text)
-                        ScheduleData.Record.Names(12) = Val(ClassPeriodCombos.Item(5).Text)
-                        ScheduleData.Record.Names(13) = Val(ClassPeriodCombos.Item(6).Text)
-                        ScheduleData.Record.Names(14) = Val(CategorySelectors.Item(0).Text)
-                        ScheduleData.Record.Names(15) = Val(CategorySelectors.Item(1).Text)
-                        ScheduleData.Record.Names(16) = Val(CategorySelectors.Item(2).Text)
-                        ScheduleData.Record.Names(17) = Val(CategorySelectors.Item(3).Text)
-                        ScheduleData.Record.Names(18) = Val(CategorySelectors.Item(4).Text)
-                        ScheduleData.Record.Names(19) = Val(CategorySelectors.Item(5).Text)
-                        ScheduleData.Record.Names(20) = Val(CategorySelectors.Item(6).Text)
-                        ScheduleData.Record.Names(21) = Val(Grade3Days.Item(0).Text)
-                        ScheduleData.Record.Names(22) = Val(Grade3Days.Item(1).Text)
-                        ScheduleData.Record.Names(23) = Val(Grade3Days.Item(2).Text)
-                        ScheduleData.Record.Names(24) = Val(Grade3Days.Item(3).Text)
-                        ScheduleData.Record.Names(25) = Val(Grade3Days.Item(4).Text)
-                        ScheduleData.Record.Names(26) = Val(Grade3Days.Item(5).Text)
-                        ScheduleData.Record.Names(27) = Val(Grade3Days.Item(6).Text)
-                        ScheduleData.Record.Names(28) = Val(Grade4Days.Item(0).Text)
-                        ScheduleData.Record.Names(29) = Val(Grade4Days.Item(1).Text)
-                        ScheduleData.Record.Names(30) = Val(Grade4Days.Item(2).Text)
-                        ScheduleData.Record.Names(31) = Val(Grade4Days.Item(3).Text)
-                        ScheduleData.Record.Names(32) = Val(Grade4Days.Item(4).Text)
-                        ScheduleData.Record.Names(33) = Val(Grade4Days.Item(5).Text)
-                        ScheduleData.Record.Names(34) = Val(Grade4Days.Item(6).Text)
-                        ScheduleData.Record.Names(35) = "rastgele"
-                        ScheduleData.Record.Names(36) = Val(ExtraValue1.Text)
-                        ScheduleData.Record.Names(37) = Val(ElectiveHours.Text)
-                        ScheduleData.Record.Names(38) = Val(ActivityHours.Text)
-                        ScheduleData.Record.Names(39) = Val(ExtraValue4.Text)
-                        ScheduleData.Record.Names(42) = True
-                        FilePut(1, ScheduleData.Record, dn)
-                        ScheduleData.Record.Names(0) = ScheduleData.Plan.TeacherCount
-                        ScheduleData.Record.Names(1) = ScheduleData.Plan.CourseCount + 1
-                        ScheduleData.Record.Names(2) = ScheduleData.Plan.SlotCount
-                        ScheduleData.Record.Names(3) = ScheduleData.Plan.AssignmentCount
-                        ScheduleData.Record.Names(41) = "Sayılar"
-                        ScheduleData.Record.Names(42) = True
-                        FilePut(1, ScheduleData.Record, 1)
+                    FileGet(1, ScheduleData.CodeList, dn)
+                    If ScheduleData.CodeList.Names(41) = "Ders" And ScheduleData.CodeList.Names(42) = "False" Then
+                        ScheduleData.CodeList.Names(0) = CourseCode.Text
+                        ScheduleData.CodeList.Names(1) = CourseName.Text
+                        ScheduleData.CodeList.Names(2) = CourseBox.Text
+                        ScheduleData.CodeList.Names(3) = Val(ClassWeeklyHoursCombo.Text)
+                        ScheduleData.CodeList.Names(4) = Val(ClassCountComboBox.Text)
+                        ScheduleData.CodeList.Names(5) = Val(ClassComboBox2.Text)
+                        ScheduleData.CodeList.Names(6) = Val(ClassCombo.Text)
+                        ScheduleData.CodeList.Names(7) = Val(ClassPeriodCombos.Item(0).Text)
+                        ScheduleData.CodeList.Names(8) = Val(ClassPeriodCombos.Item(1).Text)
+                        ScheduleData.CodeList.Names(9) = Val(ClassPeriodCombos.Item(2).Text)
+                        ScheduleData.CodeList.Names(10) = Val(ClassPeriodCombos.Item(3).Text)
+                        ScheduleData.CodeList.Names(11) = Val(ClassPeriodCombos.Item(4).Text)
+                        ScheduleData.CodeList.Names(12) = Val(ClassPeriodCombos.Item(5).Text)
+                        ScheduleData.CodeList.Names(13) = Val(ClassPeriodCombos.Item(6).Text)
+                        ScheduleData.CodeList.Names(14) = Val(CategorySelectors.Item(0).Text)
+                        ScheduleData.CodeList.Names(15) = Val(CategorySelectors.Item(1).Text)
+                        ScheduleData.CodeList.Names(16) = Val(CategorySelectors.Item(2).Text)
+                        ScheduleData.CodeList.Names(17) = Val(CategorySelectors.Item(3).Text)
+                        ScheduleData.CodeList.Names(18) = Val(CategorySelectors.Item(4).Text)
+                        ScheduleData.CodeList.Names(19) = Val(CategorySelectors.Item(5).Text)
+                        ScheduleData.CodeList.Names(20) = Val(CategorySelectors.Item(6).Text)
+                        ScheduleData.CodeList.Names(21) = Val(Grade3Days.Item(0).Text)
+                        ScheduleData.CodeList.Names(22) = Val(Grade3Days.Item(1).Text)
+                        ScheduleData.CodeList.Names(23) = Val(Grade3Days.Item(2).Text)
+                        ScheduleData.CodeList.Names(24) = Val(Grade3Days.Item(3).Text)
+                        ScheduleData.CodeList.Names(25) = Val(Grade3Days.Item(4).Text)
+                        ScheduleData.CodeList.Names(26) = Val(Grade3Days.Item(5).Text)
+                        ScheduleData.CodeList.Names(27) = Val(Grade3Days.Item(6).Text)
+                        ScheduleData.CodeList.Names(28) = Val(Grade4Days.Item(0).Text)
+                        ScheduleData.CodeList.Names(29) = Val(Grade4Days.Item(1).Text)
+                        ScheduleData.CodeList.Names(30) = Val(Grade4Days.Item(2).Text)
+                        ScheduleData.CodeList.Names(31) = Val(Grade4Days.Item(3).Text)
+                        ScheduleData.CodeList.Names(32) = Val(Grade4Days.Item(4).Text)
+                        ScheduleData.CodeList.Names(33) = Val(Grade4Days.Item(5).Text)
+                        ScheduleData.CodeList.Names(34) = Val(Grade4Days.Item(6).Text)
+                        ScheduleData.CodeList.Names(35) = "rastgele"
+                        ScheduleData.CodeList.Names(36) = Val(ExtraValue1.Text)
+                        ScheduleData.CodeList.Names(37) = Val(ElectiveHours.Text)
+                        ScheduleData.CodeList.Names(38) = Val(ActivityHours.Text)
+                        ScheduleData.CodeList.Names(39) = Val(ExtraValue4.Text)
+                        ScheduleData.CodeList.Names(42) = True
+                        FilePut(1, ScheduleData.CodeList, dn)
+                        ScheduleData.CodeList.Names(0) = ScheduleData.Plan.StartPeriod
+                        ScheduleData.CodeList.Names(1) = ScheduleData.Plan.Mode + 1
+                        ScheduleData.CodeList.Names(2) = ScheduleData.Plan.DayCount
+                        ScheduleData.CodeList.Names(3) = ScheduleData.Plan.PeriodCount
+                        ScheduleData.CodeList.Names(41) = "Sayılar"
+                        ScheduleData.CodeList.Names(42) = True
+                        FilePut(1, ScheduleData.CodeList, 1)
                         CourseName.Text = ""
                         CourseBox.Text = ""
                         CourseName.Focus()
@@ -179,7 +179,7 @@ Partial Friend Class TimetableForm
             If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
                 Dim isChecked As Boolean, dn, df As Short
                 If AssignmentList.SelectedItems.Count <> 0 Then
-                    If ScheduleData.Plan.AssignmentCount <> 0 Then
+                    If ScheduleData.Plan.PeriodCount <> 0 Then
                         If ClassComboBox.Text = "" Then MsgBox("Öğretmen girilmedi") : Exit Sub
                         If CourseComboBox.Text = "" Then MsgBox("Ders girilmedi") : Exit Sub
                         If ComboBox2.Text = "" Then MsgBox("Ders Sayısı girilmedi") : Exit Sub
@@ -190,18 +190,18 @@ Partial Friend Class TimetableForm
                         FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
                         dn = 1
                         Do Until EOF(1)
-                            FileGet(1, ScheduleData.Record, dn)
-                            If ScheduleData.Record.Names(41) = "Atanan" And ScheduleData.Record.Names(42) = "True" Then
-                                If ScheduleData.Record.Names(0) = AssignmentList.SelectedItems(0).Tag Then
-                                    ScheduleData.Record.Names(1) = ClassComboBox.SelectedIndex
-                                    ScheduleData.Record.Names(2) = CourseComboBox.SelectedIndex
-                                    ScheduleData.Record.Names(3) = ComboBox2.SelectedItem
-                                    For df = 0 To ScheduleData.Plan.SlotCount - 1
+                            FileGet(1, ScheduleData.CodeList, dn)
+                            If ScheduleData.CodeList.Names(41) = "Atanan" And ScheduleData.CodeList.Names(42) = "True" Then
+                                If ScheduleData.CodeList.Names(0) = AssignmentList.SelectedItems(0).Tag Then
+                                    ScheduleData.CodeList.Names(1) = ClassComboBox.SelectedIndex
+                                    ScheduleData.CodeList.Names(2) = CourseComboBox.SelectedIndex
+                                    ScheduleData.CodeList.Names(3) = ComboBox2.SelectedItem
+                                    For df = 0 To ScheduleData.Plan.DayCount - 1
                                         isChecked = SlotList.Items(df).Checked
-                                        ScheduleData.Record.Names(5 + df) = SlotList.Items(df).Checked
+                                        ScheduleData.CodeList.Names(5 + df) = SlotList.Items(df).Checked
                                     Next
-                                    ScheduleData.Record.Names(42) = True
-                                    FilePut(1, ScheduleData.Record, dn)
+                                    ScheduleData.CodeList.Names(42) = True
+                                    FilePut(1, ScheduleData.CodeList, dn)
                                     FileClose(1)
                                     ResetAndRefresh() : Exit Sub
                                 End If

@@ -29,10 +29,10 @@ Partial Friend Class TimetableForm
 
                             FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
 
-                            FileGet(1, ScheduleData.CurrentRecord, 1)
-                            ScheduleData.Plan.AssignmentCount = CByte(ScheduleData.CurrentRecord.Names(3))
-                            If ScheduleData.Plan.AssignmentCount <> 0 Then
-                                ReDim ScheduleData.CellStyles(ScheduleData.Plan.AssignmentCount - 1)
+                            FileGet(1, ScheduleData.CodeList, 1)
+                            ScheduleData.Plan.PeriodCount = CByte(ScheduleData.CodeList.Names(3))
+                            If ScheduleData.Plan.PeriodCount <> 0 Then
+                                ReDim ScheduleData.CellStyles(ScheduleData.Plan.PeriodCount - 1)
                             End If
                             FilterCombo.Items.Add("Tümü")
 
@@ -44,37 +44,37 @@ Partial Friend Class TimetableForm
                                     MsgBox("Atanan Sayısı sınırı 100'dür!")
                                     Exit Do
                                 End If
-                                FileGet(1, ScheduleData.CurrentRecord, kayit_no)
+                                FileGet(1, ScheduleData.CodeList, kayit_no)
 
 
-                                If ScheduleData.CurrentRecord.Names(41) = "Atanan" And ScheduleData.CurrentRecord.Names(42) = "False" Then ' kayit durumu: False ise dosya kullanilmamaktadir!
+                                If ScheduleData.CodeList.Names(41) = "Atanan" And ScheduleData.CodeList.Names(42) = "False" Then ' kayit durumu: False ise dosya kullanilmamaktadir!
 
                                     Dim yeni_kayit_no As String = GenerateUniqueCode(1)
-                                    ScheduleData.CurrentRecord.Names(0) = yeni_kayit_no
-                                    ScheduleData.CurrentRecord.Names(1) = CStr(ClassComboBox.SelectedIndex)
-                                    ScheduleData.CurrentRecord.Names(2) = CStr(CourseComboBox.SelectedIndex)
-                                    ScheduleData.CurrentRecord.Names(3) = CStr(ComboBox2.SelectedItem)
-                                    ScheduleData.CurrentRecord.Names(4) = ""
+                                    ScheduleData.CodeList.Names(0) = yeni_kayit_no
+                                    ScheduleData.CodeList.Names(1) = CStr(ClassComboBox.SelectedIndex)
+                                    ScheduleData.CodeList.Names(2) = CStr(CourseComboBox.SelectedIndex)
+                                    ScheduleData.CodeList.Names(3) = CStr(ComboBox2.SelectedItem)
+                                    ScheduleData.CodeList.Names(4) = ""
 
-                                    For sroncncc As Integer = 0 To ScheduleData.Plan.ItemCount - 1
-                                        ScheduleData.CurrentRecord.Names(5 + sroncncc) = CStr(SlotList.Items(sroncncc).Checked)
+                                    For sroncncc As Integer = 0 To ScheduleData.Plan.DayCount - 1
+                                        ScheduleData.CodeList.Names(5 + sroncncc) = CStr(SlotList.Items(sroncncc).Checked)
                                     Next
-                                    For sroncncx As Integer = 0 To ScheduleData.RoomInfo.ItemCount - 1
-                                        ScheduleData.CurrentRecord.Names(100 + sroncncx) = "False"
+                                    For sroncncx As Integer = 0 To ScheduleData.RoomInfo.Count - 1
+                                        ScheduleData.CodeList.Names(100 + sroncncx) = "False"
                                     Next
 
-                                    ScheduleData.CurrentRecord.Names(201) = 0
-                                    ScheduleData.CurrentRecord.Names(42) = True
+                                    ScheduleData.CodeList.Names(201) = 0
+                                    ScheduleData.CodeList.Names(42) = True
 
-                                    FilePut(1, ScheduleData.CurrentRecord, kayit_no)
+                                    FilePut(1, ScheduleData.CodeList, kayit_no)
 
-                                    ScheduleData.CurrentRecord.Names(0) = ScheduleData.Plan.SaveCount
-                                    ScheduleData.CurrentRecord.Names(1) = ScheduleData.Plan.CourseCount
-                                    ScheduleData.CurrentRecord.Names(2) = ScheduleData.Plan.ItemCount
-                                    ScheduleData.CurrentRecord.Names(3) = ScheduleData.Plan.AssignmentCount + 1
-                                    ScheduleData.CurrentRecord.Names(41) = "Sayılar"
-                                    ScheduleData.CurrentRecord.Names(42) = True
-                                    FilePut(1, ScheduleData.CurrentRecord, 1)
+                                    ScheduleData.CodeList.Names(0) = ScheduleData.Plan.StartPeriod
+                                    ScheduleData.CodeList.Names(1) = ScheduleData.Plan.Mode
+                                    ScheduleData.CodeList.Names(2) = ScheduleData.Plan.DayCount
+                                    ScheduleData.CodeList.Names(3) = ScheduleData.Plan.PeriodCount + 1
+                                    ScheduleData.CodeList.Names(41) = "Sayılar"
+                                    ScheduleData.CodeList.Names(42) = True
+                                    FilePut(1, ScheduleData.CodeList, 1)
 
                                     FileClose(1)
                                     Exit Do
@@ -97,7 +97,7 @@ Partial Friend Class TimetableForm
 
     End Sub
 
-    Private Sub ClearInputsClick(sender As Object, e As EventArgs) Handles kj.Click
+    Private Sub ClearInputsClick(sender As Object, e As EventArgs) Handles ApplyButton3.Click
 
         FullNameBox.Text = ""
         ClassNameBox.Text = ""
@@ -111,13 +111,13 @@ Partial Friend Class TimetableForm
 
         If ScheduleData.IsLoaded Then
 
-            If ScheduleData.Plan.AssignmentCount > 0 Then
+            If ScheduleData.Plan.PeriodCount > 0 Then
                 MsgBox("Ders Dağılımı sekmesinden bütün atamaları sildikten sonra bu işlemi gerçekleştirebilirsiniz.", MsgBoxStyle.Information)
             Else
 
 
                 If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
-                    If ScheduleData.Plan.CourseCount > 0 Then
+                    If ScheduleData.Plan.Mode > 0 Then
                         If AssignmentList2.SelectedItems.Count <> 0 Then
 
                             Dim ds As Integer = MsgBox(AssignmentList2.SelectedItems(0).SubItems(1).Text & "  dersini silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
@@ -141,65 +141,65 @@ Partial Friend Class TimetableForm
                                     If EOF(1) Then
                                         Exit Do
                                     End If
-                                    FileGet(1, ScheduleData.CurrentRecord, kayit_no)
+                                    FileGet(1, ScheduleData.CodeList, kayit_no)
 
-                                    If ScheduleData.CurrentRecord.Names(41) = "Ders" And ScheduleData.CurrentRecord.Names(42) = "True" Then
-                                        If ScheduleData.CurrentRecord.Names(1) = AssignmentList2.SelectedItems(0).SubItems(1).Text Then
-                                            ScheduleData.CurrentRecord.Names(0) = CourseName.Text
-                                            ScheduleData.CurrentRecord.Names(1) = CourseBox.Text
-                                            ScheduleData.CurrentRecord.Names(2) = CourseCode.Text
-                                            ScheduleData.CurrentRecord.Names(2) = Val(ClassWeeklyHoursCombo.Text)
+                                    If ScheduleData.CodeList.Names(41) = "Ders" And ScheduleData.CodeList.Names(42) = "True" Then
+                                        If ScheduleData.CodeList.Names(1) = AssignmentList2.SelectedItems(0).SubItems(1).Text Then
+                                            ScheduleData.CodeList.Names(0) = CourseName.Text
+                                            ScheduleData.CodeList.Names(1) = CourseBox.Text
+                                            ScheduleData.CodeList.Names(2) = CourseCode.Text
+                                            ScheduleData.CodeList.Names(2) = Val(ClassWeeklyHoursCombo.Text)
 
-                                            ScheduleData.CurrentRecord.Names(3) = Val(ClassCountComboBox.Text)
-                                            ScheduleData.CurrentRecord.Names(4) = Val(ClassComboBox2.Text)
-                                            ScheduleData.CurrentRecord.Names(5) = Val(ClassCombo.Text)
+                                            ScheduleData.CodeList.Names(3) = Val(ClassCountComboBox.Text)
+                                            ScheduleData.CodeList.Names(4) = Val(ClassComboBox2.Text)
+                                            ScheduleData.CodeList.Names(5) = Val(ClassCombo.Text)
 
 
-                                            ScheduleData.CurrentRecord.Names(6) = Val(ClassPeriodCombos(0).Text)
-                                            ScheduleData.CurrentRecord.Names(7) = Val(ClassPeriodCombos(1).Text)
-                                            ScheduleData.CurrentRecord.Names(8) = Val(ClassPeriodCombos(2).Text)
-                                            ScheduleData.CurrentRecord.Names(9) = Val(ClassPeriodCombos(3).Text)
-                                            ScheduleData.CurrentRecord.Names(10) = Val(ClassPeriodCombos(4).Text)
-                                            ScheduleData.CurrentRecord.Names(11) = Val(ClassPeriodCombos(5).Text)
-                                            ScheduleData.CurrentRecord.Names(12) = Val(ClassPeriodCombos(6).Text)
+                                            ScheduleData.CodeList.Names(6) = Val(ClassPeriodCombos(0).Text)
+                                            ScheduleData.CodeList.Names(7) = Val(ClassPeriodCombos(1).Text)
+                                            ScheduleData.CodeList.Names(8) = Val(ClassPeriodCombos(2).Text)
+                                            ScheduleData.CodeList.Names(9) = Val(ClassPeriodCombos(3).Text)
+                                            ScheduleData.CodeList.Names(10) = Val(ClassPeriodCombos(4).Text)
+                                            ScheduleData.CodeList.Names(11) = Val(ClassPeriodCombos(5).Text)
+                                            ScheduleData.CodeList.Names(12) = Val(ClassPeriodCombos(6).Text)
 
-                                            ScheduleData.CurrentRecord.Names(13) = Val(ClassPeriodCombos(0).Text)
-                                            ScheduleData.CurrentRecord.Names(14) = Val(ClassPeriodCombos(1).Text)
-                                            ScheduleData.CurrentRecord.Names(15) = Val(ClassPeriodCombos(2).Text)
-                                            ScheduleData.CurrentRecord.Names(16) = Val(ClassPeriodCombos(3).Text)
-                                            ScheduleData.CurrentRecord.Names(17) = Val(ClassPeriodCombos(4).Text)
-                                            ScheduleData.CurrentRecord.Names(18) = Val(ClassPeriodCombos(5).Text)
-                                            ScheduleData.CurrentRecord.Names(19) = Val(ClassPeriodCombos(6).Text)
+                                            ScheduleData.CodeList.Names(13) = Val(ClassPeriodCombos(0).Text)
+                                            ScheduleData.CodeList.Names(14) = Val(ClassPeriodCombos(1).Text)
+                                            ScheduleData.CodeList.Names(15) = Val(ClassPeriodCombos(2).Text)
+                                            ScheduleData.CodeList.Names(16) = Val(ClassPeriodCombos(3).Text)
+                                            ScheduleData.CodeList.Names(17) = Val(ClassPeriodCombos(4).Text)
+                                            ScheduleData.CodeList.Names(18) = Val(ClassPeriodCombos(5).Text)
+                                            ScheduleData.CodeList.Names(19) = Val(ClassPeriodCombos(6).Text)
 
-                                            ScheduleData.CurrentRecord.Names(20) = Val(ClassPeriodCombos(0).Text)
-                                            ScheduleData.CurrentRecord.Names(21) = Val(ClassPeriodCombos(1).Text)
-                                            ScheduleData.CurrentRecord.Names(22) = Val(ClassPeriodCombos(2).Text)
-                                            ScheduleData.CurrentRecord.Names(23) = Val(ClassPeriodCombos(3).Text)
-                                            ScheduleData.CurrentRecord.Names(24) = Val(ClassPeriodCombos(4).Text)
-                                            ScheduleData.CurrentRecord.Names(25) = Val(ClassPeriodCombos(5).Text)
-                                            ScheduleData.CurrentRecord.Names(26) = Val(ClassPeriodCombos(6).Text)
-                                            ScheduleData.CurrentRecord.Names(27) = Val(ClassPeriodCombos(0).Text)
-                                            ScheduleData.CurrentRecord.Names(28) = Val(ClassPeriodCombos(1).Text)
-                                            ScheduleData.CurrentRecord.Names(29) = Val(ClassPeriodCombos(2).Text)
-                                            ScheduleData.CurrentRecord.Names(30) = Val(ClassPeriodCombos(3).Text)
-                                            ScheduleData.CurrentRecord.Names(31) = Val(ClassPeriodCombos(4).Text)
-                                            ScheduleData.CurrentRecord.Names(32) = Val(ClassPeriodCombos(5).Text)
-                                            ScheduleData.CurrentRecord.Names(33) = Val(ClassPeriodCombos(6).Text)
+                                            ScheduleData.CodeList.Names(20) = Val(ClassPeriodCombos(0).Text)
+                                            ScheduleData.CodeList.Names(21) = Val(ClassPeriodCombos(1).Text)
+                                            ScheduleData.CodeList.Names(22) = Val(ClassPeriodCombos(2).Text)
+                                            ScheduleData.CodeList.Names(23) = Val(ClassPeriodCombos(3).Text)
+                                            ScheduleData.CodeList.Names(24) = Val(ClassPeriodCombos(4).Text)
+                                            ScheduleData.CodeList.Names(25) = Val(ClassPeriodCombos(5).Text)
+                                            ScheduleData.CodeList.Names(26) = Val(ClassPeriodCombos(6).Text)
+                                            ScheduleData.CodeList.Names(27) = Val(ClassPeriodCombos(0).Text)
+                                            ScheduleData.CodeList.Names(28) = Val(ClassPeriodCombos(1).Text)
+                                            ScheduleData.CodeList.Names(29) = Val(ClassPeriodCombos(2).Text)
+                                            ScheduleData.CodeList.Names(30) = Val(ClassPeriodCombos(3).Text)
+                                            ScheduleData.CodeList.Names(31) = Val(ClassPeriodCombos(4).Text)
+                                            ScheduleData.CodeList.Names(32) = Val(ClassPeriodCombos(5).Text)
+                                            ScheduleData.CodeList.Names(33) = Val(ClassPeriodCombos(6).Text)
 
-                                            ScheduleData.CurrentRecord.Names(35) = Val(ExtraValue1.Text)
-                                            ScheduleData.CurrentRecord.Names(36) = Val(ElectiveHours.Text)
-                                            ScheduleData.CurrentRecord.Names(37) = Val(ActivityHours.Text)
-                                            ScheduleData.CurrentRecord.Names(38) = Val(ExtraValue4.Text)
-                                            ScheduleData.CurrentRecord.Names(42) = "False"
-                                            FilePut(1, ScheduleData.CurrentRecord, kayit_no)
+                                            ScheduleData.CodeList.Names(35) = Val(ExtraValue1.Text)
+                                            ScheduleData.CodeList.Names(36) = Val(ElectiveHours.Text)
+                                            ScheduleData.CodeList.Names(37) = Val(ActivityHours.Text)
+                                            ScheduleData.CodeList.Names(38) = Val(ExtraValue4.Text)
+                                            ScheduleData.CodeList.Names(42) = "False"
+                                            FilePut(1, ScheduleData.CodeList, kayit_no)
 
-                                            ScheduleData.CurrentRecord.Names(0) = ScheduleData.Plan.SaveCount
-                                            ScheduleData.CurrentRecord.Names(1) = ScheduleData.Plan.CourseCount - 1
-                                            ScheduleData.CurrentRecord.Names(2) = ScheduleData.Plan.ItemCount
-                                            ScheduleData.CurrentRecord.Names(3) = ScheduleData.Plan.AssignmentCount
-                                            ScheduleData.CurrentRecord.Names(41) = "Sayılar"
-                                            ScheduleData.CurrentRecord.Names(42) = True
-                                            FilePut(1, ScheduleData.CurrentRecord, 1)
+                                            ScheduleData.CodeList.Names(0) = ScheduleData.Plan.StartPeriod
+                                            ScheduleData.CodeList.Names(1) = ScheduleData.Plan.Mode - 1
+                                            ScheduleData.CodeList.Names(2) = ScheduleData.Plan.DayCount
+                                            ScheduleData.CodeList.Names(3) = ScheduleData.Plan.PeriodCount
+                                            ScheduleData.CodeList.Names(41) = "Sayılar"
+                                            ScheduleData.CodeList.Names(42) = True
+                                            FilePut(1, ScheduleData.CodeList, 1)
                                             FileClose(1)
 
                                             OnSubjectCountChanged()
@@ -238,7 +238,7 @@ Partial Friend Class TimetableForm
         If ScheduleData.IsLoaded Then
             If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
                 If AssignmentList.SelectedItems.Count <> 0 Then
-                    If ScheduleData.Plan.AssignmentCount <> 0 Then
+                    If ScheduleData.Plan.PeriodCount <> 0 Then
                         Dim ds As Short = MsgBox(AssignmentList.SelectedItems(0).SubItems(1).Text & "'i silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
 
                         If ds = MsgBoxResult.Yes Then
@@ -260,32 +260,32 @@ Partial Friend Class TimetableForm
                                     Exit Do
                                 End If
 
-                                FileGet(1, ScheduleData.CurrentRecord, kayit_no)
+                                FileGet(1, ScheduleData.CodeList, kayit_no)
 
-                                If ScheduleData.CurrentRecord.Names(41) = "Atanan" And ScheduleData.CurrentRecord.Names(42) = "True" Then
-                                    If ScheduleData.CurrentRecord.Names(0) = AssignmentList.SelectedItems(0).Tag Then
+                                If ScheduleData.CodeList.Names(41) = "Atanan" And ScheduleData.CodeList.Names(42) = "True" Then
+                                    If ScheduleData.CodeList.Names(0) = AssignmentList.SelectedItems(0).Tag Then
 
-                                        ScheduleData.CurrentRecord.Names(0) = CStr(ClassComboBox.SelectedIndex)
-                                        ScheduleData.CurrentRecord.Names(1) = CStr(CourseComboBox.SelectedIndex)
-                                        ScheduleData.CurrentRecord.Names(2) = CStr(ComboBox2.SelectedItem)
+                                        ScheduleData.CodeList.Names(0) = CStr(ClassComboBox.SelectedIndex)
+                                        ScheduleData.CodeList.Names(1) = CStr(CourseComboBox.SelectedIndex)
+                                        ScheduleData.CodeList.Names(2) = CStr(ComboBox2.SelectedItem)
 
 
-                                        ScheduleData.CurrentRecord.Names(42) = False
+                                        ScheduleData.CodeList.Names(42) = False
 
-                                        FilePut(1, ScheduleData.CurrentRecord, kayit_no)
+                                        FilePut(1, ScheduleData.CodeList, kayit_no)
 
-                                        ScheduleData.CurrentRecord.Names(0) = ScheduleData.Plan.SaveCount
-                                        ScheduleData.CurrentRecord.Names(1) = ScheduleData.Plan.CourseCount
-                                        ScheduleData.CurrentRecord.Names(2) = ScheduleData.Plan.ItemCount
-                                        ScheduleData.CurrentRecord.Names(3) = ScheduleData.Plan.AssignmentCount - 1
-                                        ScheduleData.CurrentRecord.Names(41) = "Sayılar"
-                                        ScheduleData.CurrentRecord.Names(42) = True
-                                        FilePut(1, ScheduleData.CurrentRecord, 1)
+                                        ScheduleData.CodeList.Names(0) = ScheduleData.Plan.StartPeriod
+                                        ScheduleData.CodeList.Names(1) = ScheduleData.Plan.Mode
+                                        ScheduleData.CodeList.Names(2) = ScheduleData.Plan.DayCount
+                                        ScheduleData.CodeList.Names(3) = ScheduleData.Plan.PeriodCount - 1
+                                        ScheduleData.CodeList.Names(41) = "Sayılar"
+                                        ScheduleData.CodeList.Names(42) = True
+                                        FilePut(1, ScheduleData.CodeList, 1)
 
                                         FileClose(1)
                                         AssignmentList.Items.Clear()
                                         LoadAssignments()
-                                        SearchAssignments("")
+                                        ShowUnderfilledWarnings("")
                                         Exit Sub
 
                                     End If
@@ -313,7 +313,7 @@ Partial Friend Class TimetableForm
 
     End Sub
 
-    Private Sub ClearCourseFields(sender As Object, e As EventArgs) Handles yy.Click
+    Private Sub ClearCourseFields(sender As Object, e As EventArgs) Handles ApplyButton4.Click
         CourseCode.Text = ""
         CourseName.Text = ""
         CourseBox.Text = ""

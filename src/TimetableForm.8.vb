@@ -15,7 +15,7 @@ Partial Friend Class TimetableForm
     Private Sub SaveBranch(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AddBranchButton.Click
         If ScheduleData.IsLoaded = True Then
             If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
-                If ScheduleData.Plan.BranchCount = 32 Then
+                If ScheduleData.Plan.DayCount = 32 Then
                     MsgBox("Tanımlanabilen maksimum şube sayısı 32 dir.")
                     Exit Sub
                 End If
@@ -48,16 +48,16 @@ Partial Friend Class TimetableForm
                     CancelDeployment(0, "", False, False)
                 End If
                 FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
-                FileGet(1, ScheduleData.CurrentRecord, 1)
-                ScheduleData.Plan.BranchCount = ScheduleData.CurrentRecord.Names(2)
-                If ScheduleData.Plan.BranchCount <> 0 Then ReDim ScheduleData.LessonDays(ScheduleData.Plan.BranchCount - 1)
+                FileGet(1, ScheduleData.CodeList, 1)
+                ScheduleData.Plan.DayCount = ScheduleData.CodeList.Names(2)
+                If ScheduleData.Plan.DayCount <> 0 Then ReDim ScheduleData.LessonDays(ScheduleData.Plan.DayCount - 1)
                 FilterCombo.Items.Add("Tümü")
                 x = 1
                 Do
                     If EOF(1) Then Exit Do
-                    FileGet(1, ScheduleData.CurrentRecord, x)
-                    If ScheduleData.CurrentRecord.Names(41) = "Şube" And ScheduleData.CurrentRecord.Names(42) = "True" Then
-                        If ScheduleData.CurrentRecord.Names(0) = BranchCodeBox.Text Then
+                    FileGet(1, ScheduleData.CodeList, x)
+                    If ScheduleData.CodeList.Names(41) = "Şube" And ScheduleData.CodeList.Names(42) = "True" Then
+                        If ScheduleData.CodeList.Names(0) = BranchCodeBox.Text Then
                             MsgBox("Bu şube mevcut!") : FileClose(1) : Exit Sub
                         End If
                     End If
@@ -68,9 +68,9 @@ Partial Friend Class TimetableForm
                 x = 1
                 Do
                     If EOF(1) Then Exit Do
-                    FileGet(1, ScheduleData.CurrentRecord, x)
-                    If ScheduleData.CurrentRecord.Names(41) = "Şube" And ScheduleData.CurrentRecord.Names(42) = "True" Then
-                        If ScheduleData.CurrentRecord.Names(1) = BranchNameBox.Text Then
+                    FileGet(1, ScheduleData.CodeList, x)
+                    If ScheduleData.CodeList.Names(41) = "Şube" And ScheduleData.CodeList.Names(42) = "True" Then
+                        If ScheduleData.CodeList.Names(1) = BranchNameBox.Text Then
                             MsgBox("Bu kısa ada sahip şube mevcut!") : FileClose(1) : Exit Sub
                         End If
                     End If
@@ -84,29 +84,29 @@ Partial Friend Class TimetableForm
                         MsgBox("Şube Sayısı sınırı 100'dür!")
                         Exit Do
                     End If
-                    FileGet(1, ScheduleData.CurrentRecord, x)
-                    If ScheduleData.CurrentRecord.Names(41) = "Şube" And ScheduleData.CurrentRecord.Names(42) = "False" Then
-                        ScheduleData.CurrentRecord.Names(0) = BranchCodeBox.Text
-                        ScheduleData.CurrentRecord.Names(1) = BranchNameBox.Text
-                        ScheduleData.CurrentRecord.Names(3) = AreaBox.SelectedItem
-                        If ScheduleData.Plan.SchoolType = "İlkokul" Then
-                            ScheduleData.CurrentRecord.Names(2) = BranchComboBox.SelectedIndex + 1
+                    FileGet(1, ScheduleData.CodeList, x)
+                    If ScheduleData.CodeList.Names(41) = "Şube" And ScheduleData.CodeList.Names(42) = "False" Then
+                        ScheduleData.CodeList.Names(0) = BranchCodeBox.Text
+                        ScheduleData.CodeList.Names(1) = BranchNameBox.Text
+                        ScheduleData.CodeList.Names(3) = AreaBox.SelectedItem
+                        If ScheduleData.Plan.Footnote = "İlkokul" Then
+                            ScheduleData.CodeList.Names(2) = BranchComboBox.SelectedIndex + 1
                         End If
-                        If ScheduleData.Plan.SchoolType = "Ortaokul" Then
-                            ScheduleData.CurrentRecord.Names(2) = BranchComboBox.SelectedIndex + 5
+                        If ScheduleData.Plan.Footnote = "Ortaokul" Then
+                            ScheduleData.CodeList.Names(2) = BranchComboBox.SelectedIndex + 5
                         End If
-                        If ScheduleData.Plan.SchoolType = "Lise" Then
-                            ScheduleData.CurrentRecord.Names(2) = BranchComboBox.SelectedIndex + 9
+                        If ScheduleData.Plan.Footnote = "Lise" Then
+                            ScheduleData.CodeList.Names(2) = BranchComboBox.SelectedIndex + 9
                         End If
-                        ScheduleData.CurrentRecord.Names(42) = True
-                        FilePut(1, ScheduleData.CurrentRecord, x)
-                        ScheduleData.CurrentRecord.Names(0) = ScheduleData.Plan.TeacherCount
-                        ScheduleData.CurrentRecord.Names(1) = ScheduleData.Plan.SubjectCount
-                        ScheduleData.CurrentRecord.Names(2) = ScheduleData.Plan.BranchCount + 1
-                        ScheduleData.CurrentRecord.Names(3) = ScheduleData.Plan.AssignmentCount
-                        ScheduleData.CurrentRecord.Names(41) = "Sayılar"
-                        ScheduleData.CurrentRecord.Names(42) = True
-                        FilePut(1, ScheduleData.CurrentRecord, 1)
+                        ScheduleData.CodeList.Names(42) = True
+                        FilePut(1, ScheduleData.CodeList, x)
+                        ScheduleData.CodeList.Names(0) = ScheduleData.Plan.StartPeriod
+                        ScheduleData.CodeList.Names(1) = ScheduleData.Plan.Mode
+                        ScheduleData.CodeList.Names(2) = ScheduleData.Plan.DayCount + 1
+                        ScheduleData.CodeList.Names(3) = ScheduleData.Plan.PeriodCount
+                        ScheduleData.CodeList.Names(41) = "Sayılar"
+                        ScheduleData.CodeList.Names(42) = True
+                        FilePut(1, ScheduleData.CodeList, 1)
                         FileClose(1)
                         BranchCodeBox.Text = ""
                         BranchNameBox.Text = ""
@@ -150,9 +150,9 @@ Partial Friend Class TimetableForm
                     x = 1
                     Do
                         If EOF(1) Then Exit Do
-                        FileGet(1, ScheduleData.CurrentRecord, x)
-                        If ScheduleData.CurrentRecord.Names(41) = "Şube" And ScheduleData.CurrentRecord.Names(42) = "True" Then
-                            If ScheduleData.CurrentRecord.Names(0) = BranchCodeBox.Text Then
+                        FileGet(1, ScheduleData.CodeList, x)
+                        If ScheduleData.CodeList.Names(41) = "Şube" And ScheduleData.CodeList.Names(42) = "True" Then
+                            If ScheduleData.CodeList.Names(0) = BranchCodeBox.Text Then
                                 MsgBox("Bu şube mevcut!") : FileClose(1) : Exit Sub
                             End If
                         End If
@@ -163,23 +163,23 @@ Partial Friend Class TimetableForm
                     x = 1
                     Do
                         If EOF(1) Then FileClose(1) : Exit Do
-                        FileGet(1, ScheduleData.CurrentRecord, x)
-                        If ScheduleData.CurrentRecord.Names(41) = "Şube" And ScheduleData.CurrentRecord.Names(42) = "True" Then
-                            If ScheduleData.CurrentRecord.Names(0) = BranchListView.SelectedItems(0).SubItems(1).Text Then
-                                ScheduleData.CurrentRecord.Names(0) = BranchCodeBox.Text
-                                ScheduleData.CurrentRecord.Names(1) = BranchNameBox.Text
-                                ScheduleData.CurrentRecord.Names(3) = AreaBox.SelectedItem
-                                If ScheduleData.Plan.SchoolType = "İlkokul" Then
-                                    ScheduleData.CurrentRecord.Names(2) = BranchComboBox.SelectedIndex + 1
+                        FileGet(1, ScheduleData.CodeList, x)
+                        If ScheduleData.CodeList.Names(41) = "Şube" And ScheduleData.CodeList.Names(42) = "True" Then
+                            If ScheduleData.CodeList.Names(0) = BranchListView.SelectedItems(0).SubItems(1).Text Then
+                                ScheduleData.CodeList.Names(0) = BranchCodeBox.Text
+                                ScheduleData.CodeList.Names(1) = BranchNameBox.Text
+                                ScheduleData.CodeList.Names(3) = AreaBox.SelectedItem
+                                If ScheduleData.Plan.Footnote = "İlkokul" Then
+                                    ScheduleData.CodeList.Names(2) = BranchComboBox.SelectedIndex + 1
                                 End If
-                                If ScheduleData.Plan.SchoolType = "Ortaokul" Then
-                                    ScheduleData.CurrentRecord.Names(2) = BranchComboBox.SelectedIndex + 5
+                                If ScheduleData.Plan.Footnote = "Ortaokul" Then
+                                    ScheduleData.CodeList.Names(2) = BranchComboBox.SelectedIndex + 5
                                 End If
-                                If ScheduleData.Plan.SchoolType = "Lise" Then
-                                    ScheduleData.CurrentRecord.Names(2) = BranchComboBox.SelectedIndex + 9
+                                If ScheduleData.Plan.Footnote = "Lise" Then
+                                    ScheduleData.CodeList.Names(2) = BranchComboBox.SelectedIndex + 9
                                 End If
-                                ScheduleData.CurrentRecord.Names(42) = True
-                                FilePut(1, ScheduleData.CurrentRecord, x)
+                                ScheduleData.CodeList.Names(42) = True
+                                FilePut(1, ScheduleData.CodeList, x)
                                 FileClose(1)
                                 OnBranchCountChanged()
                                 Exit Sub
@@ -191,7 +191,7 @@ Partial Friend Class TimetableForm
                     If b Then
                         MsgBox("Bu şube zaten var!") : BranchCodeBox.SelectionStart = 0 : BranchCodeBox.SelectionLength = Len(BranchCodeBox.Text) : FileClose(1) : BranchCodeBox.Focus()
                     Else
-                        ClickCommand("Command25")
+                        ShowUnderfilledWarnings("Command25")
                     End If
 
                 Else
@@ -207,7 +207,7 @@ Partial Friend Class TimetableForm
 
     Private Sub DeleteBranch(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DeleteBranchButton.Click
         If ScheduleData.IsLoaded = True Then
-            If ScheduleData.Plan.AssignmentCount > 0 Then
+            If ScheduleData.Plan.PeriodCount > 0 Then
                 MsgBox("Ders Dağılımı sekmesinden bütün atamaları sildikten sonra bu işlemi gerçekleştirebilirsiniz.", MsgBoxStyle.Information) : Exit Sub
             End If
             If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
@@ -224,21 +224,21 @@ Partial Friend Class TimetableForm
                         x = 1
                         Do
                             If EOF(1) Then Exit Do
-                            FileGet(1, ScheduleData.CurrentRecord, x)
-                            If ScheduleData.CurrentRecord.Names(41) = "Şube" And ScheduleData.CurrentRecord.Names(42) = "True" Then
-                                If ScheduleData.CurrentRecord.Names(0) = BranchListView.SelectedItems(0).SubItems(1).Text Then
-                                    ScheduleData.CurrentRecord.Names(0) = BranchCodeBox.Text
-                                    ScheduleData.CurrentRecord.Names(1) = BranchNameBox.Text
-                                    ScheduleData.CurrentRecord.Names(2) = BranchComboBox.SelectedItem
-                                    ScheduleData.CurrentRecord.Names(42) = False
-                                    FilePut(1, ScheduleData.CurrentRecord, x)
-                                    ScheduleData.CurrentRecord.Names(0) = ScheduleData.Plan.TeacherCount
-                                    ScheduleData.CurrentRecord.Names(1) = ScheduleData.Plan.SubjectCount
-                                    ScheduleData.CurrentRecord.Names(2) = ScheduleData.Plan.BranchCount - 1
-                                    ScheduleData.CurrentRecord.Names(3) = ScheduleData.Plan.AssignmentCount
-                                    ScheduleData.CurrentRecord.Names(41) = "Sayılar"
-                                    ScheduleData.CurrentRecord.Names(42) = True
-                                    FilePut(1, ScheduleData.CurrentRecord, 1)
+                            FileGet(1, ScheduleData.CodeList, x)
+                            If ScheduleData.CodeList.Names(41) = "Şube" And ScheduleData.CodeList.Names(42) = "True" Then
+                                If ScheduleData.CodeList.Names(0) = BranchListView.SelectedItems(0).SubItems(1).Text Then
+                                    ScheduleData.CodeList.Names(0) = BranchCodeBox.Text
+                                    ScheduleData.CodeList.Names(1) = BranchNameBox.Text
+                                    ScheduleData.CodeList.Names(2) = BranchComboBox.SelectedItem
+                                    ScheduleData.CodeList.Names(42) = False
+                                    FilePut(1, ScheduleData.CodeList, x)
+                                    ScheduleData.CodeList.Names(0) = ScheduleData.Plan.StartPeriod
+                                    ScheduleData.CodeList.Names(1) = ScheduleData.Plan.Mode
+                                    ScheduleData.CodeList.Names(2) = ScheduleData.Plan.DayCount - 1
+                                    ScheduleData.CodeList.Names(3) = ScheduleData.Plan.PeriodCount
+                                    ScheduleData.CodeList.Names(41) = "Sayılar"
+                                    ScheduleData.CodeList.Names(42) = True
+                                    FilePut(1, ScheduleData.CodeList, 1)
                                     FileClose(1)
                                     FileClose(1)
                                     OnBranchCountChanged()
@@ -264,7 +264,7 @@ Partial Friend Class TimetableForm
 
     Private Sub ResetButtonColors(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Dim x As Short
-        For x = 0 To ScheduleData.RoomInfo.SlotCount - 1
+        For x = 0 To ScheduleData.RoomInfo.Count - 1
             SlotButtons(x).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(8))
         Next x
     End Sub
@@ -279,9 +279,9 @@ Partial Friend Class TimetableForm
 
     Private Sub LoadTeacherReport(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TeacherListMenuItem.Click
         Views.TeacherList.MSFlexGrid1.Clear()
-        Views.TeacherList.MSFlexGrid1.Rows = ScheduleData.Plan.TeacherCount + 2 : Views.TeacherList.MSFlexGrid1.FixedRows = 1 : Views.TeacherList.MSFlexGrid1.Cols = 3 : Views.TeacherList.MSFlexGrid1.FixedCols = 0
+        Views.TeacherList.MSFlexGrid1.Rows = ScheduleData.Plan.StartPeriod + 2 : Views.TeacherList.MSFlexGrid1.FixedRows = 1 : Views.TeacherList.MSFlexGrid1.Cols = 3 : Views.TeacherList.MSFlexGrid1.FixedCols = 0
         Views.TeacherList.MSFlexGrid1.set_ColAlignment(0, 2)
-        Views.TeacherList.MSFlexGrid1.Height = VB6.TwipsToPixelsY(ScheduleData.Plan.TeacherCount * 350)
+        Views.TeacherList.MSFlexGrid1.Height = VB6.TwipsToPixelsY(ScheduleData.Plan.StartPeriod * 350)
         Views.TeacherList.MSFlexGrid1.set_TextMatrix(0, 0, "Sıra No") : Views.TeacherList.MSFlexGrid1.set_TextMatrix(0, 1, "Adı Soyadı") : Views.TeacherList.MSFlexGrid1.set_TextMatrix(0, 2, "Alanı")
         Views.TeacherList.MSFlexGrid1.Top = VB6.TwipsToPixelsY(2000)
         Views.TeacherList.MSFlexGrid1.set_ColWidth(1, 4000) : Views.TeacherList.MSFlexGrid1.set_ColWidth(2, 4000)
@@ -298,10 +298,10 @@ Partial Friend Class TimetableForm
         Views.TeacherList.Label7.Top = VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(Views.TeacherList.MSFlexGrid1.Top) + VB6.PixelsToTwipsY(Views.TeacherList.MSFlexGrid1.Height) + 300)
         Views.TeacherList.Label6.Top = VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(Views.TeacherList.Label7.Top) + VB6.PixelsToTwipsY(Views.TeacherList.Label7.Height) + 0)
         Dim x As Short
-        For x = 0 To ScheduleData.Plan.TeacherCount - 1
+        For x = 0 To ScheduleData.Plan.StartPeriod - 1
             Views.TeacherList.MSFlexGrid1.set_TextMatrix(x + 1, 0, x + 1)
-            Views.TeacherList.MSFlexGrid1.set_TextMatrix(x + 1, 1, ScheduleData.RoomGrids(x).FullName)
-            Views.TeacherList.MSFlexGrid1.set_TextMatrix(x + 1, 2, ScheduleData.RoomGrids(x).Field)
+            Views.TeacherList.MSFlexGrid1.set_TextMatrix(x + 1, 1, ScheduleData.RoomGrids(x).Subject)
+            Views.TeacherList.MSFlexGrid1.set_TextMatrix(x + 1, 2, ScheduleData.RoomGrids(x).Location)
         Next x
         Views.TeacherList.Show()
     End Sub

@@ -17,12 +17,12 @@ Partial Friend Class TimetableForm
         Views.DefInstance.ScheduleGrid.FixedRows = 1
         Views.DefInstance.ScheduleGrid.Cols = 3
         Views.DefInstance.ScheduleGrid.FixedCols = 2
-        Views.DefInstance.ScheduleGrid.Cols = ScheduleData.Plan.TeacherCount + Views.DefInstance.ScheduleGrid.FixedCols
-        ' The 36 data rows must cover every row written below, so both 5 * HoursPerDay and
-        ' SlotCount must stay at or below 36.
+        Views.DefInstance.ScheduleGrid.Cols = ScheduleData.Plan.StartPeriod + Views.DefInstance.ScheduleGrid.FixedCols
+        ' The 36 data rows must cover every row written below, so both 5 * MaxLoad and
+        ' Count must stay at or below 36.
         Views.DefInstance.ScheduleGrid.Rows = 36 + Views.DefInstance.ScheduleGrid.FixedRows
-        For i = 0 To ScheduleData.Plan.TeacherCount - 1
-            Views.DefInstance.ScheduleGrid.set_TextMatrix(1, 2 + i, ScheduleData.RoomGrids(i).Name)
+        For i = 0 To ScheduleData.Plan.StartPeriod - 1
+            Views.DefInstance.ScheduleGrid.set_TextMatrix(1, 2 + i, ScheduleData.RoomGrids(i).Subject)
         Next i
         Views.DefInstance.ScheduleGrid.Width = VB6.TwipsToPixelsX(20000)
 
@@ -51,28 +51,28 @@ Partial Friend Class TimetableForm
         Views.DefInstance.ScheduleGrid.Left = VB6.TwipsToPixelsX((VB6.PixelsToTwipsX(Views.DefInstance.Width) - VB6.PixelsToTwipsX(Views.DefInstance.ScheduleGrid.Width)) / 2)
         Views.DefInstance.ScheduleGrid.Top = VB6.TwipsToPixelsY(1600)
         ' Each slot gets 300 twips; for example, 35 slots give 10500 twips.
-        Views.DefInstance.ScheduleGrid.Height = VB6.TwipsToPixelsY(ScheduleData.RoomInfo.SlotCount * 300)
+        Views.DefInstance.ScheduleGrid.Height = VB6.TwipsToPixelsY(ScheduleData.RoomInfo.Count * 300)
         Views.DefInstance.ScheduleGrid.Font = VB6.FontChangeSize(Views.DefInstance.ScheduleGrid.Font, 8)
-        Views.DefInstance.SchoolLabel.Text = ScheduleData.Plan.Province & " " & ScheduleData.Plan.District & " " & ScheduleData.Plan.SchoolName & " ( " & ScheduleData.Plan.SchoolCode & " )"
-        Views.DefInstance.FooterLabel.Text = ScheduleData.Plan.FooterText
+        Views.DefInstance.SchoolLabel.Text = ScheduleData.Plan.Subtitle & " " & ScheduleData.Plan.Footer & " " & ScheduleData.Plan.Header & " ( " & ScheduleData.Plan.Title & " )"
+        Views.DefInstance.FooterLabel.Text = ScheduleData.Plan.Caption
         i = 0
         Do
-            For j = 0 To ScheduleData.Plan.HoursPerDay - 1
-                ' Rows are ordered by day, then hour: row = day * HoursPerDay + hour + 1. For
+            For j = 0 To ScheduleData.Plan.MaxLoad - 1
+                ' Rows are ordered by day, then hour: row = day * MaxLoad + hour + 1. For
                 ' example, with 7 hours a day, the third hour of the third day is row 2 * 7 + 2 +
                 ' 1 = 17. Slot se is written to row se + 1, so slots follow the same order.
-                Views.DefInstance.ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.HoursPerDay) + j + 1, 1, j + 1 & ". Saat")
-                Views.DefInstance.ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.HoursPerDay) + j + 1, 0, ScheduleData.RoomInfo.DayNames(i))
+                Views.DefInstance.ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + j + 1, 1, j + 1 & ". Saat")
+                Views.DefInstance.ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + j + 1, 0, ScheduleData.RoomInfo.Names(i))
             Next
             i = i + 1
         Loop Until i > 4
         ' This lets column 0 merge adjacent cells holding the same day name, so each day label
         ' spans its hours.
         Views.DefInstance.ScheduleGrid.set_MergeCol(0, True)
-        For i = 0 To ScheduleData.Plan.TeacherCount - 1
-            Views.DefInstance.ScheduleGrid.set_TextMatrix(0, i + 2, ScheduleData.RoomGrids(i).Name)
-            For se = 0 To ScheduleData.RoomInfo.SlotCount - 1
-                Views.DefInstance.ScheduleGrid.set_TextMatrix(se + 1, i + 2, ScheduleData.RoomGrids(i).SlotBranches(se) & "  " & ScheduleData.RoomGrids(i).SlotLessons(se))
+        For i = 0 To ScheduleData.Plan.StartPeriod - 1
+            Views.DefInstance.ScheduleGrid.set_TextMatrix(0, i + 2, ScheduleData.RoomGrids(i).Subject)
+            For se = 0 To ScheduleData.RoomInfo.Count - 1
+                Views.DefInstance.ScheduleGrid.set_TextMatrix(se + 1, i + 2, ScheduleData.RoomGrids(i).Names(se) & "  " & ScheduleData.RoomGrids(i).Labels(se))
             Next
         Next i
 
@@ -92,10 +92,10 @@ Partial Friend Class TimetableForm
         Views.DefInstance.ScheduleGrid.FixedRows = 1
         Views.DefInstance.ScheduleGrid.Cols = 3
         Views.DefInstance.ScheduleGrid.FixedCols = 2
-        Views.DefInstance.ScheduleGrid.Cols = ScheduleData.Plan.BranchCount + Views.DefInstance.ScheduleGrid.FixedCols
+        Views.DefInstance.ScheduleGrid.Cols = ScheduleData.Plan.DayCount + Views.DefInstance.ScheduleGrid.FixedCols
         Views.DefInstance.ScheduleGrid.Rows = 36 + Views.DefInstance.ScheduleGrid.FixedRows
-        For i = 0 To ScheduleData.Plan.BranchCount - 1
-            Views.DefInstance.ScheduleGrid.set_TextMatrix(0, 2 + i, ScheduleData.LessonDays(i).Name)
+        For i = 0 To ScheduleData.Plan.DayCount - 1
+            Views.DefInstance.ScheduleGrid.set_TextMatrix(0, 2 + i, ScheduleData.LessonDays(i).Title)
         Next i
         Views.DefInstance.ScheduleGrid.Width = VB6.TwipsToPixelsX(20200)
 
@@ -116,21 +116,21 @@ Partial Friend Class TimetableForm
         Views.DefInstance.InfoLabel.Left = VB6.TwipsToPixelsX((VB6.PixelsToTwipsX(Views.DefInstance.Width) - VB6.PixelsToTwipsX(Views.DefInstance.InfoLabel.Width)) / 2)
         Views.DefInstance.ScheduleGrid.Left = VB6.TwipsToPixelsX((VB6.PixelsToTwipsX(Views.DefInstance.Width) - VB6.PixelsToTwipsX(Views.DefInstance.ScheduleGrid.Width)) / 2)
         Views.DefInstance.ScheduleGrid.Top = VB6.TwipsToPixelsY(1500)
-        Views.DefInstance.ScheduleGrid.Height = VB6.TwipsToPixelsY(ScheduleData.RoomInfo.SlotCount * 300)
+        Views.DefInstance.ScheduleGrid.Height = VB6.TwipsToPixelsY(ScheduleData.RoomInfo.Count * 300)
         Views.DefInstance.ScheduleGrid.Font = VB6.FontChangeSize(Views.DefInstance.ScheduleGrid.Font, 8)
-        Views.DefInstance.SchoolLabel.Text = ScheduleData.Plan.Province & " " & ScheduleData.Plan.District & " " & ScheduleData.Plan.SchoolName & " ( " & ScheduleData.Plan.SchoolCode & " )"
+        Views.DefInstance.SchoolLabel.Text = ScheduleData.Plan.Subtitle & " " & ScheduleData.Plan.Footer & " " & ScheduleData.Plan.Header & " ( " & ScheduleData.Plan.Title & " )"
         i = 0
         Do
-            For j = 0 To ScheduleData.Plan.HoursPerDay - 1
-                Views.DefInstance.ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.HoursPerDay) + j + 1, 1, j + 1 & ". Saat")
-                Views.DefInstance.ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.HoursPerDay) + j + 1, 0, ScheduleData.RoomInfo.DayNames(i))
+            For j = 0 To ScheduleData.Plan.MaxLoad - 1
+                Views.DefInstance.ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + j + 1, 1, j + 1 & ". Saat")
+                Views.DefInstance.ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + j + 1, 0, ScheduleData.RoomInfo.Names(i))
             Next
             i = i + 1
         Loop Until i > 4
         Views.DefInstance.ScheduleGrid.set_MergeCol(0, True)
-        For i = 0 To ScheduleData.Plan.BranchCount - 1
-            For se = 0 To ScheduleData.RoomInfo.SlotCount - 1
-                Views.DefInstance.ScheduleGrid.set_TextMatrix(se + 1, i + 2, ScheduleData.LessonDays(i).ShortLessons(se) & "---" & ScheduleData.LessonDays(i).ShortTeachers(se))
+        For i = 0 To ScheduleData.Plan.DayCount - 1
+            For se = 0 To ScheduleData.RoomInfo.Count - 1
+                Views.DefInstance.ScheduleGrid.set_TextMatrix(se + 1, i + 2, ScheduleData.LessonDays(i).Codes(se) & "---" & ScheduleData.LessonDays(i).Texts(se))
             Next
         Next i
         Views.DefInstance.ShowDialog()
@@ -138,7 +138,7 @@ Partial Friend Class TimetableForm
 
     Private Sub ClearBranchNameClick(ByVal sender As Object, ByVal e As EventArgs)
 
-        ScheduleData.LessonDays(20).Name = ""
+        ScheduleData.LessonDays(20).Title = ""
 
     End Sub
     Private Sub BranchReportClick(ByVal sender As Object, ByVal e As EventArgs) Handles BranchReportButton.Click
@@ -188,28 +188,28 @@ Partial Friend Class TimetableForm
         Views.DefInstance.SignatureLabel.Top = VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(Views.DefInstance.FooterLabel.Top) + VB6.PixelsToTwipsY(Views.DefInstance.FooterLabel.Height) + 0)
 
         For i = 0 To 4
-            Views.DefInstance.ScheduleGrid.set_TextMatrix(0, i + 1, ScheduleData.RoomInfo.DayNames(i))
+            Views.DefInstance.ScheduleGrid.set_TextMatrix(0, i + 1, ScheduleData.RoomInfo.Names(i))
         Next i
         i = 0
         j = 1
-        For i = 0 To ScheduleData.Plan.HoursPerDay - 1
+        For i = 0 To ScheduleData.Plan.MaxLoad - 1
             ' Str keeps a leading space for the sign of positive numbers, so these labels read "
             ' 1. Saat".
             Views.DefInstance.ScheduleGrid.set_TextMatrix(i + 1, 0, Str(i + 1) & ". Saat")
         Next
         Views.DefInstance.ScheduleGrid.set_MergeCol(0, True)
-        Views.DefInstance.SchoolLabel.Text = ScheduleData.Plan.Province & " " & ScheduleData.Plan.District & " " & ScheduleData.Plan.SchoolName & " ( " & ScheduleData.Plan.SchoolCode & " )"
+        Views.DefInstance.SchoolLabel.Text = ScheduleData.Plan.Subtitle & " " & ScheduleData.Plan.Footer & " " & ScheduleData.Plan.Header & " ( " & ScheduleData.Plan.Title & " )"
         Views.DefInstance.BranchLabel.Text = VB6.GetItemString(Instance.BranchComboBox2, Instance.BranchComboBox2.SelectedIndex)
-        Views.DefInstance.FooterLabel.Text = ScheduleData.Plan.FooterText
+        Views.DefInstance.FooterLabel.Text = ScheduleData.Plan.Caption
         Views.DefInstance.InfoLabel.Text = "        " & Instance.DetailBox.Text & "   Eğitim-Öğretim yılında  " & Today & "  tarihinden itibaren uygulanacak olan programda haftalık ders çizelgeniz aşağıya çıkarılmıştır."
 
         If Not Instance.BranchComboBox2.SelectedIndex = -1 Then
             i = 0
             j = 1
-            For gu = 0 To ScheduleData.RoomInfo.SlotCount - 1
+            For gu = 0 To ScheduleData.RoomInfo.Count - 1
                 ' CR LF puts the lesson name and the teacher name on two lines of one cell; the
                 ' 750-twip row heights set above leave room for both.
-                Views.DefInstance.ScheduleGrid.set_TextMatrix(i + 1, j, ScheduleData.LessonDays(Instance.BranchComboBox2.SelectedIndex).LessonNames(gu) & Chr(13) & Chr(10) & ScheduleData.LessonDays(Instance.BranchComboBox2.SelectedIndex).TeacherNames(gu))
+                Views.DefInstance.ScheduleGrid.set_TextMatrix(i + 1, j, ScheduleData.LessonDays(Instance.BranchComboBox2.SelectedIndex).Names(gu) & Chr(13) & Chr(10) & ScheduleData.LessonDays(Instance.BranchComboBox2.SelectedIndex).Labels(gu))
                 i = i + 1
                 If i = 9 Then
                     i = 0
@@ -235,17 +235,17 @@ Partial Friend Class TimetableForm
         k = TeacherComboBox.SelectedIndex
         Dim ilkCagirilan As Integer
         If k <> -1 Then
-            ke = ScheduleData.RoomGrids(TeacherComboBox.SelectedIndex).Name
+            ke = ScheduleData.RoomGrids(TeacherComboBox.SelectedIndex).Subject
             ' The slot is closed before counting, so CountLessons and the open-slot count below
             ' see the timetable as it would be after the closure. A refusal then undoes it.
-            If ScheduleData.RoomGrids(k).OpenSlots(index) = True Then
-                ScheduleData.RoomGrids(k).OpenSlots(index) = False
-                UpdateTeacherField(ScheduleData.RoomGrids(k).Name, index, False)
+            If ScheduleData.RoomGrids(k).Flags(index) = True Then
+                ScheduleData.RoomGrids(k).Flags(index) = False
+                UpdateTeacherField(ScheduleData.RoomGrids(k).Subject, index, False)
                 ButtonGroup(index + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
                 newk = CountLessons(k, ilkCagirilan)
                 se = 0
-                For i = 0 To ScheduleData.RoomInfo.SlotCount - 1
-                    If ScheduleData.RoomGrids(k).OpenSlots(i) = True Then
+                For i = 0 To ScheduleData.RoomInfo.Count - 1
+                    If ScheduleData.RoomGrids(k).Flags(i) = True Then
                         se = se + 1
                     End If
                 Next
@@ -255,8 +255,8 @@ Partial Friend Class TimetableForm
                 If se < newk Then
                     ' Every refusal restores the slot flag, the stored field and the button color
                     ' together, so the three never disagree.
-                    ScheduleData.RoomGrids(k).OpenSlots(index) = True
-                    UpdateTeacherField(ScheduleData.RoomGrids(k).Name, index, True)
+                    ScheduleData.RoomGrids(k).Flags(index) = True
+                    UpdateTeacherField(ScheduleData.RoomGrids(k).Subject, index, True)
                     ButtonGroup(index + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
                     MsgBox("Bu öğretmen için daha fazla saat kapatılamaz!")
                 Else
@@ -264,8 +264,8 @@ Partial Friend Class TimetableForm
                     If CountOverlappingSlots(k) > CountAdjacentBranchSlots(k) Then
                         ' This check runs only after the hour-count check has passed, and it can
                         ' still refuse the same closure.
-                        ScheduleData.RoomGrids(k).OpenSlots(index) = True
-                        UpdateTeacherField(ScheduleData.RoomGrids(k).Name, index, True)
+                        ScheduleData.RoomGrids(k).Flags(index) = True
+                        UpdateTeacherField(ScheduleData.RoomGrids(k).Subject, index, True)
                         ButtonGroup(index + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
                         MsgBox("Bu öğretmen için ikili ders öbek alanını daralttınız!")
                     End If
@@ -273,8 +273,8 @@ Partial Friend Class TimetableForm
 
             Else
                 ' Opening an hour is never refused.
-                ScheduleData.RoomGrids(k).OpenSlots(index) = True
-                UpdateTeacherField(ScheduleData.RoomGrids(k).Name, index, True)
+                ScheduleData.RoomGrids(k).Flags(index) = True
+                UpdateTeacherField(ScheduleData.RoomGrids(k).Subject, index, True)
                 ButtonGroup(index + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
             End If
         End If
@@ -291,28 +291,28 @@ Partial Friend Class TimetableForm
         If k <> -1 Then
 
 
-            If ScheduleData.LessonDays(k).OpenSlots(index) = True Then
-                ScheduleData.LessonDays(k).OpenSlots(index) = False
+            If ScheduleData.LessonDays(k).Active(index) = True Then
+                ScheduleData.LessonDays(k).Active(index) = False
                 SlotButtons(index + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
-                UpdateBranchField(ScheduleData.LessonDays(k).Name, index, False)
+                UpdateBranchField(ScheduleData.LessonDays(k).Title, index, False)
                 top = 0
-                For i = 0 To ScheduleData.Plan.GroupCount - 1
+                For i = 0 To ScheduleData.Plan.Mode - 1
                     ' The branch's weekly hours are summed over all groups. The level is shifted
-                    ' so that FirstLevel maps to entry 0; for example, level 10 with FirstLevel 9
+                    ' so that Version maps to entry 0; for example, level 10 with Version 9
                     ' reads entry 1.
-                    top = top + ScheduleData.DayGroups(i).HoursByLevel(ScheduleData.LessonDays(k).Level - ScheduleData.Plan.FirstLevel)
+                    top = top + ScheduleData.DayGroups(i).Starts(ScheduleData.LessonDays(k).Kind - ScheduleData.Plan.Version)
                 Next
                 se = 0
-                For i = 0 To ScheduleData.RoomInfo.SlotCount - 1
-                    If ScheduleData.LessonDays(k).OpenSlots(i) = True Then
+                For i = 0 To ScheduleData.RoomInfo.Count - 1
+                    If ScheduleData.LessonDays(k).Active(i) = True Then
                         se = se + 1
                     End If
                 Next
                 ' The closure is refused when open slots drop below those weekly hours. For
                 ' example, groups of 10, 12 and 8 hours need at least 30 open slots.
                 If se < top Then
-                    ScheduleData.LessonDays(k).OpenSlots(index) = True
-                    UpdateBranchField(ScheduleData.LessonDays(k).Name, index, True)
+                    ScheduleData.LessonDays(k).Active(index) = True
+                    UpdateBranchField(ScheduleData.LessonDays(k).Title, index, True)
                     SlotButtons(index + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
                     MsgBox("Bu şube için daha fazla saat kapatılamaz!")
                 Else
@@ -320,8 +320,8 @@ Partial Friend Class TimetableForm
                     If CountDoubleHours(k) > CountAdjacentSlots(k) Then
                         ' This check runs only after the hour-count check has passed, and it
                         ' restores flag, field and color together on refusal.
-                        ScheduleData.LessonDays(k).OpenSlots(index) = True
-                        UpdateBranchField(ScheduleData.LessonDays(k).Name, index, True)
+                        ScheduleData.LessonDays(k).Active(index) = True
+                        UpdateBranchField(ScheduleData.LessonDays(k).Title, index, True)
                         SlotButtons(index + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
                         MsgBox("Bu şube için ikili ders öbek alanını daralttınız...")
                     End If
@@ -329,8 +329,8 @@ Partial Friend Class TimetableForm
 
             Else
                 ' Opening an hour is never refused.
-                ScheduleData.LessonDays(k).OpenSlots(index) = True
-                UpdateBranchField(ScheduleData.LessonDays(k).Name, index, True)
+                ScheduleData.LessonDays(k).Active(index) = True
+                UpdateBranchField(ScheduleData.LessonDays(k).Title, index, True)
                 SlotButtons(index + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
             End If
 

@@ -15,13 +15,13 @@ Public Class form_export
 		BranchListBox.Items.Clear()
 		' Items are added in index order, so list position i matches LessonDays(i); a count of
 		' zero leaves the list empty.
-		For i As Int16 = 0 To ScheduleData.Plan.Şube_Sayısı - 1
-			BranchListBox.Items.Add(ScheduleData.LessonDays(i).şsub)
+		For i As Int16 = 0 To ScheduleData.Plan.DayCount - 1
+			BranchListBox.Items.Add(ScheduleData.LessonDays(i).Title)
 		Next
 
 		TeacherListBox.Items.Clear()
-		For i As Int16 = 0 To ScheduleData.Plan.Öğretmen_Sayısı - 1
-			TeacherListBox.Items.Add(ScheduleData.RoomGrids(i).öğretmen)
+		For i As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
+			TeacherListBox.Items.Add(ScheduleData.RoomGrids(i).Subject)
 		Next
 
 	End Sub
@@ -75,8 +75,8 @@ Public Class form_export
 
 		' The text is set before the notice is shown, so it already reads as the export message
 		' when it appears.
-		c.OptionsForm.mainuye.label_bilgi.Text = "Dışa Aktarılıyor. Lütfen bekleyiniz..."
-		Microsoft.VisualBasic.Compatibility.VB6.Support.ShowForm(c.OptionsForm.mainuye, 1, Nothing)
+		My.Forms.wait_please.WaitMessageLabel.Text = "Dışa Aktarılıyor. Lütfen bekleyiniz..."
+		Microsoft.VisualBasic.Compatibility.VB6.Support.ShowForm(My.Forms.wait_please, 1, Nothing)
 
     End Sub
 

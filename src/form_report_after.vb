@@ -9,9 +9,9 @@ Public Class form_report_after
     End Sub
 
     Private Sub form_report_after_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        OptionsForm.MainForm.ScheduleGrid.Col = 1
-        OptionsForm.MainForm.ScheduleGrid.Row = 10
-        OptionsForm.MainForm.ScheduleGrid.CellBackColor = ColorTranslator.FromOle(QBColor(4))
+        TimetableForm.Instance.ScheduleGrid.Col = 1
+        TimetableForm.Instance.ScheduleGrid.Row = 10
+        TimetableForm.Instance.ScheduleGrid.CellBackColor = ColorTranslator.FromOle(QBColor(4))
         Me.Show()
         ' The lists are read here, so they must already be filled before the form loads.
         If BranchList.Items.Count = 0 And TeacherList.Items.Count = 0 Then
@@ -27,7 +27,7 @@ Public Class form_report_after
 
         'Kapatıyor
         Me.Close()
-        OptionsForm.MainForm.ApplyMode(0)
+        TimetableForm.Instance.ApplyMode(0)
     End Sub
 
     Private Sub BranchList_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BranchList.Click
@@ -37,14 +37,14 @@ Public Class form_report_after
         ' BranchList must be filled in the same order as that array. This assumes an item is
         ' selected.
         q = BranchList.SelectedItems.Item(0).Index
-        ' Every slot up to SlotLimit is scanned, and only the hours flagged by IsMarked are
+        ' Every slot up to MaxLoad is scanned, and only the hours flagged by Flags are
         ' painted.
-        For s = 0 To ScheduleData.Plan.SlotLimit - 1
-            If ScheduleData.TimeSlots(q).IsMarked(s) Then
-                ' Grid columns are offset by two from the day number, so day 0 paints column 2.
+        For s = 0 To ScheduleData.Plan.MaxLoad - 1
+            If ScheduleData.TimeSlots(q).Flags(s) Then
+                ' Grid columns are offset by two from the owner index, so owner 0 paints column 2.
                 ' The row is the mapped hour plus one.
-                TimetableForm.Instance.ScheduleGrid.Col = ScheduleData.TimeSlots(q).Day + 2
-                TimetableForm.Instance.ScheduleGrid.Row = ScheduleData.ToColumn(CByte(ScheduleData.TimeSlots(q).Hours(s))) + 1
+                TimetableForm.Instance.ScheduleGrid.Col = ScheduleData.TimeSlots(q).EndMinute + 2
+                TimetableForm.Instance.ScheduleGrid.Row = ScheduleData.ToColumn(CByte(ScheduleData.TimeSlots(q).Weights(s))) + 1
 
                 ' QBColor(4) is red in the VB palette. FromOle turns it into a .NET Color for the
                 ' grid.
@@ -60,10 +60,10 @@ Public Class form_report_after
             Dim r As Short
             For r = 0 To BranchList.Items.Count - 1
                 c = Me.BranchList.Items(r).Index
-                For i = 0 To ScheduleData.Plan.SlotLimit - 1
-                    If ScheduleData.TimeSlots(c).IsMarked(i) = True Then
-                        TimetableForm.Instance.ScheduleGrid.Col = ScheduleData.TimeSlots(c).Day + 2
-                        TimetableForm.Instance.ScheduleGrid.Row = ScheduleData.ToColumn(CByte(ScheduleData.TimeSlots(c).Hours(i))) + 1
+                For i = 0 To ScheduleData.Plan.MaxLoad - 1
+                    If ScheduleData.TimeSlots(c).Flags(i) = True Then
+                        TimetableForm.Instance.ScheduleGrid.Col = ScheduleData.TimeSlots(c).EndMinute + 2
+                        TimetableForm.Instance.ScheduleGrid.Row = ScheduleData.ToColumn(CByte(ScheduleData.TimeSlots(c).Weights(i))) + 1
 
                         TimetableForm.Instance.ScheduleGrid.CellBackColor = ColorTranslator.FromOle(QBColor(4))
 
@@ -74,10 +74,10 @@ Public Class form_report_after
             ' must not be swapped.
             For r = 0 To TeacherList.Items.Count - 1
                 c = Me.TeacherList.Items(r).Index
-                For i = 0 To ScheduleData.Plan.SlotLimit - 1
-                    If ScheduleData.TimeSlotCache(c).IsMarked(i) = True Then
-                        TimetableForm.Instance.ScheduleGrid.Col = ScheduleData.TimeSlotCache(c).Day + 2
-                        TimetableForm.Instance.ScheduleGrid.Row = ScheduleData.ToColumn(CByte(ScheduleData.TimeSlotCache(c).Hours(i))) + 1
+                For i = 0 To ScheduleData.Plan.MaxLoad - 1
+                    If ScheduleData.TimeSlotCache(c).Flags(i) = True Then
+                        TimetableForm.Instance.ScheduleGrid.Col = ScheduleData.TimeSlotCache(c).EndMinute + 2
+                        TimetableForm.Instance.ScheduleGrid.Row = ScheduleData.ToColumn(CByte(ScheduleData.TimeSlotCache(c).Weights(i))) + 1
 
                         TimetableForm.Instance.ScheduleGrid.CellBackColor = ColorTranslator.FromOle(QBColor(4))
                     End If
@@ -98,10 +98,10 @@ Public Class form_report_after
 
         ' Same index contract as the branch list, but against TimeSlotCache.
         c = Me.TeacherList.SelectedItems.Item(0).Index
-        For i = 0 To ScheduleData.Plan.SlotLimit - 1
-            If ScheduleData.TimeSlotCache(c).IsMarked(i) = True Then
-                TimetableForm.Instance.ScheduleGrid.Col = ScheduleData.TimeSlotCache(c).Day + 2
-                TimetableForm.Instance.ScheduleGrid.Row = ScheduleData.ToColumn(CByte(ScheduleData.TimeSlotCache(c).Hours(i))) + 1
+        For i = 0 To ScheduleData.Plan.MaxLoad - 1
+            If ScheduleData.TimeSlotCache(c).Flags(i) = True Then
+                TimetableForm.Instance.ScheduleGrid.Col = ScheduleData.TimeSlotCache(c).EndMinute + 2
+                TimetableForm.Instance.ScheduleGrid.Row = ScheduleData.ToColumn(CByte(ScheduleData.TimeSlotCache(c).Weights(i))) + 1
 
                 TimetableForm.Instance.ScheduleGrid.CellBackColor = ColorTranslator.FromOle(QBColor(4))
             End If

@@ -8,59 +8,59 @@ Public Class report_before
         Dim sor_say As Integer = 0
         Dim p As Long
         Dim mt, ogt, gn As Integer
-        For p = 0 To ScheduleData.Plan.BranchCount - 1
+        For p = 0 To ScheduleData.Plan.DayCount - 1
             ' A branch is flagged when it needs more double-hour blocks than it has adjacent open
             ' slots.
             If TimetableForm.CountDoubleHours(CInt(p)) > TimetableForm.CountAdjacentSlots(CInt(p)) Then
                 sor_say = sor_say + 1
                 ResultList.Items.Add(sor_say)
-                ResultList.Items(sor_say - 1).SubItems.Add(ScheduleData.LessonDays(CInt(p)).Name & " şubesinin ikili ders öbekleri alanlarında daralma bulunmakta. Bu şubenin açık-kapalı saatlerini kontrol ediniz")
+                ResultList.Items(sor_say - 1).SubItems.Add(ScheduleData.LessonDays(CInt(p)).Title & " şubesinin ikili ders öbekleri alanlarında daralma bulunmakta. Bu şubenin açık-kapalı saatlerini kontrol ediniz")
             End If
         Next
-        For j = 0 To ScheduleData.Plan.BranchCount - 1
+        For j = 0 To ScheduleData.Plan.DayCount - 1
             iDersToplam = 0
-            For m = 0 To ScheduleData.Plan.GroupCount - 1
-                ' Lesson hours are indexed by the branch's LessonKey offset by LessonBase, summed
+            For m = 0 To ScheduleData.Plan.Mode - 1
+                ' Lesson hours are indexed by the branch's LessonKey offset by Version, summed
                 ' over all groups.
-                iDersToplam = iDersToplam + ScheduleData.DayGroups(m).LessonHours(ScheduleData.LessonDays(j).LessonKey - ScheduleData.Plan.LessonBase)
+                iDersToplam = iDersToplam + ScheduleData.DayGroups(m).Starts(ScheduleData.LessonDays(j).Kind - ScheduleData.Plan.Version)
             Next
             iAcilAkş = 0
-            For m = 0 To ScheduleData.RoomInfo.HourCount - 1
-                If ScheduleData.LessonDays(j).OpenHours(m) Then
+            For m = 0 To ScheduleData.RoomInfo.Count - 1
+                If ScheduleData.LessonDays(j).Active(m) Then
                     iAcilAkş = iAcilAkş + 1
                 End If
             Next
             If iDersToplam > iAcilAkş Then
                 sor_say = sor_say + 1
                 ResultList.Items.Add(sor_say)
-                ResultList.Items(sor_say - 1).SubItems.Add(ScheduleData.LessonDays(j).Name & "  şubesine açık saat sayısından daha fazla ders atanmış.")
+                ResultList.Items(sor_say - 1).SubItems.Add(ScheduleData.LessonDays(j).Title & "  şubesine açık saat sayısından daha fazla ders atanmış.")
             End If
         Next
 
 
         'verilen tum saatler, butun sube ve ogretmen atamasi toplami ogretmenin yapabildigi saat sayisindan fazla olamaz.
-        For j = 0 To ScheduleData.Plan.TeacherCount - 1
+        For j = 0 To ScheduleData.Plan.StartPeriod - 1
             iDersToplam = TimetableForm.CountLessons(j, 1)
             iAcilAkş = TimetableForm.CountBlockedSlotsForBranch(CShort(j))
             If iDersToplam > iAcilAkş Then
                 sor_say = sor_say + 1
                 ResultList.Items.Add(sor_say)
-                ResultList.Items(sor_say - 1).SubItems.Add(ScheduleData.RoomGrids(j).Name & "  öğretmenine açık saat sayısından daha fazla ders atanmış.")
+                ResultList.Items(sor_say - 1).SubItems.Add(ScheduleData.RoomGrids(j).Subject & "  öğretmenine açık saat sayısından daha fazla ders atanmış.")
             End If
         Next
-        For ogt = 0 To ScheduleData.Plan.TeacherCount - 1
-            For gn = 0 To ScheduleData.RoomInfo.HourCount - 1 'gunluk
-                For mt = ScheduleData.Plan.DailyLessonCount To 9 'max derse gore
+        For ogt = 0 To ScheduleData.Plan.StartPeriod - 1
+            For gn = 0 To ScheduleData.RoomInfo.Count - 1 'gunluk
+                For mt = ScheduleData.Plan.MaxLoad To 9 'max derse gore
 
                     ' The slot index Mod 10 is taken as the hour within a day. With
-                    ' DailyLessonCount 7, gn 18 gives 8, reported as hour 9. Each gn matches at
+                    ' MaxLoad 7, gn 18 gives 8, reported as hour 9. Each gn matches at
                     ' most one mt.
                     If gn Mod 10 = mt Then 'gunde mt kadar max ders varmis gibi.Max dersler duzgun tabakalastigi icin baktim.
-                        If ScheduleData.RoomGrids(ogt).OpenHours(gn) Then
+                        If ScheduleData.RoomGrids(ogt).Flags(gn) Then
 
                             sor_say = sor_say + 1
                             ResultList.Items.Add(sor_say)
-                            ResultList.Items(sor_say - 1).SubItems.Add("Günlük ders sayısı " & CInt(ScheduleData.Plan.DailyLessonCount) & " olmasına rağmen " & ScheduleData.RoomGrids(ogt).Name & " öğretmenin " & ScheduleData.RoomInfo.DayNames(ScheduleData.FindGroupIndex(gn)) & " günü " & mt + 1 & ". saati açık görünüyor.")
+                            ResultList.Items(sor_say - 1).SubItems.Add("Günlük ders sayısı " & CInt(ScheduleData.Plan.MaxLoad) & " olmasına rağmen " & ScheduleData.RoomGrids(ogt).Subject & " öğretmenin " & ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(gn)) & " günü " & mt + 1 & ". saati açık görünüyor.")
 
                         End If
                     End If

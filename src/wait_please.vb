@@ -8,10 +8,10 @@ Public Class wait_please
     ''' first.
     ''' </summary>
     Private Sub wait_please_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
-        If Global.c.OptionsForm.ReportSelectionForm.menü_sınıf_not_girişi.Checked = True Then
+        If Global.ALNENOR.My.Forms.form_export.ExcelRadioButton.Checked = True Then
             TimetableForm.Instance.ExportToExcel()
         End If
-        If Global.c.OptionsForm.ReportSelectionForm.menü_not_girişi.Checked = True Then
+        If Global.ALNENOR.My.Forms.form_export.PdfRadioButton.Checked = True Then
             TimetableForm.Instance.ExportSchedulesToPdf()
         End If
         ' Closes whether or not any export ran.

@@ -1,0 +1,49 @@
+Option Strict Off
+Option Explicit On
+Partial Class Form_Add_User
+#Region "Windows Form Designer generated code "
+    Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)
+        If Disposing Then
+            If Not components Is Nothing Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(Disposing)
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.RegisterBrowser = New System.Windows.Forms.WebBrowser()
+        Me.SuspendLayout()
+        '
+        'RegisterBrowser
+        '
+        Me.RegisterBrowser.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.RegisterBrowser.Location = New System.Drawing.Point(0, 0)
+        Me.RegisterBrowser.MinimumSize = New System.Drawing.Size(20, 20)
+        Me.RegisterBrowser.Name = "WebBrowser1"
+        Me.RegisterBrowser.Size = New System.Drawing.Size(800, 600)
+        Me.RegisterBrowser.TabIndex = 0
+        Me.RegisterBrowser.Url = New System.Uri("https://timetable-app.example/Register.aspx", System.UriKind.Absolute)
+        '
+        'Form_Add_User
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(6, 14)
+        Me.BackColor = System.Drawing.SystemColors.Control
+        Me.ClientSize = New System.Drawing.Size(800, 600)
+        Me.Controls.Add(Me.RegisterBrowser)
+        Me.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "Form_Add_User"
+        Me.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "ALNENOR - Üye Ol"
+        Me.ResumeLayout(False)
+
+    End Sub
+#End Region
+    Friend WithEvents RegisterBrowser As System.Windows.Forms.WebBrowser
+End Class

@@ -1,0 +1,26 @@
+Partial Module ScheduleData
+
+    ''' <summary>
+    ''' Sets what the main window reads before and after a data file is opened, and what no data
+    ''' file holds: the week of five days of ten periods (50 cells, FindGroupIndex and ToColumn), the
+    ''' message texts, the search rows of the distribution, and the four grade entries per school
+    ''' level that LoadDataFile fills. The main window calls this once, in its constructor.
+    ''' </summary>
+    Public Sub InitializeTables()
+        RoomInfo.Kind = 5
+        RoomInfo.Names = New String() {"Pazartesi", "Salı", "Çarşamba", "Perşembe", "Cuma"}
+        RoomInfo.Codes = New Byte() {10, 10, 10, 10, 10}
+        RoomInfo.Count = 50
+        SlotLabels(0) = "Açık veri dosyası bulunmamaktadır. Lütfen önce bir veri dosyası açınız."
+        SlotLabels(2) = "Görüş ve Öneri"
+        SlotLabels(3) = "Dağıtılmış bir ders programı bulunmaktadır. Devam ederseniz dağıtılan program silinecektir."
+        SlotLabels(4) = "Ders dağıtımı sürerken bu işlem yapılamaz. Lütfen önce dağıtımı durdurunuz."
+        SlotLabels(6) = "Seçilmedi"
+        For index As Short = 0 To 1120
+            ClassRows(index).Initialize()
+        Next
+        Plan.Rows = 4
+        ReDim Plan.Courses(3)
+    End Sub
+
+End Module
