@@ -31,6 +31,9 @@ Public Class StartTests
     <Fact>
     Public Sub FilledInSignInIsRefusedHereAndKeepsTheMainWindowClosed()
         UiThread.Run(Sub()
+                         For Each main In Application.OpenForms.OfType(Of TimetableForm).ToList()
+                             main.Hide()
+                         Next
                          Dim login = LoginForm.DefaultInstance
                          login.Show()
                          login.UserNameBox.Text = "ogretmen"

@@ -2,7 +2,8 @@ Imports System.Threading
 
 ''' <summary>
 ''' Runs the tests' code on one UI thread with its own message loop, as the program runs its
-''' forms, and answers the message boxes the program shows, keeping their texts.
+''' forms, answers the message boxes the program shows, keeping their texts, and accepts its file
+''' dialogs with the file name set beforehand.
 ''' </summary>
 Public Module UiThread
 
@@ -63,6 +64,8 @@ Public Module UiThread
             If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = If(answers.Count > 0, answers.Dequeue(), DialogResult.OK)
+            ElseIf f.GetType().Name = "DialogForm" AndAlso f.Visible Then
+                f.AcceptButton.PerformClick()
             End If
         Next
     End Sub
