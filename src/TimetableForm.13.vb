@@ -196,7 +196,7 @@ Partial Class TimetableForm
         marks(8) = False
         marks(9) = False
         If ScheduleData.RoomGrids(groupIdx).Marks(cellIdx) Then
-          code = ScheduleData.RoomGrids(groupIdx).Codes(cellIdx)
+          code = ScheduleData.RoomGrids(groupIdx).Counts(cellIdx)
           lessonName = ScheduleData.RoomGrids(groupIdx).Texts(cellIdx)
           groupName = ScheduleData.RoomGrids(groupIdx).Names(cellIdx)
           ownerName = ScheduleData.RoomGrids(groupIdx).Title
@@ -324,6 +324,10 @@ Partial Class TimetableForm
         My.Forms.form_report_after.TeacherList.Items(row).SubItems.Add(ScheduleData.TimeSlotCache(row).Code & " in " & ScheduleData.LessonDays(ScheduleData.TimeSlotCache(row).EndMinute).Title & " şubesinde 1 günde (" & ScheduleData.RoomInfo.Names(ScheduleData.TimeSlotCache(row).EndHour) & ") " & CStr(ScheduleData.TimeSlotCache(row).StartMinute) & " saat dersi bulunmakta.")
       End If
     Next
+    ' The form is kept between reports, so a report with pile-ups turns back on what an ideal
+    ' one (or CountConflicts) turned off.
+    My.Forms.form_report_after.FindBetterButton.Enabled = True
+    My.Forms.form_report_after.ShowAllCheckBox.Enabled = True
     If My.Forms.form_report_after.BranchList.Items.Count = 0 Then
       If My.Forms.form_report_after.TeacherList.Items.Count = 0 Then
         My.Forms.form_report_after.FindBetterButton.Enabled = False
@@ -384,7 +388,7 @@ Partial Class TimetableForm
         marks(8) = False
         marks(9) = False
         If ScheduleData.RoomGrids(groupIdx).Marks(cellIdx) Then
-          code = ScheduleData.RoomGrids(groupIdx).Codes(cellIdx)
+          code = ScheduleData.RoomGrids(groupIdx).Counts(cellIdx)
           lessonName = ScheduleData.RoomGrids(groupIdx).Texts(cellIdx)
           groupName = ScheduleData.RoomGrids(groupIdx).Names(cellIdx)
           ownerName = ScheduleData.RoomGrids(groupIdx).Title

@@ -193,14 +193,14 @@ Partial Friend Class TimetableForm
 
         ' The date, time and random code keep names from clashing when the same file is uploaded
         ' again. The whole name goes through SanitizeFileName before it joins the URL.
-        My.Computer.Network.UploadFile(sourcePath, "ftp://uploader@ftp.timetable.example/httpdocs/excels/" + SanitizeFileName(Now.ToLongDateString + "_" + Now.ToLongTimeString + "__" + GenerateRandomCode() + "__" + ScheduleData.Plan.Subject + "__" + fileName), "uploader", "<FTP_PASSWORD>")
+        My.Computer.Network.UploadFile(sourcePath, My.Settings.FtpAddress + "excels/" + SanitizeFileName(Now.ToLongDateString + "_" + Now.ToLongTimeString + "__" + GenerateRandomCode() + "__" + ScheduleData.Plan.Subject + "__" + fileName), "uploader", "<FTP_PASSWORD>")
 
 
     End Sub
     Private Sub UploadPdfFile(ByVal sourcePath As String, ByVal fileName As String)
 
 
-        My.Computer.Network.UploadFile(sourcePath, "ftp://uploader@ftp.timetable.example/httpdocs/pdfs/" + SanitizeFileName(Now.ToLongDateString + "_" + Now.ToLongTimeString + "__" + GenerateRandomCode() + "__" + ScheduleData.Plan.Subject + "__" + fileName), "uploader", "<FTP_PASSWORD>")
+        My.Computer.Network.UploadFile(sourcePath, My.Settings.FtpAddress + "pdfs/" + SanitizeFileName(Now.ToLongDateString + "_" + Now.ToLongTimeString + "__" + GenerateRandomCode() + "__" + ScheduleData.Plan.Subject + "__" + fileName), "uploader", "<FTP_PASSWORD>")
 
 
     End Sub
@@ -208,7 +208,7 @@ Partial Friend Class TimetableForm
 
 
         ' Unlike the other uploads, this one uses Plan.Teacher and a single underscore before fileName.
-        My.Computer.Network.UploadFile(sourcePath, "ftp://uploader@ftp.timetable.example/httpdocs/schedules/" + SanitizeFileName(Now.ToLongDateString + "_" + Now.ToLongTimeString + "__" + GenerateRandomCode() + "__" + ScheduleData.Plan.Teacher + "_" + fileName), "uploader", "<FTP_PASSWORD>")
+        My.Computer.Network.UploadFile(sourcePath, My.Settings.FtpAddress + "schedules/" + SanitizeFileName(Now.ToLongDateString + "_" + Now.ToLongTimeString + "__" + GenerateRandomCode() + "__" + ScheduleData.Plan.Teacher + "_" + fileName), "uploader", "<FTP_PASSWORD>")
 
 
     End Sub

@@ -326,33 +326,33 @@ Partial Friend Class TimetableForm
         If e.keyCode = 13 Or e.keyCode = 32 Then
             ' An occupied cell only reports that the hour is taken. The assignment dialog opens
             ' only for a free cell.
-            If ScheduleData.LessonDays(ScheduleGrid.Col - 1).Marks(ScheduleGrid.Row) = True Then
-                ' Row Mod 9 gives the hour within the day. A result of 0 is the ninth hour. For
-                ' example, row 13 gives hour 4 and row 18 gives hour 9.
-                If ScheduleGrid.Row Mod 9 = 0 Then
-                    MsgBox(ScheduleData.LessonDays(ScheduleGrid.Col - 1).Title + "  şubesinin  " + ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(CByte(ScheduleGrid.Row))) + "  9.  saati dolu!")
+            If ScheduleData.LessonDays(ScheduleGrid.Col - 2).Marks(ScheduleData.ToCellIndex(ScheduleGrid.Row - 1)) = True Then
+                ' The cell index + 1 Mod 10 gives the hour within the day. A result of 0 is the tenth
+                ' hour. For example, cell 13 gives hour 4 and cell 19 gives hour 10.
+                If (ScheduleData.ToCellIndex(ScheduleGrid.Row - 1) + 1) Mod 10 = 0 Then
+                    MsgBox(ScheduleData.LessonDays(ScheduleGrid.Col - 2).Title + "  şubesinin  " + ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(CByte(ScheduleData.ToCellIndex(ScheduleGrid.Row - 1)))) + "  10.  saati dolu!")
                 Else
-                    MsgBox(ScheduleData.LessonDays(ScheduleGrid.Col - 1).Title + "  şubesinin " + ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(CByte(ScheduleGrid.Row))) + "  günü  " + CStr(ScheduleGrid.Row Mod 9) + ".  saati dolu!")
+                    MsgBox(ScheduleData.LessonDays(ScheduleGrid.Col - 2).Title + "  şubesinin " + ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(CByte(ScheduleData.ToCellIndex(ScheduleGrid.Row - 1)))) + "  günü  " + CStr((ScheduleData.ToCellIndex(ScheduleGrid.Row - 1) + 1) Mod 10) + ".  saati dolu!")
 
                 End If
 
 
             End If
-            If Not ScheduleData.LessonDays(ScheduleGrid.Col - 1).Marks(ScheduleGrid.Row) = True Then
-                LessonAssignForm.Instance.DayComboBox.SelectedIndex = (ScheduleData.FindGroupIndex(CByte(ScheduleGrid.Row))) - 1
-                ' The Tags carry the section code and the raw grid row, so the dialog can find the
-                ' slot without reading the display text.
-                LessonAssignForm.Instance.FirstTextBox.Tag = ScheduleData.LessonDays(ScheduleGrid.Col - 1).Index
-                LessonAssignForm.Instance.FirstTextBox.Text = ScheduleData.LessonDays(ScheduleGrid.Col - 1).Title
-                ' A remainder of 0 is shown as the 10th hour. For example, row 20 shows "10.
+            If Not ScheduleData.LessonDays(ScheduleGrid.Col - 2).Marks(ScheduleData.ToCellIndex(ScheduleGrid.Row - 1)) = True Then
+                LessonAssignForm.Instance.DayComboBox.SelectedIndex = ScheduleData.FindGroupIndex(CByte(ScheduleData.ToCellIndex(ScheduleGrid.Row - 1)))
+                ' The Tags carry the section code and the cell index of the grid row, so the dialog
+                ' can find the slot without reading the display text.
+                LessonAssignForm.Instance.FirstTextBox.Tag = ScheduleData.LessonDays(ScheduleGrid.Col - 2).Index
+                LessonAssignForm.Instance.FirstTextBox.Text = ScheduleData.LessonDays(ScheduleGrid.Col - 2).Title
+                ' A remainder of 0 is shown as the 10th hour. For example, cell 19 shows "10.
                 ' saat".
-                If ScheduleGrid.Row Mod 10 <> 0 Then
-                    LessonAssignForm.Instance.SecondTextBox.Text = CStr(ScheduleGrid.Row Mod 10) & ". saat"
+                If (ScheduleData.ToCellIndex(ScheduleGrid.Row - 1) + 1) Mod 10 <> 0 Then
+                    LessonAssignForm.Instance.SecondTextBox.Text = CStr((ScheduleData.ToCellIndex(ScheduleGrid.Row - 1) + 1) Mod 10) & ". saat"
                 Else
                     LessonAssignForm.Instance.SecondTextBox.Text = CStr(10) & ". saat"
                 End If
 
-                LessonAssignForm.Instance.SecondTextBox.Tag = ScheduleGrid.Row
+                LessonAssignForm.Instance.SecondTextBox.Tag = ScheduleData.ToCellIndex(ScheduleGrid.Row - 1)
                 Support.ShowForm(LessonAssignForm.Instance, 1, Nothing)
             End If
         End If

@@ -51,7 +51,7 @@ Partial Friend Class TimetableForm
                             For kk = 1 To (Val(ClassCountComboBox.Text) - alt_toplam)
                                 ' A later day may not exceed the previous day or _maxHoursPerDay.
                                 ' Continuing the example, the cap of 2 leaves the options 1 and 2.
-                                ' While _maxHoursPerDay is 0, no option is offered at all.
+                                ' _maxHoursPerDay is 2, so no block is longer than 2 hours.
                                 If kk > _maxHoursPerDay Or kk > Val(CategorySelectors(k).Text) Then
                                     Exit For
                                 End If

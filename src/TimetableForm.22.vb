@@ -49,6 +49,10 @@ Partial Friend Class TimetableForm
                                                         If CheckTeacherConflict(sonraki_sube_indis + 1, sonraki_sube_indis + 1, sonraki_ogretmen, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_rrnm") Then
 
                                                             'buraya kadar 2 ogr icin kontroller yapildi.
+                                                            ' The lessons on the hours written over below are taken off first, so that their
+                                                            ' assignments and teachers let those hours go.
+                                                            ResetSlot(iki_sonraki_ogretmen_indis, subeno, sonraki_ogrt_indis, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_1sa", False)
+                                                            ResetSlot(sonraki_sube_indis, subeno, sonraki_ogretmen, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_1sb", False)
 
                                                             AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_333333333", fonk_no)
@@ -96,6 +100,10 @@ Partial Friend Class TimetableForm
                                                         If CheckTeacherConflict(sonraki_sube_indis, sonraki_sube_indis, sonraki_ogretmen, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_rt89") Then
 
                                                             'buraya kadar 2 ogr icin kontroller yapildi.
+                                                            ' The lessons on the hours written over below are taken off first, so that their
+                                                            ' assignments and teachers let those hours go.
+                                                            ResetSlot(iki_sonraki_ogretmen_indis, subeno, sonraki_ogrt_indis, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_2sa", False)
+                                                            ResetSlot(sonraki_sube_indis + 1, subeno, sonraki_ogretmen, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_2sb", False)
 
                                                             AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_we34", fonk_no)
@@ -141,6 +149,10 @@ Partial Friend Class TimetableForm
                                                         If CheckTeacherConflict(sonraki_sube_indis + 2, sonraki_sube_indis + 2, sonraki_ogretmen, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_whkl") Then
 
                                                             'buraya kadar 2 ogr icin kontroller yapildi.
+                                                            ' The lessons on the hours written over below are taken off first, so that their
+                                                            ' assignments and teachers let those hours go.
+                                                            ResetSlot(iki_sonraki_ogretmen_indis, subeno, sonraki_ogrt_indis, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_3sa", False)
+                                                            ResetSlot(sonraki_sube_indis, subeno, sonraki_ogretmen, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_3sb", False)
 
                                                             AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_ffvbn", fonk_no)
@@ -153,9 +165,9 @@ Partial Friend Class TimetableForm
                                                             AppState(sonraki_sube_indis + 2, subeno, sonraki_ogretmen, 1, True, ScheduleData.LessonDays(subeno).Aliases(sonraki_sube_indis + 2), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_18erty", kontrol_ogretmen2)
                                                             ' Slot j+1 keeps its lesson and is flagged
-                                                            ' BlockStarts. The fourth search does not move a
+                                                            ' Visible (shifted). The fourth search does not move a
                                                             ' lesson out of a flagged slot.
-                                                            ScheduleData.LessonDays(subeno).BlockStarts(sonraki_sube_indis + 1) = True
+                                                            ScheduleData.LessonDays(subeno).Visible(sonraki_sube_indis + 1) = True
                                                             TryPlaceLessonWithShifts = True
                                                             Exit Function
                                                         End If
@@ -177,10 +189,10 @@ Partial Friend Class TimetableForm
                                 ' not be i+1.
                                 If sonraki_sube_indis <> iki_sonraki_ogretmen_indis + 1 Then
                                     If ScheduleData.LessonDays(subeno).Marks(sonraki_sube_indis + 2) Then
-                                        ' A slot flagged BlockStarts is never used as the source
+                                        ' A slot flagged Visible is never used as the source
                                         ' here. ResetSlot clears the flag when the slot is
                                         ' emptied.
-                                        If Not ScheduleData.LessonDays(subeno).BlockStarts(sonraki_sube_indis + 2) Then
+                                        If Not ScheduleData.LessonDays(subeno).Visible(sonraki_sube_indis + 2) Then
                                             If ScheduleData.LessonDays(subeno).Keys(sonraki_sube_indis + 2) = 2 Then
 
                                                 Dim sonraki_ogretmen As Integer = ScheduleData.LessonDays(subeno).Weights(sonraki_sube_indis + 2)
@@ -191,6 +203,10 @@ Partial Friend Class TimetableForm
                                                             If CheckTeacherConflict(sonraki_sube_indis, sonraki_sube_indis, sonraki_ogretmen, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_14fgh") Then
 
                                                                 'buraya kadar 2 ogr icin kontroller yapildi.
+                                                                ' The lessons on the hours written over below are taken off first, so that their
+                                                                ' assignments and teachers let those hours go.
+                                                                ResetSlot(iki_sonraki_ogretmen_indis, subeno, sonraki_ogrt_indis, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_4sa", False)
+                                                                ResetSlot(sonraki_sube_indis + 2, subeno, sonraki_ogretmen, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_4sb", False)
 
                                                                 AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis), _
                                                                          "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_21zas", fonk_no)
@@ -205,7 +221,7 @@ Partial Friend Class TimetableForm
                                                                 ' Here the hour that received the moved lesson is
                                                                 ' flagged, while the third search flags the hour
                                                                 ' left behind.
-                                                                ScheduleData.LessonDays(subeno).BlockStarts(sonraki_sube_indis) = True
+                                                                ScheduleData.LessonDays(subeno).Visible(sonraki_sube_indis) = True
                                                                 TryPlaceLessonWithShifts = True
                                                                 Exit Function
                                                             End If
@@ -309,9 +325,9 @@ Partial Friend Class TimetableForm
 
         ScheduleData.LessonDays(sube_no).Marks(saat) = False
         ScheduleData.LessonDays(sube_no).Offsets(saat) = -1 'BU ÇOK ÖNEMLİ
-        ' The fourth search in TryPlaceLessonWithShifts refuses slots flagged BlockStarts, so a
+        ' The fourth search in TryPlaceLessonWithShifts refuses slots flagged Visible, so a
         ' stale flag left on an emptied slot would block it.
-        ScheduleData.LessonDays(sube_no).BlockStarts(saat) = False 'BU DA ÖNEMLİ
+        ScheduleData.LessonDays(sube_no).Visible(saat) = False 'BU DA ÖNEMLİ
 
 
         ScheduleData.LessonDays(sube_no).Keys(saat) = 0

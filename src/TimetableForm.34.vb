@@ -201,7 +201,15 @@ Partial Friend Class TimetableForm
 
     Private Sub CheckForUpdate(ByVal sender As Object, ByVal e As EventArgs) Handles alq.Click
         MyBase.Show()
-        Dim pageTitle As String = PreviewBrowser.Document.Title
+        Dim pageTitle As String
+        ' Without the version page (no connection, or no browser engine to load it) the check ends
+        ' with the sign-in's message for a server that does not answer.
+        Try
+            pageTitle = PreviewBrowser.Document.Title
+        Catch ex As Exception
+            MsgBox("Sunucu yanıt vermedi!")
+            Exit Sub
+        End Try
         Dim currentVersion As String = Application.ProductVersion
         If pageTitle.Contains(currentVersion) Then
             MsgBox("ALNENOR Güncel.", MsgBoxStyle.OkOnly)

@@ -183,12 +183,22 @@ Partial Class TimetableForm
 
     Private Sub OpenFirstVideo(a As Object, b As LinkLabelLinkClickedEventArgs) Handles FirstVideoLink.LinkClicked
         FirstVideoLink.LinkVisited = True
-        System.Diagnostics.Process.Start("https://www.youtube.com/watch?v=jSVRtqdfW-g")
+        Try
+            System.Diagnostics.Process.Start("https://www.youtube.com/watch?v=jSVRtqdfW-g")
+        Catch ex As System.ComponentModel.Win32Exception
+            ' No program opens web addresses on this computer: the address is shown instead.
+            MsgBox("Tarayıcı açılamadı. Adres: https://www.youtube.com/watch?v=jSVRtqdfW-g")
+        End Try
     End Sub
 
     Private Sub OpenSecondVideo(a As Object, b As LinkLabelLinkClickedEventArgs) Handles ContactLink.LinkClicked
         ContactLink.LinkVisited = True
-        System.Diagnostics.Process.Start("https://www.youtube.com/watch?v=nsV3fu9xWrI")
+        Try
+            System.Diagnostics.Process.Start("https://www.youtube.com/watch?v=nsV3fu9xWrI")
+        Catch ex As System.ComponentModel.Win32Exception
+            ' No program opens web addresses on this computer: the address is shown instead.
+            MsgBox("Tarayıcı açılamadı. Adres: https://www.youtube.com/watch?v=nsV3fu9xWrI")
+        End Try
     End Sub
 
     Private Sub OnTimerTickEmpty(a As Object, b As EventArgs) Handles Me.ImeModeChanged
@@ -286,6 +296,10 @@ Partial Class TimetableForm
 
     Private Sub SetSaveButtonAsAccept(a As Object, b As EventArgs) Handles TenthTab.Enter
         Me.AcceptButton = Me.ExportButton
+    End Sub
+
+    Private Sub OpenExportDialog(a As Object, b As EventArgs) Handles ExportButton.Click
+        My.Forms.form_export.ShowDialog()
     End Sub
 
     Private Sub ShowNotSelectedStatus(a As Object, b As EventArgs) Handles InputTextBox9.TextChanged

@@ -942,10 +942,10 @@ Partial Friend Class TimetableForm
                 xUsedRange.WrapText = True  '<--- EN ÖNEMLİSİ
             End If
 
-            ' excelSheet is still Nothing when no class, teacher or overview sheet was selected,
-            ' so at least one sheet must have been built before this point. The save writes the
-            ' whole workbook to the chosen path.
-            CType(excelSheet, Excel.Worksheet).SaveAs(SaveDialog.FileName)
+            ' The save goes through sheet 1, which every workbook has (Excel's default blank sheet
+            ' or the last one inserted before it), so it also works when nothing was selected. The
+            ' save writes the whole workbook to the chosen path.
+            CType(excelBook.Sheets(1), Excel.Worksheet).SaveAs(SaveDialog.FileName)
             excelBook.Close()
             excelApp.Quit()
             KillExcel(excelApp)

@@ -11,7 +11,7 @@ Partial Friend Class TimetableForm
     ''' day name and column 1 the hour label, and each day takes MaxLoad rows from row 1 on. The
     ''' grid must already have 1 + 5 * MaxLoad rows and enough columns, or the cell writes fail.
     ''' </summary>
-    Private Sub RefreshGrid(ByVal sender As Object, ByVal e As EventArgs) Handles BranchesCheckBox.CheckedChanged
+    Private Sub RefreshGrid(ByVal sender As Object, ByVal e As EventArgs) Handles BranchesCheckBox.CheckedChanged, IncludeTeachersCheckBox.CheckedChanged
         ScheduleGrid.Clear()
         ScheduleGrid.set_TextMatrix(0, 0, "      ALNENOR")
 
@@ -51,7 +51,7 @@ Partial Friend Class TimetableForm
             Next i
             ' Columns here are rooms, one per RoomGrids entry, at column room + 2.
             For sutun As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Title)
+                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Teacher)
             Next sutun
 
             ' Index 0 shows every room; any other index, including -1 with nothing selected, keeps
@@ -207,7 +207,12 @@ Partial Friend Class TimetableForm
     ''' </summary>
     Private Sub OnHelpLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles HelpLinkLabel.LinkClicked
         ContactLink.LinkVisited = True
-        Process.Start("https://help.example/video")
+        Try
+            Process.Start("https://help.example/video")
+        Catch ex As System.ComponentModel.Win32Exception
+            ' No program opens web addresses on this computer: the address is shown instead.
+            MsgBox("Tarayıcı açılamadı. Adres: https://help.example/video")
+        End Try
     End Sub
 
     ''' <summary>
@@ -232,7 +237,7 @@ Partial Friend Class TimetableForm
         End If
         If ByTeacherRadio.Checked Then
             For sutun As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Title)
+                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Teacher)
             Next sutun
         End If
         ScheduleData.RenderGrid(1, "fghbcz")
@@ -310,7 +315,7 @@ Partial Friend Class TimetableForm
             End If
             If ByTeacherRadio.Checked Then
                 For sutun As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
-                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Title)
+                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Teacher)
                 Next sutun
             End If
             ScheduleData.RenderGrid(1, "zippoz")
@@ -339,7 +344,7 @@ Partial Friend Class TimetableForm
         If mode = 2 Then
             If ByTeacherRadio.Checked Then
                 For sutun As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
-                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Title)
+                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Teacher)
                 Next sutun
             End If
             ScheduleData.RenderGrid(5, "zippoz")
@@ -372,7 +377,7 @@ Partial Friend Class TimetableForm
             End If
             If ByTeacherRadio.Checked Then
                 For sutun As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
-                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Title)
+                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Teacher)
                 Next sutun
             End If
             ScheduleData.RenderGrid(1, "zippoz")
@@ -396,7 +401,7 @@ Partial Friend Class TimetableForm
         If mode = 2 Then
             If ByTeacherRadio.Checked Then
                 For sutun As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
-                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Title)
+                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Teacher)
                 Next sutun
             End If
             ScheduleData.RenderGrid(5, "zippoz")
@@ -411,5 +416,17 @@ Partial Friend Class TimetableForm
         ' CheckState converts to Boolean here: Unchecked gives False, while Checked and
         ' Indeterminate both give True.
         OptionsPanel.Enabled = OverrideCheckBox.CheckState
+    End Sub
+
+    ''' <summary>
+    ''' Clicking the teacher-column radio turns the view to teacher columns: the teacher filter
+    ''' takes over from the branch filter, the reverse of what ApplyMode does, and the second check
+    ''' box then shows the branches.
+    ''' </summary>
+    Private Sub OnTeacherViewClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ByTeacherRadio.Click
+        BranchFilterComboBox.Enabled = False
+        FilterCombo.Enabled = True
+        BranchesCheckBox.Text = "Şubeler"
+        RefreshGrid(sender, e)
     End Sub
 End Class

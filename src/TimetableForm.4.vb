@@ -58,7 +58,7 @@ Partial Class TimetableForm
                 Plan.StartPeriod = CodeList.Names(0)
 
                 If Plan.StartPeriod <> 0 Then
-                    ReDim RoomGrids(Plan.StartPeriod - 1)
+                    ReDim Preserve RoomGrids(Plan.StartPeriod - 1)
                 End If
 
                 FilterCombo.Items.Add("Tümü")
@@ -82,6 +82,7 @@ Partial Class TimetableForm
 
                 'dosyada var olan bütün öğretmenleri yeniden oku
                 'tek tek kısa adlarını karşılaştır
+                Seek(1, 1)
                 recordNo = 1
                 Do Until EOF(1)
                     FileGet(1, CodeList, recordNo)
@@ -306,7 +307,7 @@ Partial Class TimetableForm
                             If CodeList.Names(0) = ResultsListView.SelectedItems(0).SubItems(1).Text Then 'ad soyad
                                 CodeList.Names(0) = FullNameBox.Text       'ad soyad
                                 CodeList.Names(1) = ClassNameBox.Text       'kısakod
-                                CodeList.Names(2) = AreaCombo.SelectedItem       'alan
+                                CodeList.Names(2) = AreaCombo.Text       'alan
                                 CodeList.Names(3) = MaxCourseCombo.SelectedItem       'sayı
                                 CodeList.Names(42) = True
                                 FilePut(1, CodeList, recordNo)

@@ -73,7 +73,7 @@ Partial Friend Class TimetableForm
                 FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
                 FileGet(1, ScheduleData.CodeList, 1)
                 ScheduleData.Plan.Mode = ScheduleData.CodeList.Names(1)
-                If ScheduleData.Plan.Mode <> 0 Then ReDim ScheduleData.DayGroups(ScheduleData.Plan.Mode - 1)
+                If ScheduleData.Plan.Mode <> 0 Then ReDim Preserve ScheduleData.DayGroups(ScheduleData.Plan.Mode - 1)
                 FilterCombo.Items.Add("Tümü")
                 Dim dn As Short
                 dn = 1
@@ -213,7 +213,7 @@ Partial Friend Class TimetableForm
                     End If
                 Else : MsgBox("Ders Dağılımı seçiniz!")
                 End If
-                MsgBox(ScheduleData.SlotLabels(4))
+                Else : MsgBox(ScheduleData.SlotLabels(4))
             End If
         Else : MsgBox(ScheduleData.SlotLabels(0))
         End If

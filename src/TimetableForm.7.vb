@@ -101,7 +101,7 @@ Partial Friend Class TimetableForm
 
         FullNameBox.Text = ""
         ClassNameBox.Text = ""
-        AreaCombo.SelectedIndex = -1
+        AreaCombo.Text = ""
         MaxCourseCombo.SelectedIndex = -1
         FullNameBox.Focus()
 

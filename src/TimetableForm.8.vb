@@ -50,7 +50,7 @@ Partial Friend Class TimetableForm
                 FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
                 FileGet(1, ScheduleData.CodeList, 1)
                 ScheduleData.Plan.DayCount = ScheduleData.CodeList.Names(2)
-                If ScheduleData.Plan.DayCount <> 0 Then ReDim ScheduleData.LessonDays(ScheduleData.Plan.DayCount - 1)
+                If ScheduleData.Plan.DayCount <> 0 Then ReDim Preserve ScheduleData.LessonDays(ScheduleData.Plan.DayCount - 1)
                 FilterCombo.Items.Add("Tümü")
                 x = 1
                 Do

@@ -211,7 +211,8 @@ Partial Friend Class TimetableForm
                 ' 750-twip row heights set above leave room for both.
                 Views.DefInstance.ScheduleGrid.set_TextMatrix(i + 1, j, ScheduleData.LessonDays(Instance.BranchComboBox2.SelectedIndex).Names(gu) & Chr(13) & Chr(10) & ScheduleData.LessonDays(Instance.BranchComboBox2.SelectedIndex).Labels(gu))
                 i = i + 1
-                If i = 9 Then
+                ' A day holds 10 slots (day * 10 + period), so the next day's column starts after 10 rows.
+                If i = 10 Then
                     i = 0
                     j = j + 1
                 End If

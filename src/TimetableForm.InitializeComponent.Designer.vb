@@ -421,6 +421,7 @@ Partial Class TimetableForm
         Me.ContactLink = New System.Windows.Forms.LinkLabel()
         Me.HelpLinkLabel = New System.Windows.Forms.LinkLabel()
         Me.alq = New System.Windows.Forms.Button()
+        Me.alx = New System.Windows.Forms.Button()
         Me.PreviewBrowser = New System.Windows.Forms.WebBrowser()
         Me.FormBrowser = New System.Windows.Forms.WebBrowser()
         CType(Me.SlotButtons, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -485,22 +486,22 @@ Partial Class TimetableForm
         'MenuItem03
         '
         Me.MenuItem03.Name = "MenuItem03"
-        Me.MenuItem03.Text = "MenuItem03"
+        Me.MenuItem03.Text = "Dağıtım Öncesi Rapor"
         '
         'MenuItem04
         '
         Me.MenuItem04.Name = "MenuItem04"
-        Me.MenuItem04.Text = "MenuItem04"
+        Me.MenuItem04.Text = "Dağıtım Sonrası Rapor"
         '
         'MenuItem05
         '
         Me.MenuItem05.Name = "MenuItem05"
-        Me.MenuItem05.Text = "MenuItem05"
+        Me.MenuItem05.Text = "Öğretmen Kartı"
         '
         'MenuItem06
         '
         Me.MenuItem06.Name = "MenuItem06"
-        Me.MenuItem06.Text = "MenuItem06"
+        Me.MenuItem06.Text = "Gün-Saat Çizelgesi"
         '
         'MenuSeparator01
         '
@@ -509,7 +510,7 @@ Partial Class TimetableForm
         'MenuItem07
         '
         Me.MenuItem07.Name = "MenuItem07"
-        Me.MenuItem07.Text = "MenuItem07"
+        Me.MenuItem07.Text = "Ders Ata"
         '
         'MenuSeparator02
         '
@@ -518,7 +519,7 @@ Partial Class TimetableForm
         'MenuItem08
         '
         Me.MenuItem08.Name = "MenuItem08"
-        Me.MenuItem08.Text = "MenuItem08"
+        Me.MenuItem08.Text = "Dil Seçimi"
         '
         'MenuItem09
         '
@@ -807,6 +808,7 @@ Partial Class TimetableForm
         Me.FourteenthTab.Controls.Add(Me.ContactLink)
         Me.FourteenthTab.Controls.Add(Me.HelpLinkLabel)
         Me.FourteenthTab.Controls.Add(Me.alq)
+        Me.FourteenthTab.Controls.Add(Me.alx)
         Me.FourteenthTab.Controls.Add(Me.PreviewBrowser)
         Me.FourteenthTab.Controls.Add(Me.FormBrowser)
         Me.FourteenthTab.Location = New System.Drawing.Point(4, 22)
@@ -871,6 +873,7 @@ Partial Class TimetableForm
         Me.IncludeTeachersCheckBox.Name = "IncludeTeachersCheckBox"
         Me.IncludeTeachersCheckBox.Size = New System.Drawing.Size(120, 24)
         Me.IncludeTeachersCheckBox.TabIndex = 4
+        Me.IncludeTeachersCheckBox.Text = "Dersler"
         '
         'BranchesCheckBox
         '
@@ -2978,6 +2981,14 @@ Partial Class TimetableForm
         Me.alq.Size = New System.Drawing.Size(200, 23)
         Me.alq.TabIndex = 3
         Me.alq.Text = "Güncelleme"
+        '
+        'alx
+        '
+        Me.alx.Location = New System.Drawing.Point(216, 78)
+        Me.alx.Name = "alx"
+        Me.alx.Size = New System.Drawing.Size(200, 23)
+        Me.alx.TabIndex = 6
+        Me.alx.Text = "Kullanım Bilgisi Gönder"
         '
         'PreviewBrowser
         '

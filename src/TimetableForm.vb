@@ -171,7 +171,7 @@ Partial Friend Class TimetableForm
     ''' goes back into a Byte. Arithmetic that can cross either limit should be done in Integer and
     ''' range-checked first.
     ''' </summary>
-    Private _maxHoursPerDay As Byte
+    Private _maxHoursPerDay As Byte = 2
     Private Counter21 As Integer
     Private Counter22 As Integer
     Private Counter23 As Integer

@@ -46,9 +46,9 @@ Partial Friend Class ders_ata
 
         LessonBox.Items.Clear()
 
-        ' Teacher item n was loaded from CellStyles(n + 1), so this keeps the two lists aligned;
+        ' Teacher item n was loaded from CellStyles(n), so this keeps the two lists aligned;
         ' the load order must not change.
-        LessonBox.Items.Add(ScheduleData.CellStyles(TeacherBox.SelectedIndex + 1).Room)
+        LessonBox.Items.Add(ScheduleData.CellStyles(TeacherBox.SelectedIndex).Room)
 
         ' The list always holds exactly one lesson, so index 0 selects the chosen teacher's
         ' lesson.
@@ -59,7 +59,7 @@ Partial Friend Class ders_ata
 
         LessonBox.Items.Clear()
 
-        LessonBox.Items.Add(ScheduleData.CellStyles(TeacherBox.SelectedIndex + 1).Room)
+        LessonBox.Items.Add(ScheduleData.CellStyles(TeacherBox.SelectedIndex).Room)
 
         LessonBox.SelectedIndex = 0
 
@@ -68,12 +68,12 @@ Partial Friend Class ders_ata
         Dim i As Object
 
         'Öğretmenleri TeacherBox'a doldur.
-        For i = 1 To ScheduleData.Plan.PeriodCount
-            ' Teachers are added in CellStyles order from 1, which the lesson lookup relies on.
+        For i = 0 To ScheduleData.Plan.PeriodCount - 1
+            ' Teachers are added in CellStyles order from 0, which the lesson lookup relies on.
             TeacherBox.Items.Add(ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Subject)
         Next i
         'Gün listesini DayBox'a doldurur
-        For i = 1 To ScheduleData.RoomInfo.Kind
+        For i = 0 To ScheduleData.RoomInfo.Kind - 1
             DayBox.Items.Add(ScheduleData.RoomInfo.Names(i))
         Next i
 
