@@ -174,7 +174,11 @@ Partial Friend Class TimetableForm
 
     End Sub
 
-    Private Sub OnClosingEvent(sender As Object, e As EventArgs)
+    ''' <summary>
+    ''' Closing the main window ends the program: the sign-in window stays open, hidden, behind it.
+    ''' </summary>
+    Private Sub OnClosingEvent(sender As Object, e As EventArgs) Handles MyBase.FormClosed
+        End
 
     End Sub
 

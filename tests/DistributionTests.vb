@@ -37,6 +37,7 @@ Public Class DistributionTests
             main.CourseCode.Text = course.Name.Substring(0, 3)
             main.CourseName.Text = course.Name
             main.CourseBox.Text = course.Name.Substring(0, 3).ToUpperInvariant()
+            main.ClassWeeklyHoursCombo.SelectedItem = "0"
             main.ClassWeeklyHoursCombo.SelectedItem = CStr(course.Hours)
             main.ClassPeriodCombos(0).SelectedItem = CStr(course.Hours)
             Click(main, main.SaveCourseButton)

@@ -102,6 +102,7 @@ Public Class ExportTests
                          For Each course In {({"Matematik", "MAT", "2"}), ({"Türkçe", "TÜR", "1"})}
                              main.CourseName.Text = course(0)
                              main.CourseBox.Text = course(1)
+                             main.ClassWeeklyHoursCombo.SelectedItem = "0"
                              main.ClassWeeklyHoursCombo.Text = course(2)
                              main.ClassPeriodCombos(0).SelectedItem = course(2)
                              Click(main, main.SaveCourseButton)
