@@ -410,7 +410,7 @@ kk1:
 
                                                                                 brz = brz + 1
 
-                                                                                AssignmentProgress.Value = brz
+                                                                                AssignmentProgress.Value = Math.Min(brz, AssignmentProgress.Maximum)
                                                                                 If Flag26 Then GoTo kk4
 
                                                                                 ScheduleData.ClassRows(brz).IsOpen = False

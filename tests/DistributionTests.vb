@@ -129,8 +129,11 @@ Public Class DistributionTests
                                       Click(main, main.ActionButton)
                                   End Sub
         watchdog.Start()
-        UiThread.Run(Sub() Click(main, main.StartButton), DialogResult.Yes, DialogResult.Yes, DialogResult.Yes)
-        watchdog.Stop()
+        Try
+            UiThread.Run(Sub() Click(main, main.StartButton), DialogResult.Yes, DialogResult.Yes, DialogResult.Yes)
+        Finally
+            watchdog.Stop()
+        End Try
     End Sub
 
     ''' <summary>Cells of branch b holding a lesson: (slot, assignment).</summary>

@@ -10,6 +10,7 @@ Public Module UiThread
     Private marshal As Control
     Private ReadOnly answers As New Queue(Of DialogResult)
     Private WithEvents watcher As System.Windows.Forms.Timer
+    Private loopFailure As Exception
 
     ''' <summary>The texts of the message boxes shown since the last Run.</summary>
     Public ReadOnly Messages As New List(Of String)
@@ -30,6 +31,8 @@ Public Module UiThread
                                                      failure = ex
                                                  End Try
                                              End Sub))
+            If failure Is Nothing Then failure = loopFailure
+            loopFailure = Nothing
             If failure IsNot Nothing Then Throw New Exception(failure.ToString(), failure)
         End SyncLock
     End Sub
@@ -43,7 +46,12 @@ Public Module UiThread
         Loop
     End Sub
 
+    ''' <summary>Xvfb starts afresh when its last client leaves, and Windows Forms under Mono leaves
+    ''' once as it starts: a connection held for the whole run keeps the display there.</summary>
+    Private Declare Function XOpenDisplay Lib "libX11.so.6" (name As IntPtr) As IntPtr
+
     Private Sub Start()
+        XOpenDisplay(IntPtr.Zero)
         Dim ready As New ManualResetEvent(False)
         Dim ui As New Thread(Sub()
                                  marshal = New Control()
@@ -51,7 +59,13 @@ Public Module UiThread
                                  watcher = New System.Windows.Forms.Timer With {.Interval = 50}
                                  watcher.Start()
                                  ready.Set()
-                                 Application.Run()
+                                 Do
+                                     Try
+                                         Application.Run()
+                                     Catch ex As Exception When Not TypeOf ex Is ThreadAbortException
+                                         loopFailure = ex   ' thrown by a timer between runs: the next run fails with it
+                                     End Try
+                                 Loop
                              End Sub)
         ui.SetApartmentState(ApartmentState.STA)
         ui.IsBackground = True

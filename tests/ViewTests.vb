@@ -189,14 +189,20 @@ Public Class ViewTests
                                                               Next
                                                               report.FindBetterButton.PerformClick()
                                                           End Sub)
-                         main.MenuItem04.PerformClick()
+                         Dim searchOn As Boolean
+                         Try
+                             main.MenuItem04.PerformClick()
+                         Finally
+                             searchOn = ScheduleData.ShowNotes
+                             ScheduleData.ShowNotes = False      ' no later distribution searches on
+                         End Try
                          Check()
                          Assert.Equal({"5-A şubesinin Pazartesi günü 4 saat MAT dersi yerleşti. dersi bulunmakta."}, branchRows)
                          Assert.Equal({"Ali Yılmaz in 5-A şubesinde 1 günde (Pazartesi) 4 saat dersi bulunmakta."}, teacherRows)
                          ' The Monday rows of 5-A that hold Matematik turn red.
                          Assert.Equal(Enumerable.Range(1, 7).Where(Function(r) grid.TextMatrix(r, 2) Like "MAT*"), red)
                          Assert.Equal(4, red.Count)
-                         Assert.True(ScheduleData.ShowNotes)
+                         Assert.True(searchOn)
                          Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is form_report_after AndAlso f.Visible)
                      End Sub)
     End Sub
