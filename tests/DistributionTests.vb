@@ -3,18 +3,6 @@ Imports ALNENOR
 ''' <summary>Building the timetable: fixing lessons by hand, the automatic distribution, stopping, resetting and watching it.</summary>
 Public Class DistributionTests
 
-    Private Shared Function PageOf(control As Control) As TabPage
-        Do Until control Is Nothing OrElse TypeOf control Is TabPage
-            control = control.Parent
-        Loop
-        Return CType(control, TabPage)
-    End Function
-
-    Private Shared Sub Click(main As TimetableForm, button As Control)
-        main.MainTabs.SelectedTab = PageOf(button)
-        CType(button, IButtonControl).PerformClick()
-    End Sub
-
     ''' <summary>Opens a blank copy and fills it through the add buttons: teachers, branches of the
     ''' first grade, courses of one block of their weekly hours, assignments (teacher, course,
     ''' branches; hours = the course's hours in each branch).</summary>

@@ -60,18 +60,6 @@ Public Class ExportTests
         MakeSchool()
     End Sub
 
-    Private Shared Function PageOf(control As Control) As TabPage
-        Do Until control Is Nothing OrElse TypeOf control Is TabPage
-            control = control.Parent
-        Loop
-        Return CType(control, TabPage)
-    End Function
-
-    Private Shared Sub Click(main As TimetableForm, button As Button)
-        main.MainTabs.SelectedTab = PageOf(button)
-        button.PerformClick()
-    End Sub
-
     ''' <summary>Makes a school once through the add buttons (two teachers, two branches, two
     ''' courses, three assignments) and distributes it with Start.</summary>
     Private Shared Sub MakeSchool()

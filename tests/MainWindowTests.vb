@@ -3,13 +3,6 @@ Imports ALNENOR
 ''' <summary>The main window behind the sign-in: its pages and controls, and opening a data file.</summary>
 Public Class MainWindowTests
 
-    Private Shared Function PageOf(control As Control) As TabPage
-        Do Until control Is Nothing OrElse TypeOf control Is TabPage
-            control = control.Parent
-        Loop
-        Return CType(control, TabPage)
-    End Function
-
     <Fact>
     Public Sub MainWindowHoldsItsPagesAndTheControlsTheJobsUse()
         UiThread.Run(Sub()

@@ -10,18 +10,6 @@ Public Class ViewTests
 
     Private Shared distributed As String
 
-    Private Shared Function PageOf(control As Control) As TabPage
-        Do Until control Is Nothing OrElse TypeOf control Is TabPage
-            control = control.Parent
-        Loop
-        Return CType(control, TabPage)
-    End Function
-
-    Private Shared Sub Click(main As TimetableForm, button As Control)
-        main.MainTabs.SelectedTab = PageOf(button)
-        CType(button, IButtonControl).PerformClick()
-    End Sub
-
     ''' <summary>Acts on the first visible window of type T once it shows and waits in its own
     ''' message loop (a message box it raises while loading is answered first); a failure is kept
     ''' for Check and closes the window.</summary>
