@@ -343,6 +343,7 @@ Partial Friend Class TimetableForm
             End If
         Else
             Flag27 = True
+            ScheduleData.ShowNotes = False
         End If
     End Sub
 

@@ -268,6 +268,35 @@ Partial Class TimetableForm
 
                     Dim isDuplicate As Boolean = False
 
+                    If FullNameBox.Text = "" Then
+                        MsgBox("Adı ve Soyadı girilmedi!")
+                        Exit Sub
+                    End If
+
+                    If isDuplicate = True Then
+                        MsgBox(FullNameBox.Text & " zaten kayıtlı!")
+                        FullNameBox.SelectionStart = 0
+                        FullNameBox.SelectionLength = Len(FullNameBox.Text)
+                        FullNameBox.Focus()
+
+                        Exit Sub
+                    End If
+
+                    If ClassNameBox.Text = "" Then
+                        MsgBox("Öğretmen için kısa bir ad giriniz!")
+                        Exit Sub
+                    End If
+
+                    If AreaCombo.Text = "" Then
+                        MsgBox("Alanı giriniz")
+                        Exit Sub
+                    End If
+
+                    If MaxCourseCombo.Text = "" Then
+                        MsgBox("Ders sayısını giriniz!")
+                        Exit Sub
+                    End If
+
                     If IsPrinting = True Then
                         If MsgBox(SlotLabels(3), MsgBoxStyle.OkCancel) = vbCancel Then
                             Exit Sub
@@ -321,35 +350,6 @@ Partial Class TimetableForm
                         isDuplicate = False
                     Loop
 
-
-                    If FullNameBox.Text = "" Then
-                        MsgBox("Adı ve Soyadı girilmedi!")
-                        Exit Sub
-                    End If
-
-                    If isDuplicate = True Then
-                        MsgBox(FullNameBox.Text & " zaten kayıtlı!")
-                        FullNameBox.SelectionStart = 0
-                        FullNameBox.SelectionLength = Len(FullNameBox.Text)
-                        FullNameBox.Focus()
-
-                        Exit Sub
-                    End If
-
-                    If ClassNameBox.Text = "" Then
-                        MsgBox("Öğretmen için kısa bir ad giriniz!")
-                        Exit Sub
-                    End If
-
-                    If AreaCombo.Text = "" Then
-                        MsgBox("Alanı giriniz")
-                        Exit Sub
-                    End If
-
-                    If MaxCourseCombo.Text = "" Then
-                        MsgBox("Ders sayısını giriniz!")
-                        Exit Sub
-                    End If
 
                     LoadTeachers()
                 Else

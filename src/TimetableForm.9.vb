@@ -18,8 +18,8 @@ Partial Friend Class TimetableForm
         Views.DefInstance.ScheduleGrid.Cols = 3
         Views.DefInstance.ScheduleGrid.FixedCols = 2
         Views.DefInstance.ScheduleGrid.Cols = ScheduleData.Plan.StartPeriod + Views.DefInstance.ScheduleGrid.FixedCols
-        ' The 36 data rows must cover every row written below, so both 5 * MaxLoad and
-        ' Count must stay at or below 36.
+        ' The 36 data rows must cover every row written below, so 5 * MaxLoad must stay at or
+        ' below 36.
         Views.DefInstance.ScheduleGrid.Rows = 36 + Views.DefInstance.ScheduleGrid.FixedRows
         For i = 0 To ScheduleData.Plan.StartPeriod - 1
             Views.DefInstance.ScheduleGrid.set_TextMatrix(1, 2 + i, ScheduleData.RoomGrids(i).Subject)
@@ -50,7 +50,7 @@ Partial Friend Class TimetableForm
         Views.DefInstance.BranchLabel.Left = VB6.TwipsToPixelsX((VB6.PixelsToTwipsX(Views.DefInstance.Width) - VB6.PixelsToTwipsX(Views.DefInstance.BranchLabel.Width)) / 2)
         Views.DefInstance.ScheduleGrid.Left = VB6.TwipsToPixelsX((VB6.PixelsToTwipsX(Views.DefInstance.Width) - VB6.PixelsToTwipsX(Views.DefInstance.ScheduleGrid.Width)) / 2)
         Views.DefInstance.ScheduleGrid.Top = VB6.TwipsToPixelsY(1600)
-        ' Each slot gets 300 twips; for example, 35 slots give 10500 twips.
+        ' Each of the RoomInfo.Count slots gets 300 twips; for example, 50 slots give 15000 twips.
         Views.DefInstance.ScheduleGrid.Height = VB6.TwipsToPixelsY(ScheduleData.RoomInfo.Count * 300)
         Views.DefInstance.ScheduleGrid.Font = VB6.FontChangeSize(Views.DefInstance.ScheduleGrid.Font, 8)
         Views.DefInstance.SchoolLabel.Text = ScheduleData.Plan.Subtitle & " " & ScheduleData.Plan.Footer & " " & ScheduleData.Plan.Header & " ( " & ScheduleData.Plan.Title & " )"
@@ -60,7 +60,7 @@ Partial Friend Class TimetableForm
             For j = 0 To ScheduleData.Plan.MaxLoad - 1
                 ' Rows are ordered by day, then hour: row = day * MaxLoad + hour + 1. For
                 ' example, with 7 hours a day, the third hour of the third day is row 2 * 7 + 2 +
-                ' 1 = 17. Slot se is written to row se + 1, so slots follow the same order.
+                ' 1 = 17. Slot se (day * 10 + hour) is written to that row through ToColumn.
                 Views.DefInstance.ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + j + 1, 1, j + 1 & ". Saat")
                 Views.DefInstance.ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + j + 1, 0, ScheduleData.RoomInfo.Names(i))
             Next
@@ -72,7 +72,7 @@ Partial Friend Class TimetableForm
         For i = 0 To ScheduleData.Plan.StartPeriod - 1
             Views.DefInstance.ScheduleGrid.set_TextMatrix(0, i + 2, ScheduleData.RoomGrids(i).Subject)
             For se = 0 To ScheduleData.RoomInfo.Count - 1
-                Views.DefInstance.ScheduleGrid.set_TextMatrix(se + 1, i + 2, ScheduleData.RoomGrids(i).Names(se) & "  " & ScheduleData.RoomGrids(i).Labels(se))
+                If se Mod 10 < ScheduleData.Plan.MaxLoad Then Views.DefInstance.ScheduleGrid.set_TextMatrix(ScheduleData.ToColumn(CByte(se)) + 1, i + 2, ScheduleData.RoomGrids(i).Names(se) & "  " & ScheduleData.RoomGrids(i).Labels(se))
             Next
         Next i
 
@@ -130,7 +130,7 @@ Partial Friend Class TimetableForm
         Views.DefInstance.ScheduleGrid.set_MergeCol(0, True)
         For i = 0 To ScheduleData.Plan.DayCount - 1
             For se = 0 To ScheduleData.RoomInfo.Count - 1
-                Views.DefInstance.ScheduleGrid.set_TextMatrix(se + 1, i + 2, ScheduleData.LessonDays(i).Codes(se) & "---" & ScheduleData.LessonDays(i).Texts(se))
+                If se Mod 10 < ScheduleData.Plan.MaxLoad Then Views.DefInstance.ScheduleGrid.set_TextMatrix(ScheduleData.ToColumn(CByte(se)) + 1, i + 2, ScheduleData.LessonDays(i).Codes(se) & "---" & ScheduleData.LessonDays(i).Texts(se))
             Next
         Next i
         Views.DefInstance.ShowDialog()

@@ -841,6 +841,7 @@ Partial Class TimetableForm
         '
         'BranchColumnRadio
         '
+        Me.BranchColumnRadio.Checked = True
         Me.BranchColumnRadio.Location = New System.Drawing.Point(3, 3)
         Me.BranchColumnRadio.Name = "BranchColumnRadio"
         Me.BranchColumnRadio.Size = New System.Drawing.Size(20, 24)
@@ -1550,6 +1551,7 @@ Partial Class TimetableForm
         'MaxCourseCombo
         '
         Me.MaxCourseCombo.Items.AddRange(New Object() {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14", "15", "16", "17", "18", "19", "20", "21", "22", "23", "24", "25", "26", "27", "28", "29", "30", "31", "32", "33", "34", "35", "36", "37", "38", "39", "40", "41", "42", "43", "44", "45", "46", "47", "48", "49", "50"})
+        Me.MaxCourseCombo.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.MaxCourseCombo.Location = New System.Drawing.Point(165, 104)
         Me.MaxCourseCombo.Name = "MaxCourseCombo"
         Me.MaxCourseCombo.Size = New System.Drawing.Size(80, 21)

@@ -374,8 +374,22 @@ Public Class DistributionTests
                                      Click(main, main.ActionButton)
                                  End Sub
         stopper.Start()
+        ' The second run searches for a better program, as the report's "Daha İyi Bir Program Ara"
+        ' leaves it; Durdur ends that run too. A run still searching after 10 s is let end by the
+        ' watchdog's Durdur, so that the test fails instead of hanging.
+        ScheduleData.ShowNotes = True
+        Dim searchedOn = False
+        Dim guard As New Timer With {.Interval = 10000}
+        AddHandler guard.Tick, Sub()
+                                   guard.Stop()
+                                   searchedOn = ScheduleData.ShowNotes
+                                   ScheduleData.ShowNotes = False
+                               End Sub
+        guard.Start()
         Distribute(main)
+        guard.Stop()
         UiThread.Run(Sub()
+                         Assert.False(searchedOn)
                          Assert.Contains("Başarılı en son dağıtım geri yüklendi.", Reports)
                          Assert.Equal(stored, Lessons(0).Concat(Lessons(1)).ToArray())
                          Assert.Equal("Dağıtımı Sıfırla", main.ActionButton.Text)

@@ -160,7 +160,7 @@ Public Class EditingTests
     End Sub
 
     <Fact>
-    Public Sub TeacherEntriesAreRefusedWhenEmptyOrTakenAndARefusalKeepsTheList()
+    Public Sub TeacherEntriesAreRefusedWhenEmptyOrTakenAndARefusalKeepsTheListAndTheFile()
         UiThread.Run(Sub()
                          Dim main = OpenWithTeachers("Ayşe Yılmaz", "Mehmet Demir")
                          main.FullNameBox.Text = ""
@@ -173,10 +173,13 @@ Public Class EditingTests
                          main.FullNameBox.Text = "Ayten Er"
                          main.ClassNameBox.Text = "Meh"
                          main.SaveTeacherButton.PerformClick()
-                         Assert.Equal({"Ad ve Soyad girilmedi!", "Bu öğretmen mevcut!", "Bu kısa ada sahip öğretmen mevcut!"}, UiThread.Messages)
-                         Assert.Equal({"Ayşe Yılmaz", "Mehmet Demir", "Filiz Ak"}, Column(main.ResultsListView, 1))
                          Activate(main.ResultsListView, 1)
                          Assert.Equal("Mehmet Demir", main.FullNameBox.Text)
+                         main.FullNameBox.Text = ""
+                         main.UpdateTeacherButton.PerformClick()
+                         Assert.Equal({"Ad ve Soyad girilmedi!", "Bu öğretmen mevcut!", "Bu kısa ada sahip öğretmen mevcut!", "Adı ve Soyadı girilmedi!"}, UiThread.Messages)
+                         main.LoadDataFile(ScheduleData.FilePath, False, True)
+                         Assert.Equal({"Ayşe Yılmaz", "Mehmet Demir", "Filiz Ak"}, Column(main.ResultsListView, 1))
                      End Sub)
     End Sub
 

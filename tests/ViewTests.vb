@@ -242,10 +242,13 @@ Public Class ViewTests
         UiThread.Run(Sub()
                          Dim main = OpenDistributed()
                          Dim seen As New Dictionary(Of String, List(Of String))
+                         ' Slot day * 10 + hour stands in its day's and hour's row, day * MaxLoad + hour + 1.
+                         Dim load = ScheduleData.Plan.MaxLoad
+                         Dim slots = Enumerable.Range(0, 50).Where(Function(s) s Mod 10 < load).ToList()
                          For Each button In {main.TeachersReportButton, main.BranchesReportButton}
                              WhenShown(Of ReportView)(Sub(report)
                                                           Dim g = report.ScheduleGrid
-                                                          seen(report.TitleLabel.Text) = {g.TextMatrix(0, 2), g.TextMatrix(0, 3)}.Concat(Column(g, 2)).ToList()
+                                                          seen(report.TitleLabel.Text) = {g.TextMatrix(0, 2), g.TextMatrix(0, 3)}.Concat(slots.Select(Function(s) g.TextMatrix((s \ 10) * load + s Mod 10 + 1, 2))).ToList()
                                                           report.Close()
                                                       End Sub)
                              Click(main, button)
@@ -255,6 +258,8 @@ Public Class ViewTests
                          Assert.Equal({"Ali Yılmaz", "Ayşe Kaya"}, teachers.Take(2))
                          Assert.Equal(4, teachers.Where(Function(t) t = "5-A  Matematik").Count())
                          Assert.Equal(4, teachers.Where(Function(t) t = "5-B  Matematik").Count())
+                         Assert.Equal(slots.Select(Function(s) ScheduleData.RoomGrids(0).Names(s) & "  " & ScheduleData.RoomGrids(0).Labels(s)), teachers.Skip(2))
+                         Assert.Equal(slots.Select(Function(s) ScheduleData.LessonDays(0).Codes(s) & "---" & ScheduleData.LessonDays(0).Texts(s)), seen("Şubeler-Genel Ders Programı").Skip(2))
                          Assert.Equal({"5-A", "5-B"}, seen("Şubeler-Genel Ders Programı").Take(2))
                          Assert.Equal({"MAT---AY", "TRK---AK"}, seen("Şubeler-Genel Ders Programı").Skip(2).Where(Function(t) t <> "---").Distinct().OrderBy(Function(t) t))
 
