@@ -56,7 +56,7 @@ Namespace My
         
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("ftp://uploader@ftp.timetable.example/httpdocs/")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("ftp://127.0.0.1:2121/httpdocs/")>  _
         Public ReadOnly Property FtpAddress() As String
             Get
                 Return CType(Me("FtpAddress"),String)
