@@ -254,7 +254,6 @@ Partial Class LoginForm
         'LoginForm
         '
         Me.AcceptButton = Me.OkButton
-        Me.AutoScaleBaseSize = New System.Drawing.Size(12, 28)
         Me.BackColor = System.Drawing.SystemColors.Control
         MyBase.CancelButton = Me.CancelButton
         Me.ClientSize = New System.Drawing.Size(1159, 492)

@@ -110,6 +110,8 @@ Friend Class LoginForm
                     Next i
                     Select Case LoginBrowser.Document.Title
                         Case "OK"
+                            ScheduleData.ContactCache.Teacher = UserNameBox.Text
+                            ScheduleData.ContactCache.Room = PasswordBox.Text
                             Me.Hide()
                             TimetableForm.Instance.Show()
                         Case "NO"

@@ -2998,6 +2998,7 @@ Partial Class TimetableForm
         Me.PreviewBrowser.Name = "PreviewBrowser"
         Me.PreviewBrowser.Size = New System.Drawing.Size(486, 532)
         Me.PreviewBrowser.TabIndex = 4
+        Me.PreviewBrowser.Url = New System.Uri("http://timetable-app.example/version.aspx", System.UriKind.Absolute)
         '
         'FormBrowser
         '

@@ -120,6 +120,7 @@ Public Class EditingTests
                          Dim main = TimetableForm.Instance
                          main.Show()
                          main.MainTabs.SelectedTab = main.EleventhTab
+                         ScheduleData.ContactCache.Room = "eski parola"   ' as the sign-in hands it on
                          main.CurrentPasswordBox.Text = "eski"
                          main.NameTextBox2.Text = "abc"
                          main.CodeTextBox.Text = "abd"
@@ -127,6 +128,8 @@ Public Class EditingTests
                          main.NameTextBox2.Text = "yeni parola"
                          main.CodeTextBox.Text = "yeni parola"
                          Assert.Equal({"Güncel parolanızı giriniz."}, main.ErrorList.Items.Cast(Of String))
+                         main.CurrentPasswordBox.Text = "eski parola"
+                         Assert.Empty(main.ErrorList.Items)
                      End Sub)
     End Sub
 
