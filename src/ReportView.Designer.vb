@@ -95,6 +95,7 @@ Partial Class ReportView
         Me.ScheduleGrid.Name = "ScheduleGrid"
         Me.ScheduleGrid.Size = New System.Drawing.Size(650, 433)
         Me.ScheduleGrid.TabIndex = 6
+        Me.ScheduleGrid.TabStop = False
         '
         'FooterLabel
         '

@@ -821,7 +821,8 @@ Partial Class TimetableForm
         '
         Me.OverrideCheckBox.Location = New System.Drawing.Point(8, 8)
         Me.OverrideCheckBox.Name = "OverrideCheckBox"
-        Me.OverrideCheckBox.Size = New System.Drawing.Size(20, 24)
+        Me.OverrideCheckBox.Size = New System.Drawing.Size(70, 24)
+        Me.OverrideCheckBox.Text = "Göster"
         Me.OverrideCheckBox.TabIndex = 0
         '
         'OptionsPanel
@@ -834,9 +835,9 @@ Partial Class TimetableForm
         Me.OptionsPanel.Controls.Add(Me.BranchesCheckBox)
         Me.OptionsPanel.ColumnCount = 6
         Me.OptionsPanel.RowCount = 1
-        Me.OptionsPanel.Location = New System.Drawing.Point(32, 4)
+        Me.OptionsPanel.Location = New System.Drawing.Point(80, 4)
         Me.OptionsPanel.Name = "OptionsPanel"
-        Me.OptionsPanel.Size = New System.Drawing.Size(700, 32)
+        Me.OptionsPanel.Size = New System.Drawing.Size(800, 32)
         Me.OptionsPanel.TabIndex = 1
         '
         'BranchColumnRadio
@@ -844,14 +845,16 @@ Partial Class TimetableForm
         Me.BranchColumnRadio.Checked = True
         Me.BranchColumnRadio.Location = New System.Drawing.Point(3, 3)
         Me.BranchColumnRadio.Name = "BranchColumnRadio"
-        Me.BranchColumnRadio.Size = New System.Drawing.Size(20, 24)
+        Me.BranchColumnRadio.Size = New System.Drawing.Size(60, 24)
+        Me.BranchColumnRadio.Text = "Şube"
         Me.BranchColumnRadio.TabIndex = 0
         '
         'ByTeacherRadio
         '
         Me.ByTeacherRadio.Location = New System.Drawing.Point(29, 3)
         Me.ByTeacherRadio.Name = "ByTeacherRadio"
-        Me.ByTeacherRadio.Size = New System.Drawing.Size(20, 24)
+        Me.ByTeacherRadio.Size = New System.Drawing.Size(90, 24)
+        Me.ByTeacherRadio.Text = "Öğretmen"
         Me.ByTeacherRadio.TabIndex = 1
         '
         'FilterCombo
@@ -886,9 +889,9 @@ Partial Class TimetableForm
         '
         'ButtonFlowPanel
         '
-        Me.ButtonFlowPanel.Location = New System.Drawing.Point(740, 4)
+        Me.ButtonFlowPanel.Location = New System.Drawing.Point(884, 4)
         Me.ButtonFlowPanel.Name = "ButtonFlowPanel"
-        Me.ButtonFlowPanel.Size = New System.Drawing.Size(240, 32)
+        Me.ButtonFlowPanel.Size = New System.Drawing.Size(100, 32)
         Me.ButtonFlowPanel.TabIndex = 2
         '
         'SchedulePanel
@@ -1279,6 +1282,10 @@ Partial Class TimetableForm
         'FileListView
         '
         Me.FileListView.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.NameColumnHeader, Me.SizeColumnHeader, Me.DateColumnHeader})
+        Me.NameColumnHeader.Text = "Sıra"
+        Me.SizeColumnHeader.Text = "Sınıf Düzeyi"
+        Me.SizeColumnHeader.Width = 100
+        Me.DateColumnHeader.Text = "Kod"
         Me.FileListView.Location = New System.Drawing.Point(10, 410)
         Me.FileListView.Name = "FileListView"
         Me.FileListView.Size = New System.Drawing.Size(620, 210)
@@ -1460,6 +1467,13 @@ Partial Class TimetableForm
         'BranchListView
         '
         Me.BranchListView.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.FirstColumnHeader, Me.SecondColumnHeader, Me.ThirdColumnHeader, Me.FourthColumnHeader})
+        Me.FirstColumnHeader.Text = "Sıra"
+        Me.SecondColumnHeader.Text = "Şubenin Adı"
+        Me.SecondColumnHeader.Width = 100
+        Me.ThirdColumnHeader.Text = "Kısa Adı"
+        Me.ThirdColumnHeader.Width = 90
+        Me.FourthColumnHeader.Text = "Basamak"
+        Me.FourthColumnHeader.Width = 90
         Me.BranchListView.Location = New System.Drawing.Point(346, 8)
         Me.BranchListView.Name = "BranchListView"
         Me.BranchListView.Size = New System.Drawing.Size(638, 330)
@@ -1469,6 +1483,11 @@ Partial Class TimetableForm
         'AssignmentListView
         '
         Me.AssignmentListView.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.HistoryDateColumnHeader, Me.HistoryNameColumnHeader, Me.HistoryStatusColumnHeader, Me.HistoryNoteColumnHeader})
+        Me.HistoryDateColumnHeader.Text = "Sıra"
+        Me.HistoryNameColumnHeader.Text = "Şube"
+        Me.HistoryStatusColumnHeader.Text = "Ders"
+        Me.HistoryStatusColumnHeader.Width = 100
+        Me.HistoryNoteColumnHeader.Text = "Saat"
         Me.AssignmentListView.Location = New System.Drawing.Point(346, 344)
         Me.AssignmentListView.Name = "AssignmentListView"
         Me.AssignmentListView.Size = New System.Drawing.Size(638, 298)
@@ -1614,6 +1633,19 @@ Partial Class TimetableForm
         'ResultsListView
         '
         Me.ResultsListView.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.TwelfthColumnHeader, Me.ThirteenthColumnHeader, Me.FourteenthColumnHeader, Me.FifteenthColumnHeader, Me.SixteenthColumnHeader, Me.SeventeenthColumnHeader, Me.EighteenthColumnHeader})
+        Me.TwelfthColumnHeader.Text = "Sıra"
+        Me.ThirteenthColumnHeader.Text = "Adı Soyadı"
+        Me.ThirteenthColumnHeader.Width = 130
+        Me.FourteenthColumnHeader.Text = "Kısa Adı"
+        Me.FourteenthColumnHeader.Width = 90
+        Me.FifteenthColumnHeader.Text = "Alanı"
+        Me.FifteenthColumnHeader.Width = 90
+        Me.SixteenthColumnHeader.Text = "Ders Sayısı"
+        Me.SixteenthColumnHeader.Width = 90
+        Me.SeventeenthColumnHeader.Text = "Atanan Saat"
+        Me.SeventeenthColumnHeader.Width = 90
+        Me.EighteenthColumnHeader.Text = "İkili Öbek"
+        Me.EighteenthColumnHeader.Width = 90
         Me.ResultsListView.Location = New System.Drawing.Point(396, 8)
         Me.ResultsListView.Name = "ResultsListView"
         Me.ResultsListView.Size = New System.Drawing.Size(588, 634)
@@ -2112,6 +2144,12 @@ Partial Class TimetableForm
         'AssignmentList2
         '
         Me.AssignmentList2.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeaderOne, Me.ColumnHeaderTwo, Me.ColumnHeaderThree, Me.ColumnHeaderFour, Me.ColumnHeaderFive, Me.ColumnHeaderSix, Me.ColumnHeaderSeven, Me.ColumnHeaderEight, Me.ColumnHeaderNine, Me.ColumnHeaderTen, Me.ColumnHeaderEleven, Me.ColumnHeaderTwelve})
+        Me.ColumnHeaderOne.Text = "Sıra"
+        Me.ColumnHeaderTwo.Text = "Ders Adı"
+        Me.ColumnHeaderTwo.Width = 130
+        Me.ColumnHeaderThree.Text = "Kısa Adı"
+        Me.ColumnHeaderThree.Width = 90
+        Me.ColumnHeaderFour.Text = "Kod"
         Me.AssignmentList2.Location = New System.Drawing.Point(8, 364)
         Me.AssignmentList2.Name = "AssignmentList2"
         Me.AssignmentList2.Size = New System.Drawing.Size(976, 278)
@@ -2129,33 +2167,35 @@ Partial Class TimetableForm
         '
         Me.OptionCheckBox1.Location = New System.Drawing.Point(270, 8)
         Me.OptionCheckBox1.Name = "OptionCheckBox1"
-        Me.OptionCheckBox1.Size = New System.Drawing.Size(20, 24)
+        Me.OptionCheckBox1.Size = New System.Drawing.Size(105, 24)
+        Me.OptionCheckBox1.Text = "Dersi göster"
         Me.OptionCheckBox1.TabIndex = 1
         '
         'OptionCheckBox2
         '
-        Me.OptionCheckBox2.Location = New System.Drawing.Point(296, 8)
+        Me.OptionCheckBox2.Location = New System.Drawing.Point(380, 8)
         Me.OptionCheckBox2.Name = "OptionCheckBox2"
-        Me.OptionCheckBox2.Size = New System.Drawing.Size(20, 24)
+        Me.OptionCheckBox2.Size = New System.Drawing.Size(115, 24)
+        Me.OptionCheckBox2.Text = "Şubeyi göster"
         Me.OptionCheckBox2.TabIndex = 2
         '
         'Label23
         '
-        Me.Label23.Location = New System.Drawing.Point(330, 8)
+        Me.Label23.Location = New System.Drawing.Point(500, 8)
         Me.Label23.Name = "Label23"
-        Me.Label23.Size = New System.Drawing.Size(200, 17)
+        Me.Label23.Size = New System.Drawing.Size(130, 17)
         Me.Label23.TabIndex = 3
         '
         'Label22
         '
-        Me.Label22.Location = New System.Drawing.Point(540, 8)
+        Me.Label22.Location = New System.Drawing.Point(640, 8)
         Me.Label22.Name = "Label22"
-        Me.Label22.Size = New System.Drawing.Size(250, 17)
+        Me.Label22.Size = New System.Drawing.Size(220, 17)
         Me.Label22.TabIndex = 4
         '
         'CountStatusLabel
         '
-        Me.CountStatusLabel.Location = New System.Drawing.Point(800, 8)
+        Me.CountStatusLabel.Location = New System.Drawing.Point(870, 8)
         Me.CountStatusLabel.Name = "CountStatusLabel"
         Me.CountStatusLabel.Size = New System.Drawing.Size(30, 17)
         Me.CountStatusLabel.TabIndex = 5
@@ -2316,19 +2356,21 @@ Partial Class TimetableForm
         '
         Me.OptionCheckBox3.Location = New System.Drawing.Point(270, 8)
         Me.OptionCheckBox3.Name = "OptionCheckBox3"
-        Me.OptionCheckBox3.Size = New System.Drawing.Size(20, 24)
+        Me.OptionCheckBox3.Size = New System.Drawing.Size(130, 24)
+        Me.OptionCheckBox3.Text = "Öğretmeni göster"
         Me.OptionCheckBox3.TabIndex = 1
         '
         'OptionCheckBox4
         '
-        Me.OptionCheckBox4.Location = New System.Drawing.Point(296, 8)
+        Me.OptionCheckBox4.Location = New System.Drawing.Point(405, 8)
         Me.OptionCheckBox4.Name = "OptionCheckBox4"
-        Me.OptionCheckBox4.Size = New System.Drawing.Size(20, 24)
+        Me.OptionCheckBox4.Size = New System.Drawing.Size(105, 24)
+        Me.OptionCheckBox4.Text = "Dersi göster"
         Me.OptionCheckBox4.TabIndex = 2
         '
         'BranchReportButton
         '
-        Me.BranchReportButton.Location = New System.Drawing.Point(330, 6)
+        Me.BranchReportButton.Location = New System.Drawing.Point(520, 6)
         Me.BranchReportButton.Name = "BranchReportButton"
         Me.BranchReportButton.Size = New System.Drawing.Size(120, 23)
         Me.BranchReportButton.TabIndex = 3
@@ -2589,6 +2631,7 @@ Partial Class TimetableForm
         Me.ProgressButton.Location = New System.Drawing.Point(280, 292)
         Me.ProgressButton.Name = "ProgressButton"
         Me.ProgressButton.Size = New System.Drawing.Size(85, 23)
+        Me.ProgressButton.Text = "Son atama"
         Me.ProgressButton.TabIndex = 10
         '
         'AssignmentTotalLabel
@@ -2615,6 +2658,19 @@ Partial Class TimetableForm
         'AssignmentList
         '
         Me.AssignmentList.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.FifthColumnHeader, Me.SixthColumnHeader, Me.SeventhColumnHeader, Me.EighthColumnHeader, Me.NinthColumnHeader, Me.TenthColumnHeader, Me.EleventhColumnHeader})
+        Me.FifthColumnHeader.Text = "Sıra"
+        Me.SixthColumnHeader.Text = "Öğretmen"
+        Me.SixthColumnHeader.Width = 130
+        Me.SeventhColumnHeader.Text = "Ders"
+        Me.SeventhColumnHeader.Width = 100
+        Me.EighthColumnHeader.Text = "Ders Sayısı"
+        Me.EighthColumnHeader.Width = 90
+        Me.NinthColumnHeader.Text = "Kod"
+        Me.NinthColumnHeader.Width = 100
+        Me.TenthColumnHeader.Text = "Toplam Saat"
+        Me.TenthColumnHeader.Width = 90
+        Me.EleventhColumnHeader.Text = "İkili Öbek"
+        Me.EleventhColumnHeader.Width = 90
         Me.AssignmentList.Location = New System.Drawing.Point(396, 8)
         Me.AssignmentList.Name = "AssignmentList"
         Me.AssignmentList.Size = New System.Drawing.Size(588, 634)
@@ -2800,28 +2856,32 @@ Partial Class TimetableForm
         '
         Me.AutoSaveCheckBox.Location = New System.Drawing.Point(500, 76)
         Me.AutoSaveCheckBox.Name = "AutoSaveCheckBox"
-        Me.AutoSaveCheckBox.Size = New System.Drawing.Size(20, 24)
+        Me.AutoSaveCheckBox.Size = New System.Drawing.Size(180, 24)
+        Me.AutoSaveCheckBox.Text = "Çakışmaları denetle"
         Me.AutoSaveCheckBox.TabIndex = 4
         '
         'AutoSaveCheckBox2
         '
         Me.AutoSaveCheckBox2.Location = New System.Drawing.Point(500, 104)
         Me.AutoSaveCheckBox2.Name = "AutoSaveCheckBox2"
-        Me.AutoSaveCheckBox2.Size = New System.Drawing.Size(20, 24)
+        Me.AutoSaveCheckBox2.Size = New System.Drawing.Size(180, 24)
+        Me.AutoSaveCheckBox2.Text = "Aynı ders günde bir kez"
         Me.AutoSaveCheckBox2.TabIndex = 5
         '
         'CheckBox1
         '
         Me.CheckBox1.Location = New System.Drawing.Point(500, 132)
         Me.CheckBox1.Name = "CheckBox1"
-        Me.CheckBox1.Size = New System.Drawing.Size(20, 24)
+        Me.CheckBox1.Size = New System.Drawing.Size(180, 24)
+        Me.CheckBox1.Text = "Ertesi güne sarkmasın"
         Me.CheckBox1.TabIndex = 6
         '
         'OptionCheckBox5
         '
         Me.OptionCheckBox5.Location = New System.Drawing.Point(500, 160)
         Me.OptionCheckBox5.Name = "OptionCheckBox5"
-        Me.OptionCheckBox5.Size = New System.Drawing.Size(20, 24)
+        Me.OptionCheckBox5.Size = New System.Drawing.Size(180, 24)
+        Me.OptionCheckBox5.Text = "Bitince ses çal"
         Me.OptionCheckBox5.TabIndex = 7
         '
         'InputTextBox1

@@ -126,6 +126,7 @@ Namespace Global.AxMSFlexGridLib
             MultiSelect = False
             SelectionMode = DataGridViewSelectionMode.CellSelect
             DefaultCellStyle.WrapMode = DataGridViewTriState.True
+            RowTemplate.Height = CInt(VB6.TwipsToPixelsY(240))   ' MSFlexGrid's default row height
             ColumnCount = 2
             RowCount = 2
         End Sub
@@ -320,12 +321,22 @@ Namespace Global.AxMSFlexGridLib
             End If
             If Joins(r, c, r + 1, c) Then e.AdvancedBorderStyle.Bottom = DataGridViewAdvancedCellBorderStyle.None
             If Joins(r, c, r, c + 1) Then e.AdvancedBorderStyle.Right = DataGridViewAdvancedCellBorderStyle.None
-            Dim parts As DataGridViewPaintParts = DataGridViewPaintParts.All
-            If (r > 0 AndAlso Joins(r - 1, c, r, c)) OrElse (c > 0 AndAlso Joins(r, c - 1, r, c)) Then
-                parts = parts And Not DataGridViewPaintParts.ContentForeground
-            End If
-            e.Paint(e.ClipBounds, parts)
+            e.Paint(e.ClipBounds, DataGridViewPaintParts.All And Not DataGridViewPaintParts.ContentForeground)
+            If Not ((r > 0 AndAlso Joins(r - 1, c, r, c)) OrElse (c > 0 AndAlso Joins(r, c - 1, r, c))) Then DrawText(e)
             e.Handled = True
+        End Sub
+
+        ''' <summary>Draws the cell's text within the whole cell: DataGridView under Mono leaves out a
+        ''' line taller than the cell less its borders, as in rows of MSFlexGrid's default height.</summary>
+        Private Shared Sub DrawText(ByVal e As DataGridViewCellPaintingEventArgs)
+            Dim align As Integer = CInt(e.CellStyle.Alignment)
+            Dim flags As TextFormatFlags = TextFormatFlags.WordBreak Or TextFormatFlags.NoPrefix
+            If (align And &H222) <> 0 Then flags = flags Or TextFormatFlags.HorizontalCenter
+            If (align And &H444) <> 0 Then flags = flags Or TextFormatFlags.Right
+            If align = 0 OrElse (align And &H70) <> 0 Then flags = flags Or TextFormatFlags.VerticalCenter
+            If (align And &H700) <> 0 Then flags = flags Or TextFormatFlags.Bottom
+            Dim selected As Boolean = (e.State And DataGridViewElementStates.Selected) <> 0
+            TextRenderer.DrawText(e.Graphics, CStr(e.FormattedValue), e.CellStyle.Font, e.CellBounds, If(selected, e.CellStyle.SelectionForeColor, e.CellStyle.ForeColor), flags)
         End Sub
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
