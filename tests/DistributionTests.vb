@@ -375,8 +375,8 @@ Public Class DistributionTests
                                  End Sub
         stopper.Start()
         ' The second run searches for a better program, as the report's "Daha İyi Bir Program Ara"
-        ' leaves it; Durdur ends that run too. A run still searching after 10 s is let end by the
-        ' watchdog's Durdur, so that the test fails instead of hanging.
+        ' leaves it; Durdur ends that run too. A run still searching after 10 s is let end, so that
+        ' the test fails instead of hanging.
         ScheduleData.ShowNotes = True
         Dim searchedOn = False
         Dim guard As New Timer With {.Interval = 10000}
