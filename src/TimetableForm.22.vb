@@ -132,14 +132,15 @@ Partial Friend Class TimetableForm
 
                             'burada 2 sonrakini kontrol ediyoruz.ama sonraki de iki saat coktan kontrol edildi.
                             For sonraki_sube_indis = 0 To ScheduleData.RoomInfo.Count - 3
-                                ' Third search looks for a slot j with block length 2 and a free
-                                ' hour j+2. A takes j, the teacher at j moves to j+2, and j+1 is
-                                ' left as it is. The free hour j+2 must not be i+1. Example: j=10
-                                ' has block length 2 and 12 is free, so A goes to 10 and the
-                                ' teacher from 10 goes to 12.
+                                ' Third search looks for a slot j where a double lesson starts and a
+                                ' free hour j+2. A takes j, the first hour of the double moves to
+                                ' j+2, and j+1 is left as it is, so the double then stands at j+1
+                                ' and j+2. The free hour j+2 must not be i+1. Example: a double
+                                ' stands at 10 and 11 and 12 is free, so A goes to 10 and the
+                                ' double to 11 and 12.
                                 If sonraki_sube_indis + 2 <> iki_sonraki_ogretmen_indis + 1 Then 'EGER 2Sonraki zaten kontrol edilmis o tanecik ise bu islemi yapma
                                     If ScheduleData.LessonDays(subeno).Marks(sonraki_sube_indis) Then
-                                        If ScheduleData.LessonDays(subeno).Keys(sonraki_sube_indis) = 2 Then
+                                        If ScheduleData.LessonDays(subeno).Keys(sonraki_sube_indis) = 2 And ScheduleData.LessonDays(subeno).BlockStarts(sonraki_sube_indis) Then
 
                                             Dim sonraki_ogretmen As Integer = ScheduleData.LessonDays(subeno).Weights(sonraki_sube_indis)
                                             Dim kontrol_ogretmen2 As Integer = ScheduleData.LessonDays(subeno).Steps(sonraki_sube_indis)
@@ -164,6 +165,11 @@ Partial Friend Class TimetableForm
 
                                                             AppState(sonraki_sube_indis + 2, subeno, sonraki_ogretmen, 1, True, ScheduleData.LessonDays(subeno).Aliases(sonraki_sube_indis + 2), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_18erty", kontrol_ogretmen2)
+                                                            ' The shifted double is tagged as one again: it
+                                                            ' starts at j+1 and ends at j+2.
+                                                            ScheduleData.LessonDays(subeno).Keys(sonraki_sube_indis + 2) = 2
+                                                            ScheduleData.LessonDays(subeno).BlockStarts(sonraki_sube_indis + 1) = True
+                                                            ScheduleData.LessonDays(subeno).BlockStarts(sonraki_sube_indis + 2) = False
                                                             ' Slot j+1 keeps its lesson and is flagged
                                                             ' Visible (shifted). The fourth search does not move a
                                                             ' lesson out of a flagged slot.
@@ -184,16 +190,16 @@ Partial Friend Class TimetableForm
 
                             'burada 2 arkadan bakiyoruz.ikinci dah 1 kontrolu yapildi zaten bu nedenle bir onu almiyoruz.
                             For sonraki_sube_indis = 0 To ScheduleData.RoomInfo.Count - 3
-                                ' Fourth search, mirrored: the block-length-2 lesson at j+2 moves
-                                ' back to the free hour j, and A takes j+2. The free hour j must
-                                ' not be i+1.
+                                ' Fourth search, mirrored: the second hour of a double at j+1 and
+                                ' j+2 moves back to the free hour j, so the double then stands at j
+                                ' and j+1, and A takes j+2. The free hour j must not be i+1.
                                 If sonraki_sube_indis <> iki_sonraki_ogretmen_indis + 1 Then
                                     If ScheduleData.LessonDays(subeno).Marks(sonraki_sube_indis + 2) Then
                                         ' A slot flagged Visible is never used as the source
                                         ' here. ResetSlot clears the flag when the slot is
                                         ' emptied.
                                         If Not ScheduleData.LessonDays(subeno).Visible(sonraki_sube_indis + 2) Then
-                                            If ScheduleData.LessonDays(subeno).Keys(sonraki_sube_indis + 2) = 2 Then
+                                            If ScheduleData.LessonDays(subeno).Keys(sonraki_sube_indis + 2) = 2 And Not ScheduleData.LessonDays(subeno).BlockStarts(sonraki_sube_indis + 2) Then
 
                                                 Dim sonraki_ogretmen As Integer = ScheduleData.LessonDays(subeno).Weights(sonraki_sube_indis + 2)
                                                 Dim kontrol_ogretmen2 As Integer = ScheduleData.LessonDays(subeno).Steps(sonraki_sube_indis + 2)
@@ -218,6 +224,11 @@ Partial Friend Class TimetableForm
                                                                          "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_23jkd", kontrol_ogretmen)
                                                                 AppState(sonraki_sube_indis, subeno, sonraki_ogretmen, 1, True, ScheduleData.LessonDays(subeno).Aliases(sonraki_sube_indis), _
                                                                          "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_24whk", kontrol_ogretmen2)
+                                                                ' The shifted double is tagged as one again: it
+                                                                ' starts at j and ends at j+1.
+                                                                ScheduleData.LessonDays(subeno).Keys(sonraki_sube_indis) = 2
+                                                                ScheduleData.LessonDays(subeno).BlockStarts(sonraki_sube_indis) = True
+                                                                ScheduleData.LessonDays(subeno).BlockStarts(sonraki_sube_indis + 1) = False
                                                                 ' Here the hour that received the moved lesson is
                                                                 ' flagged, while the third search flags the hour
                                                                 ' left behind.

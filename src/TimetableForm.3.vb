@@ -80,7 +80,7 @@ Partial Friend Class TimetableForm
 
     Public Sub AppState(ByVal slot As Integer, ByVal dayIndex As Integer, ByVal styleIndex As Integer, ByVal length As Integer, ByVal isFixed As Boolean, ByVal caption As String, ByVal assignment As String, ByVal groupNo As Integer)
         ScheduleData.LessonDays(dayIndex).Marks(slot) = True
-        ScheduleData.LessonDays(dayIndex).Offsets(slot) = -1
+        ScheduleData.LessonDays(dayIndex).Offsets(slot) = groupNo
         ScheduleData.LessonDays(dayIndex).BlockStarts(slot) = isFixed
         ScheduleData.LessonDays(dayIndex).Keys(slot) = length
         ScheduleData.LessonDays(dayIndex).Hours(slot) = ScheduleData.CellStyles(styleIndex).Hours

@@ -4,9 +4,9 @@ Imports ALNENOR
 Public Class DistributionTests
 
     ''' <summary>Opens a blank copy and fills it through the add buttons: teachers, branches of the
-    ''' first grade, courses of one block of their weekly hours, assignments (teacher, course,
-    ''' branches; hours = the course's hours in each branch).</summary>
-    Private Shared Function OpenSchool(teachers As String(), branches As String(), courses As (Name As String, Hours As Integer)(), assignments As (Teacher As Integer, Course As Integer, Branches As Integer())()) As TimetableForm
+    ''' first grade, courses split into the blocks given, assignments (teacher, course, branches;
+    ''' hours = the course's hours in each branch).</summary>
+    Private Shared Function OpenSchool(teachers As String(), branches As String(), courses As (Name As String, Blocks As Integer())(), assignments As (Teacher As Integer, Course As Integer, Branches As Integer())()) As TimetableForm
         Dim main = DataFiles.OpenBlankCopy()
         For Each name In teachers
             main.FullNameBox.Text = name
@@ -26,8 +26,11 @@ Public Class DistributionTests
             main.CourseName.Text = course.Name
             main.CourseBox.Text = course.Name.Substring(0, 3).ToUpperInvariant()
             main.ClassWeeklyHoursCombo.SelectedItem = "0"
-            main.ClassWeeklyHoursCombo.SelectedItem = CStr(course.Hours)
-            main.ClassPeriodCombos(0).SelectedItem = CStr(course.Hours)
+            main.ClassWeeklyHoursCombo.SelectedItem = CStr(course.Blocks.Sum())
+            For index = 0 To course.Blocks.Length - 1
+                Dim block = CStr(course.Blocks(index))
+                main.ClassPeriodCombos(index).SelectedIndex = main.ClassPeriodCombos(index).Items.Cast(Of String).ToList().FindIndex(Function(item) item.Trim() = block)
+            Next
             Click(main, main.SaveCourseButton)
         Next
         For Each assignment In assignments
@@ -37,7 +40,7 @@ Public Class DistributionTests
             For index = 0 To main.SlotList.Items.Count - 1
                 main.SlotList.Items(index).Checked = assignment.Branches.Contains(index)
             Next
-            main.ComboBox2.SelectedIndex = courses(assignment.Course).Hours * assignment.Branches.Length
+            main.ComboBox2.SelectedIndex = courses(assignment.Course).Blocks.Sum() * assignment.Branches.Length
             Click(main, main.agc)
         Next
         UiThread.Messages.Clear()
@@ -47,7 +50,7 @@ Public Class DistributionTests
     ''' <summary>Two branches of the 5th grade, three teachers, four courses: 7 lessons a week in each branch.</summary>
     Private Shared Function OpenSmallSchool() As TimetableForm
         Return OpenSchool({"Ayşe Yılmaz", "Mehmet Demir", "Zeynep Kaya"}, {"5 A", "5 B"},
-                          {("Matematik", 2), ("Türkçe", 2), ("Fen Bilimleri", 1), ("İngilizce", 2)},
+                          {("Matematik", {2}), ("Türkçe", {2}), ("Fen Bilimleri", {1}), ("İngilizce", {2})},
                           {(0, 0, {0, 1}), (1, 1, {0, 1}), (2, 2, {0, 1}), (2, 3, {0, 1})})
     End Function
 
@@ -108,20 +111,23 @@ Public Class DistributionTests
     End Sub
 
     ''' <summary>Presses Start on the distribution page, answering Yes to its questions, and waits
-    ''' (bounded) for the run to end.</summary>
+    ''' (bounded) for the run to end. Timers start and stop on the UI thread only: Mono's timer
+    ''' list is not safe to change from another thread.</summary>
     Private Shared Sub Distribute(main As TimetableForm, Optional stopAfter As Integer = 20000)
-        WatchReports()
-        Dim watchdog As New Timer With {.Interval = stopAfter}
-        AddHandler watchdog.Tick, Sub()
-                                      watchdog.Stop()
-                                      Click(main, main.ActionButton)
-                                  End Sub
-        watchdog.Start()
-        Try
-            UiThread.Run(Sub() Click(main, main.StartButton), DialogResult.Yes, DialogResult.Yes, DialogResult.Yes)
-        Finally
-            watchdog.Stop()
-        End Try
+        UiThread.Run(Sub()
+                         WatchReports()
+                         Dim watchdog As New Timer With {.Interval = stopAfter}
+                         AddHandler watchdog.Tick, Sub()
+                                                       watchdog.Stop()
+                                                       Click(main, main.ActionButton)
+                                                   End Sub
+                         watchdog.Start()
+                         Try
+                             Click(main, main.StartButton)
+                         Finally
+                             watchdog.Stop()
+                         End Try
+                     End Sub, DialogResult.Yes, DialogResult.Yes, DialogResult.Yes)
     End Sub
 
     ''' <summary>Cells of branch b holding a lesson: (slot, assignment).</summary>
@@ -250,6 +256,30 @@ Public Class DistributionTests
                      End Sub)
     End Sub
 
+    ''' <summary>A school as full as a real one: six branches with 33 of their 35 hours taught, in
+    ''' single and double lessons, by eight teachers of 24 hours (the second 30). Runs on it used to
+    ''' leave a teacher busy at an hour that holds another teacher's lesson, or stop with an
+    ''' IndexOutOfRangeException.</summary>
+    <Fact>
+    Public Sub RunsInAFullSchoolEndWithEveryLessonInPlace()
+        Dim main As TimetableForm = Nothing
+        Dim abc = {0, 1, 2}, def = {3, 4, 5}, all = {0, 1, 2, 3, 4, 5}
+        UiThread.Run(Sub() main = OpenSchool({"Ayşe Yılmaz", "Mehmet Demir", "Zeynep Kaya", "Ali Çelik", "Fatma Şahin", "Emre Aydın", "Elif Öztürk", "Can Arslan"},
+                                             {"5 A", "5 B", "5 C", "5 D", "5 E", "5 F"},
+                                             {("Matematik", {2, 2, 1}), ("Türkçe", {2, 2, 2}), ("Fen Bilimleri", {2, 2}), ("Sosyal Bilgiler", {2, 1}),
+                                              ("İngilizce", {2, 1}), ("Din Kültürü", {2}), ("Görsel Sanatlar", {1, 1}), ("Müzik", {1, 1}),
+                                              ("Beden Eğitimi", {2}), ("Bilişim", {2}), ("Teknoloji", {2})},
+                                             {(0, 0, abc), (0, 3, abc), (1, 0, def), (1, 3, def), (1, 9, def), (2, 1, abc), (2, 5, abc), (3, 1, def),
+                                              (3, 5, def), (4, 2, all), (5, 4, all), (5, 9, abc), (6, 6, all), (6, 7, all), (7, 8, all), (7, 10, all)}))
+        For attempt = 1 To 10
+            Distribute(main)
+            UiThread.Run(Sub()
+                             Assert.Equal({"Dağıtım tamamlandı."}, Reports)
+                             AssertTimetableHolds()
+                         End Sub)
+        Next
+    End Sub
+
     <Fact>
     Public Sub KeepsFixedLessonsWhereTheyAre()
         Dim main As TimetableForm = Nothing
@@ -271,7 +301,7 @@ Public Class DistributionTests
     Public Sub StartRefusesATeacherWithMoreLessonsThanOpenHours()
         UiThread.Run(Sub()
                          Dim main = OpenSchool({"Ayşe Yılmaz", "Mehmet Demir"}, {"5 A", "5 B"},
-                                               {("Matematik", 2), ("Türkçe", 2), ("Fen Bilimleri", 2), ("Müzik", 1)},
+                                               {("Matematik", {2}), ("Türkçe", {2}), ("Fen Bilimleri", {2}), ("Müzik", {1})},
                                                {(0, 0, {0, 1}), (0, 2, {0, 1}), (1, 1, {0, 1}), (1, 3, {0, 1})})
                          main.MainTabs.SelectedTab = PageOf(main.apu)
                          main.TeacherComboBox.SelectedIndex = 0
@@ -308,7 +338,7 @@ Public Class DistributionTests
     ''' through, but no attempt can place it, so the run goes on until it is stopped.</summary>
     Private Shared Function OpenStuckSchool() As TimetableForm
         Dim main = OpenSchool({"Ayşe Yılmaz", "Mehmet Demir"}, {"5 A"},
-                              {("Matematik", 2), ("Türkçe", 2), ("Fen Bilimleri", 2), ("Müzik", 2)},
+                              {("Matematik", {2}), ("Türkçe", {2}), ("Fen Bilimleri", {2}), ("Müzik", {2})},
                               {(0, 0, {0}), (0, 2, {0}), (1, 1, {0}), (1, 3, {0})})
         main.MainTabs.SelectedTab = PageOf(main.apu)
         For teacher = 0 To 1
@@ -341,10 +371,10 @@ Public Class DistributionTests
                                   End If
                                   seen.Add((main.ElapsedTimeLabel.Text, main.AttemptsLabel.Text, Enumerable.Range(1, 35).Count(Function(row) main.ScheduleGrid.TextMatrix(row, 2) <> "")))
                               End Sub
-        look.Start()
+        UiThread.Run(Sub() look.Start())
         Distribute(main, 2500)
-        look.Stop()
         UiThread.Run(Sub()
+                         look.Stop()
                          Assert.True(seen.Max(Function(x) x.Drawn) > 0, String.Join(";", seen))
                          Assert.True(seen.Last().Clock <> "00:00:00", String.Join(";", seen))
                          Assert.Matches("^\d+\.  deneme$", seen.Last().Attempts)
@@ -373,7 +403,6 @@ Public Class DistributionTests
                                      stopper.Stop()
                                      Click(main, main.ActionButton)
                                  End Sub
-        stopper.Start()
         ' The second run searches for a better program, as the report's "Daha İyi Bir Program Ara"
         ' leaves it; Durdur ends that run too. A run still searching after 10 s is let end, so that
         ' the test fails instead of hanging.
@@ -385,10 +414,13 @@ Public Class DistributionTests
                                    searchedOn = ScheduleData.ShowNotes
                                    ScheduleData.ShowNotes = False
                                End Sub
-        guard.Start()
-        Distribute(main)
-        guard.Stop()
         UiThread.Run(Sub()
+                         stopper.Start()
+                         guard.Start()
+                     End Sub)
+        Distribute(main)
+        UiThread.Run(Sub()
+                         guard.Stop()
                          Assert.False(searchedOn)
                          Assert.Contains("Başarılı en son dağıtım geri yüklendi.", Reports)
                          Assert.Equal(stored, Lessons(0).Concat(Lessons(1)).ToArray())
