@@ -22,16 +22,7 @@ Public Class DistributionTests
             Click(main, main.AddBranchButton)
         Next
         For Each course In courses
-            main.CourseCode.Text = course.Name.Substring(0, 3)
-            main.CourseName.Text = course.Name
-            main.CourseBox.Text = course.Name.Substring(0, 3).ToUpperInvariant()
-            main.ClassWeeklyHoursCombo.SelectedItem = "0"
-            main.ClassWeeklyHoursCombo.SelectedItem = CStr(course.Blocks.Sum())
-            For index = 0 To course.Blocks.Length - 1
-                Dim block = CStr(course.Blocks(index))
-                main.ClassPeriodCombos(index).SelectedIndex = main.ClassPeriodCombos(index).Items.Cast(Of String).ToList().FindIndex(Function(item) item.Trim() = block)
-            Next
-            Click(main, main.SaveCourseButton)
+            EditingTests.AddCourse(main, course.Name, course.Name.Substring(0, 3).ToUpperInvariant(), course.Blocks)
         Next
         For Each assignment In assignments
             main.MainTabs.SelectedTab = PageOf(main.agc)

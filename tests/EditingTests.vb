@@ -37,7 +37,7 @@ Public Class EditingTests
     End Sub
 
     ''' <summary>Adds a course with weekly hours for 5th grades only, split into the blocks given.</summary>
-    Private Shared Sub AddCourse(main As TimetableForm, name As String, shortName As String, ParamArray blocks() As Integer)
+    Friend Shared Sub AddCourse(main As TimetableForm, name As String, shortName As String, ParamArray blocks() As Integer)
         main.MainTabs.SelectedTab = main.FifthTab
         main.CourseCode.Text = shortName
         main.CourseName.Text = name
