@@ -132,6 +132,11 @@ Partial Friend Class TimetableForm
             ItemList.Items.Add("Ortalama İkili Öbek Sayısı: " & CStr(Math.Round(groupSum / ScheduleData.Plan.StartPeriod, 2)))
 
             FileClose(1)
+            ' The filter shows every teacher again, as after opening a file. Its handler stays out of it: it
+            ' draws the teacher columns, whose colours fail on a fixed lesson's hours after a reopen.
+            RemoveHandler FilterCombo.SelectedIndexChanged, AddressOf RebuildScheduleGrid
+            FilterCombo.SelectedIndex = 0
+            AddHandler FilterCombo.SelectedIndexChanged, AddressOf RebuildScheduleGrid
         End If
 
         ' This runs even when no file is loaded, and then it shows the count read earlier.

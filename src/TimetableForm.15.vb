@@ -486,6 +486,7 @@ Partial Friend Class TimetableForm
 
     Private Sub OnBranchCountChanged()
         Call LoadRecords("şube_sayısı_değişti")
+        BranchFilterComboBox.SelectedIndex = 0
         Call ShowUnderfilledWarnings("şube_sayısı_değişti")
         Call RefreshTotals()
     End Sub

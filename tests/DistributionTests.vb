@@ -127,6 +127,12 @@ Public Class DistributionTests
         Return Enumerable.Range(0, 50).Where(Function(s) branch.Marks(s)).Select(Function(s) (s, CInt(branch.Weights(s)))).ToArray()
     End Function
 
+    ''' <summary>The grid cells below the header row and right of the day and hour columns that show a text.</summary>
+    Private Shared Function FilledCells(main As TimetableForm) As (Row As Integer, Col As Integer)()
+        Dim grid = main.ScheduleGrid
+        Return (From row In Enumerable.Range(1, grid.Rows - 1) From col In Enumerable.Range(2, grid.Cols - 2) Where grid.TextMatrix(row, col) <> "" Select (row, col)).OrderBy(Function(cell) cell).ToArray()
+    End Function
+
     ''' <summary>A finished timetable: no teacher in two branches in one hour, the teachers' own
     ''' tables agree with the branches', each assignment has all its hours in each of its branches.</summary>
     Private Shared Sub AssertTimetableHolds()
@@ -177,6 +183,13 @@ Public Class DistributionTests
                          Assert.Equal({(11, 0), (12, 0)}, Lessons(1))
                          Assert.Empty(Lessons(0))
                          Assert.True(ScheduleData.RoomGrids(0).Marks(11) And ScheduleData.RoomGrids(0).Selected(12))
+                         ' A teacher added then leaves the lesson where the branch view shows it.
+                         main.FullNameBox.Text = "Can Arslan"
+                         main.ClassNameBox.Text = "CAN"
+                         main.AreaCombo.Text = "Matematik"
+                         main.MaxCourseCombo.SelectedItem = "30"
+                         Click(main, main.SaveTeacherButton)
+                         Assert.Equal("MAT-AYŞ", main.ScheduleGrid.TextMatrix(9, 3))
                      End Sub)
     End Sub
 
@@ -240,6 +253,14 @@ Public Class DistributionTests
                          AssertTimetableHolds()
                          Dim placed = Lessons(0).Concat(Lessons(1)).ToArray()
                          Assert.Equal(14, placed.Length)
+                         ' The Program page shows each lesson in its hour's row (day * MaxLoad + hour + 1), in
+                         ' its branch's column, then in its teacher's column, with no filter picked by hand.
+                         Dim rowOf = Function(slot As Integer) (slot \ 10) * ScheduleData.Plan.MaxLoad + slot Mod 10 + 1
+                         Assert.Equal(Enumerable.Range(0, 2).SelectMany(Function(b) Lessons(b).Select(Function(x) (rowOf(x.Slot), b + 2))).OrderBy(Function(cell) cell), FilledCells(main))
+                         main.MainTabs.SelectedTab = PageOf(main.ScheduleGrid)
+                         main.ByTeacherRadio.PerformClick()
+                         Assert.Equal(placed.Select(Function(x) (rowOf(x.Slot), ScheduleData.CellStyles(x.Assignment).Hours + 2)).OrderBy(Function(cell) cell), FilledCells(main))
+                         main.BranchColumnRadio.PerformClick()
                          main.LoadDataFile(ScheduleData.FilePath, False, True)
                          Assert.True(ScheduleData.IsPrinting)
                          Assert.Equal(placed, Lessons(0).Concat(Lessons(1)).ToArray())
