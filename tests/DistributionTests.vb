@@ -184,11 +184,7 @@ Public Class DistributionTests
                          Assert.Empty(Lessons(0))
                          Assert.True(ScheduleData.RoomGrids(0).Marks(11) And ScheduleData.RoomGrids(0).Selected(12))
                          ' A teacher added then leaves the lesson where the branch view shows it.
-                         main.FullNameBox.Text = "Can Arslan"
-                         main.ClassNameBox.Text = "CAN"
-                         main.AreaCombo.Text = "Matematik"
-                         main.MaxCourseCombo.SelectedItem = "30"
-                         Click(main, main.SaveTeacherButton)
+                         EditingTests.AddTeachers(main, "Can Arslan")
                          Assert.Equal("MAT-AYŞ", main.ScheduleGrid.TextMatrix(9, 3))
                      End Sub)
     End Sub

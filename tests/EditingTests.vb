@@ -16,7 +16,7 @@ Public Class EditingTests
         Return main
     End Function
 
-    Private Shared Function AddTeachers(main As TimetableForm, ParamArray names() As String) As TimetableForm
+    Friend Shared Function AddTeachers(main As TimetableForm, ParamArray names() As String) As TimetableForm
         main.MainTabs.SelectedTab = main.FourthTab
         For Each name In names
             main.FullNameBox.Text = name
