@@ -266,7 +266,7 @@ Module ScheduleData
                                         ' LessonDays entry, and that entry's Counts at the same
                                         ' cell index picks the DayGroups colour. Both arrays must
                                         ' therefore share one cell index space.
-                                        TimetableForm.Instance.ScheduleGrid.CellBackColor = DayGroups(LessonDays(RoomGrids(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
+                                        If Not RoomGrids(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) = -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = DayGroups(LessonDays(RoomGrids(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
                                     End If
                                 End If
                             Next
@@ -309,7 +309,7 @@ Module ScheduleData
                                     TimetableForm.Instance.ScheduleGrid.Row = block * Plan.MaxLoad + slot + 1
                                     ' The style index comes from the referenced LessonDays entry's
                                     ' Weights at this same cell.
-                                    If RoomGrids(column).Marks(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) Then TimetableForm.Instance.ScheduleGrid.CellBackColor = CellStyles(LessonDays(RoomGrids(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Weights(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
+                                    If Not RoomGrids(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) = -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = CellStyles(LessonDays(RoomGrids(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Weights(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
                                 End If
                             Next
                         Next

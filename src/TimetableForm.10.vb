@@ -133,7 +133,7 @@ Partial Friend Class TimetableForm
 
             FileClose(1)
             ' The filter shows every teacher again, as after opening a file. Its handler stays out of it: it
-            ' draws the teacher columns, whose colours fail on a fixed lesson's hours after a reopen.
+            ' draws the teacher columns, in the branch view too.
             RemoveHandler FilterCombo.SelectedIndexChanged, AddressOf RebuildScheduleGrid
             FilterCombo.SelectedIndex = 0
             AddHandler FilterCombo.SelectedIndexChanged, AddressOf RebuildScheduleGrid

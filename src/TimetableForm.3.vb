@@ -136,7 +136,7 @@ Partial Friend Class TimetableForm
             For slotIdx As Short = 0 To ScheduleData.RoomInfo.Count - 1
                 If ScheduleData.LessonDays(dayIdx).Locks(slotIdx) = False Then
                     ScheduleData.LessonDays(dayIdx).Steps(slotIdx) = -1
-                    ResetSlot(slotIdx, dayIdx, 0, " + sıfırla_asdf", False)
+                    ResetSlot(slotIdx, dayIdx, -1, " + sıfırla_asdf", False)
                     ScheduleData.LessonDays(dayIdx).Keys(slotIdx) = 0
                     ScheduleData.LessonDays(dayIdx).Marks(slotIdx) = False
                     ScheduleData.LessonDays(dayIdx).Hours(slotIdx) = -1

@@ -91,7 +91,7 @@ Partial Friend Class TimetableForm
                                 If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                     Instance.ScheduleGrid.Col = teacherIndex + 2
                                     Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1
-                                    Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
+                                    If Not ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
                                 End If
                             End If
                         Next
@@ -128,7 +128,7 @@ Partial Friend Class TimetableForm
                                 Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1, teacherIndex + 2, cellText)
                                 Instance.ScheduleGrid.Col = teacherIndex + 2
                                 Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1
-                                If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Weights(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
+                                If Not ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Weights(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
                             End If
                         Next
                     Next
@@ -147,7 +147,7 @@ Partial Friend Class TimetableForm
                                     If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                         Instance.ScheduleGrid.Col = teacherIndex + 2
                                         Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1
-                                        Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
+                                        If Not ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
                                     End If
                                 End If
                             Next
@@ -188,7 +188,7 @@ Partial Friend Class TimetableForm
                                     Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1, teacherIndex + 2, cellText)
                                     Instance.ScheduleGrid.Col = teacherIndex + 2
                                     Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1
-                                    If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Weights(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
+                                    If Not ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Weights(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
                                 End If
                             Next
                         Next

@@ -73,8 +73,8 @@ Partial Friend Class TimetableForm
                                 slot = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + (10 - ScheduleData.Plan.MaxLoad) * gun
                                 cellText = ""
                                 cellText = ScheduleData.RoomGrids(room).Texts(slot)
-                                ' An occupied slot must carry a valid ClassIndex, since it indexes
-                                ' LessonDays for the colour.
+                                ' The ClassIndex indexes LessonDays for the colour. A fixed hour
+                                ' has -1 there after a reopen or a run, and is left uncoloured.
                                 If ScheduleData.RoomGrids(room).Marks(slot) Then
                                     Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1, room + 2, cellText)
                                     If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
@@ -82,7 +82,7 @@ Partial Friend Class TimetableForm
                                         ' Row have to be set first.
                                         Instance.ScheduleGrid.Col = room + 2
                                         Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1
-                                        Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Counts(slot)).Tint
+                                        If Not ScheduleData.RoomGrids(room).Counts(slot) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Counts(slot)).Tint
                                     End If
                                 End If
                             Next saat
@@ -126,7 +126,7 @@ Partial Friend Class TimetableForm
                                     Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1, room + 2, cellText)
                                     Instance.ScheduleGrid.Col = room + 2
                                     Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1
-                                    If ScheduleData.RoomGrids(room).Marks(slot) Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Weights(slot)).Tint
+                                    If Not ScheduleData.RoomGrids(room).Counts(slot) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Weights(slot)).Tint
                                 End If
                             Next saat
                         Next gun
@@ -147,7 +147,7 @@ Partial Friend Class TimetableForm
                                         If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                             Instance.ScheduleGrid.Col = room + 2
                                             Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1
-                                            Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Counts(slot)).Tint
+                                            If Not ScheduleData.RoomGrids(room).Counts(slot) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Counts(slot)).Tint
                                         End If
                                     End If
                                 Next saat
@@ -190,7 +190,7 @@ Partial Friend Class TimetableForm
                                         Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1, room + 2, cellText)
                                         Instance.ScheduleGrid.Col = room + 2
                                         Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1
-                                        If ScheduleData.RoomGrids(room).Marks(slot) Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Weights(slot)).Tint
+                                        If Not ScheduleData.RoomGrids(room).Counts(slot) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Weights(slot)).Tint
                                     End If
                                 Next saat
                             Next gun

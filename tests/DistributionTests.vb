@@ -295,13 +295,25 @@ Public Class DistributionTests
                          main = OpenSmallSchool()
                          ShowBranches(main)
                          FixLesson(main, 15, 2, 1)     ' Türkçe, 5 A, Wednesday 1st-2nd hours
+                         FixLesson(main, 1, 2, 0)      ' Matematik, 5 A, Monday 1st-2nd hours
                      End Sub)
         Distribute(main)
         UiThread.Run(Sub()
                          Assert.Equal({"Dağıtım tamamlandı."}, Reports)
                          Assert.Contains((20, 1), Lessons(0))
                          Assert.Contains((21, 1), Lessons(0))
+                         Assert.Contains((0, 0), Lessons(0))
+                         Assert.Contains((1, 0), Lessons(0))
                          AssertTimetableHolds()
+                         ' The teacher view shows them in their teachers' columns, after the run and after a reopen.
+                         For Each reopen In {False, True}
+                             If reopen Then main.LoadDataFile(ScheduleData.FilePath, False, True)
+                             main.MainTabs.SelectedTab = PageOf(main.ScheduleGrid)
+                             main.ByTeacherRadio.PerformClick()
+                             Assert.Equal({"5A-MAT", "5A-MAT", "5A-TÜR", "5A-TÜR"}, {main.ScheduleGrid.TextMatrix(1, 2), main.ScheduleGrid.TextMatrix(2, 2), main.ScheduleGrid.TextMatrix(15, 3), main.ScheduleGrid.TextMatrix(16, 3)})
+                         Next
+                         main.FilterCombo.SelectedIndex = 1    ' Ayşe Yılmaz alone
+                         Assert.Equal("5A-MAT", main.ScheduleGrid.TextMatrix(1, 2))
                      End Sub)
     End Sub
 
