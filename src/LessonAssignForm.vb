@@ -341,6 +341,7 @@ Friend Class LessonAssignForm
 					ScheduleData.CodeList.Names(150 + dv_saat) = ScheduleData.RoomGrids(ogmk).Teacher
 					ScheduleData.CodeList.Names(200 + dv_saat) = ScheduleData.DayGroups(dvk).Subject
 					ScheduleData.CodeList.Names(250 + dv_saat) = ScheduleData.DayGroups(dvk).Teacher
+					ScheduleData.CodeList.Names(400 + dv_saat) = CStr(sbek)
 					FilePut(1, ScheduleData.CodeList, kayit)
 					Exit Do
 				End If

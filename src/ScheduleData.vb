@@ -134,7 +134,7 @@ Module ScheduleData
                                             ' selected cell.
                                             TimetableForm.Instance.ScheduleGrid.Col = column + 2
                                             TimetableForm.Instance.ScheduleGrid.Row = block * Plan.MaxLoad + slot + 1
-                                            TimetableForm.Instance.ScheduleGrid.CellBackColor = DayGroups(LessonDays(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
+                                            If Not LessonDays(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) = -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = DayGroups(LessonDays(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
                                         End If
                                     End If
                                 Next
@@ -154,7 +154,7 @@ Module ScheduleData
                                         If TimetableForm.Instance.IncludeTeachersCheckBox.Checked Or TimetableForm.Instance.BranchesCheckBox.Checked Then
                                             TimetableForm.Instance.ScheduleGrid.Col = column + 2
                                             TimetableForm.Instance.ScheduleGrid.Row = block * Plan.MaxLoad + slot + 1
-                                            TimetableForm.Instance.ScheduleGrid.CellBackColor = RoomGrids(LessonDays(column).Hours(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
+                                            If Not LessonDays(column).Hours(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) = -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = RoomGrids(LessonDays(column).Hours(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
                                         End If
                                     End If
                                 Next
@@ -279,16 +279,16 @@ Module ScheduleData
                             For slot = 0 To Plan.MaxLoad - 1
                                 text = ""
                                 text &= RoomGrids(column).Codes(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
-                                ' A Counts value of -1 leaves the cell unwritten. This must be
-                                ' checked before the value is used as a LessonDays index.
-                                If RoomGrids(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) <> -1 Then
+                                ' A Counts value of -1 (a fixed hour after a reopen or a run) leaves
+                                ' the cell uncoloured. It is checked before it indexes LessonDays.
+                                If RoomGrids(column).Marks(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) Then
                                     TimetableForm.Instance.ScheduleGrid.set_TextMatrix(block * Plan.MaxLoad + slot + 1, column + 2, text)
                                     If TimetableForm.Instance.IncludeTeachersCheckBox.Checked Or TimetableForm.Instance.BranchesCheckBox.Checked Then
                                         TimetableForm.Instance.ScheduleGrid.Col = column + 2
                                         TimetableForm.Instance.ScheduleGrid.Row = block * Plan.MaxLoad + slot + 1
                                         ' The colour is the referenced branch's own Tint, not a
                                         ' palette entry.
-                                        TimetableForm.Instance.ScheduleGrid.CellBackColor = LessonDays(RoomGrids(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
+                                        If Not RoomGrids(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) = -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = LessonDays(RoomGrids(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
                                     End If
                                 End If
                             Next

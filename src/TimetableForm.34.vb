@@ -104,12 +104,12 @@ Partial Friend Class TimetableForm
                         For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
                             cellText = ""
                             cellText &= ScheduleData.RoomGrids(teacherIndex).Codes(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
-                            If ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) <> -1 Then
+                            If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then
                                 Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1, teacherIndex + 2, cellText)
                                 If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                     Instance.ScheduleGrid.Col = teacherIndex + 2
                                     Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1
-                                    Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
+                                    If Not ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
                                 End If
                             End If
                         Next
@@ -162,12 +162,12 @@ Partial Friend Class TimetableForm
                             For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
                                 cellText = ""
                                 cellText &= ScheduleData.RoomGrids(teacherIndex).Codes(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
-                                If ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) <> -1 Then
+                                If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then
                                     Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1, teacherIndex + 2, cellText)
                                     If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                         Instance.ScheduleGrid.Col = teacherIndex + 2
                                         Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1
-                                        Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
+                                        If Not ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
                                     End If
                                 End If
                             Next

@@ -90,7 +90,7 @@ Partial Friend Class TimetableForm
                     Next room
                 End If
                 ' BranchesCheckBox alone shows the teacher, coloured with the class's own colour.
-                ' Here a ClassIndex of -1 marks a free slot instead of Occupied.
+                ' A fixed hour has a ClassIndex of -1 after a reopen or a run, and is left uncoloured.
                 If Not Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
                     For room As Integer = 0 To ScheduleData.Plan.StartPeriod - 1
                         For gun As Byte = 0 To 4
@@ -99,12 +99,12 @@ Partial Friend Class TimetableForm
                                 slot = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + (10 - ScheduleData.Plan.MaxLoad) * gun
                                 cellText = ""
                                 cellText &= ScheduleData.RoomGrids(room).Codes(slot)
-                                If Not ScheduleData.RoomGrids(room).Counts(slot) = -1 Then
+                                If ScheduleData.RoomGrids(room).Marks(slot) Then
                                     Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1, room + 2, cellText)
                                     If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                         Instance.ScheduleGrid.Col = room + 2
                                         Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1
-                                        Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Tint
+                                        If Not ScheduleData.RoomGrids(room).Counts(slot) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Tint
                                     End If
                                 End If
                             Next saat
@@ -163,12 +163,12 @@ Partial Friend Class TimetableForm
                                     slot = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + (10 - ScheduleData.Plan.MaxLoad) * gun
                                     cellText = ""
                                     cellText &= ScheduleData.RoomGrids(room).Codes(slot)
-                                    If Not ScheduleData.RoomGrids(room).Counts(slot) = -1 Then
+                                    If ScheduleData.RoomGrids(room).Marks(slot) Then
                                         Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1, room + 2, cellText)
                                         If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                             Instance.ScheduleGrid.Col = room + 2
                                             Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1
-                                            Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Tint
+                                            If Not ScheduleData.RoomGrids(room).Counts(slot) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Tint
                                         End If
                                     End If
                                 Next saat

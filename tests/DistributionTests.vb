@@ -288,6 +288,22 @@ Public Class DistributionTests
         Next
     End Sub
 
+    ''' <summary>The Program page with one box checked, in the branch view and in the teacher view, shows the fixed
+    ''' Matematik of 5 A on both Monday hours, in 5 A's column and in Ayşe's.</summary>
+    Private Shared Sub ShowsFixedMatematikWithEachBoxAlone(main As TimetableForm)
+        main.MainTabs.SelectedTab = PageOf(main.ScheduleGrid)
+        For Each view In {(main.BranchColumnRadio, "AYŞ"), (main.ByTeacherRadio, "5A")}
+            view.Item1.PerformClick()
+            main.IncludeTeachersCheckBox.Checked = False      ' Öğretmenler (Şubeler) alone
+            Assert.Equal({view.Item2, view.Item2}, {main.ScheduleGrid.TextMatrix(1, 2), main.ScheduleGrid.TextMatrix(2, 2)})
+            main.IncludeTeachersCheckBox.Checked = True
+            main.BranchesCheckBox.Checked = False             ' Dersler alone
+            Assert.Equal({"MAT", "MAT"}, {main.ScheduleGrid.TextMatrix(1, 2), main.ScheduleGrid.TextMatrix(2, 2)})
+            main.BranchesCheckBox.Checked = True
+        Next
+        main.BranchColumnRadio.PerformClick()
+    End Sub
+
     <Fact>
     Public Sub KeepsFixedLessonsWhereTheyAre()
         Dim main As TimetableForm = Nothing
@@ -296,6 +312,8 @@ Public Class DistributionTests
                          ShowBranches(main)
                          FixLesson(main, 15, 2, 1)     ' Türkçe, 5 A, Wednesday 1st-2nd hours
                          FixLesson(main, 1, 2, 0)      ' Matematik, 5 A, Monday 1st-2nd hours
+                         main.LoadDataFile(ScheduleData.FilePath, False, True)
+                         ShowsFixedMatematikWithEachBoxAlone(main)
                      End Sub)
         Distribute(main)
         UiThread.Run(Sub()
@@ -308,6 +326,7 @@ Public Class DistributionTests
                          ' The teacher view shows them in their teachers' columns, after the run and after a reopen.
                          For Each reopen In {False, True}
                              If reopen Then main.LoadDataFile(ScheduleData.FilePath, False, True)
+                             ShowsFixedMatematikWithEachBoxAlone(main)
                              main.MainTabs.SelectedTab = PageOf(main.ScheduleGrid)
                              main.ByTeacherRadio.PerformClick()
                              Assert.Equal({"5A-MAT", "5A-MAT", "5A-TÜR", "5A-TÜR"}, {main.ScheduleGrid.TextMatrix(1, 2), main.ScheduleGrid.TextMatrix(2, 2), main.ScheduleGrid.TextMatrix(15, 3), main.ScheduleGrid.TextMatrix(16, 3)})
