@@ -142,6 +142,12 @@ Friend Class LoginForm
                     LoginBrowser.Document.Title = ""
                 Catch exx As Exception
                     MsgBox("Sunucu yanıt vermedi!" & exx.Message.ToString)
+                    OkButton.Enabled = True
+                    OkButton.Text = "OK"
+                    ForgotPasswordLabel.Enabled = True
+                    RegisterLabel.Enabled = True
+                    UserNameBox.Enabled = True
+                    PasswordBox.Enabled = True
                 End Try
             End If
         Catch ex As Exception
