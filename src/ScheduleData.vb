@@ -73,7 +73,7 @@ Module ScheduleData
     ''' </summary>
     Public Function FindGroupIndex(ByRef slot As Byte) As Short
         Dim result As Short
-        Dim index As Byte
+        Dim index As Short
         Dim start As Byte = 0
         Dim finish As Byte = 0
         For index = 0 To RoomInfo.Kind - 1
@@ -176,7 +176,7 @@ Module ScheduleData
                                         TimetableForm.Instance.ScheduleGrid.set_TextMatrix(block * Plan.MaxLoad + slot + 1, column + 2, text)
                                         TimetableForm.Instance.ScheduleGrid.Col = column + 2
                                         TimetableForm.Instance.ScheduleGrid.Row = block * Plan.MaxLoad + slot + 1
-                                        If LessonDays(column).Texts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) <> "" Then TimetableForm.Instance.ScheduleGrid.CellBackColor = CellStyles(LessonDays(column).Weights(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
+                                        If LessonDays(column).Texts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) <> "" AndAlso LessonDays(column).Weights(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) <> -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = CellStyles(LessonDays(column).Weights(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
                                     End If
                                 Next
                             Next
