@@ -10,7 +10,7 @@ Public Class Stress
         Next
 
         ScheduleGrid.ColWidth(0) = 1500    ' sütun genişliği
-        For j = 1 To 9
+        For j = 1 To 10
             ScheduleGrid.ColWidth(j) = 1000    ' sütun genişliği
         Next
 
