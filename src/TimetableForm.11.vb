@@ -22,6 +22,7 @@ Partial Friend Class TimetableForm
             ' File number 1 is fixed, so no other file may be open under number 1 while this runs.
             ' Every record, header included, is 5000 bytes.
             FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
+            Try
             ' Record 1 is the header. Its field 1 holds the course count that sizes DayGroups.
             FileGet(1, ScheduleData.CodeList, 1)
             ScheduleData.Plan.Mode = ScheduleData.CodeList.Names(1)
@@ -29,7 +30,7 @@ Partial Friend Class TimetableForm
             ' Plan.BackColors(row) are indexed by shown row, the number of records that pass the filter
             ' must not exceed this count.
             If ScheduleData.Plan.Mode <> 0 Then ReDim ScheduleData.DayGroups(ScheduleData.Plan.Mode - 1)
-            FilterCombo.Items.Add("Tümü")
+            If Not FilterCombo.Items.Contains("Tümü") Then FilterCombo.Items.Add("Tümü")
             Dim recordNo As Integer
             row = 0
             ' The scan starts again at record 1, so the header is also tested by the filter below.
@@ -328,7 +329,9 @@ Partial Friend Class TimetableForm
             AssignmentList2.Items.Item(row).SubItems.Add(total1)
             AssignmentList2.Items.Item(row).SubItems.Add(total2)
             AssignmentList2.Items.Item(row).SubItems.Add(total3)
-            FileClose(1)
+            Finally
+                FileClose(1)
+            End Try
         End If
         ' The label shows the header count, not the number of rows that passed the filter, so the
         ' two can differ.
