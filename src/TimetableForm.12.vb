@@ -43,13 +43,14 @@ Partial Friend Class TimetableForm
             BranchListView.Items.Clear()
 
             FileOpen(1, FilePath, OpenMode.Random, , , 5000)
+            Try
             ' Record 1 holds the section count in Names(2). LessonDays is sized from it, so the
             ' file must not hold more active sections than this number. Record 1 is also scanned
             ' again by the loop.
             FileGet(1, CodeList, 1)
             Plan.DayCount = CodeList.Names(2)
             If (Plan.DayCount <> 0) Then ReDim LessonDays(Plan.DayCount - 1)
-            FilterCombo.Items.Add("Tümü")
+            If Not FilterCombo.Items.Contains("Tümü") Then FilterCombo.Items.Add("Tümü")
             i = 1
             count = 0
             Do While Not EOF(1) 'subeler 
@@ -183,7 +184,9 @@ Partial Friend Class TimetableForm
                 End If
                 i = i + 1
             Loop
-            FileClose(1)
+            Finally
+                FileClose(1)
+            End Try
             BranchComboBox2.Items.Clear()
             BranchFilterComboBox.Items.Clear()
             BranchFilterComboBox.Items.Add("Tüm Şubeler")
@@ -451,7 +454,7 @@ Partial Friend Class TimetableForm
         Dim result As Boolean
         result = False
         If slot = 0 Then
-            If LessonDays(branch).Marks(2) Then result = True
+            If LessonDays(branch).Marks(1) Then result = True
         Else
             If slot = RoomInfo.Count Then
                 If LessonDays(branch).Marks(RoomInfo.Count - 1) Then result = True
@@ -468,7 +471,7 @@ Partial Friend Class TimetableForm
         Dim result As Boolean
         result = False
         If slot = 0 Then
-            If LessonDays(branch).Marks(2) Then result = True
+            If LessonDays(branch).Marks(1) Then result = True
         Else
             If slot = RoomInfo.Count Then
                 If LessonDays(branch).Marks(RoomInfo.Count - 1) Then result = True
