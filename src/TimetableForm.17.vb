@@ -137,6 +137,7 @@ Partial Friend Class TimetableForm
 
                     Dim cell As New PdfPCell
                     doc.Open()
+                    Try
 
                     Dim printClassTable As Boolean = True
                     If printClassTable = True Then
@@ -845,9 +846,11 @@ Partial Friend Class TimetableForm
 
                     Next
 
+                    Finally
                     ' The PDF is only complete after Close. Both uploads and the viewer launch
                     ' come after it for that reason.
                     doc.Close()
+                    End Try
 
                     ' Plan.Teacher was set to the chosen file name when the dialog closed, so the PDF is
                     ' uploaded under that name.
