@@ -470,7 +470,6 @@ si:
         ' the next outermost call starts a fresh chain with zeroed counters.
         If sil Then
             Flag6 = False
-            Offset1 = 0
             Counter9 = 0
             Counter11 = 0
             Counter10 = 0
@@ -479,6 +478,7 @@ si:
                 Text3 = Str(Offset1) + " çıkıldı...................."
                 WriteLine(1, TAB(), Text3)
             End If
+            Offset1 = 0
             If Flag8 Then MsgBox("Silsileden cıııııııııııııııııııııııııkkkk 22222222222222")
         End If
 
