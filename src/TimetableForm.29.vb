@@ -712,9 +712,9 @@ nxt:
             End If
         Next
 
-        If Flag7 Then yanit = CStr(MsgBox(sube_ & "   " & sayax & "   yerine yerleşecek...", MsgBoxStyle.YesNoCancel))
+        If Flag7 Then cevapA = CShort(MsgBox(sube_ & "   " & sayax & "   yerine yerleşecek...", MsgBoxStyle.YesNoCancel))
         If cevapA = 6 Then ShowFixedWarning()
-        If Flag7 Then yanit = CStr(MsgBox("yerinden olanların sayısı." & yerinden, MsgBoxStyle.YesNoCancel))
+        If Flag7 Then cevapB = CShort(MsgBox("yerinden olanların sayısı." & yerinden, MsgBoxStyle.YesNoCancel))
         If cevapB = 6 Then ShowFixedWarning()
 
         ' Occupants are removed before AppState writes the block into hours zz.Count and zz.Count
@@ -790,7 +790,7 @@ nxt:
         al(3) = True
         For say = 0 To 3
             For r = 0 To 3
-                If yy(r).Value = say Then
+                If yy(say).Value = r AndAlso (say = 0 OrElse yy(say - 1).Value <> r) Then
                     al(r) = True
                     If yz(sayax).Weeks(r).IsHidden Then
                         If yz(sayax).Weeks(r).Kind = 2 Then
