@@ -206,7 +206,7 @@ Partial Friend Class TimetableForm
     ''' Process.Start with a URL hands it to the default browser.
     ''' </summary>
     Private Sub OnHelpLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles HelpLinkLabel.LinkClicked
-        ContactLink.LinkVisited = True
+        HelpLinkLabel.LinkVisited = True
         Try
             Process.Start("https://help.example/video")
         Catch ex As System.ComponentModel.Win32Exception
