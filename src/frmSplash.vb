@@ -38,6 +38,7 @@ Friend Class frmSplash
             For j = 1 To 90
             Next
             System.Windows.Forms.Application.DoEvents()
+            If Me.IsDisposed Then Exit For
         Next
 
         Me.Close()
