@@ -18,13 +18,13 @@ Partial Friend Class TimetableForm
 
 #Region "SCHEDULING"
     ''' <summary>
-    ''' Checks the slot before and after a single slot. At slot 0 only m(2) is read, and at slot d
+    ''' Checks the slot before and after a single slot. At slot 0 only m(1) is read, and at slot d
     ''' only m(d - 1). Any other slot must have m(slot + 1) in range.
     ''' </summary>
     Public Function HasFlagEitherSide(ByVal index As Integer, ByVal slot As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer, ByVal code As String) As Boolean
         Dim found As Boolean = False
         If slot = 0 Then
-            If ScheduleData.CellStyles(index).Locks(2) = True Then found = True
+            If ScheduleData.CellStyles(index).Locks(1) = True Then found = True
         ElseIf slot = ScheduleData.RoomInfo.Count Then
             If ScheduleData.CellStyles(index).Locks(ScheduleData.RoomInfo.Count - 1) = True Then found = True
         Else
@@ -43,7 +43,7 @@ Partial Friend Class TimetableForm
     Public Function HasFlagBothSides(ByVal index As Integer, ByVal slot As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer, ByVal code As String) As Boolean
         Dim found As Boolean = False
         If slot = 0 Then
-            If ScheduleData.CellStyles(index).Locks(2) = True Then found = True
+            If ScheduleData.CellStyles(index).Locks(1) = True Then found = True
         ElseIf slot = ScheduleData.RoomInfo.Count Then
             If ScheduleData.CellStyles(index).Locks(ScheduleData.RoomInfo.Count - 1) = True Then found = True
         Else
@@ -63,7 +63,7 @@ Partial Friend Class TimetableForm
     Public Function HasOtherFlagEitherSide(ByVal index As Integer, ByVal slot As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer, ByVal code As String) As Boolean
         Dim found As Boolean = False
         If slot = 0 Then
-            If ScheduleData.LessonDays(index).Marks(3) = True Then found = True
+            If ScheduleData.LessonDays(index).Marks(2) = True Then found = True
         ElseIf slot = ScheduleData.RoomInfo.Count - 1 Then
             If ScheduleData.LessonDays(index).Marks(ScheduleData.RoomInfo.Count - 2) = True Then found = True
         Else
@@ -78,7 +78,7 @@ Partial Friend Class TimetableForm
     Public Function HasOtherFlagBothSides(ByVal index As Integer, ByVal slot As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer) As Boolean
         Dim found As Boolean = False
         If slot = 0 Then
-            If ScheduleData.LessonDays(index).Marks(3) = True Then found = True
+            If ScheduleData.LessonDays(index).Marks(2) = True Then found = True
         ElseIf slot = ScheduleData.RoomInfo.Count - 1 Then
             If ScheduleData.LessonDays(index).Marks(ScheduleData.RoomInfo.Count - 2) = True Then found = True
         Else
@@ -97,7 +97,7 @@ Partial Friend Class TimetableForm
     Public Function HasFlagEitherSideWide(ByVal index As Integer, ByVal slot As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer) As Boolean
         Dim found As Boolean = False
         If slot = 0 Then
-            If ScheduleData.CellStyles(index).Locks(3) = True Then found = True
+            If ScheduleData.CellStyles(index).Locks(2) = True Then found = True
         ElseIf slot = ScheduleData.RoomInfo.Count - 1 Then
             If ScheduleData.CellStyles(index).Locks(ScheduleData.RoomInfo.Count - 2) = True Then found = True
         Else
@@ -112,7 +112,7 @@ Partial Friend Class TimetableForm
     Public Function HasFlagBothSidesWide(ByVal index As Integer, ByVal slot As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer) As Boolean
         Dim found As Boolean = False
         If slot = 0 Then
-            If ScheduleData.CellStyles(index).Locks(3) = True Then found = True
+            If ScheduleData.CellStyles(index).Locks(2) = True Then found = True
         ElseIf slot = ScheduleData.RoomInfo.Count - 1 Then
             If ScheduleData.CellStyles(index).Locks(ScheduleData.RoomInfo.Count - 2) = True Then found = True
         Else
