@@ -93,6 +93,7 @@ Partial Friend Class TimetableForm
         Dim qwer As Integer
         Dim guncelleme_gerek_var_mi As Boolean
 
+        Try
         FileGet(1, ScheduleData.CodeList, 1)
 
         If ScheduleData.CodeList.Names(6) = "False" Then ScheduleData.Plan.IsPrinted = False
@@ -266,7 +267,9 @@ Partial Friend Class TimetableForm
         DetailBox.Text = ScheduleData.CodeList.Names(4)
         ExtraTextBox.Text = ScheduleData.CodeList.Names(12)
 
-        FileClose(1)
+        Finally
+            FileClose(1)
+        End Try
 
         LoadCourses("MenuItem3")
         LoadTeacherList()

@@ -34,6 +34,10 @@ Public Class MainWindowTests
         UiThread.Run(Sub()
                          Dim main = TimetableForm.Instance
                          main.Show()
+                         Dim notData = IO.Path.Combine(IO.Path.GetTempPath(), "alnenor-" & Guid.NewGuid().ToString("N") & ".txt")
+                         IO.File.WriteAllText(notData, "Bu bir veri dosyası değil.")
+                         main.OpenDialog.FileName = notData
+                         Assert.ThrowsAny(Of Exception)(Sub() main.MenuItem02.PerformClick())
                          Dim path = DataFiles.BlankCopy()
                          main.OpenDialog.FileName = path
                          main.MenuItem02.PerformClick()
