@@ -489,7 +489,7 @@ Partial Friend Class TimetableForm
                                                     ' OverflowException. The same rule applies to the
                                                     ' LessonCounts divisor below and to the value of
                                                     ' CountLessons.
-                                                    oran = CountBlockedSlotsForBranch(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Hours) / GetTotalHours(yz(m).Weeks(sayx).StartColumn)
+                                                    oran = CountOpenHoursOfTeacher(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Hours) / GetTotalHours(yz(m).Weeks(sayx).StartColumn)
                                                     puan(sayx) = CInt(puan(sayx) - Counter30 * oran)
 
                                                     For n = 0 To ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Ends(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version) - 1

@@ -206,7 +206,7 @@ Partial Class TimetableForm
 
 
                                         Dim yyy As Single
-                                        yyy = CountBlockedSlotsForBranch(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Hours) / GetTotalHours(df1(lf1).Pairs(lf2).StartColumn)
+                                        yyy = CountOpenHoursOfTeacher(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Hours) / GetTotalHours(df1(lf1).Pairs(lf2).StartColumn)
                                         df1(lf1).Pairs(lf2).Id -= Counter30 * yyy
                                         Dim tt_z_ds As Short = 0
                                         For lf = 0 To DayGroups(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Row).Ends(LessonDays(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version) - 1

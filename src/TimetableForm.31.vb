@@ -568,10 +568,10 @@ Partial Friend Class TimetableForm
         Next
     End Function
     ''' <summary>
-    ''' Only the first RoomGrids entry with b equal to s_turu is counted. If none matches, the
-    ''' function returns 0.
+    ''' Counts the open hours (Flags) of the teacher whose Index is s_turu. Only the first
+    ''' RoomGrids entry with b equal to s_turu is counted. If none matches, the function returns 0.
     ''' </summary>
-    Public Function CountBlockedSlotsForBranch(ByVal s_turu As Int16) As Int32
+    Public Function CountOpenHoursOfTeacher(ByVal s_turu As Int16) As Int32
         Dim i As Int32
         Dim j As Int32
         Dim toplamAralk As Int32 = 0
@@ -584,7 +584,7 @@ Partial Friend Class TimetableForm
                     End If
                 Next
                 Ul_degs10 = ScheduleData.RoomGrids(s_turu).Subject
-                CountBlockedSlotsForBranch = toplamAralk
+                CountOpenHoursOfTeacher = toplamAralk
                 Exit For
             End If
         Next

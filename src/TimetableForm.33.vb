@@ -89,7 +89,7 @@ kk3:
                 'Atanan öğretmenlerde sorun yok mu kontrol edildi
                 For tmp3 = 0 To ScheduleData.Plan.StartPeriod - 1
                     tmp6 = CountLessons(tmp3, 1)
-                    tmp4 = CountBlockedSlotsForBranch(tmp3)
+                    tmp4 = CountOpenHoursOfTeacher(tmp3)
                     If tmp6 > tmp4 Then
                         MsgBox(ScheduleData.RoomGrids(tmp3).Subject & "  öğretmenine açık saat sayısından daha fazla ders atanmış. Bu öğretmenin açık-kapalı saatlerini kontrol ediniz.")
                         GoTo kk4
@@ -356,7 +356,7 @@ kk1:
                                                                             End If
                                                                             m2 = m2 + Counter29 * ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Ends(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version)
                                                                             m2 = m2 + Counter28 * GetTotalHours(k)
-                                                                            oran = CountBlockedSlotsForBranch(ScheduleData.CellStyles(k).Hours) / GetTotalHours(k)
+                                                                            oran = CountOpenHoursOfTeacher(ScheduleData.CellStyles(k).Hours) / GetTotalHours(k)
                                                                             m2 = m2 - Counter30 * oran
 
                                                                             y4 = 0

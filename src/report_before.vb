@@ -41,7 +41,7 @@ Public Class report_before
         'verilen tum saatler, butun sube ve ogretmen atamasi toplami ogretmenin yapabildigi saat sayisindan fazla olamaz.
         For j = 0 To ScheduleData.Plan.StartPeriod - 1
             iDersToplam = TimetableForm.CountLessons(j, 1)
-            iAcilAkş = TimetableForm.CountBlockedSlotsForBranch(CShort(j))
+            iAcilAkş = TimetableForm.CountOpenHoursOfTeacher(CShort(j))
             If iDersToplam > iAcilAkş Then
                 sor_say = sor_say + 1
                 ResultList.Items.Add(sor_say)
