@@ -536,7 +536,7 @@ kk1:
                                                     End If
                                                 Loop
 
-                                                If at() Then
+                                                If AllAssignmentsPlaced() Then
 
                                                     InfoLabel1.Text = "Lütfen bekleyiniz..."
 

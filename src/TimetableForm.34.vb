@@ -256,7 +256,7 @@ Partial Friend Class TimetableForm
             FormBrowser.Document.GetElementById("TextBox4").InnerText = Dns.GetHostName()
             FormBrowser.Document.GetElementById("TextBox5").InnerText = ""
             FormBrowser.Document.GetElementById("TextBox6").InnerText = ScheduleData.ContactCache.Teacher
-            FormBrowser.Document.GetElementById("TextBox7").InnerText = aw()
+            FormBrowser.Document.GetElementById("TextBox7").InnerText = ProgramVersion()
             FormBrowser.Document.GetElementById("TextBox8").InnerText = Environment.UserName
             FormBrowser.Document.GetElementById("Button1").InvokeMember("Click")
         Catch ex As Exception

@@ -30,7 +30,7 @@ Partial Friend Class TimetableForm
     ''' (RunDistribution marks an assignment Visible once its placed count reaches its lesson
     ''' count).
     ''' </summary>
-    Private Function at() As Boolean
+    Private Function AllAssignmentsPlaced() As Boolean
         Dim index As Short
         For index = 0 To ScheduleData.Plan.PeriodCount - 1
             If ScheduleData.CellStyles(index).Visible = False Then
@@ -43,7 +43,7 @@ Partial Friend Class TimetableForm
     ''' <summary>
     ''' The program version sent with the usage form (FillWebForm).
     ''' </summary>
-    Private Function aw() As String
+    Private Function ProgramVersion() As String
         Return Application.ProductVersion
     End Function
 End Class
