@@ -226,9 +226,9 @@ Partial Friend Class TimetableForm
             ' example, 3 ones and 2 twos with 4 level-5 sections give (3+2)*4 = 20.
             _pendingCount = total * Plan.Padding(0)
 
-            ' With Flag3 set, the label also shows the split between slots marked 1 and slots
+            ' With ShowBlockCounts set, the label also shows the split between slots marked 1 and slots
             ' marked 2.
-            If Flag3 Then Label5.Text = "Haftalık Toplam Ders Sayısı: " & weekly & " öbek " & k & " " & j Else Label5.Text = "Haftalık Toplam Ders Sayısı: " & weekly
+            If ShowBlockCounts Then Label5.Text = "Haftalık Toplam Ders Sayısı: " & weekly & " öbek " & k & " " & j Else Label5.Text = "Haftalık Toplam Ders Sayısı: " & weekly
 
 
             k = 0
@@ -254,7 +254,7 @@ Partial Friend Class TimetableForm
             total = k + j
             _pendingCount = _pendingCount + total * Plan.Padding(1)
 
-            If Flag3 Then Label4.Text = "Haftalık Toplam Ders Sayısı: " & weekly & " öbek " & k & " " & j Else Label4.Text = "Haftalık Toplam Ders Sayısı: " & weekly
+            If ShowBlockCounts Then Label4.Text = "Haftalık Toplam Ders Sayısı: " & weekly & " öbek " & k & " " & j Else Label4.Text = "Haftalık Toplam Ders Sayısı: " & weekly
 
 
             k = 0
@@ -279,7 +279,7 @@ Partial Friend Class TimetableForm
             total = k + j
             _pendingCount = _pendingCount + total * Plan.Padding(2)
 
-            If Flag3 Then Label3.Text = "Haftalık toplam Ders Sayısı: " & weekly & " öbek " & k & " " & j Else Label3.Text = "Haftalık Toplam Ders Sayısı: " & weekly
+            If ShowBlockCounts Then Label3.Text = "Haftalık toplam Ders Sayısı: " & weekly & " öbek " & k & " " & j Else Label3.Text = "Haftalık Toplam Ders Sayısı: " & weekly
 
             k = 0
             j = 0
@@ -304,9 +304,9 @@ Partial Friend Class TimetableForm
             total = k + j
             _pendingCount = _pendingCount + total * Plan.Padding(3)
 
-            If Flag3 Then Label2.Text = "Haftalık Toplam Ders Sayısı: " & weekly & " öbek " & k & " " & j Else Label2.Text = "Haftalık Toplam Ders Sayısı: " & weekly
+            If ShowBlockCounts Then Label2.Text = "Haftalık Toplam Ders Sayısı: " & weekly & " öbek " & k & " " & j Else Label2.Text = "Haftalık Toplam Ders Sayısı: " & weekly
 
-            If Flag3 Then Label1.Text = "Toplam Öbek Sayısı: " & _pendingCount
+            If ShowBlockCounts Then Label1.Text = "Toplam Öbek Sayısı: " & _pendingCount
 
             'progres barı oluştur
             If _pendingCount <> 0 Then AssignmentProgress.Maximum = _pendingCount

@@ -77,14 +77,14 @@ Partial Friend Class TimetableForm
                                 ' orun stops at Count - 2 so that orun + 1, the second hour
                                 ' of the two-hour block, is still a valid hour index.
                                 For orun = 0 To ScheduleData.RoomInfo.Count - 2
-                                    If Not Flag19 Then
+                                    If Not HideRelocationPrompts Then
                                         retvalue = MsgBox("  case 2  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ScheduleData.LessonDays(sube).Weights(szzz)).Hours).Subject & "  " & orun & "  saati boş", MsgBoxStyle.YesNo)
                                     End If
                                     ' 6 is the Yes answer of a YesNo message box. If the prompt
                                     ' was skipped, retvalue keeps its last value. After a Yes it
-                                    ' therefore stays 6, which matches Flag19 already being True.
+                                    ' therefore stays 6, which matches HideRelocationPrompts already being True.
                                     If retvalue = 6 Then
-                                        Flag19 = True
+                                        HideRelocationPrompts = True
                                     End If
 
                                     If CheckTeacherConflict(orun, orun + 1, indexbergec, "şubenin_baska_yerine_yerlestirilebildimi_case2_kdsa", "Öğretmenin bu saati uygun değil.") Then
@@ -119,14 +119,14 @@ Partial Friend Class TimetableForm
                                     End If
 
                                 Next orun
-                                If Not Flag19 Then
+                                If Not HideRelocationPrompts Then
                                     ' By this point the For loop has ended, so orun is one past
                                     ' its last value (Count - 1). The message shows that
                                     ' number, not an hour that was tried.
                                     retvalue = MsgBox("  case 2  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ScheduleData.LessonDays(sube).Weights(szzz)).Hours).Subject & "  " & orun & "nın hiç boş saati yok!", MsgBoxStyle.YesNo)
                                 End If
                                 If retvalue = 6 Then
-                                    Flag19 = True
+                                    HideRelocationPrompts = True
                                 End If
 
                             End If
@@ -144,9 +144,9 @@ Partial Friend Class TimetableForm
         Dim orun11 As Integer
         Dim indx As Integer
 
-        If Not Flag19 Then retvalue = MsgBox("case 1  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(path).Hours).Subject & "  " & ScheduleData.LessonDays(sube).Title & "  ", MsgBoxStyle.YesNo)
+        If Not HideRelocationPrompts Then retvalue = MsgBox("case 1  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(path).Hours).Subject & "  " & ScheduleData.LessonDays(sube).Title & "  ", MsgBoxStyle.YesNo)
         If retvalue = 6 Then
-            Flag19 = True
+            HideRelocationPrompts = True
         End If
         TryPlaceSectionCase1 = 0
 
@@ -157,23 +157,23 @@ Partial Friend Class TimetableForm
                 If Not ScheduleData.LessonDays(sube).Locks(orun) Then
                     If ScheduleData.LessonDays(sube).Names(orun) <> ScheduleData.CellStyles(path).Room Then
                         indx = ScheduleData.LessonDays(sube).Keys(orun)
-                        If Not Flag19 Then retvalue = MsgBox("case 1   bu saat dolu   " & orun, MsgBoxStyle.YesNo)
+                        If Not HideRelocationPrompts Then retvalue = MsgBox("case 1   bu saat dolu   " & orun, MsgBoxStyle.YesNo)
                         If retvalue = 6 Then
-                            Flag19 = True
+                            HideRelocationPrompts = True
                         End If
 
                         If ScheduleData.LessonDays(sube).BlockStarts(orun) Then
                             '' birincil ders yerlestir
 
-                            If Not Flag19 Then retvalue = MsgBox("case 1 birincil=true   " & orun, MsgBoxStyle.YesNo)
+                            If Not HideRelocationPrompts Then retvalue = MsgBox("case 1 birincil=true   " & orun, MsgBoxStyle.YesNo)
                             If retvalue = 6 Then
-                                Flag19 = True
+                                HideRelocationPrompts = True
                             End If
                             '' 1 saatlik ders
                             If indx = 1 Then
-                                If Not Flag19 Then retvalue = MsgBox("case 1   1 saatlik  " & orun, MsgBoxStyle.YesNo)
+                                If Not HideRelocationPrompts Then retvalue = MsgBox("case 1   1 saatlik  " & orun, MsgBoxStyle.YesNo)
                                 If retvalue = 6 Then
-                                    Flag19 = True
+                                    HideRelocationPrompts = True
                                 End If
                                 ' For a one-hour lesson, the start and end hours passed to the
                                 ' checks are the same hour.
@@ -202,9 +202,9 @@ Partial Friend Class TimetableForm
 
                             '' 2 saatlik ders
                             If indx = 2 Then
-                                If Not Flag19 Then retvalue = MsgBox("case 1   1 saatlik  " & orun, MsgBoxStyle.YesNo)
+                                If Not HideRelocationPrompts Then retvalue = MsgBox("case 1   1 saatlik  " & orun, MsgBoxStyle.YesNo)
                                 If retvalue = 6 Then
-                                    Flag19 = True
+                                    HideRelocationPrompts = True
                                 End If
                                 For orun11 = 0 To ScheduleData.RoomInfo.Count - 1
                                     If CheckTeacherConflict(orun11, orun11 + 1, ScheduleData.LessonDays(sube).Weights(orun), "şubenin_başka_yerine_yerleştirelebildimi_case1_and_case2_hgAPOL", "Öğretmenin bu saati uygun değil.") Then

@@ -17,10 +17,10 @@ Partial Friend Class TimetableForm
         Values1 = New Single(10000 - 1) {}
 
         ' Only the first qualifying form is kept in Instance2; later instances leave it unchanged.
-        ' If Flag1 is set, this form is taken as it is. Otherwise it is taken only when its own
+        ' If IsCreatingInstance is set, this form is taken as it is. Otherwise it is taken only when its own
         ' type declares the assembly's entry point.
         If Instance2 Is Nothing Then
-            If Flag1 Then
+            If IsCreatingInstance Then
                 Instance2 = Me
             Else
                 Try

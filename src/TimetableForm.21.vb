@@ -31,7 +31,7 @@ Partial Friend Class TimetableForm
                 message = ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(startSlot)) & " günü " & ScheduleData.DayGroups(ScheduleData.CellStyles(cellIndex).Row).Subject & " dersi zaten mevcut!"
                 If Not ScheduleData.RoomGrids(ScheduleData.CellStyles(cellIndex).Hours).Counts(startSlot) = -1 Then
                     ' mode 1 accepts a match with x = 2 at startSlot-1 or startSlot, or anywhere
-                    ' in the group when Flag25 is False.
+                    ' in the group when OneCoursePerDay is False.
                     If mode = 1 Then
                         If ScheduleData.LessonDays(ScheduleData.RoomGrids(ScheduleData.CellStyles(cellIndex).Hours).Counts(startSlot)).Keys(ScheduleData.FindGroupIndex(startSlot) * 10 + i) = 2 Then
                             If ScheduleData.FindGroupIndex(startSlot) * 10 + i = startSlot - 1 Then
@@ -42,7 +42,7 @@ Partial Friend Class TimetableForm
                                 result = True
                                 Exit For
                             End If
-                            If Not Flag25 Then
+                            If Not OneCoursePerDay Then
                                 result = True
                                 Exit For
                             End If
@@ -60,7 +60,7 @@ Partial Friend Class TimetableForm
                     End If
                 End If
                 ' mode 2 accepts x = 2 only at startSlot-1 or startSlot+1. It accepts x = 1 at
-                ' startSlot or startSlot+1, or anywhere in the group when Flag25 is False.
+                ' startSlot or startSlot+1, or anywhere in the group when OneCoursePerDay is False.
                 If mode = 2 Then
                     If ScheduleData.LessonDays(ScheduleData.RoomGrids(ScheduleData.CellStyles(cellIndex).Hours).Counts(startSlot)).Keys(ScheduleData.FindGroupIndex(startSlot) * 10 + i) = 2 Then
                         If ScheduleData.FindGroupIndex(startSlot) * 10 + i = startSlot - 1 Then
@@ -81,7 +81,7 @@ Partial Friend Class TimetableForm
                             result = True
                             Exit For
                         End If
-                        If Not Flag25 Then
+                        If Not OneCoursePerDay Then
                             result = True
                             Exit For
                         End If

@@ -286,9 +286,9 @@ Partial Friend Class TimetableForm
                             ValidateLessonCounts = False
                             ScheduleData.RenderGrid(2, "ytrnhlk")  'fn ===22
                             MsgBox("boşlukları_doldur_case1 fazlalık   " & ScheduleData.LessonDays(ogrt_no).Title & " " & ScheduleData.DayGroups(ogr_i).Subject & bop & "  " & ScheduleData.LessonDays(sube_indis).Title & "  " & bop)
-                            ' Nothing in this method clears Flag22, so it stays True after the
+                            ' Nothing in this method clears LessonLimitExceeded, so it stays True after the
                             ' first exceeded limit.
-                            Flag22 = True
+                            LessonLimitExceeded = True
                         End If
                     End If
                 Next
@@ -368,10 +368,10 @@ Partial Friend Class TimetableForm
     Public Function IsSlotAvailable(ByVal baslangic_saati As Integer, ByVal bitis_saati As Integer, ByVal sube_no As Integer, ByVal fn_no As String, ByVal bunu_al As Integer, Optional ByRef neden_musait_degil As String = "Şubenin bu saati uygun değil.") As Boolean
         IsSlotAvailable = True
         Dim x As Integer
-        ' With Flag25 set, a course may appear only once a day. A day's slots are taken as
+        ' With OneCoursePerDay set, a course may appear only once a day. A day's slots are taken as
         ' FindGroupIndex * 10 + 0..9, so if baslangic_saati maps to day 2, slots 20 to 29 are
         ' searched. Only the starting hour's day is searched.
-        If Flag25 Then
+        If OneCoursePerDay Then
             For x = 0 To 9
                 If ScheduleData.LessonDays(sube_no).Names(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = ScheduleData.DayGroups(ScheduleData.CellStyles(bunu_al).Row).Subject Then
                     IsSlotAvailable = False
@@ -399,9 +399,9 @@ Partial Friend Class TimetableForm
             End If
         Next
 
-        ' With Flag24 set, a range that spans two day groups is refused. This is checked only
+        ' With KeepBlocksWithinDay set, a range that spans two day groups is refused. This is checked only
         ' after the hour-by-hour tests pass.
-        If Flag24 = True Then
+        If KeepBlocksWithinDay = True Then
             Dim ilkgun As Short = ScheduleData.FindGroupIndex(baslangic_saati)
             Dim sonsaatgun As Short = ScheduleData.FindGroupIndex(bitis_saati)
             If ilkgun <> sonsaatgun Then
@@ -436,7 +436,7 @@ Partial Friend Class TimetableForm
                 CanAssignLesson = False
                 neden_musait_degil = ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(baslangic_saati)) & " günü " & ScheduleData.DayGroups(ScheduleData.CellStyles(bunu_al).Row).Subject & " dersi zaten mevcut!"
                 ' One-hour assignment: a block-length-2 match is accepted at baslangic_saati - 1
-                ' or at baslangic_saati, or anywhere when Flag25 is off.
+                ' or at baslangic_saati, or anywhere when OneCoursePerDay is off.
                 If hangi_iki_saat_atanacak = 1 Then 'eger icinde bu eylem olan bir saat bulunursa izin ver kontrollere o zaman istek al kontrolel goz ardi et.
                     If ScheduleData.LessonDays(sube_no).Keys(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = 2 Then
                         If ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x = baslangic_saati - 1 Then
@@ -447,13 +447,13 @@ Partial Friend Class TimetableForm
                             CanAssignLesson = True
                             GoTo further
                         End If
-                        If Flag25 = False Then
+                        If OneCoursePerDay = False Then
                             CanAssignLesson = True
                             GoTo further  'normal sutun ve zincir atamada
                         End If
                     End If
                     ' A same-day one-hour match is accepted anywhere except at baslangic_saati
-                    ' itself, and this does not depend on Flag25.
+                    ' itself, and this does not depend on OneCoursePerDay.
                     If ScheduleData.LessonDays(sube_no).Keys(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = 1 Then
 
                         CanAssignLesson = True
@@ -468,7 +468,7 @@ Partial Friend Class TimetableForm
                 End If
                 ' Two-hour assignment: a block-length-2 match is accepted at baslangic_saati - 1
                 ' or + 1, and a one-hour match at baslangic_saati or + 1. Either is accepted
-                ' anywhere when Flag25 is off.
+                ' anywhere when OneCoursePerDay is off.
                 If hangi_iki_saat_atanacak = 2 Then 'eger icinde bu eylem olan bir saat bulunursa izin ver kontrollere o zaman istek al kontrolel goz ardi et.
                     If ScheduleData.LessonDays(sube_no).Keys(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = 2 Then
                         If ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x = baslangic_saati - 1 Then
@@ -490,7 +490,7 @@ Partial Friend Class TimetableForm
                             CanAssignLesson = True
                             GoTo further
                         End If
-                        If Flag25 = False Then
+                        If OneCoursePerDay = False Then
                             CanAssignLesson = True
                             GoTo further
                         End If
@@ -517,7 +517,7 @@ further:
             End If
         Next
 
-        If Flag24 = True Then
+        If KeepBlocksWithinDay = True Then
             Dim ilkgun As Short = ScheduleData.FindGroupIndex(baslangic_saati)
             Dim sonsaatgun As Short = ScheduleData.FindGroupIndex(bitis_saati)
             If ilkgun <> sonsaatgun Then

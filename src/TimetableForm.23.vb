@@ -287,11 +287,11 @@ kızgant0:
 
                     ' Shows the lesson's fill count, name and lesson count after each placement
                     ' until the user answers Yes once.
-                    If Flag15 = False Then answer = MsgBox(" dolan ders sayısı  " & ScheduleData.CellStyles(lessonIndex).Span & "    dersin adı:   " & ScheduleData.CellStyles(lessonIndex).Room & "ders sayısı: " & ScheduleData.CellStyles(lessonIndex).Column, MsgBoxStyle.YesNo)
-                    ' 6 is the Yes result. Flag15 is a form field, so after one Yes the prompt is
+                    If HidePlacementPrompts = False Then answer = MsgBox(" dolan ders sayısı  " & ScheduleData.CellStyles(lessonIndex).Span & "    dersin adı:   " & ScheduleData.CellStyles(lessonIndex).Room & "ders sayısı: " & ScheduleData.CellStyles(lessonIndex).Column, MsgBoxStyle.YesNo)
+                    ' 6 is the Yes result. HidePlacementPrompts is a form field, so after one Yes the prompt is
                     ' skipped for every later placement on this form. answer is local and starts
-                    ' at 0, so with Flag15 already True this line never sets it again.
-                    If answer = 6 Then Flag15 = True
+                    ' at 0, so with HidePlacementPrompts already True this line never sets it again.
+                    If answer = 6 Then HidePlacementPrompts = True
 
                     placed = True
                     Exit Do

@@ -286,10 +286,10 @@ tekrar:
                     arr(ScheduleData.FindGroupIndex(sh)) = True
                     ' Until the user answers Yes once, every successful placement stops for a
                     ' Yes/No box showing the lesson's counts.
-                    If Flag15 = False Then
+                    If HidePlacementPrompts = False Then
                         msgResult = MsgBox(" dolan ders sayısı  " & ScheduleData.CellStyles(lessonIndex).Span & "    dersin adı:   " & ScheduleData.CellStyles(lessonIndex).Room + "ders sayısı: " & ScheduleData.CellStyles(lessonIndex).Column, vbYesNo)
                     End If
-                    If msgResult = vbYes Then Flag15 = True
+                    If msgResult = vbYes Then HidePlacementPrompts = True
                     Return True
                 End If
             End If
@@ -337,7 +337,7 @@ tekrar:
     End Function
 
     ''' <summary>
-    ''' Runs the case-2 steps for one lesson atom. A direct PlaceLesson runs first. When Flag10 is
+    ''' Runs the case-2 steps for one lesson atom. A direct PlaceLesson runs first. When UseCaseTwoScenarios is
     ''' set, the rearrangement scenarios follow in a fixed order, stopping at the first that
     ''' succeeds. TryPlaceAtom runs last. Returns True if any step placed the lesson.
     ''' </summary>
@@ -352,27 +352,27 @@ tekrar:
         ResolveCaseTwo = False
         sil = False
         ' This check runs before the call takes ownership of the chain, so a call rejected here
-        ' leaves Flag6, Offset1 and the counters untouched.
+        ' leaves IsInPlacementChain, Offset1 and the counters untouched.
         If Counter9 > Counter17 Then
             GoTo si
         End If
-        ' The outermost call owns the chain. It sets sil, and at si it alone clears Flag6, Offset1
-        ' and the counters. Nested calls see Flag6 True and share the owner's Offset1.
-        If Flag6 = False Then
+        ' The outermost call owns the chain. It sets sil, and at si it alone clears IsInPlacementChain, Offset1
+        ' and the counters. Nested calls see IsInPlacementChain True and share the owner's Offset1.
+        If IsInPlacementChain = False Then
             sil = True
             If atom > Counter2 Then
                 OverrideCheckBox.Checked = True
-                Flag7 = True
+                ShowStepDialogs = True
             End If
-            Flag6 = True
-            If Flag8 Then MsgBox("Dögüler Silsilesine 22222222 den ilk giriş!")
+            IsInPlacementChain = True
+            If ShowChainMessages Then MsgBox("Dögüler Silsilesine 22222222 den ilk giriş!")
             ' Offset1 falls in 1 to 1000. It tags this chain's log lines and is passed on to
             ' TryPlaceAtom.
             Offset1 = (Int(Rnd() * 1000)) + 1
-            If Flag5 Then
+            If IsTraceLogEnabled Then
                 Text3 = "Atom=" + CStr(atom) + " Girildi_Case2 " + Str(Offset1) + " " + Str(Counter9) + " " &
                                ScheduleData.RoomGrids(ScheduleData.CellStyles(lessonIndex).Hours).Subject + " " + ScheduleData.LessonDays(sectionIndex).Title + "_şubesi 0_sırası  Case=2"
-                ' File number 1 must be open whenever Flag5 is set.
+                ' File number 1 must be open whenever IsTraceLogEnabled is set.
                 WriteLine(1, TAB(), Text3)
             End If
             If ya = 6 Then
@@ -391,7 +391,7 @@ tekrar:
         End If
         ' This order decides which rearrangement wins when several could succeed.
         ' TryPlaceLessonWithShifts and TryShiftLessonPair write no log line.
-        If Flag10 = True Then
+        If UseCaseTwoScenarios = True Then
             If TryRelocateSectionCase2(sectionIndex, lessonIndex, atom) <> 0 Then
                 ResolveCaseTwo = True
                 If ScheduleData.HasChanges Then
@@ -446,8 +446,8 @@ tekrar:
                 GoTo si
             End If
 
-            ' TryShiftLessonPair runs only when Flag12 is set as well.
-            If Flag12 Then
+            ' TryShiftLessonPair runs only when UseShiftLessonPair is set as well.
+            If UseShiftLessonPair Then
                 If TryShiftLessonPair(sectionIndex, lessonIndex, atom) Then
                     ResolveCaseTwo = True
                     GoTo si
@@ -455,31 +455,31 @@ tekrar:
             End If
         End If
 
-        If Flag8 Then ya = MsgBox("girildi.case2", vbYesNoCancel)
-        ' Reached when PlaceLesson and every enabled scenario failed, or when Flag10 is off.
+        If ShowChainMessages Then ya = MsgBox("girildi.case2", vbYesNoCancel)
+        ' Reached when PlaceLesson and every enabled scenario failed, or when UseCaseTwoScenarios is off.
         If TryPlaceAtom(sectionIndex, lessonIndex, atom, Offset1, source) Then
             ResolveCaseTwo = True
         End If
 si:
-        ' Nothing in this code clears Flag7. Once set, the message appears for every later call
+        ' Nothing in this code clears ShowStepDialogs. Once set, the message appears for every later call
         ' with this source.
-        If source = "cosmos_case2_senaryo122" And Flag7 Then
+        If source = "cosmos_case2_senaryo122" And ShowStepDialogs Then
             MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(lessonIndex).Hours).Subject + " öğretmeni " + ScheduleData.LessonDays(sectionIndex).Title + " şubesine yerleştirildi... ghzpnh" + CStr(atom) + " numaralı atom")
         End If
         ' Every exit of the owning call passes through here, including the early jumps to si, so
         ' the next outermost call starts a fresh chain with zeroed counters.
         If sil Then
-            Flag6 = False
+            IsInPlacementChain = False
             Counter9 = 0
             Counter11 = 0
             Counter10 = 0
             Counter5 = 0
-            If Flag5 Then
+            If IsTraceLogEnabled Then
                 Text3 = Str(Offset1) + " çıkıldı...................."
                 WriteLine(1, TAB(), Text3)
             End If
             Offset1 = 0
-            If Flag8 Then MsgBox("Silsileden cıııııııııııııııııııııııııkkkk 22222222222222")
+            If ShowChainMessages Then MsgBox("Silsileden cıııııııııııııııııııııııııkkkk 22222222222222")
         End If
 
         If tt Then

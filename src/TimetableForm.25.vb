@@ -229,14 +229,14 @@ cık2s:
         If Counter9 > Counter17 Then
         Else
 
-            If Flag6 = False Then
+            If IsInPlacementChain = False Then
                 If se_day_no > Counter2 Then
                     OverrideCheckBox.Checked = True
-                    Flag7 = True
+                    ShowStepDialogs = True
                 End If
                 zorunlu_girdim = True
-                Flag6 = True
-                If Flag8 Then MsgBox("Dögüler Silsilesine 11111111 ilk giriş!")
+                IsInPlacementChain = True
+                If ShowChainMessages Then MsgBox("Dögüler Silsilesine 11111111 ilk giriş!")
                 ' Int(Rnd() * 1000) is 0 to 999, so Offset1 is 1 to 1000. It is drawn once per
                 ' outermost call. Every call made during it reuses it in the last attempt.
                 Offset1 = CShort(1 + Int(Rnd() * 1000))
@@ -252,10 +252,10 @@ cık2s:
                 If ScheduleData.HasChanges Then WriteLine(112, "nnormal_case1 " + CStr(Counter9))
                 yard_mesaj = "sddfhzx"
             Else
-                ' Fallbacks run only with Flag9 set, in this fixed order. The first one that
+                ' Fallbacks run only with UseCaseOneFallbacks set, in this fixed order. The first one that
                 ' returns True jumps to cıkk and skips the rest, including the final attempt. The
-                ' last two also need Flag11.
-                If Flag9 = True Then
+                ' last two also need UseExtraCaseOneFallbacks.
+                If UseCaseOneFallbacks = True Then
                     If TryMoveLessonToFreeSlot(se_tch_no, se_sub_no, se_day_no) Then
                         TryPlaceLesson = True
                         If ScheduleData.HasChanges Then WriteLine(112, "boşlukları_doldur_case1 " + CStr(Counter9))
@@ -281,7 +281,7 @@ cık2s:
                         If ScheduleData.HasChanges Then WriteLine(112, "case1_senaryo5 " + CStr(Counter9))
                         yard_mesaj = "WEWES"
                         GoTo cıkk
-                    ElseIf Flag11 = True Then
+                    ElseIf UseExtraCaseOneFallbacks = True Then
                         'ARA GÜNLERE BAK
                         If TryReorganiseLessons(se_tch_no, se_sub_no, se_day_no) Then
                             TryPlaceLesson = True
@@ -294,8 +294,8 @@ cık2s:
                 End If
 
                 ' Reached when the direct attempt and every enabled fallback failed. This also
-                ' happens whenever Flag9 is False.
-                If Flag7 Then
+                ' happens whenever UseCaseOneFallbacks is False.
+                If ShowStepDialogs Then
                     cevap = MsgBox("girildi.case1", MsgBoxStyle.YesNoCancel)
                 End If
 
@@ -312,19 +312,19 @@ cık2s:
         End If
 
 cıkk:
-        ' Shown only for this exact tag and only with Flag7 set.
-        If yerlesti_msg = "case1_senaryo122_fgascv" And Flag7 Then
+        ' Shown only for this exact tag and only with ShowStepDialogs set.
+        If yerlesti_msg = "case1_senaryo122_fgascv" And ShowStepDialogs Then
 
             MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(se_tch_no).Hours).Subject + " öğretmeni " + ScheduleData.LessonDays(se_sub_no).Title + _
                    " şubesine yerleştirildi... forti_net" + CStr(se_day_no) + " numaralı atom")
         End If
 
-        ' These resets run in the call that set Flag6, whether placement succeeded or not.
+        ' These resets run in the call that set IsInPlacementChain, whether placement succeeded or not.
         ' Counters built up during the search survive until then.
         If zorunlu_girdim Then
-            Flag6 = False
+            IsInPlacementChain = False
 
-            If Flag8 Then MsgBox("çıkıldıııııııııı 11111111111111111")
+            If ShowChainMessages Then MsgBox("çıkıldıııııııııı 11111111111111111")
 
             Counter9 = 0
             Counter11 = 0
@@ -481,12 +481,12 @@ cık2s:
     ''' <summary>
     ''' Pumps Windows messages with DoEvents until Flag20 is True. This method never sets Flag20 to
     ''' True, so the loop ends only when other code does so while it waits. Any other handler can
-    ''' run during the wait, including ones that start placements. Flag22 forces a wait even if
+    ''' run during the wait, including ones that start placements. LessonLimitExceeded forces a wait even if
     ''' Flag20 was already True. The return value is always 0.
     ''' </summary>
     Public Function WaitForAcknowledge() As Integer
-        If Flag7 Then ScheduleData.RenderGrid(2, "gdjshdsj")
-        If Flag22 Then Flag20 = False
+        If ShowStepDialogs Then ScheduleData.RenderGrid(2, "gdjshdsj")
+        If LessonLimitExceeded Then Flag20 = False
         If Flag20 = False Then
             While Flag20 = False
                 Application.DoEvents()

@@ -6,7 +6,7 @@ Partial Friend Class TimetableForm
     ''' CellStyles, so it gives both the teacher (TeacherIndex) and the course. The method scores
     ''' every start hour and takes the cheapest pair that displaces at least one lesson. It removes
     ''' those lessons, writes the block, then re-places each removed lesson. It returns True only
-    ''' when every re-placement succeeded. Every exit except the two Flag26 ones clears IsOpen
+    ''' when every re-placement succeeded. Every exit except the two IsAborted ones clears IsOpen
     ''' and Sunday for oakno_. eleman_ appears only in log text; sonyer_ is passed on unchanged to
     ''' the re-placement calls.
     ''' </summary>
@@ -78,13 +78,13 @@ Partial Friend Class TimetableForm
         ilk_kez = False
         ilksonuc_ = ilksonuc
 
-        If Flag26 Then GoTo çıkış
+        If IsAborted Then GoTo çıkış
 
-        ' DoEvents runs queued UI events before the scan. Flag26 is tested on both sides, so a
-        ' Flag26 set while those events run still ends the call with False before any schedule
+        ' DoEvents runs queued UI events before the scan. IsAborted is tested on both sides, so a
+        ' IsAborted set while those events run still ends the call with False before any schedule
         ' data is changed.
         Application.DoEvents()
-        If Flag26 Then GoTo çıkış
+        If IsAborted Then GoTo çıkış
         ' IsOpen stays True across nested calls for this atom until an exit clears it together
         ' with Sunday; ilk_kez notes whether this call was the one that set it.
         If ScheduleData.ClassRows(oakno_).IsOpen = False Then
@@ -96,7 +96,7 @@ Partial Friend Class TimetableForm
         sayax = -1
         yanit = CStr(1)
         If CDbl(yanit) = 6 Then ShowFixedWarning()
-        If Flag5 Then
+        If IsTraceLogEnabled Then
             Text3 = "Atom=" & oakno_ & " Yerleştirilemeyen " & Str(eleman_) & " " & Str(Counter9) & " " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & " " & ScheduleData.LessonDays(sube_).Title & "_şubesi " & sayax & "_sırası  Case=2"
             WriteLine(1, TAB(), Text3)
         End If
@@ -604,7 +604,7 @@ nxt:
         Next
         yz(49).Note = "En son saate ikili öbek yerleşemez."
 
-        If Flag7 Then
+        If ShowStepDialogs Then
             dogru = 0
             yanlis = 0
             sua = ""
@@ -629,7 +629,7 @@ nxt:
             sua = sua & sayax & "  " & ilksonuc_ & "     "
             sua = sua & "Doğru Sayısı= " & dogru & "     "
             sua = sua & "Yalnış Sayısı= " & yanlis
-            If Flag7 Then
+            If ShowStepDialogs Then
                 ScheduleGrid.Clear()
                 ScheduleGrid.set_TextMatrix(0, 0, "      ALNENOR")
                 ScheduleGrid.set_MergeCol(0, True)
@@ -656,10 +656,10 @@ nxt:
                     EnterNesting()
                 End If
             Next
-            ' MsgBox returns 6 for Yes and 7 for No. No switches Flag7 off, so this and later
-            ' debug dialogs stop until Flag7 is set again.
+            ' MsgBox returns 6 for Yes and 7 for No. No switches ShowStepDialogs off, so this and later
+            ' debug dialogs stop until ShowStepDialogs is set again.
             yanit = CStr(MsgBox(sua, MsgBoxStyle.YesNoCancel))
-            If CDbl(yanit) = 7 Then Flag7 = False
+            If CDbl(yanit) = 7 Then ShowStepDialogs = False
             If CDbl(yanit) = 6 Then ShowFixedWarning()
         End If
 
@@ -672,7 +672,7 @@ nxt:
         ' With no candidate, the attempt ends with False and the same state and counter reset as
         ' when Counter17 is exceeded.
         If sayax = -1 Then
-            If Flag7 Then
+            If ShowStepDialogs Then
                 sua = ""
                 For kk = 0 To 49
                     sua = sua & kk & "  " & ScheduleData.ClassRows(oakno_).Sunday(kk) & vbCr
@@ -712,16 +712,16 @@ nxt:
             End If
         Next
 
-        If Flag7 Then cevapA = CShort(MsgBox(sube_ & "   " & sayax & "   yerine yerleşecek...", MsgBoxStyle.YesNoCancel))
+        If ShowStepDialogs Then cevapA = CShort(MsgBox(sube_ & "   " & sayax & "   yerine yerleşecek...", MsgBoxStyle.YesNoCancel))
         If cevapA = 6 Then ShowFixedWarning()
-        If Flag7 Then cevapB = CShort(MsgBox("yerinden olanların sayısı." & yerinden, MsgBoxStyle.YesNoCancel))
+        If ShowStepDialogs Then cevapB = CShort(MsgBox("yerinden olanların sayısı." & yerinden, MsgBoxStyle.YesNoCancel))
         If cevapB = 6 Then ShowFixedWarning()
 
         ' Occupants are removed before AppState writes the block into hours zz.Count and zz.Count
         ' + 1.
         For r = 0 To 3
             If zz.Days(r).IsHidden Then
-                If Flag5 Then
+                If IsTraceLogEnabled Then
                     Text3 = "Atom=" & oakno_ & " Yerinden_Olanları_İptal_Et " & Str(eleman_) & " " & Str(Counter9) & " " & ScheduleData.RoomGrids(ScheduleData.CellStyles(zz.Days(r).StartColumn).Hours).Subject & " " & ScheduleData.LessonDays(zz.Days(r).StartRow).Title & "_şubesi " & zz.Days(r).Span & "_sırası  Case=" & zz.Days(r).Kind
                     WriteLine(1, TAB(), Text3)
                 End If
@@ -729,13 +729,13 @@ nxt:
                 ' method handles that atom its scan skips that hour.
                 ScheduleData.ClassRows(zz.Days(r).Level).Sunday(zz.Days(r).Span) = True
 
-                If Flag7 Then cevapE = CShort(MsgBox("forever=" & Counter9 & "   " & ScheduleData.LessonDays(zz.Days(r).StartRow).Title & " şubesi " & zz.Days(r).Span & " yerine " & ScheduleData.CellStyles(zz.Days(r).StartColumn).Room & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(zz.Days(r).StartColumn).Hours).Subject & " yerinden olacak... Case====" & zz.Days(r).Kind & "Atom=" & zz.Days(r).Level, MsgBoxStyle.YesNoCancel))
+                If ShowStepDialogs Then cevapE = CShort(MsgBox("forever=" & Counter9 & "   " & ScheduleData.LessonDays(zz.Days(r).StartRow).Title & " şubesi " & zz.Days(r).Span & " yerine " & ScheduleData.CellStyles(zz.Days(r).StartColumn).Room & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(zz.Days(r).StartColumn).Hours).Subject & " yerinden olacak... Case====" & zz.Days(r).Kind & "Atom=" & zz.Days(r).Level, MsgBoxStyle.YesNoCancel))
                 If cevapE = 6 Then ShowFixedWarning()
                 ' A Kind 2 lesson frees Span and Span + 1. The last argument is True only on the
                 ' final ResetSlot call for a lesson.
                 If zz.Days(r).Kind = 1 Then
                     ResetSlot(zz.Days(r).Span, zz.Days(r).StartRow, zz.Days(r).StartColumn, "iptal_et_case2_senaryo122_bbb_" & Str(sayi_), True)
-                    If Flag7 Then
+                    If ShowStepDialogs Then
                         ScheduleData.RenderGrid(1, "belekli")
                     End If
                 End If
@@ -745,9 +745,9 @@ nxt:
                 End If
             End If
         Next
-        If Flag7 Then yanit = CStr(MsgBox("Yerinden olanlar tamammmmm...", MsgBoxStyle.YesNoCancel))
+        If ShowStepDialogs Then yanit = CStr(MsgBox("Yerinden olanlar tamammmmm...", MsgBoxStyle.YesNoCancel))
         If cevapC = 6 Then ShowFixedWarning()
-        If Flag7 Then yanit = CStr(MsgBox("forever=" & Counter9 & "   " & ScheduleData.LessonDays(sube_).Title & " şubesi " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & "  " & ScheduleData.CellStyles(ogretmen_).Room, MsgBoxStyle.YesNoCancel))
+        If ShowStepDialogs Then yanit = CStr(MsgBox("forever=" & Counter9 & "   " & ScheduleData.LessonDays(sube_).Title & " şubesi " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & "  " & ScheduleData.CellStyles(ogretmen_).Room, MsgBoxStyle.YesNoCancel))
         If cevapD = 6 Then ShowFixedWarning()
 
         ' The block takes zz.Count and zz.Count + 1; the fifth argument is True for the first hour
@@ -755,14 +755,14 @@ nxt:
         AppState(zz.Count, sube_, ogretmen_, 2, True, CStr(ScheduleData.LessonDays(sube_).Locks(zz.Count)), "case2_senaryo122_eee_" & Str(sayi_), oakno_)
         AppState(zz.Count + 1, sube_, ogretmen_, 2, False, CStr(ScheduleData.LessonDays(sube_).Locks(zz.Count + 1)), "case2_senaryo122_fff_" & Str(sayi_), oakno_)
 
-        If Flag5 Then
+        If IsTraceLogEnabled Then
             Text3 = "Atom=" & oakno_ & " Yerleştirilmeye_Çalışılanı_Yerleştir " & Str(eleman_) & " " & Str(Counter9) & " " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & " " & ScheduleData.LessonDays(sube_).Title & "_şubesi " & sayax & "_sırası  Case=2"
 
             WriteLine(1, TAB(), Text3)
         End If
         Counter5 = Counter5 - 1
 
-        If Flag7 Then yanit = CStr(MsgBox("forever=" & Counter9 & "   " & ScheduleData.LessonDays(sube_).Title & " şubesi " & ScheduleData.CellStyles(ogretmen_).Room & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & " yerleştirilemedi. Case====222atom= " & oakno_, MsgBoxStyle.YesNoCancel))
+        If ShowStepDialogs Then yanit = CStr(MsgBox("forever=" & Counter9 & "   " & ScheduleData.LessonDays(sube_).Title & " şubesi " & ScheduleData.CellStyles(ogretmen_).Room & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & " yerleştirilemedi. Case====222atom= " & oakno_, MsgBoxStyle.YesNoCancel))
         ' Each round takes the unused occupied slot with the highest Id, so re-placement runs from
         ' the highest score down. Because the test is >=, a later slot wins a tie. If fewer than
         ' four slots are occupied, later rounds find nothing and repeat the previous round's

@@ -14,9 +14,9 @@ Partial Friend Class TimetableForm
     Public Shared Property Instance() As TimetableForm
         Get
             If Instance2 Is Nothing OrElse Instance2.IsDisposed Then
-                Flag1 = True
+                IsCreatingInstance = True
                 Instance2 = New TimetableForm()
-                Flag1 = False
+                IsCreatingInstance = False
             End If
             Return Instance2
         End Get

@@ -25,20 +25,20 @@ Partial Class TimetableForm
         Dim ok(1) As Boolean
         tot_this_saat_minpoint = 1000000
         stay = False
-        ' Flag26 is checked again after DoEvents because handling pending UI events can set it.
+        ' IsAborted is checked again after DoEvents because handling pending UI events can set it.
         ' Either way the call returns False before any section or timetable state is changed.
-        If Flag26 = True Then Return stay
+        If IsAborted = True Then Return stay
         Application.DoEvents()
-        If Flag26 = True Then Return stay
+        If IsAborted = True Then Return stay
 
         If ClassRows(this_x).IsOpen = False Then
             ClassRows(this_x).IsOpen = True
 
         End If
         new_stop_point = -1
-        ' Flag7 turns on the step-by-step dialogs, and answering Yes to any of them calls
+        ' ShowStepDialogs turns on the step-by-step dialogs, and answering Yes to any of them calls
         ' ShowFixedWarning.
-        If Flag7 Then
+        If ShowStepDialogs Then
             If MsgBox("forever=" & Counter9 & "   " & LessonDays(atom_).Title & " şubesi " & CellStyles(t).Room & "  " & RoomGrids(CellStyles(t).Hours).Subject & " yerleştirilemedi. Case====111" & "atom= " & this_x, MsgBoxStyle.YesNoCancel) = MsgBoxResult.Yes Then ShowFixedWarning()
         End If
         Counter9 += 1
@@ -297,7 +297,7 @@ Partial Class TimetableForm
         ne = ne & "        Doğru Sayısı= " & tot_point_now_no
         ne = ne & "        Yalnış Sayısı= " & tot_point_not_now_no
 
-        If Flag7 Then
+        If ShowStepDialogs Then
             ScheduleGrid.Clear()
             ScheduleGrid.set_TextMatrix(0, 0, "      ALNENOR")
             ScheduleGrid.set_MergeCol(0, True)
@@ -310,10 +310,10 @@ Partial Class TimetableForm
             RenderGrid(1, "klo...")
             ColorRankedRows(atom_, RowRecords1(0), 6)
         End If
-        If Flag7 Then
+        If ShowStepDialogs Then
             bb_x_ogretmen = MsgBox(ne, MsgBoxStyle.YesNoCancel)
             ' Answering No turns off the step-by-step dialogs for the rest of the run.
-            If bb_x_ogretmen = MsgBoxResult.No Then Flag7 = False
+            If bb_x_ogretmen = MsgBoxResult.No Then ShowStepDialogs = False
             If bb_x_ogretmen = MsgBoxResult.Yes Then ShowFixedWarning()
         End If
 
@@ -347,12 +347,12 @@ Partial Class TimetableForm
 
 
 
-        If Flag7 = True Then x1 = MsgBox("yerinden olanların sayısı." & lsp, MsgBoxStyle.YesNoCancel)
+        If ShowStepDialogs = True Then x1 = MsgBox("yerinden olanların sayısı." & lsp, MsgBoxStyle.YesNoCancel)
         ' x1 to x5 stay 0 while step-by-step dialogs are off, so ShowFixedWarning runs only when
         ' the user answered Yes (6).
         If x1 = 6 Then ShowFixedWarning()
 
-        If Flag7 = True Then x2 = MsgBox(LessonDays(atom_).Title & "   " & new_stop_point & "   yerine yerleşecek...", MsgBoxStyle.YesNoCancel)
+        If ShowStepDialogs = True Then x2 = MsgBox(LessonDays(atom_).Title & "   " & new_stop_point & "   yerine yerleşecek...", MsgBoxStyle.YesNoCancel)
         If x2 = 6 Then ShowFixedWarning()
 
         ' Both displaced lessons are taken out before the new lesson is written, so the chosen
@@ -363,24 +363,24 @@ Partial Class TimetableForm
                 ' Marks the hour the displaced lesson is losing as visited in its own row, so its
                 ' re-placement cannot pick that same hour again.
                 ClassRows(df1(new_stop_point).Pairs(lf1).Level).Sunday(df1(new_stop_point).Pairs(lf1).Span) = True
-                If Flag7 = True Then x5 = MsgBox("forever=" & Counter9 & "   " & LessonDays(df1(new_stop_point).Pairs(lf1).StartRow).Title & " şubesi " & df1(new_stop_point).Pairs(lf1).Span & " yerine " & CellStyles(df1(new_stop_point).Pairs(lf1).StartColumn).Room & "  " & RoomGrids(CellStyles(df1(new_stop_point).Pairs(lf1).StartColumn).Hours).Subject & " yerinden olacak... Case====" & df1(new_stop_point).Pairs(lf1).Kind & "Atom=" & df1(new_stop_point).Pairs(lf1).Level, MsgBoxStyle.YesNoCancel)
+                If ShowStepDialogs = True Then x5 = MsgBox("forever=" & Counter9 & "   " & LessonDays(df1(new_stop_point).Pairs(lf1).StartRow).Title & " şubesi " & df1(new_stop_point).Pairs(lf1).Span & " yerine " & CellStyles(df1(new_stop_point).Pairs(lf1).StartColumn).Room & "  " & RoomGrids(CellStyles(df1(new_stop_point).Pairs(lf1).StartColumn).Hours).Subject & " yerinden olacak... Case====" & df1(new_stop_point).Pairs(lf1).Kind & "Atom=" & df1(new_stop_point).Pairs(lf1).Level, MsgBoxStyle.YesNoCancel)
                 If x5 = 6 Then ShowFixedWarning()
                 If df1(new_stop_point).Pairs(lf1).Kind = 1 Then
                     ResetSlot(df1(new_stop_point).Pairs(lf1).Span, df1(new_stop_point).Pairs(lf1).StartRow, df1(new_stop_point).Pairs(lf1).StartColumn, "iptal_et_case1_senaryo122_bbb_" & Str(op_sum_stay), True)
-                    If Flag7 = True Then RenderGrid(1, "belekli")
+                    If ShowStepDialogs = True Then RenderGrid(1, "belekli")
                 End If
                 If df1(new_stop_point).Pairs(lf1).Kind = 2 Then
                     ResetSlot(df1(new_stop_point).Pairs(lf1).Span, df1(new_stop_point).Pairs(lf1).StartRow, df1(new_stop_point).Pairs(lf1).StartColumn, "iptal_et_case1_senaryo122_ccc_" & Str(op_sum_stay), False)
                     ResetSlot(df1(new_stop_point).Pairs(lf1).Span + 1, df1(new_stop_point).Pairs(lf1).StartRow, df1(new_stop_point).Pairs(lf1).StartColumn, "iptal_et_case1_senaryo122_ddd" & Str(op_sum_stay), True)
-                    If Flag7 = True Then RenderGrid(1, "belekli")
+                    If ShowStepDialogs = True Then RenderGrid(1, "belekli")
                 End If
             End If
         Next
 
-        If Flag7 = True Then x3 = MsgBox("Yerinden olanlar tamammmmm...", MsgBoxStyle.YesNoCancel)
+        If ShowStepDialogs = True Then x3 = MsgBox("Yerinden olanlar tamammmmm...", MsgBoxStyle.YesNoCancel)
         If x3 = 6 Then ShowFixedWarning()
 
-        If Flag7 = True Then x4 = MsgBox("forever=" & Counter9 & "   " & LessonDays(atom_).Title & " şubesi " & RoomGrids(CellStyles(t).Hours).Subject & "  " & CellStyles(t).Room, MsgBoxStyle.YesNoCancel)
+        If ShowStepDialogs = True Then x4 = MsgBox("forever=" & Counter9 & "   " & LessonDays(atom_).Title & " şubesi " & RoomGrids(CellStyles(t).Hours).Subject & "  " & CellStyles(t).Room, MsgBoxStyle.YesNoCancel)
         If x4 = 6 Then ShowFixedWarning()
 
         AppState(df1(new_stop_point).Count, atom_, t, 1, True, LessonDays(atom_).Locks(df1(new_stop_point).Count), "case1_senaryo122_eee_" & Str(op_sum_stay), this_x)

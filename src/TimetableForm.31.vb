@@ -471,11 +471,11 @@ Partial Friend Class TimetableForm
     End Sub
 
     ''' <summary>
-    ''' Each call undoes one EnterNesting. The text is written only when Flag5 is set.
+    ''' Each call undoes one EnterNesting. The text is written only when IsTraceLogEnabled is set.
     ''' </summary>
     Public Sub LogPlacement(branchName As String, courseName As String, teacherName As String, slot As Integer, order As Integer, caseNumber As Integer)
         Counter5 = Counter5 - 1
-        If Flag5 = True Then
+        If IsTraceLogEnabled = True Then
             ' Str adds a leading space to non-negative numbers, so the fields are already
             ' separated.
             Text3 = "Atom= Yerleşti... " & Str(Offset1) & " " & Str(Counter9) & " " & courseName & " " & branchName & "_şubesi " & order & "_sırası " & " Case=" & caseNumber

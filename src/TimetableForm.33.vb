@@ -60,11 +60,11 @@ Partial Friend Class TimetableForm
             Counter15 = 0
             Counter5 = 0
             Counter2 = 33333
-            Flag7 = False
-            Flag8 = False
-            Flag6 = False
-            Flag25 = AutoSaveCheckBox2.Checked
-            Flag24 = CheckBox1.Checked
+            ShowStepDialogs = False
+            ShowChainMessages = False
+            IsInPlacementChain = False
+            OneCoursePerDay = AutoSaveCheckBox2.Checked
+            KeepBlocksWithinDay = CheckBox1.Checked
             ScheduleData.IsDirty = OptionCheckBox5.Checked
 
             If ScheduleData.Plan.PeriodCount Then
@@ -72,7 +72,7 @@ Partial Friend Class TimetableForm
                     GoTo kk8
                 End If
 kk3:
-                If Flag2 = False Then
+                If SkipUnassignedWarning = False Then
                     'Çıkış oluşuyor
                     ok = MsgBox("Atanmamış dersler bulunmaktadır. (Atanmamış derslere Dağılım Dengesi sekmesinden bakılabilir.) Yine de devam etmek istiyor musunuz?", MsgBoxStyle.YesNo)
                     If ok = MsgBoxResult.No Then
@@ -129,10 +129,10 @@ kk3:
                 brq = False
 
                 ScheduleData.IsEditing = AutoSaveCheckBox.Checked
-                Flag9 = True
-                Flag10 = True
-                Flag11 = False
-                Flag12 = False
+                UseCaseOneFallbacks = True
+                UseCaseTwoScenarios = True
+                UseExtraCaseOneFallbacks = False
+                UseShiftLessonPair = False
                 ScheduleData.IsEditing = False
 
                 Counter29 = 2 'ikili ders tutma önemli (her seferinde kazandıracak)
@@ -227,18 +227,18 @@ kk3:
                                             Next
 
                                             StartDistribution()
-                                            Flag5 = False
+                                            IsTraceLogEnabled = False
                                             Flag20 = True
-                                            Flag26 = False
+                                            IsAborted = False
                                             Flag21 = False
-                                            Flag22 = False
+                                            LessonLimitExceeded = False
                                             Flag23 = True
                                             Offset3 = 0
-                                            Flag15 = True
-                                            Flag16 = True
+                                            HidePlacementPrompts = True
+                                            HideSlotPrompt = True
                                             Flag17 = True
                                             Flag18 = True
-                                            Flag19 = True
+                                            HideRelocationPrompts = True
                                             Flag28 = True
                                             ilkDers = 0
                                             ilkP = 3
@@ -250,9 +250,9 @@ kk3:
 
                                             AssignmentProgress.Value = 0
 
-                                            If Flag26 = True Then GoTo kk4
+                                            If IsAborted = True Then GoTo kk4
                                             System.Windows.Forms.Application.DoEvents()
-                                            If Flag26 = True Then GoTo kk4
+                                            If IsAborted = True Then GoTo kk4
 kk1:
                                             If brz > brt Then
                                                 brt = brz
@@ -284,9 +284,9 @@ kk1:
 
                                             Counter19 = Counter19 + 1
 
-                                            If Flag26 Then GoTo kk4
+                                            If IsAborted Then GoTo kk4
                                             System.Windows.Forms.Application.DoEvents()
-                                            If Flag26 Then GoTo kk4
+                                            If IsAborted Then GoTo kk4
 
                                             Counter1 = m
                                             If brv Then
@@ -299,47 +299,47 @@ kk1:
                                             End If
 
                                             Do
-                                                If Flag26 Then GoTo kk4
+                                                If IsAborted Then GoTo kk4
                                                 System.Windows.Forms.Application.DoEvents()
-                                                If Flag26 Then GoTo kk4
+                                                If IsAborted Then GoTo kk4
 
                                                 k = ilkDers
                                                 Do
-                                                    If Flag26 Then GoTo kk4
+                                                    If IsAborted Then GoTo kk4
                                                     System.Windows.Forms.Application.DoEvents()
-                                                    If Flag26 Then GoTo kk4
+                                                    If IsAborted Then GoTo kk4
 
                                                     If ScheduleData.CellStyles(k).Visible = False Then
                                                         uc = i
                                                         Do
-                                                            If Flag26 Then GoTo kk4
+                                                            If IsAborted Then GoTo kk4
                                                             System.Windows.Forms.Application.DoEvents()
-                                                            If Flag26 Then GoTo kk4
+                                                            If IsAborted Then GoTo kk4
 
                                                             If ScheduleData.CheckQuota(kotaA, kotaB, uc, ScheduleData.CellStyles(k).Row, ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o), bry) = False Then
                                                                 If ScheduleData.CellStyles(k).Hides(uc) = True Then
 
                                                                     p = ilkP
                                                                     Do
-                                                                        If Flag26 Then GoTo kk4
+                                                                        If IsAborted Then GoTo kk4
                                                                         System.Windows.Forms.Application.DoEvents()
-                                                                        If Flag26 Then GoTo kk4
+                                                                        If IsAborted Then GoTo kk4
 
                                                                         o = j
                                                                         Do
-                                                                            If Flag26 Then GoTo kk4
+                                                                            If IsAborted Then GoTo kk4
                                                                             System.Windows.Forms.Application.DoEvents()
-                                                                            If Flag26 Then GoTo kk4
+                                                                            If IsAborted Then GoTo kk4
 
-                                                                            If Flag16 = False Then
+                                                                            If HideSlotPrompt = False Then
                                                                                 cevap = MsgBox("kp   : " & p & "   k3 :  " & o & "   saatler(k3) :  " & ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o), MsgBoxStyle.YesNo)
                                                                             End If
-                                                                            If cevap = vbYes Then Flag16 = True
+                                                                            If cevap = vbYes Then HideSlotPrompt = True
 
-                                                                            If Flag15 = False Then
+                                                                            If HidePlacementPrompts = False Then
                                                                                 cevap = MsgBox(" saatler(k3)   " & ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o) & "  şubeler_k1).hangi_5678-5  " & (ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version) & "  şubeler_k1).subenin_adi_zxc  " & ScheduleData.LessonDays(uc).Title, MsgBoxStyle.YesNo)
                                                                             End If
-                                                                            If cevap = vbYes Then Flag15 = True
+                                                                            If cevap = vbYes Then HidePlacementPrompts = True
 
                                                                             If ScheduleData.RoomGrids(ScheduleData.CellStyles(k).Hours).Subject = "Ayşe KARA" Then
                                                                                 Counter6 = Counter7
@@ -411,7 +411,7 @@ kk1:
                                                                                 brz = brz + 1
 
                                                                                 AssignmentProgress.Value = Math.Min(brz, AssignmentProgress.Maximum)
-                                                                                If Flag26 Then GoTo kk4
+                                                                                If IsAborted Then GoTo kk4
 
                                                                                 ScheduleData.ClassRows(brz).IsOpen = False
                                                                                 ScheduleData.ClassRows(brz).IsVisible = False
@@ -433,7 +433,7 @@ kk1:
                                                                                                 If TryPlaceLesson(k, uc, brz, "Command12_Click") Then
                                                                                                     If ScheduleData.HasChanges Then WriteLine(112, "JAM______1111111 " & Counter9)
                                                                                                 Else
-                                                                                                    If Flag26 Then GoTo kk4
+                                                                                                    If IsAborted Then GoTo kk4
                                                                                                     If brz > sinir Then
                                                                                                         ScheduleData.RenderGrid(2, "hghgdshgbv")
                                                                                                         MsgBox(ScheduleData.LessonDays(uc).Title & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(k).Hours).Subject & "  " & ScheduleData.CellStyles(k).Room & "  yerleştirilemedi devam_etttt3 Case 1")
@@ -450,7 +450,7 @@ kk1:
                                                                                                 If ResolveCaseTwo(uc, k, brz, "#motor") Then
                                                                                                     If ScheduleData.HasChanges Then WriteLine(112, "JAM______2222222 " & Counter9)
                                                                                                 Else
-                                                                                                    If Flag26 Then GoTo kk4
+                                                                                                    If IsAborted Then GoTo kk4
                                                                                                     If brz > sinir Then
                                                                                                         ScheduleData.RenderGrid(2, "oosghagds")
                                                                                                         MsgBox(ScheduleData.LessonDays(Counter13).Title & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(Counter12).Hours).Subject & "  yerleştirilemedi devam_etttt3 Case" & _pendingMode)
@@ -490,9 +490,9 @@ kk1:
                                                             End If
                                                         Loop
 
-                                                        If Flag26 Then GoTo kk4
+                                                        If IsAborted Then GoTo kk4
                                                         System.Windows.Forms.Application.DoEvents()
-                                                        If Flag26 Then GoTo kk4
+                                                        If IsAborted Then GoTo kk4
 
                                                         If ScheduleData.CellStyles(k).Span = ScheduleData.CellStyles(k).Column Then
                                                             ScheduleData.CellStyles(k).Visible = True
@@ -504,9 +504,9 @@ kk1:
                                                         ilkDers = 0
                                                         Exit Do
                                                     End If
-                                                    If Flag26 Then GoTo kk4
-                                                    If Flag27 Then
-                                                        Flag27 = False
+                                                    If IsAborted Then GoTo kk4
+                                                    If IsStopRequested Then
+                                                        IsStopRequested = False
                                                         If ActionButton.Text = "Durdur" Then
                                                             ActionButton.Text = "Durduruluyor..."
                                                             If ScheduleData.Plan.IsPrinted Then
@@ -519,7 +519,7 @@ kk1:
                                                                 End If
                                                                 If ScheduleData.ShowNotes = False Then GoTo kk4
                                                                 ResumeDeployment(False)
-                                                                Flag26 = False
+                                                                IsAborted = False
                                                                 brt = 0
                                                                 ResetTimetable(False, "")
                                                                 tmp = m
@@ -530,7 +530,7 @@ kk1:
                                                             End If
                                                         End If
                                                         If ScheduleData.ShowNotes = False Then
-                                                            Flag26 = True
+                                                            IsAborted = True
                                                             GoTo kk4
                                                         End If
                                                     End If

@@ -331,7 +331,7 @@ Partial Friend Class TimetableForm
 
     Private Sub ResetDistribution(ByVal sender As Object, ByVal e As EventArgs) Handles ActionButton.Click
         If ActionButton.Text = "Dağıtımı Sıfırla" Then
-            Flag27 = False
+            IsStopRequested = False
             If MsgBox("Dağıtılmış programınız kalıcı olarak silecektir! Devam etmek istiyor musunuz?", MsgBoxStyle.YesNo Or MsgBoxStyle.Critical) = MsgBoxResult.Yes Then
                 InfoLabel1.Text = "Lütfen bekleyiniz..."
                 InfoLabel1.Refresh()
@@ -342,7 +342,7 @@ Partial Friend Class TimetableForm
                 ScheduleData.RenderGrid(2, "oppopoassh")
             End If
         Else
-            Flag27 = True
+            IsStopRequested = True
             ScheduleData.ShowNotes = False
         End If
     End Sub

@@ -256,7 +256,7 @@ Partial Class TimetableForm
     End Sub
 
     Private Sub MarkModified(ByVal sender As Object, ByVal e As EventArgs)
-        Flag7 = True
+        ShowStepDialogs = True
     End Sub
 
 

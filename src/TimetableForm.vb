@@ -87,24 +87,24 @@ Partial Friend Class TimetableForm
     ''' Shared, so every instance of the form sees the same value, and the value outlives any single
     ''' window.
     ''' </summary>
-    Private Shared Flag1 As Boolean
+    Private Shared IsCreatingInstance As Boolean
     Private Counter1 As Integer
-    Private Flag2 As Boolean
+    Private SkipUnassignedWarning As Boolean
     Private Counter2 As Integer
     ''' <summary>
     ''' String fields start as Nothing, not "". In VB, Text1 = "" is True and Len(Text1) is 0 while
     ''' it is Nothing, but Text1.Length throws. The same applies to Text2 through Text5.
     ''' </summary>
     Private Text1 As String
-    Private Flag3 As Boolean
+    Private ShowBlockCounts As Boolean
     Private Flag4 As Boolean
     Private _pendingCount As Integer
     Private State1 As ScheduleData.StampedText
     Private Counter4 As Integer
     Private Text2 As String
     Private Text3 As String
-    Private Flag5 As Boolean
-    Private Flag6 As Boolean
+    Private IsTraceLogEnabled As Boolean
+    Private IsInPlacementChain As Boolean
     Private Counter5 As Integer
     ''' <summary>
     ''' Arrays start as Nothing until they are assigned or ReDim'd. UBound throws on Nothing and For
@@ -118,14 +118,14 @@ Partial Friend Class TimetableForm
     ''' to Offset2 and Offset3.
     ''' </summary>
     Private Offset1 As Short
-    Private Flag7 As Boolean
-    Private Flag8 As Boolean
-    Private Flag9 As Boolean
-    Private Flag10 As Boolean
+    Private ShowStepDialogs As Boolean
+    Private ShowChainMessages As Boolean
+    Private UseCaseOneFallbacks As Boolean
+    Private UseCaseTwoScenarios As Boolean
     Private Counter6 As Integer
     Private Counter7 As Integer
-    Private Flag11 As Boolean
-    Private Flag12 As Boolean
+    Private UseExtraCaseOneFallbacks As Boolean
+    Private UseShiftLessonPair As Boolean
     Private Text4 As String
     Private Offset2 As Short
     Private Counter8 As Integer
@@ -145,20 +145,20 @@ Partial Friend Class TimetableForm
     Private Counter15 As Integer
     Private Counter16 As Integer
     Private Counter17 As Integer
-    Private Flag15 As Boolean
-    Private Flag16 As Boolean
+    Private HidePlacementPrompts As Boolean
+    Private HideSlotPrompt As Boolean
     Private Flag17 As Boolean
     Private Flag18 As Boolean
-    Private Flag19 As Boolean
+    Private HideRelocationPrompts As Boolean
     Private Flag20 As Boolean
     Private Flag21 As Boolean
-    Private Flag22 As Boolean
+    Private LessonLimitExceeded As Boolean
     Private Flag23 As Boolean
-    Private Flag24 As Boolean
-    Private Flag25 As Boolean
+    Private KeepBlocksWithinDay As Boolean
+    Private OneCoursePerDay As Boolean
     Private Counter18 As Integer
-    Private Flag26 As Boolean
-    Private Flag27 As Boolean
+    Private IsAborted As Boolean
+    Private IsStopRequested As Boolean
     Private Offset3 As Short
     Private Flag28 As Boolean
     Private Counter19 As Integer
