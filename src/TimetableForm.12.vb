@@ -547,7 +547,7 @@ Partial Friend Class TimetableForm
             Next
         End If
         OverrideCheckBox.Checked = False
-        Counter18 = 0
+        ElapsedSeconds = 0
         IsPrinting = False
         CurrentSemester = "Dağıtılıyor..."
         DistributionTimer.Start()

@@ -20,7 +20,7 @@ Partial Class TimetableForm
     If ScheduleData.HasChanges Then FileClose(112)
     Flag29 = False
     DistributionTimer.Stop()
-    If arabildigince = False Then If ScheduleData.HasChanges Then WriteLine(112, "Dağıtım Gerçekleşti Bitsin " & Counter9)
+    If arabildigince = False Then If ScheduleData.HasChanges Then WriteLine(112, "Dağıtım Gerçekleşti Bitsin " & ChainLength)
     ActionButton.Enabled = True
     ActionButton.Text = "Dağıtımı Sıfırla"
     StartButton.Enabled = True
@@ -39,7 +39,7 @@ Partial Class TimetableForm
     If ScheduleData.ShowNotes = False Then OverrideCheckBox.Checked = True
   End Sub
   Public Sub ResumeDeployment(ByVal arabildigince As Boolean)
-    If ScheduleData.HasChanges Then WriteLine(112, "dağıtım_gerçekleşti_bitsin_ama_tekrar_donecek " & Counter9)
+    If ScheduleData.HasChanges Then WriteLine(112, "dağıtım_gerçekleşti_bitsin_ama_tekrar_donecek " & ChainLength)
     DistributionTimer.Start()
     StartButton.Enabled = False
     ActionButton.Text = "Durdur"
@@ -49,15 +49,15 @@ Partial Class TimetableForm
   End Sub
 
   Public Sub CancelDeployment(ByVal secim As Short, ByVal text As String, ByVal acilsin As Boolean, ByVal arabildigince As Boolean)
-    If arabildigince = False Then If ScheduleData.HasChanges Then WriteLine(112, "dağıtım_bitsin_jjdfsd" & Counter9)
+    If arabildigince = False Then If ScheduleData.HasChanges Then WriteLine(112, "dağıtım_bitsin_jjdfsd" & ChainLength)
     OverrideCheckBox.Checked = True
     IncludeTeachersCheckBox.Checked = True
     BranchesCheckBox.Checked = True
     FileClose(112)
     Flag29 = False
     DistributionTimer.Stop()
-    Counter18 = 0
-    ElapsedTimeLabel.Text = FormatClock(Counter18)
+    ElapsedSeconds = 0
+    ElapsedTimeLabel.Text = FormatClock(ElapsedSeconds)
     ElapsedTimeLabel.Text = "00:00:00"
     Label18.Text = ""
     ScheduleData.CurrentDayIndex = 0
@@ -95,12 +95,12 @@ Partial Class TimetableForm
     End If
   End Sub
   Public Sub StopDeployment(ByVal secim As Short, ByVal text As String, ByVal acilsin As Boolean, ByVal arabildigince As Boolean)
-    If arabildigince = False Then If ScheduleData.HasChanges Then WriteLine(112, "dağıtım_bitsin_jjdfsd" & Counter9)
+    If arabildigince = False Then If ScheduleData.HasChanges Then WriteLine(112, "dağıtım_bitsin_jjdfsd" & ChainLength)
     FileClose(112)
     Flag29 = False
     DistributionTimer.Stop()
-    Counter18 = 0
-    ElapsedTimeLabel.Text = FormatClock(Counter18)
+    ElapsedSeconds = 0
+    ElapsedTimeLabel.Text = FormatClock(ElapsedSeconds)
     ElapsedTimeLabel.Text = "00:00:00"
     Label18.Text = ""
     ScheduleData.CurrentDayIndex = 0

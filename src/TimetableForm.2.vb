@@ -2,31 +2,31 @@ Partial Friend Class TimetableForm
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' The buffers and Instance2 are set before InitializeComponent. Until that call every control
+    ''' The buffers and SharedInstance are set before InitializeComponent. Until that call every control
     ''' field below is Nothing, so no code placed before it may touch a control.
     ''' </summary>
     Sub New()
         MyBase.New()
 
         ' An upper bound of 1 gives two slots, indexes 0 and 1, in each array.
-        RowRecords1 = New ScheduleData.RecordBatch(1) {}
-        RowRecords2 = New ScheduleData.RecordBatch(1) {}
+        SingleSlotScores = New ScheduleData.RecordBatch(1) {}
+        PairSlotScores = New ScheduleData.RecordBatch(1) {}
 
         ' The bound is written as 10000 - 1 so the array holds exactly 10000 values, indexes 0 to
         ' 9999, all starting at zero.
-        Values1 = New Single(10000 - 1) {}
+        AttemptPlacedCounts = New Single(10000 - 1) {}
 
-        ' Only the first qualifying form is kept in Instance2; later instances leave it unchanged.
+        ' Only the first qualifying form is kept in SharedInstance; later instances leave it unchanged.
         ' If IsCreatingInstance is set, this form is taken as it is. Otherwise it is taken only when its own
         ' type declares the assembly's entry point.
-        If Instance2 Is Nothing Then
+        If SharedInstance Is Nothing Then
             If IsCreatingInstance Then
-                Instance2 = Me
+                SharedInstance = Me
             Else
                 Try
                     ' EntryPoint is Nothing when the assembly has no entry point, which would
-                    ' throw here. The empty Catch swallows that, and Instance2 then stays Nothing.
-                    If System.Reflection.Assembly.GetExecutingAssembly().EntryPoint.DeclaringType Is Me.GetType() Then Instance2 = Me
+                    ' throw here. The empty Catch swallows that, and SharedInstance then stays Nothing.
+                    If System.Reflection.Assembly.GetExecutingAssembly().EntryPoint.DeclaringType Is Me.GetType() Then SharedInstance = Me
                 Catch
                 End Try
             End If

@@ -337,15 +337,15 @@ Partial Friend Class TimetableForm
     End Function
 
     ''' <summary>
-    ''' Offset2 is shared with TryPlacePairedLesson and counts nested attempts. The tenth call
+    ''' ReplaceAttemptCount is shared with TryPlacePairedLesson and counts nested attempts. The tenth call
     ''' returns False and resets it to 0. Every False exit resets it, but a True exit leaves it as
     ''' it is, so the next call keeps counting from there.
     ''' </summary>
     Public Function TryReplaceLesson(ByVal kogretmeno As Int32, ByVal ksubeno As Int32, ByVal saat2 As Int32) As Boolean
-        Offset2 += 1
-        If (Offset2 = 10) Then
+        ReplaceAttemptCount += 1
+        If (ReplaceAttemptCount = 10) Then
             TryReplaceLesson = False
-            Offset2 = 0
+            ReplaceAttemptCount = 0
             Exit Function
         End If
 
@@ -366,7 +366,7 @@ Partial Friend Class TimetableForm
         Next g
         If Not bolum Then
             TryReplaceLesson = False
-            Offset2 = 0
+            ReplaceAttemptCount = 0
             Exit Function
         End If
 
@@ -380,7 +380,7 @@ Partial Friend Class TimetableForm
         AppState(g, ksubeno, kogretmeno, 1, True, ScheduleData.LessonDays(ksubeno).Aliases(g), "yerini_al_case1", saat2)
 
         ' These fields stay set after return, on success and failure alike.
-        Counter13 = ksubeno
+        PendingBranchIndex = ksubeno
         Counter12 = kderslik
         _pendingMode = 1
         For h = 0 To ScheduleData.RoomInfo.Count - 1
@@ -397,7 +397,7 @@ dayatarsa:
         If TryPlaceLesson(kderslik, ksubeno, saat2, "yerini_al_case1") Then
         Else
             TryReplaceLesson = False
-            Offset2 = 0
+            ReplaceAttemptCount = 0
             Exit Function
         End If
 
@@ -411,14 +411,14 @@ n1:
     Public Function TryPlacePairedLesson(ByVal ksubeno As Int32, ByVal kogretmeno As Int32, ByVal kderslik1 As Integer, ByVal kderslik2 As Integer, ByVal saat2 As Int32) As Boolean
         Dim kdersadi As Int32
         Dim kdersim As Int32
-        Offset2 += 1
-        If Offset2 = 10 Then
+        ReplaceAttemptCount += 1
+        If ReplaceAttemptCount = 10 Then
             TryPlacePairedLesson = False
-            Offset2 = 0
+            ReplaceAttemptCount = 0
             Exit Function
         End If
-        If Offset2 = 1500 Then
-            MsgBox(Offset2)
+        If ReplaceAttemptCount = 1500 Then
+            MsgBox(ReplaceAttemptCount)
         End If
 
         Dim bolum As Boolean = False
@@ -449,7 +449,7 @@ n1:
         Next g
         If Not bolum Then
             TryPlacePairedLesson = False
-            Offset2 = 0
+            ReplaceAttemptCount = 0
             Exit Function
         End If
 
@@ -461,7 +461,7 @@ n1:
         AppState(g, ksubeno, kogretmeno, 2, True, ScheduleData.LessonDays(ksubeno).Aliases(g), "yerini_al_case2_a", saat2)
         AppState(g + 1, ksubeno, kogretmeno, 2, False, ScheduleData.LessonDays(ksubeno).Aliases(g + 1), "yerini_al_case2_b", saat2)
 
-        Counter13 = ksubeno
+        PendingBranchIndex = ksubeno
         Counter12 = kdersadi
         ' If PlaceLesson fails, ResolveCaseTwo gets one more try. If that also fails, the function
         ' returns False with the pair already written.
@@ -470,7 +470,7 @@ n1:
         Else
             If ResolveCaseTwo(ksubeno, kdersadi, g2, CStr(ksaat2)) Then
             Else
-                Offset2 = 0
+                ReplaceAttemptCount = 0
                 Exit Function
             End If
         End If

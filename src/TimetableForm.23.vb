@@ -47,14 +47,14 @@ Partial Friend Class TimetableForm
         ' ScheduleData.RoomInfo.Count. Every pass must advance startSlot or attempts on each round, or
         ' the loop never ends.
         Do
-            ' This runs once and draws Counter8 random slots without testing any of them. Later
+            ' This runs once and draws MaxRandomTries random slots without testing any of them. Later
             ' passes overwrite slot, so only the random sequence is advanced.
             If randomPass0 <> 0 Then
                 While 1
                     Randomize(DateAndTime.Timer)
                     slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
                     attempts = attempts + 1
-                    If attempts > Counter8 Then
+                    If attempts > MaxRandomTries Then
                         Exit While
                     End If
                 End While
@@ -85,9 +85,9 @@ Partial Friend Class TimetableForm
                     ' = 10 that is 0..5.
                     slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
                     attempts = attempts + 1
-                    ' Each random pass tests at most Counter8 draws. If Counter8 is 0 or less, no
+                    ' Each random pass tests at most MaxRandomTries draws. If MaxRandomTries is 0 or less, no
                     ' draw is tested and the pass ends at once.
-                    If attempts > Counter8 Then
+                    If attempts > MaxRandomTries Then
                         Exit While
                     End If
                     ' A hit jumps without resetting attempts. A rejection further down continues
@@ -109,7 +109,7 @@ Partial Friend Class TimetableForm
                     Randomize(DateAndTime.Timer)
                     slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
                     attempts = attempts + 1
-                    If attempts > Counter8 Then
+                    If attempts > MaxRandomTries Then
                         Exit While
                     End If
                     If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case2_kkk") Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version)) Then GoTo kızgant0
@@ -129,7 +129,7 @@ Partial Friend Class TimetableForm
                     Randomize(DateAndTime.Timer)
                     slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
                     attempts = attempts + 1
-                    If attempts > Counter8 Then
+                    If attempts > MaxRandomTries Then
                         Exit While
                     End If
                     If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version)) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnornal_case2_bbb") Then GoTo kızgant0
@@ -149,7 +149,7 @@ Partial Friend Class TimetableForm
                     Randomize(DateAndTime.Timer)
                     slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
                     attempts = attempts + 1
-                    If attempts > Counter8 Then
+                    If attempts > MaxRandomTries Then
                         Exit While
                     End If
                     ' From here on the passes check only one of the two neighbour tests, so the
@@ -171,7 +171,7 @@ Partial Friend Class TimetableForm
                     Randomize(DateAndTime.Timer)
                     slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
                     attempts = attempts + 1
-                    If attempts > Counter8 Then
+                    If attempts > MaxRandomTries Then
                         Exit While
                     End If
                     If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnornal_case2_ddd") Then GoTo kızgant0
@@ -191,7 +191,7 @@ Partial Friend Class TimetableForm
                     Randomize(DateAndTime.Timer)
                     slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
                     attempts = attempts + 1
-                    If attempts > Counter8 Then
+                    If attempts > MaxRandomTries Then
                         Exit While
                     End If
                     If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version)) Then GoTo kızgant0
@@ -211,7 +211,7 @@ Partial Friend Class TimetableForm
                     Randomize(DateAndTime.Timer)
                     slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
                     attempts = attempts + 1
-                    If attempts > Counter8 Then
+                    If attempts > MaxRandomTries Then
                         Exit While
                     End If
                     ' Only course availability and slot parity are checked here. All neighbour
@@ -233,7 +233,7 @@ Partial Friend Class TimetableForm
                     Randomize(DateAndTime.Timer)
                     slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
                     attempts = attempts + 1
-                    If attempts > Counter8 Then
+                    If attempts > MaxRandomTries Then
                         Exit While
                     End If
                     If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnornal_case2_fff") Then GoTo kızgant0
@@ -253,7 +253,7 @@ Partial Friend Class TimetableForm
                     Randomize(DateAndTime.Timer)
                     slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
                     attempts = attempts + 1
-                    If attempts > Counter8 Then
+                    If attempts > MaxRandomTries Then
                         Exit While
                     End If
                     ' The last random pass checks course availability alone.

@@ -35,7 +35,7 @@ Partial Friend Class TimetableForm
                     sh = CInt(0 + (Int(Rnd() * (ScheduleData.RoomInfo.Count - 3))))
                     'simdi oturduğu yerde başka öğretmen varmı diyoruz
                     ii = ii + 1
-                    If ii > Counter8 Then Exit Do
+                    If ii > MaxRandomTries Then Exit Do
                     ' And, unlike AndAlso, evaluates both checks for every drawn hour, even when
                     ' the first already fails.
                     If AreBothNeighborsSet(sectionIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_aaa") And HasFlagBothSides(lessonIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_aaa") Then
@@ -67,7 +67,7 @@ Partial Friend Class TimetableForm
                     sh = CInt(0 + (Int(Rnd() * (ScheduleData.RoomInfo.Count - 3))))
                     'simdi oturduğu yerde başka öğretmen varmı diyoruz
                     ii = ii + 1
-                    If ii > Counter8 Then Exit Do
+                    If ii > MaxRandomTries Then Exit Do
                     If AreBothNeighborsSet(sectionIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ccc") And HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_aaa") Then
                         GoTo tekrar
                     End If
@@ -94,7 +94,7 @@ Partial Friend Class TimetableForm
                     sh = CInt(0 + (Int(Rnd() * (ScheduleData.RoomInfo.Count - 3))))
                     'simdi oturduğu yerde başka öğretmen varmı diyoruz
                     ii = ii + 1
-                    If ii > Counter8 Then Exit Do
+                    If ii > MaxRandomTries Then Exit Do
                     If IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_aaa") And HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ccc") Then
                         GoTo tekrar
                     End If
@@ -121,7 +121,7 @@ Partial Friend Class TimetableForm
                     sh = CInt(0 + (Int(Rnd() * (ScheduleData.RoomInfo.Count - 3))))
                     'simdi oturduğu yerde başka öğretmen varmı diyoruz
                     ii = ii + 1
-                    If ii > Counter8 Then Exit Do
+                    If ii > MaxRandomTries Then Exit Do
                     If HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_eee") And IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ccc") Then
                         GoTo tekrar
                     End If
@@ -147,7 +147,7 @@ Partial Friend Class TimetableForm
                     Randomize(DateAndTime.Timer)
                     sh = CInt(0 + (Int(Rnd() * (ScheduleData.RoomInfo.Count - 3))))
                     ii = ii + 1
-                    If ii > Counter8 Then Exit Do
+                    If ii > MaxRandomTries Then Exit Do
 
                     If HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ggg") Then
                         'uygun saati bulduk
@@ -174,7 +174,7 @@ Partial Friend Class TimetableForm
                     sh = CInt(0 + (Int(Rnd() * (ScheduleData.RoomInfo.Count - 3))))
                     'simdi oturduğu yerde başka öğretmen varmı diyoruz
                     ii = ii + 1
-                    If ii > Counter8 Then Exit Do
+                    If ii > MaxRandomTries Then Exit Do
                     If IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_eee") Then
                         GoTo tekrar
                     End If
@@ -200,7 +200,7 @@ Partial Friend Class TimetableForm
                     Randomize(DateAndTime.Timer)
                     sh = CInt(0 + (Int(Rnd() * (ScheduleData.RoomInfo.Count - 3))))
                     ii = ii + 1
-                    If ii > Counter8 Then Exit Do
+                    If ii > MaxRandomTries Then Exit Do
 
                     If HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_hjüv") Then
                         'uygun saati bulduk
@@ -231,7 +231,7 @@ Partial Friend Class TimetableForm
                     sh = CInt(0 + (Int(Rnd() * (ScheduleData.RoomInfo.Count - 3))))
                     'simdi oturduğu yerde başka öğretmen varmı diyoruz
                     ii = ii + 1
-                    If ii > Counter8 Then Exit Do
+                    If ii > MaxRandomTries Then Exit Do
                     If IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ggg") Then
                         GoTo tekrar
                     End If
@@ -252,13 +252,13 @@ Partial Friend Class TimetableForm
             End If
 
             ' This is not a loop. Each pass of the outer Do draws one hour and sends it to tekrar
-            ' with no neighbour or flag check, so this phase offers up to Counter8 random hours.
+            ' with no neighbour or flag check, so this phase offers up to MaxRandomTries random hours.
             If begenme4b <> 0 Then
                 Randomize(DateAndTime.Timer)
                 sh = CInt(0 + (Int(Rnd() * (ScheduleData.RoomInfo.Count - 3))))
                 'simdi oturduğu yerde başka öğretmen varmı diyoruz
                 ii = ii + 1
-                If ii <= Counter8 Then
+                If ii <= MaxRandomTries Then
                     GoTo tekrar
                 End If
                 begenme4b = 0 : say = 0 : ii = 0
@@ -347,33 +347,33 @@ tekrar:
         ' Lines go to file 112 only when HasChanges is set, and that file number must already be
         ' open then.
         If ScheduleData.HasChanges Then
-            WriteLine(112, "case2_senaryolar " + CStr(Counter9))
+            WriteLine(112, "case2_senaryolar " + CStr(ChainLength))
         End If
         ResolveCaseTwo = False
         sil = False
         ' This check runs before the call takes ownership of the chain, so a call rejected here
-        ' leaves IsInPlacementChain, Offset1 and the counters untouched.
-        If Counter9 > Counter17 Then
+        ' leaves IsInPlacementChain, ChainLogId and the counters untouched.
+        If ChainLength > MaxChainLength Then
             GoTo si
         End If
-        ' The outermost call owns the chain. It sets sil, and at si it alone clears IsInPlacementChain, Offset1
-        ' and the counters. Nested calls see IsInPlacementChain True and share the owner's Offset1.
+        ' The outermost call owns the chain. It sets sil, and at si it alone clears IsInPlacementChain, ChainLogId
+        ' and the counters. Nested calls see IsInPlacementChain True and share the owner's ChainLogId.
         If IsInPlacementChain = False Then
             sil = True
-            If atom > Counter2 Then
+            If atom > DebugAtomThreshold Then
                 OverrideCheckBox.Checked = True
                 ShowStepDialogs = True
             End If
             IsInPlacementChain = True
             If ShowChainMessages Then MsgBox("Dögüler Silsilesine 22222222 den ilk giriş!")
-            ' Offset1 falls in 1 to 1000. It tags this chain's log lines and is passed on to
+            ' ChainLogId falls in 1 to 1000. It tags this chain's log lines and is passed on to
             ' TryPlaceAtom.
-            Offset1 = (Int(Rnd() * 1000)) + 1
+            ChainLogId = (Int(Rnd() * 1000)) + 1
             If IsTraceLogEnabled Then
-                Text3 = "Atom=" + CStr(atom) + " Girildi_Case2 " + Str(Offset1) + " " + Str(Counter9) + " " &
+                LogLine = "Atom=" + CStr(atom) + " Girildi_Case2 " + Str(ChainLogId) + " " + Str(ChainLength) + " " &
                                ScheduleData.RoomGrids(ScheduleData.CellStyles(lessonIndex).Hours).Subject + " " + ScheduleData.LessonDays(sectionIndex).Title + "_şubesi 0_sırası  Case=2"
                 ' File number 1 must be open whenever IsTraceLogEnabled is set.
-                WriteLine(1, TAB(), Text3)
+                WriteLine(1, TAB(), LogLine)
             End If
             If ya = 6 Then
                 ShowFixedWarning()
@@ -385,7 +385,7 @@ tekrar:
         If PlaceLesson(sectionIndex, lessonIndex, 0, 0, atom, source) Then
             ResolveCaseTwo = True
             If ScheduleData.HasChanges Then
-                WriteLine(112, "nnormal_case2 " + CStr(Counter9))
+                WriteLine(112, "nnormal_case2 " + CStr(ChainLength))
             End If
             GoTo si
         End If
@@ -395,42 +395,42 @@ tekrar:
             If TryRelocateSectionCase2(sectionIndex, lessonIndex, atom) <> 0 Then
                 ResolveCaseTwo = True
                 If ScheduleData.HasChanges Then
-                    WriteLine(112, "şubenin_başka_yerine_yerleştirelebildimi_case2 " + CStr(Counter9))
+                    WriteLine(112, "şubenin_başka_yerine_yerleştirelebildimi_case2 " + CStr(ChainLength))
                 End If
                 GoTo si
             End If
             If TryRearrangeAroundGap(sectionIndex, lessonIndex, atom) Then
                 ResolveCaseTwo = True
                 If ScheduleData.HasChanges Then
-                    WriteLine(112, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap " + CStr(Counter9))
+                    WriteLine(112, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap " + CStr(ChainLength))
                 End If
                 GoTo si
             End If
             If TryRelocateConflictingLesson(sectionIndex, lessonIndex, atom) Then
                 ResolveCaseTwo = True
                 If ScheduleData.HasChanges Then
-                    WriteLine(112, "case2_senaryo04 " + CStr(Counter9))
+                    WriteLine(112, "case2_senaryo04 " + CStr(ChainLength))
                 End If
                 GoTo si
             End If
             If TryPlaceSwappedLesson(sectionIndex, lessonIndex, atom) Then
                 ResolveCaseTwo = True
                 If ScheduleData.HasChanges Then
-                    WriteLine(112, "case2_senaryo02 " + CStr(Counter9))
+                    WriteLine(112, "case2_senaryo02 " + CStr(ChainLength))
                 End If
                 GoTo si
             End If
             If TryRescheduleScenarioEight(sectionIndex, lessonIndex, atom) Then
                 ResolveCaseTwo = True
                 If ScheduleData.HasChanges Then
-                    WriteLine(112, "case2_senaryo08 " + CStr(Counter9))
+                    WriteLine(112, "case2_senaryo08 " + CStr(ChainLength))
                 End If
                 GoTo si
             End If
             If TryResolveSwapConflicts(sectionIndex, lessonIndex, atom) Then
                 ResolveCaseTwo = True
                 If ScheduleData.HasChanges Then
-                    WriteLine(112, "case2_senaryo01 " + CStr(Counter9))
+                    WriteLine(112, "case2_senaryo01 " + CStr(ChainLength))
                 End If
                 GoTo si
             End If
@@ -441,7 +441,7 @@ tekrar:
             If TrySwapAdjacentLessons(sectionIndex, lessonIndex, atom) Then
                 ResolveCaseTwo = True
                 If ScheduleData.HasChanges Then
-                    WriteLine(112, "case2_senaryo03 " + CStr(Counter9))
+                    WriteLine(112, "case2_senaryo03 " + CStr(ChainLength))
                 End If
                 GoTo si
             End If
@@ -457,7 +457,7 @@ tekrar:
 
         If ShowChainMessages Then ya = MsgBox("girildi.case2", vbYesNoCancel)
         ' Reached when PlaceLesson and every enabled scenario failed, or when UseCaseTwoScenarios is off.
-        If TryPlaceAtom(sectionIndex, lessonIndex, atom, Offset1, source) Then
+        If TryPlaceAtom(sectionIndex, lessonIndex, atom, ChainLogId, source) Then
             ResolveCaseTwo = True
         End If
 si:
@@ -470,15 +470,15 @@ si:
         ' the next outermost call starts a fresh chain with zeroed counters.
         If sil Then
             IsInPlacementChain = False
-            Counter9 = 0
+            ChainLength = 0
             Counter11 = 0
             Counter10 = 0
             Counter5 = 0
             If IsTraceLogEnabled Then
-                Text3 = Str(Offset1) + " çıkıldı...................."
-                WriteLine(1, TAB(), Text3)
+                LogLine = Str(ChainLogId) + " çıkıldı...................."
+                WriteLine(1, TAB(), LogLine)
             End If
-            Offset1 = 0
+            ChainLogId = 0
             If ShowChainMessages Then MsgBox("Silsileden cıııııııııııııııııııııııııkkkk 22222222222222")
         End If
 

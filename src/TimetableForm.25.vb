@@ -220,26 +220,26 @@ cık2s:
         Dim sınıf_bes As Integer
         Dim dugumlere_bakildi_cikarsam As Integer
 
-        If ScheduleData.HasChanges Then WriteLine(112, "case1_senaryolar " + CStr(Counter9))
-        ' When Counter9 is greater than Counter17, every attempt below is skipped and only the
+        If ScheduleData.HasChanges Then WriteLine(112, "case1_senaryolar " + CStr(ChainLength))
+        ' When ChainLength is greater than MaxChainLength, every attempt below is skipped and only the
         ' exit handling runs.
         TryPlaceLesson = False
 
         '3 SENARYO BİRLEŞTİRDİM.
-        If Counter9 > Counter17 Then
+        If ChainLength > MaxChainLength Then
         Else
 
             If IsInPlacementChain = False Then
-                If se_day_no > Counter2 Then
+                If se_day_no > DebugAtomThreshold Then
                     OverrideCheckBox.Checked = True
                     ShowStepDialogs = True
                 End If
                 zorunlu_girdim = True
                 IsInPlacementChain = True
                 If ShowChainMessages Then MsgBox("Dögüler Silsilesine 11111111 ilk giriş!")
-                ' Int(Rnd() * 1000) is 0 to 999, so Offset1 is 1 to 1000. It is drawn once per
+                ' Int(Rnd() * 1000) is 0 to 999, so ChainLogId is 1 to 1000. It is drawn once per
                 ' outermost call. Every call made during it reuses it in the last attempt.
-                Offset1 = CShort(1 + Int(Rnd() * 1000))
+                ChainLogId = CShort(1 + Int(Rnd() * 1000))
             End If
 
             If zorunlu_girdim = True Then
@@ -249,7 +249,7 @@ cık2s:
             'senaryo1 öncelikle kendi dögüsüne girmeli....
             If Me.TryPlaceLesson(se_sub_no, se_tch_no, 0, 0, se_day_no) = True Then
                 TryPlaceLesson = True
-                If ScheduleData.HasChanges Then WriteLine(112, "nnormal_case1 " + CStr(Counter9))
+                If ScheduleData.HasChanges Then WriteLine(112, "nnormal_case1 " + CStr(ChainLength))
                 yard_mesaj = "sddfhzx"
             Else
                 ' Fallbacks run only with UseCaseOneFallbacks set, in this fixed order. The first one that
@@ -258,27 +258,27 @@ cık2s:
                 If UseCaseOneFallbacks = True Then
                     If TryMoveLessonToFreeSlot(se_tch_no, se_sub_no, se_day_no) Then
                         TryPlaceLesson = True
-                        If ScheduleData.HasChanges Then WriteLine(112, "boşlukları_doldur_case1 " + CStr(Counter9))
+                        If ScheduleData.HasChanges Then WriteLine(112, "boşlukları_doldur_case1 " + CStr(ChainLength))
                         yard_mesaj = "pıgsl"
                         GoTo cıkk
                     ElseIf TrySwapSingleHour(se_tch_no, se_sub_no, se_day_no) <> 0 Then
                         TryPlaceLesson = True
-                        If ScheduleData.HasChanges Then WriteLine(112, "şubenin_başka_yerine_yerleştirelebildimi_case1 " + CStr(Counter9))
+                        If ScheduleData.HasChanges Then WriteLine(112, "şubenin_başka_yerine_yerleştirelebildimi_case1 " + CStr(ChainLength))
                         yard_mesaj = "wefdgf"
                         GoTo cıkk
                     ElseIf TryReassignSlot(se_tch_no, se_sub_no, se_day_no) Then
                         TryPlaceLesson = True
-                        If ScheduleData.HasChanges Then WriteLine(112, "case1_senaryo1 " + CStr(Counter9))
+                        If ScheduleData.HasChanges Then WriteLine(112, "case1_senaryo1 " + CStr(ChainLength))
                         yard_mesaj = "ngaoDS"
                         GoTo cıkk
                     ElseIf TryPlaceScenarioFour(se_tch_no, se_sub_no, se_day_no) Then
                         TryPlaceLesson = True
-                        If ScheduleData.HasChanges Then WriteLine(112, "case1_senaryo4 " + CStr(Counter9))
+                        If ScheduleData.HasChanges Then WriteLine(112, "case1_senaryo4 " + CStr(ChainLength))
                         yard_mesaj = "IODKFG"
                         GoTo cıkk
                     ElseIf TryPlaceScenarioFive(se_tch_no, se_sub_no, se_day_no) Then
                         TryPlaceLesson = True
-                        If ScheduleData.HasChanges Then WriteLine(112, "case1_senaryo5 " + CStr(Counter9))
+                        If ScheduleData.HasChanges Then WriteLine(112, "case1_senaryo5 " + CStr(ChainLength))
                         yard_mesaj = "WEWES"
                         GoTo cıkk
                     ElseIf UseExtraCaseOneFallbacks = True Then
@@ -303,8 +303,8 @@ cık2s:
                 ' ShowFixedWarning runs only when the user chose Yes.
                 If cevap = 6 Then ShowFixedWarning()
 
-                ' Final attempt, passing the day and the Offset1 drawn at the outermost entry.
-                If Me.TryPlaceLesson(se_sub_no, se_tch_no, se_day_no, Offset1, "case1_senaryolar") Then
+                ' Final attempt, passing the day and the ChainLogId drawn at the outermost entry.
+                If Me.TryPlaceLesson(se_sub_no, se_tch_no, se_day_no, ChainLogId, "case1_senaryolar") Then
                     TryPlaceLesson = True
                     yard_mesaj = "shajj_asd"
                 End If
@@ -326,7 +326,7 @@ cıkk:
 
             If ShowChainMessages Then MsgBox("çıkıldıııııııııı 11111111111111111")
 
-            Counter9 = 0
+            ChainLength = 0
             Counter11 = 0
             Counter10 = 0
             Counter5 = 0

@@ -384,10 +384,10 @@ Partial Friend Class TimetableForm
             AppState(i, sube, ders, 2, True, ScheduleData.LessonDays(sube).Aliases(i), "yerini_al2_case2_a", ogrtm_dersyeri)
             AppState(i + 1, sube, ders, 2, False, ScheduleData.LessonDays(sube).Aliases(i + 1), "yerini_al2_case2_b", ogrtm_dersyeri)
             ScheduleData.RenderGrid(2, "hjhjhjasashj")
-            ' Counter13 receives the section and Counter12 the displaced lesson. Together with
+            ' PendingBranchIndex receives the section and Counter12 the displaced lesson. Together with
             ' _pendingMode they are set before the TryPlaceLesson calls, so they already hold
             ' these values while those calls run.
-            Counter13 = sube
+            PendingBranchIndex = sube
             Counter12 = kayitno
             _pendingMode = 1
             ' The result is set to 1 before the attempts to place the displaced lesson again, so
@@ -401,7 +401,7 @@ Partial Friend Class TimetableForm
                 If TryPlaceLesson(kayitno, sube, ogrtm_dersyeri, "yerini_al2_case2") Then
                     PlaceReplacementLesson = 2
                 Else
-                    Offset2 = 0
+                    ReplaceAttemptCount = 0
                 End If
             End If
         End If

@@ -91,22 +91,22 @@ Partial Friend Class TimetableForm
             ilk_kez = True
             ScheduleData.ClassRows(oakno_).IsOpen = True
         End If
-        sayac = Counter9
+        sayac = ChainLength
 
         sayax = -1
         yanit = CStr(1)
         If CDbl(yanit) = 6 Then ShowFixedWarning()
         If IsTraceLogEnabled Then
-            Text3 = "Atom=" & oakno_ & " Yerleştirilemeyen " & Str(eleman_) & " " & Str(Counter9) & " " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & " " & ScheduleData.LessonDays(sube_).Title & "_şubesi " & sayax & "_sırası  Case=2"
-            WriteLine(1, TAB(), Text3)
+            LogLine = "Atom=" & oakno_ & " Yerleştirilemeyen " & Str(eleman_) & " " & Str(ChainLength) & " " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & " " & ScheduleData.LessonDays(sube_).Title & "_şubesi " & sayax & "_sırası  Case=2"
+            WriteLine(1, TAB(), LogLine)
         End If
-        Counter9 = Counter9 + 1
+        ChainLength = ChainLength + 1
 
-        If ScheduleData.HasChanges Then WriteLine(112, "case2_senaryo122 " & Counter9)
-        ' In this method Counter9 rises once per call and falls only on full success. Once it
-        ' passes Counter17 the attempt is abandoned, and the shared counters Counter5, Counter9,
+        If ScheduleData.HasChanges Then WriteLine(112, "case2_senaryo122 " & ChainLength)
+        ' In this method ChainLength rises once per call and falls only on full success. Once it
+        ' passes MaxChainLength the attempt is abandoned, and the shared counters Counter5, ChainLength,
         ' Counter10 and Counter11 go back to 0 so the next call counts afresh.
-        If Counter9 > Counter17 Then
+        If ChainLength > MaxChainLength Then
             Counter15 = 0
             successful = False
             ScheduleData.ClassRows(oakno_).IsOpen = False
@@ -114,7 +114,7 @@ Partial Friend Class TimetableForm
                 ScheduleData.ClassRows(oakno_).Sunday(k) = False
             Next
             Counter5 = 0
-            Counter9 = 0
+            ChainLength = 0
             Counter11 = 0
             Counter10 = 0
 
@@ -478,9 +478,9 @@ Partial Friend Class TimetableForm
                                                     ' LessonCounts and the other per-level arrays, so
                                                     ' each branch's Level must be at least Version.
                                                     puan(sayx) = puan(sayx) - Counter29 * ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Ends(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version)
-                                                    puan(sayx) = puan(sayx) + Counter28 * GetTotalHours(yz(m).Weeks(sayx).StartColumn)
+                                                    puan(sayx) = puan(sayx) + TeacherLoadWeight * GetTotalHours(yz(m).Weeks(sayx).StartColumn)
 
-                                                    puan(sayx) = puan(sayx) + Counter26 * ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Starts(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version)
+                                                    puan(sayx) = puan(sayx) + CourseHoursWeight * ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Starts(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version)
 
                                                     puan(sayx) = puan(sayx) + Counter32 * CountOverlappingSlots(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Hours)
 
@@ -501,22 +501,22 @@ Partial Friend Class TimetableForm
                                                         End If
                                                     Next
 
-                                                    puan(sayx) = puan(sayx) + Counter27 * ikiliSayisi
-                                                    ' Example: Counter27 = 10, DoubleCounts = 3 and
+                                                    puan(sayx) = puan(sayx) + DoubleBlockWeight * ikiliSayisi
+                                                    ' Example: DoubleBlockWeight = 10, DoubleCounts = 3 and
                                                     ' LessonCounts = 4 add CInt(30 / 4) = CInt(7.5) = 8,
                                                     ' since CInt rounds halves to even.
-                                                    puan(sayx) = CInt(puan(sayx) + (Counter27 * ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Starts(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version)) / ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Ends(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version))
+                                                    puan(sayx) = CInt(puan(sayx) + (DoubleBlockWeight * ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Starts(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version)) / ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Ends(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version))
                                                     acikSayisi = 0
                                                     For n = 0 To ScheduleData.RoomInfo.Count - 1
                                                         If ScheduleData.RoomGrids(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Hours).Flags(n) Then acikSayisi = acikSayisi + 1
                                                     Next
-                                                    puan(sayx) = CInt(puan(sayx) - Counter24 * (acikSayisi / CountLessons(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Hours, dersToplam)))
+                                                    puan(sayx) = CInt(puan(sayx) - TeacherSlackWeight * (acikSayisi / CountLessons(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Hours, dersToplam)))
 
-                                                    puan(sayx) = puan(sayx) + CountDoubleHoursByte(yz(m).Weeks(sayx).StartRow) * Counter23
+                                                    puan(sayx) = puan(sayx) + CountDoubleHoursByte(yz(m).Weeks(sayx).StartRow) * BranchDoubleHoursWeight
 
                                                     ' Int floors toward negative infinity: with
-                                                    ' Counter25 = 2, a score of −7 becomes −4, not −3.
-                                                    puan(sayx) = CInt(Int(puan(sayx) / Counter25))
+                                                    ' ScoreDivisor = 2, a score of −7 becomes −4, not −3.
+                                                    puan(sayx) = CInt(Int(puan(sayx) / ScoreDivisor))
 
                                                     subeAcik = 0
                                                     For n = 0 To ScheduleData.RoomInfo.Count - 1
@@ -608,12 +608,12 @@ nxt:
             dogru = 0
             yanlis = 0
             sua = ""
-            RowRecords2.Initialize()
+            PairSlotScores.Initialize()
             For kk = 0 To 49
-                RowRecords2(0).Entries(kk).IsBusy = False
-                RowRecords2(0).Entries(kk).IsFixed = False
-                RowRecords2(1).Entries(kk).IsBusy = False
-                RowRecords2(1).Entries(kk).IsFixed = False
+                PairSlotScores(0).Entries(kk).IsBusy = False
+                PairSlotScores(0).Entries(kk).IsFixed = False
+                PairSlotScores(1).Entries(kk).IsBusy = False
+                PairSlotScores(1).Entries(kk).IsFixed = False
             Next
             For kk = 0 To 49
                 sua = sua & yz(kk).Count & "  " & yz(kk).Enabled & "  " & yz(kk).Total & "     " & yz(kk).Note & " yerinden oacakların sayısı: " & yz(kk).Level & vbCr
@@ -623,8 +623,8 @@ nxt:
                     yanlis = yanlis + 1
                 End If
                 If kk Mod 10 = 7 Then sua = sua & "-----------------" & vbCr
-                RowRecords2(0).Entries(kk).Index = yz(kk).Total
-                RowRecords2(0).Entries(kk).IsFixed = yz(kk).Enabled
+                PairSlotScores(0).Entries(kk).Index = yz(kk).Total
+                PairSlotScores(0).Entries(kk).IsFixed = yz(kk).Enabled
             Next
             sua = sua & sayax & "  " & ilksonuc_ & "     "
             sua = sua & "Doğru Sayısı= " & dogru & "     "
@@ -647,7 +647,7 @@ nxt:
                     Next
                 End If
                 ScheduleData.RenderGrid(1, "belekli")
-                ColorRankedRows(sube_, RowRecords2(0), 6)
+                ColorRankedRows(sube_, PairSlotScores(0), 6)
             End If
             yerinden = 0
             For r = 0 To 3
@@ -670,7 +670,7 @@ nxt:
         End If
 
         ' With no candidate, the attempt ends with False and the same state and counter reset as
-        ' when Counter17 is exceeded.
+        ' when MaxChainLength is exceeded.
         If sayax = -1 Then
             If ShowStepDialogs Then
                 sua = ""
@@ -688,7 +688,7 @@ nxt:
                 ScheduleData.ClassRows(oakno_).Sunday(k) = False
             Next
             Counter5 = 0
-            Counter9 = 0
+            ChainLength = 0
             Counter11 = 0
             Counter10 = 0
 
@@ -722,14 +722,14 @@ nxt:
         For r = 0 To 3
             If zz.Days(r).IsHidden Then
                 If IsTraceLogEnabled Then
-                    Text3 = "Atom=" & oakno_ & " Yerinden_Olanları_İptal_Et " & Str(eleman_) & " " & Str(Counter9) & " " & ScheduleData.RoomGrids(ScheduleData.CellStyles(zz.Days(r).StartColumn).Hours).Subject & " " & ScheduleData.LessonDays(zz.Days(r).StartRow).Title & "_şubesi " & zz.Days(r).Span & "_sırası  Case=" & zz.Days(r).Kind
-                    WriteLine(1, TAB(), Text3)
+                    LogLine = "Atom=" & oakno_ & " Yerinden_Olanları_İptal_Et " & Str(eleman_) & " " & Str(ChainLength) & " " & ScheduleData.RoomGrids(ScheduleData.CellStyles(zz.Days(r).StartColumn).Hours).Subject & " " & ScheduleData.LessonDays(zz.Days(r).StartRow).Title & "_şubesi " & zz.Days(r).Span & "_sırası  Case=" & zz.Days(r).Kind
+                    WriteLine(1, TAB(), LogLine)
                 End If
                 ' The removed lesson's atom is marked Sunday at its old start hour, so when this
                 ' method handles that atom its scan skips that hour.
                 ScheduleData.ClassRows(zz.Days(r).Level).Sunday(zz.Days(r).Span) = True
 
-                If ShowStepDialogs Then cevapE = CShort(MsgBox("forever=" & Counter9 & "   " & ScheduleData.LessonDays(zz.Days(r).StartRow).Title & " şubesi " & zz.Days(r).Span & " yerine " & ScheduleData.CellStyles(zz.Days(r).StartColumn).Room & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(zz.Days(r).StartColumn).Hours).Subject & " yerinden olacak... Case====" & zz.Days(r).Kind & "Atom=" & zz.Days(r).Level, MsgBoxStyle.YesNoCancel))
+                If ShowStepDialogs Then cevapE = CShort(MsgBox("forever=" & ChainLength & "   " & ScheduleData.LessonDays(zz.Days(r).StartRow).Title & " şubesi " & zz.Days(r).Span & " yerine " & ScheduleData.CellStyles(zz.Days(r).StartColumn).Room & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(zz.Days(r).StartColumn).Hours).Subject & " yerinden olacak... Case====" & zz.Days(r).Kind & "Atom=" & zz.Days(r).Level, MsgBoxStyle.YesNoCancel))
                 If cevapE = 6 Then ShowFixedWarning()
                 ' A Kind 2 lesson frees Span and Span + 1. The last argument is True only on the
                 ' final ResetSlot call for a lesson.
@@ -747,7 +747,7 @@ nxt:
         Next
         If ShowStepDialogs Then yanit = CStr(MsgBox("Yerinden olanlar tamammmmm...", MsgBoxStyle.YesNoCancel))
         If cevapC = 6 Then ShowFixedWarning()
-        If ShowStepDialogs Then yanit = CStr(MsgBox("forever=" & Counter9 & "   " & ScheduleData.LessonDays(sube_).Title & " şubesi " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & "  " & ScheduleData.CellStyles(ogretmen_).Room, MsgBoxStyle.YesNoCancel))
+        If ShowStepDialogs Then yanit = CStr(MsgBox("forever=" & ChainLength & "   " & ScheduleData.LessonDays(sube_).Title & " şubesi " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & "  " & ScheduleData.CellStyles(ogretmen_).Room, MsgBoxStyle.YesNoCancel))
         If cevapD = 6 Then ShowFixedWarning()
 
         ' The block takes zz.Count and zz.Count + 1; the fifth argument is True for the first hour
@@ -756,13 +756,13 @@ nxt:
         AppState(zz.Count + 1, sube_, ogretmen_, 2, False, CStr(ScheduleData.LessonDays(sube_).Locks(zz.Count + 1)), "case2_senaryo122_fff_" & Str(sayi_), oakno_)
 
         If IsTraceLogEnabled Then
-            Text3 = "Atom=" & oakno_ & " Yerleştirilmeye_Çalışılanı_Yerleştir " & Str(eleman_) & " " & Str(Counter9) & " " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & " " & ScheduleData.LessonDays(sube_).Title & "_şubesi " & sayax & "_sırası  Case=2"
+            LogLine = "Atom=" & oakno_ & " Yerleştirilmeye_Çalışılanı_Yerleştir " & Str(eleman_) & " " & Str(ChainLength) & " " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & " " & ScheduleData.LessonDays(sube_).Title & "_şubesi " & sayax & "_sırası  Case=2"
 
-            WriteLine(1, TAB(), Text3)
+            WriteLine(1, TAB(), LogLine)
         End If
         Counter5 = Counter5 - 1
 
-        If ShowStepDialogs Then yanit = CStr(MsgBox("forever=" & Counter9 & "   " & ScheduleData.LessonDays(sube_).Title & " şubesi " & ScheduleData.CellStyles(ogretmen_).Room & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & " yerleştirilemedi. Case====222atom= " & oakno_, MsgBoxStyle.YesNoCancel))
+        If ShowStepDialogs Then yanit = CStr(MsgBox("forever=" & ChainLength & "   " & ScheduleData.LessonDays(sube_).Title & " şubesi " & ScheduleData.CellStyles(ogretmen_).Room & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & " yerleştirilemedi. Case====222atom= " & oakno_, MsgBoxStyle.YesNoCancel))
         ' Each round takes the unused occupied slot with the highest Id, so re-placement runs from
         ' the highest score down. Because the test is >=, a later slot wins a tie. If fewer than
         ' four slots are occupied, later rounds find nothing and repeat the previous round's
@@ -820,14 +820,14 @@ nxt:
                 End If
             Next
         Next
-        ' On success Counter9 is decremented to undo this call's increment, and the atom's marks
+        ' On success ChainLength is decremented to undo this call's increment, and the atom's marks
         ' are cleared so the next attempt starts fresh.
         If al(0) Then
             If al(1) Then
                 If al(2) Then
                     If al(3) Then
                         successful = True
-                        Counter9 = Counter9 - 1
+                        ChainLength = ChainLength - 1
                         ScheduleData.ClassRows(oakno_).IsOpen = False
                         For k = 0 To 49
                             ScheduleData.ClassRows(oakno_).Sunday(k) = False

@@ -13,15 +13,15 @@ Partial Friend Class TimetableForm
 
     Public Shared Property Instance() As TimetableForm
         Get
-            If Instance2 Is Nothing OrElse Instance2.IsDisposed Then
+            If SharedInstance Is Nothing OrElse SharedInstance.IsDisposed Then
                 IsCreatingInstance = True
-                Instance2 = New TimetableForm()
+                SharedInstance = New TimetableForm()
                 IsCreatingInstance = False
             End If
-            Return Instance2
+            Return SharedInstance
         End Get
         Set(ByVal value As TimetableForm)
-            Instance2 = value
+            SharedInstance = value
         End Set
     End Property
 

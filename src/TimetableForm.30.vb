@@ -39,15 +39,15 @@ Partial Class TimetableForm
         ' ShowStepDialogs turns on the step-by-step dialogs, and answering Yes to any of them calls
         ' ShowFixedWarning.
         If ShowStepDialogs Then
-            If MsgBox("forever=" & Counter9 & "   " & LessonDays(atom_).Title & " şubesi " & CellStyles(t).Room & "  " & RoomGrids(CellStyles(t).Hours).Subject & " yerleştirilemedi. Case====111" & "atom= " & this_x, MsgBoxStyle.YesNoCancel) = MsgBoxResult.Yes Then ShowFixedWarning()
+            If MsgBox("forever=" & ChainLength & "   " & LessonDays(atom_).Title & " şubesi " & CellStyles(t).Room & "  " & RoomGrids(CellStyles(t).Hours).Subject & " yerleştirilemedi. Case====111" & "atom= " & this_x, MsgBoxStyle.YesNoCancel) = MsgBoxResult.Yes Then ShowFixedWarning()
         End If
-        Counter9 += 1
-        If HasChanges = True Then WriteLine(112, "case1_senaryo122 " & Counter9)
+        ChainLength += 1
+        If HasChanges = True Then WriteLine(112, "case1_senaryo122 " & ChainLength)
 
-        ' Counter9 rises on every call and drops again only on success, so it bounds how long a
-        ' chain of displacements may grow. Once it passes Counter17 the attempt is abandoned, the
+        ' ChainLength rises on every call and drops again only on success, so it bounds how long a
+        ' chain of displacements may grow. Once it passes MaxChainLength the attempt is abandoned, the
         ' section's visited hours are cleared and the shared counters start over.
-        If Counter9 > Counter17 Then
+        If ChainLength > MaxChainLength Then
             Counter15 = 0
             stay = False
             ClassRows(this_x).IsOpen = False
@@ -55,7 +55,7 @@ Partial Class TimetableForm
                 ClassRows(this_x).Sunday(lw) = False
             Next
             Counter5 = 0
-            Counter9 = 0
+            ChainLength = 0
             Counter11 = 0
             Counter10 = 0
             Return stay
@@ -198,10 +198,10 @@ Partial Class TimetableForm
                                         ' into a zero-based row of DayGroups, so a section level
                                         ' below Version indexes out of range.
                                         df1(lf1).Pairs(lf2).Id -= Counter29 * DayGroups(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Row).Ends(LessonDays(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version)
-                                        df1(lf1).Pairs(lf2).Id += Counter28 * GetTotalHours(df1(lf1).Pairs(lf2).StartColumn)
+                                        df1(lf1).Pairs(lf2).Id += TeacherLoadWeight * GetTotalHours(df1(lf1).Pairs(lf2).StartColumn)
 
 
-                                        df1(lf1).Pairs(lf2).Id += Counter26 * DayGroups(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Row).Starts(LessonDays(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version)
+                                        df1(lf1).Pairs(lf2).Id += CourseHoursWeight * DayGroups(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Row).Starts(LessonDays(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version)
                                         df1(lf1).Pairs(lf2).Id += Counter32 * CountOverlappingSlots(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Hours)
 
 
@@ -212,23 +212,23 @@ Partial Class TimetableForm
                                         For lf = 0 To DayGroups(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Row).Ends(LessonDays(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version) - 1
                                             If DayGroups(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Row).Days(LessonDays(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version).Flags(lf) = 2 Then tt_z_ds += 1
                                         Next
-                                        df1(lf1).Pairs(lf2).Id += Counter27 * tt_z_ds
-                                        df1(lf1).Pairs(lf2).Id += Counter27 * DayGroups(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Row).Starts(LessonDays(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version) / DayGroups(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Row).Ends(LessonDays(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version)
-                                        df1(lf1).Pairs(lf2).Id += Counter22 * CellStyles(df1(lf1).Pairs(lf2).StartColumn).Column
+                                        df1(lf1).Pairs(lf2).Id += DoubleBlockWeight * tt_z_ds
+                                        df1(lf1).Pairs(lf2).Id += DoubleBlockWeight * DayGroups(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Row).Starts(LessonDays(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version) / DayGroups(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Row).Ends(LessonDays(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version)
+                                        df1(lf1).Pairs(lf2).Id += LessonHoursWeight * CellStyles(df1(lf1).Pairs(lf2).StartColumn).Column
 
                                         Dim yerdirme As Integer = 0
                                         For lw = 0 To RoomInfo.Count - 1
                                             If RoomGrids(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Hours).Flags(lw) = True Then yerdirme += 1
                                         Next
                                         Dim top_ders_say As Integer
-                                        df1(lf1).Pairs(lf2).Id -= Counter24 * (yerdirme / CountLessons(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Hours, top_ders_say))
+                                        df1(lf1).Pairs(lf2).Id -= TeacherSlackWeight * (yerdirme / CountLessons(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Hours, top_ders_say))
 
-                                        df1(lf1).Pairs(lf2).Id += CountDoubleHoursByte(df1(lf1).Pairs(lf2).StartRow) * Counter23
+                                        df1(lf1).Pairs(lf2).Id += CountDoubleHoursByte(df1(lf1).Pairs(lf2).StartRow) * BranchDoubleHoursWeight
 
-                                        ' Int rounds toward negative infinity. With Counter25 =
+                                        ' Int rounds toward negative infinity. With ScoreDivisor =
                                         ' 100, a score of 250 becomes 2 and a score of -250
                                         ' becomes -3.
-                                        df1(lf1).Pairs(lf2).Id = Int(df1(lf1).Pairs(lf2).Id / Counter25)
+                                        df1(lf1).Pairs(lf2).Id = Int(df1(lf1).Pairs(lf2).Id / ScoreDivisor)
                                         Dim yyy1 As Integer = 0
                                         For lw = 0 To RoomInfo.Count - 1
                                             If LessonDays(df1(lf1).Pairs(lf2).StartRow).Active(lw) = True Then yyy1 += 1
@@ -273,15 +273,15 @@ Partial Class TimetableForm
         Dim tot_point_now_no As Integer = 0
         Dim tot_point_not_now_no As Short = 0
         Dim ne As String = ""
-        RowRecords1(0).Initialize()
-        RowRecords1(1).Initialize()
-        ' RowRecords1(0) receives each hour's total and whether it was a candidate. The
+        SingleSlotScores(0).Initialize()
+        SingleSlotScores(1).Initialize()
+        ' SingleSlotScores(0) receives each hour's total and whether it was a candidate. The
         ' step-by-step grid colours its rows from it.
         For lf1 = 0 To 49
-            RowRecords1(0).Entries(lf1).IsBusy = False
-            RowRecords1(0).Entries(lf1).IsFixed = False
-            RowRecords1(1).Entries(lf1).IsBusy = False
-            RowRecords1(1).Entries(lf1).IsFixed = False
+            SingleSlotScores(0).Entries(lf1).IsBusy = False
+            SingleSlotScores(0).Entries(lf1).IsFixed = False
+            SingleSlotScores(1).Entries(lf1).IsBusy = False
+            SingleSlotScores(1).Entries(lf1).IsFixed = False
         Next
         For lf1 = 0 To 49
             ne = ne & df1(lf1).Count & "   " & df1(lf1).Enabled & "   " & df1(lf1).Total & df1(lf1).Note & "  yerinden oacakların syısı: " & df1(lf1).Level & vbCr
@@ -290,8 +290,8 @@ Partial Class TimetableForm
             ' All 50 records are counted, so hours beyond Count are reported among the
             ' rejected ones. With 40 hours and 12 candidates, the dialog shows 12 and 38.
             If df1(lf1).Enabled = True Then tot_point_now_no += 1 Else tot_point_not_now_no += 1
-            RowRecords1(0).Entries(lf1).Index = df1(lf1).Total
-            RowRecords1(0).Entries(lf1).IsFixed = df1(lf1).Enabled
+            SingleSlotScores(0).Entries(lf1).Index = df1(lf1).Total
+            SingleSlotScores(0).Entries(lf1).IsFixed = df1(lf1).Enabled
         Next
         ne = ne & new_stop_point & "  " & tot_this_saat_minpoint
         ne = ne & "        Doğru Sayısı= " & tot_point_now_no
@@ -308,7 +308,7 @@ Partial Class TimetableForm
                 ScheduleGrid.set_TextMatrix(0, 2 + lf1, LessonDays(lf1).Title)
             Next
             RenderGrid(1, "klo...")
-            ColorRankedRows(atom_, RowRecords1(0), 6)
+            ColorRankedRows(atom_, SingleSlotScores(0), 6)
         End If
         If ShowStepDialogs Then
             bb_x_ogretmen = MsgBox(ne, MsgBoxStyle.YesNoCancel)
@@ -329,7 +329,7 @@ Partial Class TimetableForm
                 ClassRows(this_x).Sunday(lw) = False
             Next
             Counter5 = 0
-            Counter9 = 0
+            ChainLength = 0
             Counter11 = 0
             Counter10 = 0
             Return stay
@@ -363,7 +363,7 @@ Partial Class TimetableForm
                 ' Marks the hour the displaced lesson is losing as visited in its own row, so its
                 ' re-placement cannot pick that same hour again.
                 ClassRows(df1(new_stop_point).Pairs(lf1).Level).Sunday(df1(new_stop_point).Pairs(lf1).Span) = True
-                If ShowStepDialogs = True Then x5 = MsgBox("forever=" & Counter9 & "   " & LessonDays(df1(new_stop_point).Pairs(lf1).StartRow).Title & " şubesi " & df1(new_stop_point).Pairs(lf1).Span & " yerine " & CellStyles(df1(new_stop_point).Pairs(lf1).StartColumn).Room & "  " & RoomGrids(CellStyles(df1(new_stop_point).Pairs(lf1).StartColumn).Hours).Subject & " yerinden olacak... Case====" & df1(new_stop_point).Pairs(lf1).Kind & "Atom=" & df1(new_stop_point).Pairs(lf1).Level, MsgBoxStyle.YesNoCancel)
+                If ShowStepDialogs = True Then x5 = MsgBox("forever=" & ChainLength & "   " & LessonDays(df1(new_stop_point).Pairs(lf1).StartRow).Title & " şubesi " & df1(new_stop_point).Pairs(lf1).Span & " yerine " & CellStyles(df1(new_stop_point).Pairs(lf1).StartColumn).Room & "  " & RoomGrids(CellStyles(df1(new_stop_point).Pairs(lf1).StartColumn).Hours).Subject & " yerinden olacak... Case====" & df1(new_stop_point).Pairs(lf1).Kind & "Atom=" & df1(new_stop_point).Pairs(lf1).Level, MsgBoxStyle.YesNoCancel)
                 If x5 = 6 Then ShowFixedWarning()
                 If df1(new_stop_point).Pairs(lf1).Kind = 1 Then
                     ResetSlot(df1(new_stop_point).Pairs(lf1).Span, df1(new_stop_point).Pairs(lf1).StartRow, df1(new_stop_point).Pairs(lf1).StartColumn, "iptal_et_case1_senaryo122_bbb_" & Str(op_sum_stay), True)
@@ -380,7 +380,7 @@ Partial Class TimetableForm
         If ShowStepDialogs = True Then x3 = MsgBox("Yerinden olanlar tamammmmm...", MsgBoxStyle.YesNoCancel)
         If x3 = 6 Then ShowFixedWarning()
 
-        If ShowStepDialogs = True Then x4 = MsgBox("forever=" & Counter9 & "   " & LessonDays(atom_).Title & " şubesi " & RoomGrids(CellStyles(t).Hours).Subject & "  " & CellStyles(t).Room, MsgBoxStyle.YesNoCancel)
+        If ShowStepDialogs = True Then x4 = MsgBox("forever=" & ChainLength & "   " & LessonDays(atom_).Title & " şubesi " & RoomGrids(CellStyles(t).Hours).Subject & "  " & CellStyles(t).Room, MsgBoxStyle.YesNoCancel)
         If x4 = 6 Then ShowFixedWarning()
 
         AppState(df1(new_stop_point).Count, atom_, t, 1, True, LessonDays(atom_).Locks(df1(new_stop_point).Count), "case1_senaryo122_eee_" & Str(op_sum_stay), this_x)
@@ -445,9 +445,9 @@ Partial Class TimetableForm
         ' way this section's visited hours are cleared for the next attempt.
         If ok(0) = True And ok(1) = True Then
             stay = True
-            ' Success gives back this call's step of Counter9, while failures keep counting toward
-            ' the Counter17 limit.
-            Counter9 -= 1
+            ' Success gives back this call's step of ChainLength, while failures keep counting toward
+            ' the MaxChainLength limit.
+            ChainLength -= 1
             ClassRows(this_x).IsOpen = False
             For lw = 0 To 49
                 ClassRows(this_x).Sunday(lw) = False

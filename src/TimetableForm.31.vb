@@ -377,16 +377,16 @@ Partial Friend Class TimetableForm
         End With
     End Sub
     Public Sub ResetCursor(ByVal start As Integer, ByVal value As Integer, ByVal target As Integer)
-        Counter28 = start
+        TeacherLoadWeight = start
         Counter30 = start
-        Counter27 = start
+        DoubleBlockWeight = start
         ' Counter31 starts at Plan.DayCount, the LessonDays count the branch loops use, not at start.
         Counter31 = ScheduleData.Plan.DayCount
-        Counter26 = start
+        CourseHoursWeight = start
         Counter32 = start
         Counter33 = start
-        Counter24 = start
-        Counter23 = start
+        TeacherSlackWeight = start
+        BranchDoubleHoursWeight = start
         target = value
     End Sub
     Public Function FindUnassignedIndex(ByVal lastRow As Integer) As Integer
@@ -478,9 +478,9 @@ Partial Friend Class TimetableForm
         If IsTraceLogEnabled = True Then
             ' Str adds a leading space to non-negative numbers, so the fields are already
             ' separated.
-            Text3 = "Atom= Yerleşti... " & Str(Offset1) & " " & Str(Counter9) & " " & courseName & " " & branchName & "_şubesi " & order & "_sırası " & " Case=" & caseNumber
+            LogLine = "Atom= Yerleşti... " & Str(ChainLogId) & " " & Str(ChainLength) & " " & courseName & " " & branchName & "_şubesi " & order & "_sırası " & " Case=" & caseNumber
             ' WriteLine to file number 1 needs that file open for output beforehand.
-            WriteLine(1, TAB(), Text3)
+            WriteLine(1, TAB(), LogLine)
         End If
     End Sub
     ''' <summary>

@@ -38,7 +38,7 @@ Partial Friend Class TimetableForm
         ScheduleData.HasChanges = False
         ScheduleData.TitleText = GenerateRandomCode(1) & ".txt"
 
-        Counter9 = 0
+        ChainLength = 0
         ScheduleData.IsReadOnly = False
 
         Counter10 = 0
@@ -52,14 +52,14 @@ Partial Friend Class TimetableForm
             'en az birinin atanmış olması lazım
             brt = 0
             bru = 0
-            Counter20 = 0
+            AttemptNumber = 0
             brx = 0
             bry = "Bilinmeyen sebepten."
             brv = True
             brw = True
             Counter15 = 0
             Counter5 = 0
-            Counter2 = 33333
+            DebugAtomThreshold = 33333
             ShowStepDialogs = False
             ShowChainMessages = False
             IsInPlacementChain = False
@@ -115,8 +115,8 @@ kk3:
                 Next
 
                 Randomize()
-                Counter8 = 40
-                Counter17 = 350
+                MaxRandomTries = 40
+                MaxChainLength = 350
 
                 sinir = 300000
 
@@ -136,27 +136,27 @@ kk3:
                 ScheduleData.IsEditing = False
 
                 Counter29 = 2 'ikili ders tutma önemli (her seferinde kazandıracak)
-                Counter28 = 7 'kontrolde gerçek değeri göstermez 10 iken
+                TeacherLoadWeight = 7 'kontrolde gerçek değeri göstermez 10 iken
                 Counter30 = 0
-                Counter27 = 12
-                Counter26 = 8
+                DoubleBlockWeight = 12
+                CourseHoursWeight = 8
                 Counter32 = 12
                 AreaCombo.Text = Counter32
-                Counter25 = 1
+                ScoreDivisor = 1
                 Counter33 = 0
-                Counter24 = 6
+                TeacherSlackWeight = 6
                 Counter34 = 9
-                Counter23 = 18
-                Counter22 = 3
+                BranchDoubleHoursWeight = 18
+                LessonHoursWeight = 3
 
                 InputTextBox1.Text = Counter29
-                InputTextBox2.Text = Counter28
+                InputTextBox2.Text = TeacherLoadWeight
                 InputTextBox3.Text = Counter30
-                InputTextBox4.Text = Counter27
+                InputTextBox4.Text = DoubleBlockWeight
                 InputTextBox5.Text = Counter31
-                InputTextBox6.Text = Counter26
+                InputTextBox6.Text = CourseHoursWeight
                 InputTextBox7.Text = Counter32
-                InputTextBox8.Text = Counter23
+                InputTextBox8.Text = BranchDoubleHoursWeight
 
                 For grp = 0 To ScheduleData.Plan.Mode - 1
                     For tmp1 = 0 To 3
@@ -174,31 +174,31 @@ kk3:
 
                 Counter35 = 0
                 Counter35 = Counter35 + Counter29 * 5
-                Counter35 = Counter35 + Counter28 * 50
+                Counter35 = Counter35 + TeacherLoadWeight * 50
                 Counter35 = Counter35 - Counter30 * 1
-                Counter35 = Counter35 + Counter27 * 2
-                Counter35 = Counter35 + Counter26 * 10
+                Counter35 = Counter35 + DoubleBlockWeight * 2
+                Counter35 = Counter35 + CourseHoursWeight * 10
                 Counter35 = Counter35 + Counter32 * 15
-                Counter35 = Counter35 - Counter24 * 1
+                Counter35 = Counter35 - TeacherSlackWeight * 1
                 Counter35 = Counter35 - 1 * Counter34
-                Counter35 = Counter35 + Counter23 * 15
-                Counter35 = Counter35 + Counter22 * 50
+                Counter35 = Counter35 + BranchDoubleHoursWeight * 15
+                Counter35 = Counter35 + LessonHoursWeight * 50
                 'Öğretmenleri eşitlemek için yaptık
                 Counter21 = 0
                 Counter21 = Counter21 - Counter29 * 5
-                Counter21 = Counter21 + Counter28 * 1
+                Counter21 = Counter21 + TeacherLoadWeight * 1
                 Counter21 = Counter21 + Counter30 * 1
                 For sayac = 1 To 5
-                    Counter21 = Counter21 + Counter27 * 1
+                    Counter21 = Counter21 + DoubleBlockWeight * 1
                 Next sayac
-                Counter21 = Counter21 + Counter26 * 1
+                Counter21 = Counter21 + CourseHoursWeight * 1
                 Counter21 = Counter21 + Counter32 * 1
                 Counter21 = Counter21 - 350
                 Counter21 = Counter21 - Counter34 * Counter34
-                Counter21 = Counter21 + Counter23 * 0
-                Counter21 = Int(Counter21 / Counter25)
+                Counter21 = Counter21 + BranchDoubleHoursWeight * 0
+                Counter21 = Int(Counter21 / ScoreDivisor)
 
-                Offset2 = 0
+                ReplaceAttemptCount = 0
 
                 If ValidateTeacherHours() Then
                     If ValidateBranchHours() Then
@@ -256,29 +256,29 @@ kk3:
 kk1:
                                             If brz > brt Then
                                                 brt = brz
-                                                ExportOptions1.Code = ScheduleData.RoomGrids(ScheduleData.CellStyles(k).Hours).Subject
-                                                ExportOptions1.Teacher = ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Subject
-                                                ExportOptions1.Name = ScheduleData.LessonDays(uc).Title
-                                                ExportOptions1.Credits = p
+                                                BlockingLessonInfo.Code = ScheduleData.RoomGrids(ScheduleData.CellStyles(k).Hours).Subject
+                                                BlockingLessonInfo.Teacher = ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Subject
+                                                BlockingLessonInfo.Name = ScheduleData.LessonDays(uc).Title
+                                                BlockingLessonInfo.Credits = p
                                             End If
                                             brz = 0
                                             Counter19 = 0
                                             ResetTimetable(False, "")
-                                            Counter20 = Counter20 + 1
-                                            AttemptsLabel.Text = Counter20 & ".  deneme"
+                                            AttemptNumber = AttemptNumber + 1
+                                            AttemptsLabel.Text = AttemptNumber & ".  deneme"
 
                                             uhl = 0.0#
-                                            Values1(Counter20) = brt
+                                            AttemptPlacedCounts(AttemptNumber) = brt
                                             If brt > bru Then
                                                 bru = brt
                                                 SubtitleLabel.Text = bru
                                             End If
                                             brt = 0
-                                            For sira = 1 To Counter20
-                                                uhl = uhl + Values1(sira)
+                                            For sira = 1 To AttemptNumber
+                                                uhl = uhl + AttemptPlacedCounts(sira)
                                             Next
-                                            If Counter20 - 1 Then
-                                                uhx = uhl / (Counter20 - 1)
+                                            If AttemptNumber - 1 Then
+                                                uhx = uhl / (AttemptNumber - 1)
                                             End If
                                             PendingCountLabel.Text = uhx 'ortalama
 
@@ -355,7 +355,7 @@ kk1:
                                                                                 m2 = m2 - (Counter30 * x4) / x3
                                                                             End If
                                                                             m2 = m2 + Counter29 * ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Ends(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version)
-                                                                            m2 = m2 + Counter28 * GetTotalHours(k)
+                                                                            m2 = m2 + TeacherLoadWeight * GetTotalHours(k)
                                                                             oran = CountOpenHoursOfTeacher(ScheduleData.CellStyles(k).Hours) / GetTotalHours(k)
                                                                             m2 = m2 - Counter30 * oran
 
@@ -366,10 +366,10 @@ kk1:
                                                                                 End If
                                                                             Next
 
-                                                                            m2 = m2 + Counter27 * y4
+                                                                            m2 = m2 + DoubleBlockWeight * y4
 
-                                                                            m2 = m2 + Counter27 * ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Starts(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version) / ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Ends(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version)
-                                                                            m2 = m2 + Counter26 * ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Starts(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version)
+                                                                            m2 = m2 + DoubleBlockWeight * ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Starts(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version) / ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Ends(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version)
+                                                                            m2 = m2 + CourseHoursWeight * ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Starts(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version)
                                                                             m2 = m2 + Counter32 * CountOverlappingSlots(ScheduleData.CellStyles(k).Hours)
 
                                                                             z9 = 0
@@ -378,10 +378,10 @@ kk1:
                                                                                     z9 = z9 + 1
                                                                                 End If
                                                                             Next
-                                                                            m2 = m2 - Counter24 * (z9 / CountLessons(ScheduleData.CellStyles(k).Hours, refSayi))
-                                                                            m2 = m2 + CountDoubleHoursByte(uc) * Counter23
-                                                                            m2 = m2 + Counter22 * ScheduleData.CellStyles(k).Column
-                                                                            m2 = Int(m2 / Counter25)
+                                                                            m2 = m2 - TeacherSlackWeight * (z9 / CountLessons(ScheduleData.CellStyles(k).Hours, refSayi))
+                                                                            m2 = m2 + CountDoubleHoursByte(uc) * BranchDoubleHoursWeight
+                                                                            m2 = m2 + LessonHoursWeight * ScheduleData.CellStyles(k).Column
+                                                                            m2 = Int(m2 / ScoreDivisor)
 
                                                                             y3 = 0
                                                                             For yw = 0 To ScheduleData.RoomInfo.Count - 1
@@ -431,7 +431,7 @@ kk1:
                                                                                             Case 1
 
                                                                                                 If TryPlaceLesson(k, uc, brz, "Command12_Click") Then
-                                                                                                    If ScheduleData.HasChanges Then WriteLine(112, "JAM______1111111 " & Counter9)
+                                                                                                    If ScheduleData.HasChanges Then WriteLine(112, "JAM______1111111 " & ChainLength)
                                                                                                 Else
                                                                                                     If IsAborted Then GoTo kk4
                                                                                                     If brz > sinir Then
@@ -443,17 +443,17 @@ kk1:
 
                                                                                             Case 2
 
-                                                                                                Counter13 = uc
+                                                                                                PendingBranchIndex = uc
                                                                                                 Counter12 = k
                                                                                                 _pendingMode = 2
 
                                                                                                 If ResolveCaseTwo(uc, k, brz, "#motor") Then
-                                                                                                    If ScheduleData.HasChanges Then WriteLine(112, "JAM______2222222 " & Counter9)
+                                                                                                    If ScheduleData.HasChanges Then WriteLine(112, "JAM______2222222 " & ChainLength)
                                                                                                 Else
                                                                                                     If IsAborted Then GoTo kk4
                                                                                                     If brz > sinir Then
                                                                                                         ScheduleData.RenderGrid(2, "oosghagds")
-                                                                                                        MsgBox(ScheduleData.LessonDays(Counter13).Title & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(Counter12).Hours).Subject & "  yerleştirilemedi devam_etttt3 Case" & _pendingMode)
+                                                                                                        MsgBox(ScheduleData.LessonDays(PendingBranchIndex).Title & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(Counter12).Hours).Subject & "  yerleştirilemedi devam_etttt3 Case" & _pendingMode)
                                                                                                     End If
                                                                                                     GoTo kk1
                                                                                                 End If

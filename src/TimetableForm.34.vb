@@ -277,8 +277,8 @@ Partial Friend Class TimetableForm
     End Sub
 
     Private Sub OnRefreshTick(ByVal sender As Object, ByVal e As EventArgs) Handles DistributionTimer.Tick
-        Counter18 += 1
-        ElapsedTimeLabel.Text = FormatClock(Counter18)
+        ElapsedSeconds += 1
+        ElapsedTimeLabel.Text = FormatClock(ElapsedSeconds)
     End Sub
 
     Private Sub OnPaintPanel(ByVal sender As Object, ByVal e As PaintEventArgs) Handles anc.Paint

@@ -174,7 +174,7 @@ Partial Class TimetableForm
     End Sub
 
     Private Sub ShowAssignmentProgress(a As Object, b As EventArgs) Handles ProgressButton.Click
-        MsgBox(ExportOptions1.Code & " öğretmenine, " & ExportOptions1.Name & " şubesine " & ExportOptions1.Credits & " saatlik " & ExportOptions1.Teacher & " dersi eklenirken...")
+        MsgBox(BlockingLessonInfo.Code & " öğretmenine, " & BlockingLessonInfo.Name & " şubesine " & BlockingLessonInfo.Credits & " saatlik " & BlockingLessonInfo.Teacher & " dersi eklenirken...")
     End Sub
 
     Private Sub OnPanelPaintEmpty(a As Object, b As PaintEventArgs) Handles InfoPanel.Paint

@@ -82,7 +82,7 @@ Partial Friend Class TimetableForm
     ''' referenced form reachable. A form closed after Show is disposed, so a stored reference has
     ''' to be checked with IsDisposed before it is shown or used again.
     ''' </summary>
-    Private Shared Instance2 As TimetableForm
+    Private Shared SharedInstance As TimetableForm
     ''' <summary>
     ''' Shared, so every instance of the form sees the same value, and the value outlives any single
     ''' window.
@@ -90,7 +90,7 @@ Partial Friend Class TimetableForm
     Private Shared IsCreatingInstance As Boolean
     Private Counter1 As Integer
     Private SkipUnassignedWarning As Boolean
-    Private Counter2 As Integer
+    Private DebugAtomThreshold As Integer
     ''' <summary>
     ''' String fields start as Nothing, not "". In VB, Text1 = "" is True and Len(Text1) is 0 while
     ''' it is Nothing, but Text1.Length throws. The same applies to Text2 through Text5.
@@ -102,7 +102,7 @@ Partial Friend Class TimetableForm
     Private State1 As ScheduleData.StampedText
     Private Counter4 As Integer
     Private Text2 As String
-    Private Text3 As String
+    Private LogLine As String
     Private IsTraceLogEnabled As Boolean
     Private IsInPlacementChain As Boolean
     Private Counter5 As Integer
@@ -110,14 +110,14 @@ Partial Friend Class TimetableForm
     ''' Arrays start as Nothing until they are assigned or ReDim'd. UBound throws on Nothing and For
     ''' Each throws on Nothing, whereas an empty array simply yields no rows.
     ''' </summary>
-    Private RowRecords1 As ScheduleData.RecordBatch()
-    Private RowRecords2 As ScheduleData.RecordBatch()
+    Private SingleSlotScores As ScheduleData.RecordBatch()
+    Private PairSlotScores As ScheduleData.RecordBatch()
     ''' <summary>
     ''' Short holds -32,768 to 32,767. Under VB's default integer overflow checking, a result past
     ''' either end throws OverflowException instead of wrapping: 32,767 + 1 throws. The same applies
-    ''' to Offset2 and Offset3.
+    ''' to ReplaceAttemptCount and Offset3.
     ''' </summary>
-    Private Offset1 As Short
+    Private ChainLogId As Short
     Private ShowStepDialogs As Boolean
     Private ShowChainMessages As Boolean
     Private UseCaseOneFallbacks As Boolean
@@ -127,9 +127,9 @@ Partial Friend Class TimetableForm
     Private UseExtraCaseOneFallbacks As Boolean
     Private UseShiftLessonPair As Boolean
     Private Text4 As String
-    Private Offset2 As Short
-    Private Counter8 As Integer
-    Private Counter9 As Integer
+    Private ReplaceAttemptCount As Short
+    Private MaxRandomTries As Integer
+    Private ChainLength As Integer
     Private Counter10 As Integer
     Private Counter11 As Integer
     Private Flag13 As Boolean
@@ -138,13 +138,13 @@ Partial Friend Class TimetableForm
     ''' Single keeps about 7 significant digits. Adding 0.1 ten times gives 1.0000001, not 1, so
     ''' totals built from these values should not be compared with =.
     ''' </summary>
-    Private Values1 As Single()
+    Private AttemptPlacedCounts As Single()
     Private Counter12 As Integer
-    Private Counter13 As Integer
+    Private PendingBranchIndex As Integer
     Private _pendingMode As Integer
     Private Counter15 As Integer
     Private Counter16 As Integer
-    Private Counter17 As Integer
+    Private MaxChainLength As Integer
     Private HidePlacementPrompts As Boolean
     Private HideSlotPrompt As Boolean
     Private Flag17 As Boolean
@@ -156,15 +156,15 @@ Partial Friend Class TimetableForm
     Private Flag23 As Boolean
     Private KeepBlocksWithinDay As Boolean
     Private OneCoursePerDay As Boolean
-    Private Counter18 As Integer
+    Private ElapsedSeconds As Integer
     Private IsAborted As Boolean
     Private IsStopRequested As Boolean
     Private Offset3 As Short
     Private Flag28 As Boolean
     Private Counter19 As Integer
     Private Text5 As String
-    Private Counter20 As Integer
-    Private ExportOptions1 As ScheduleData.CourseInfo
+    Private AttemptNumber As Integer
+    Private BlockingLessonInfo As ScheduleData.CourseInfo
     ''' <summary>
     ''' Byte holds 0 to 255 and has no negative values; it is 0 until assigned. Under default
     ''' overflow checking, storing 256 throws OverflowException, and so does 2 - 3 when the result
@@ -173,13 +173,13 @@ Partial Friend Class TimetableForm
     ''' </summary>
     Private _maxHoursPerDay As Byte = 2
     Private Counter21 As Integer
-    Private Counter22 As Integer
-    Private Counter23 As Integer
-    Private Counter24 As Integer
-    Private Counter25 As Integer
-    Private Counter26 As Integer
-    Private Counter27 As Integer
-    Private Counter28 As Integer
+    Private LessonHoursWeight As Integer
+    Private BranchDoubleHoursWeight As Integer
+    Private TeacherSlackWeight As Integer
+    Private ScoreDivisor As Integer
+    Private CourseHoursWeight As Integer
+    Private DoubleBlockWeight As Integer
+    Private TeacherLoadWeight As Integer
     Private Counter29 As Integer
     Private Counter30 As Integer
     Private Counter31 As Integer
