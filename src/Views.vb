@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The two report windows TimetableForm fills and shows: DefInstance is the timetable report
-''' (teachers, branches, one branch; TimetableForm.9.vb) and TeacherList the teacher list
-''' (TimetableForm.8.vb). Each keeps one window and builds a new one when the old one has been
+''' (teachers, branches, one branch; TimetableForm.GridReports.vb) and TeacherList the teacher list
+''' (TimetableForm.BranchEditing.vb). Each keeps one window and builds a new one when the old one has been
 ''' disposed, as LoginForm.DefaultInstance does.
 ''' </summary>
 Friend Module Views

@@ -1,5 +1,5 @@
 ' A stand-in for Office's Excel interop (Microsoft.Office.Interop.Excel), which can't be had here.
-' It has only the members ALNENOR calls (ExportToExcel, TimetableForm.36.vb), and it writes a real
+' It has only the members ALNENOR calls (ExportToExcel, TimetableForm.ExcelExport.vb), and it writes a real
 ' .xlsx workbook through ClosedXML. Enum members keep Excel's values; margins are in points, as in
 ' Excel.
 Option Strict On
