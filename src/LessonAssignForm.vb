@@ -230,7 +230,7 @@ Friend Class LessonAssignForm
 		Dim kayit As Integer
 		Dim sayac As Integer
 		Dim saat As Integer
-		For sayac = 0 To ScheduleData.Plan.StartPeriod - 1
+		For sayac = 0 To ScheduleData.Plan.TeacherCount - 1
 			kayit = 1
 			Do While Not EOF(1)
 				FileGet(1, ScheduleData.CodeList, kayit)
@@ -252,7 +252,7 @@ Friend Class LessonAssignForm
 		Next
 		' Rewinds to record 1 so EOF turns false for the next record type.
 		Seek(1, 1)
-		For sayac = 0 To ScheduleData.Plan.DayCount - 1
+		For sayac = 0 To ScheduleData.Plan.BranchCount - 1
 			kayit = 1
 			Do While Not EOF(1)
 				FileGet(1, ScheduleData.CodeList, kayit)
@@ -271,7 +271,7 @@ Friend Class LessonAssignForm
 			Loop
 		Next
 		Seek(1, 1)
-		For sayac = 0 To ScheduleData.Plan.PeriodCount - 1
+		For sayac = 0 To ScheduleData.Plan.AssignmentCount - 1
 			kayit = 1
 			Do While Not EOF(1)
 				FileGet(1, ScheduleData.CodeList, kayit)
@@ -294,7 +294,7 @@ Friend Class LessonAssignForm
 		TeacherComboBox.Items.Clear()
 		' Items are added in CellStyles index order; AssignButton_Click uses SelectedIndex as that
 		' index.
-		For drv = 0 To ScheduleData.Plan.PeriodCount - 1
+		For drv = 0 To ScheduleData.Plan.AssignmentCount - 1
 			TeacherComboBox.Items.Add(ScheduleData.RoomGrids(ScheduleData.CellStyles(drv).Hours).Subject & " (" & ScheduleData.CellStyles(drv).Room & ")")
 		Next 
 		For drv = 0 To ScheduleData.RoomInfo.Kind - 1

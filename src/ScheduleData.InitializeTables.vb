@@ -20,7 +20,7 @@ Partial Module ScheduleData
             ClassRows(index).Initialize()
         Next
         Plan.Rows = 4
-        ReDim Plan.Courses(3)
+        ReDim Plan.Grades(3)
     End Sub
 
 End Module

@@ -114,7 +114,7 @@ Module ScheduleData
                     ' Codes-only view: colour comes from DayGroups, indexed by the cell's Counts
                     ' value. With neither checkbox set, mode 1 writes nothing at all.
                     If TimetableForm.Instance.IncludeTeachersCheckBox.Checked And Not TimetableForm.Instance.BranchesCheckBox.Checked Then
-                        For column = 0 To Plan.DayCount - 1
+                        For column = 0 To Plan.BranchCount - 1
                             For block = 0 To 4
                                 For slot = 0 To Plan.MaxLoad - 1
                                     text = ""
@@ -144,7 +144,7 @@ Module ScheduleData
                     ' Texts-only view: colour comes from RoomGrids, indexed by the cell's Hours
                     ' value.
                     If Not TimetableForm.Instance.IncludeTeachersCheckBox.Checked And TimetableForm.Instance.BranchesCheckBox.Checked Then
-                        For column = 0 To Plan.DayCount - 1
+                        For column = 0 To Plan.BranchCount - 1
                             For block = 0 To 4
                                 For slot = 0 To Plan.MaxLoad - 1
                                     text = ""
@@ -165,7 +165,7 @@ Module ScheduleData
                     ' unmarked cells keep their old content. Colour comes from CellStyles through
                     ' Weights, and only when the text part is non-empty.
                     If TimetableForm.Instance.IncludeTeachersCheckBox.Checked And TimetableForm.Instance.BranchesCheckBox.Checked Then
-                        For column = 0 To Plan.DayCount - 1
+                        For column = 0 To Plan.BranchCount - 1
                             For block = 0 To 4
                                 For slot = 0 To Plan.MaxLoad - 1
                                     text = ""
@@ -184,7 +184,7 @@ Module ScheduleData
                     End If
                 Else
                     If TimetableForm.Instance.IncludeTeachersCheckBox.Checked And Not TimetableForm.Instance.BranchesCheckBox.Checked Then
-                        For column = 0 To Plan.DayCount - 1
+                        For column = 0 To Plan.BranchCount - 1
                             If LessonDays(column).Title = TimetableForm.Instance.BranchFilterComboBox.SelectedItem Then
                                 For block = 0 To 4
                                     For slot = 0 To Plan.MaxLoad - 1
@@ -204,7 +204,7 @@ Module ScheduleData
                         Next
                     End If
                     If Not TimetableForm.Instance.IncludeTeachersCheckBox.Checked And TimetableForm.Instance.BranchesCheckBox.Checked Then
-                        For column = 0 To Plan.DayCount - 1
+                        For column = 0 To Plan.BranchCount - 1
                             If LessonDays(column).Title = TimetableForm.Instance.BranchFilterComboBox.SelectedItem Then
                                 For block = 0 To 4
                                     For slot = 0 To Plan.MaxLoad - 1
@@ -224,7 +224,7 @@ Module ScheduleData
                         Next
                     End If
                     If TimetableForm.Instance.IncludeTeachersCheckBox.Checked And TimetableForm.Instance.BranchesCheckBox.Checked Then
-                        For column = 0 To Plan.DayCount - 1
+                        For column = 0 To Plan.BranchCount - 1
                             If LessonDays(column).Title = TimetableForm.Instance.BranchFilterComboBox.SelectedItem Then
                                 For block = 0 To 4
                                     For slot = 0 To Plan.MaxLoad - 1
@@ -248,11 +248,11 @@ Module ScheduleData
                 End If
             End If
             ' Teacher view has one grid column per RoomGrids entry, and that column count comes
-            ' from Plan.StartPeriod, not DayCount. RoomGrids(column).Counts(cell) names the
+            ' from Plan.TeacherCount, not BranchCount. RoomGrids(column).Counts(cell) names the
             ' LessonDays entry the lesson belongs to.
             If TimetableForm.Instance.ByTeacherRadio.Checked Then
                 If TimetableForm.Instance.IncludeTeachersCheckBox.Checked And Not TimetableForm.Instance.BranchesCheckBox.Checked Then
-                    For column = 0 To Plan.StartPeriod - 1
+                    For column = 0 To Plan.TeacherCount - 1
                         For block = 0 To 4
                             For slot = 0 To Plan.MaxLoad - 1
                                 text = ""
@@ -274,7 +274,7 @@ Module ScheduleData
                     Next
                 End If
                 If Not TimetableForm.Instance.IncludeTeachersCheckBox.Checked And TimetableForm.Instance.BranchesCheckBox.Checked Then
-                    For column = 0 To Plan.StartPeriod - 1
+                    For column = 0 To Plan.TeacherCount - 1
                         For block = 0 To 4
                             For slot = 0 To Plan.MaxLoad - 1
                                 text = ""
@@ -296,7 +296,7 @@ Module ScheduleData
                     Next
                 End If
                 If TimetableForm.Instance.IncludeTeachersCheckBox.Checked And TimetableForm.Instance.BranchesCheckBox.Checked Then
-                    For column = 0 To Plan.StartPeriod - 1
+                    For column = 0 To Plan.TeacherCount - 1
                         For block = 0 To 4
                             For slot = 0 To Plan.MaxLoad - 1
                                 If RoomGrids(column).Marks(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) Then
@@ -324,7 +324,7 @@ Module ScheduleData
         If mode = 2 Then
             If TimetableForm.Instance.BranchColumnRadio.Checked Then
                 If TimetableForm.Instance.IncludeTeachersCheckBox.Checked And Not TimetableForm.Instance.BranchesCheckBox.Checked Then
-                    For column = 0 To Plan.DayCount - 1
+                    For column = 0 To Plan.BranchCount - 1
                         For slot = 0 To RoomInfo.Count - 1
                             text = ""
                             text = LessonDays(column).Codes(slot)
@@ -333,7 +333,7 @@ Module ScheduleData
                     Next
                 End If
                 If Not TimetableForm.Instance.IncludeTeachersCheckBox.Checked And TimetableForm.Instance.BranchesCheckBox.Checked Then
-                    For column = 0 To Plan.DayCount - 1
+                    For column = 0 To Plan.BranchCount - 1
                         For slot = 0 To RoomInfo.Count - 1
                             text = ""
                             text &= LessonDays(column).Texts(slot)
@@ -342,7 +342,7 @@ Module ScheduleData
                     Next
                 End If
                 If TimetableForm.Instance.IncludeTeachersCheckBox.Checked And TimetableForm.Instance.BranchesCheckBox.Checked Then
-                    For column = 0 To Plan.DayCount - 1
+                    For column = 0 To Plan.BranchCount - 1
                         For slot = 0 To RoomInfo.Count - 1
                             text = ""
                             text = LessonDays(column).Codes(slot)
@@ -357,7 +357,7 @@ Module ScheduleData
                 ' With neither checkbox set, the hyphen is always added, so an empty cell shows a
                 ' lone "-". Locks does not change what is written.
                 If Not TimetableForm.Instance.IncludeTeachersCheckBox.Checked And Not TimetableForm.Instance.BranchesCheckBox.Checked Then
-                    For column = 0 To Plan.DayCount - 1
+                    For column = 0 To Plan.BranchCount - 1
                         For slot = 0 To RoomInfo.Count - 1
                             If LessonDays(column).Locks(slot) Then
                                 text = ""
@@ -378,7 +378,7 @@ Module ScheduleData
             End If
             If TimetableForm.Instance.ByTeacherRadio.Checked Then
                 If TimetableForm.Instance.IncludeTeachersCheckBox.Checked And Not TimetableForm.Instance.BranchesCheckBox.Checked Then
-                    For column = 0 To Plan.StartPeriod - 1
+                    For column = 0 To Plan.TeacherCount - 1
                         For slot = 0 To RoomInfo.Count - 1
                             text = ""
                             text = RoomGrids(column).Texts(slot)
@@ -387,7 +387,7 @@ Module ScheduleData
                     Next
                 End If
                 If Not TimetableForm.Instance.IncludeTeachersCheckBox.Checked And TimetableForm.Instance.BranchesCheckBox.Checked Then
-                    For column = 0 To Plan.StartPeriod - 1
+                    For column = 0 To Plan.TeacherCount - 1
                         For slot = 0 To RoomInfo.Count - 1
                             text = ""
                             text &= RoomGrids(column).Codes(slot)
@@ -396,7 +396,7 @@ Module ScheduleData
                     Next
                 End If
                 If TimetableForm.Instance.IncludeTeachersCheckBox.Checked And TimetableForm.Instance.BranchesCheckBox.Checked Then
-                    For column = 0 To Plan.StartPeriod - 1
+                    For column = 0 To Plan.TeacherCount - 1
                         For slot = 0 To RoomInfo.Count - 1
                             text = ""
                             text = RoomGrids(column).Texts(slot)
@@ -420,7 +420,7 @@ Module ScheduleData
         ' Produces the same output as mode 2's branch view with both checkboxes set, but reads
         ' none of the form's radio buttons or checkboxes.
         If mode = 4 Then
-            For column = 0 To Plan.DayCount - 1
+            For column = 0 To Plan.BranchCount - 1
                 For slot = 0 To RoomInfo.Count - 1
                     text = ""
                     text = LessonDays(column).Codes(slot)
@@ -596,10 +596,10 @@ Module ScheduleData
         Public Room As RoomDefinition
         Public Rows As Byte
         Public Columns As Byte
-        Public DayCount As Byte
-        Public PeriodCount As Byte
-        Public StartPeriod As Byte
-        Public Mode As Byte
+        Public BranchCount As Byte
+        Public AssignmentCount As Byte
+        Public TeacherCount As Byte
+        Public CourseCount As Byte
         Public Offset As Short
         Public Padding() As Byte
         Public Title As String
@@ -611,7 +611,7 @@ Module ScheduleData
         Public Notes As String
         Public Footnote As String
         Public Version As Byte
-        Public Courses() As NamePair
+        Public Grades() As NamePair
         Public BackColors() As ColorEntry
         Public TextColors() As ColorEntry
         Public GridColors() As ColorEntry

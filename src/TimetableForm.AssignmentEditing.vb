@@ -30,9 +30,9 @@ Partial Friend Class TimetableForm
                             FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
 
                             FileGet(1, ScheduleData.CodeList, 1)
-                            ScheduleData.Plan.PeriodCount = CByte(ScheduleData.CodeList.Names(3))
-                            If ScheduleData.Plan.PeriodCount <> 0 Then
-                                ReDim ScheduleData.CellStyles(ScheduleData.Plan.PeriodCount - 1)
+                            ScheduleData.Plan.AssignmentCount = CByte(ScheduleData.CodeList.Names(3))
+                            If ScheduleData.Plan.AssignmentCount <> 0 Then
+                                ReDim ScheduleData.CellStyles(ScheduleData.Plan.AssignmentCount - 1)
                             End If
                             FilterCombo.Items.Add("Tümü")
 
@@ -56,7 +56,7 @@ Partial Friend Class TimetableForm
                                     ScheduleData.CodeList.Names(3) = CStr(ComboBox2.SelectedItem)
                                     ScheduleData.CodeList.Names(4) = ""
 
-                                    For sroncncc As Integer = 0 To ScheduleData.Plan.DayCount - 1
+                                    For sroncncc As Integer = 0 To ScheduleData.Plan.BranchCount - 1
                                         ScheduleData.CodeList.Names(5 + sroncncc) = CStr(SlotList.Items(sroncncc).Checked)
                                     Next
                                     For sroncncx As Integer = 0 To ScheduleData.RoomInfo.Count - 1
@@ -68,10 +68,10 @@ Partial Friend Class TimetableForm
 
                                     FilePut(1, ScheduleData.CodeList, kayit_no)
 
-                                    ScheduleData.CodeList.Names(0) = ScheduleData.Plan.StartPeriod
-                                    ScheduleData.CodeList.Names(1) = ScheduleData.Plan.Mode
-                                    ScheduleData.CodeList.Names(2) = ScheduleData.Plan.DayCount
-                                    ScheduleData.CodeList.Names(3) = ScheduleData.Plan.PeriodCount + 1
+                                    ScheduleData.CodeList.Names(0) = ScheduleData.Plan.TeacherCount
+                                    ScheduleData.CodeList.Names(1) = ScheduleData.Plan.CourseCount
+                                    ScheduleData.CodeList.Names(2) = ScheduleData.Plan.BranchCount
+                                    ScheduleData.CodeList.Names(3) = ScheduleData.Plan.AssignmentCount + 1
                                     ScheduleData.CodeList.Names(41) = "Sayılar"
                                     ScheduleData.CodeList.Names(42) = True
                                     FilePut(1, ScheduleData.CodeList, 1)
@@ -111,13 +111,13 @@ Partial Friend Class TimetableForm
 
         If ScheduleData.IsLoaded Then
 
-            If ScheduleData.Plan.PeriodCount > 0 Then
+            If ScheduleData.Plan.AssignmentCount > 0 Then
                 MsgBox("Ders Dağılımı sekmesinden bütün atamaları sildikten sonra bu işlemi gerçekleştirebilirsiniz.", MsgBoxStyle.Information)
             Else
 
 
                 If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
-                    If ScheduleData.Plan.Mode > 0 Then
+                    If ScheduleData.Plan.CourseCount > 0 Then
                         If AssignmentList2.SelectedItems.Count <> 0 Then
 
                             Dim ds As Integer = MsgBox(AssignmentList2.SelectedItems(0).SubItems(1).Text & "  dersini silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
@@ -193,10 +193,10 @@ Partial Friend Class TimetableForm
                                             ScheduleData.CodeList.Names(42) = "False"
                                             FilePut(1, ScheduleData.CodeList, kayit_no)
 
-                                            ScheduleData.CodeList.Names(0) = ScheduleData.Plan.StartPeriod
-                                            ScheduleData.CodeList.Names(1) = ScheduleData.Plan.Mode - 1
-                                            ScheduleData.CodeList.Names(2) = ScheduleData.Plan.DayCount
-                                            ScheduleData.CodeList.Names(3) = ScheduleData.Plan.PeriodCount
+                                            ScheduleData.CodeList.Names(0) = ScheduleData.Plan.TeacherCount
+                                            ScheduleData.CodeList.Names(1) = ScheduleData.Plan.CourseCount - 1
+                                            ScheduleData.CodeList.Names(2) = ScheduleData.Plan.BranchCount
+                                            ScheduleData.CodeList.Names(3) = ScheduleData.Plan.AssignmentCount
                                             ScheduleData.CodeList.Names(41) = "Sayılar"
                                             ScheduleData.CodeList.Names(42) = True
                                             FilePut(1, ScheduleData.CodeList, 1)
@@ -238,7 +238,7 @@ Partial Friend Class TimetableForm
         If ScheduleData.IsLoaded Then
             If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
                 If AssignmentList.SelectedItems.Count <> 0 Then
-                    If ScheduleData.Plan.PeriodCount <> 0 Then
+                    If ScheduleData.Plan.AssignmentCount <> 0 Then
                         Dim ds As Short = MsgBox(AssignmentList.SelectedItems(0).SubItems(1).Text & "'i silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
 
                         If ds = MsgBoxResult.Yes Then
@@ -274,10 +274,10 @@ Partial Friend Class TimetableForm
 
                                         FilePut(1, ScheduleData.CodeList, kayit_no)
 
-                                        ScheduleData.CodeList.Names(0) = ScheduleData.Plan.StartPeriod
-                                        ScheduleData.CodeList.Names(1) = ScheduleData.Plan.Mode
-                                        ScheduleData.CodeList.Names(2) = ScheduleData.Plan.DayCount
-                                        ScheduleData.CodeList.Names(3) = ScheduleData.Plan.PeriodCount - 1
+                                        ScheduleData.CodeList.Names(0) = ScheduleData.Plan.TeacherCount
+                                        ScheduleData.CodeList.Names(1) = ScheduleData.Plan.CourseCount
+                                        ScheduleData.CodeList.Names(2) = ScheduleData.Plan.BranchCount
+                                        ScheduleData.CodeList.Names(3) = ScheduleData.Plan.AssignmentCount - 1
                                         ScheduleData.CodeList.Names(41) = "Sayılar"
                                         ScheduleData.CodeList.Names(42) = True
                                         FilePut(1, ScheduleData.CodeList, 1)

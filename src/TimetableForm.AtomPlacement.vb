@@ -637,12 +637,12 @@ nxt:
                     ScheduleGrid.set_TextMatrix(sat + 1, 1, sat & ". Saat")
                 Next
                 If BranchColumnRadio.Checked Then
-                    For m = 0 To ScheduleData.Plan.DayCount - 1
+                    For m = 0 To ScheduleData.Plan.BranchCount - 1
                         ScheduleGrid.set_TextMatrix(0, 2 + m, ScheduleData.LessonDays(m).Title)
                     Next
                 End If
                 If ByTeacherRadio.Checked Then
-                    For m = 0 To ScheduleData.Plan.StartPeriod - 1
+                    For m = 0 To ScheduleData.Plan.TeacherCount - 1
                         ScheduleGrid.set_TextMatrix(0, 2 + m, ScheduleData.RoomGrids(m).Teacher)
                     Next
                 End If

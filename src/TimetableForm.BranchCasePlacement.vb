@@ -36,7 +36,7 @@ Partial Friend Class TimetableForm
     End Sub
 
     ''' <summary>
-    ''' Counts how many of the first DayCount entries of PazarOgt are True for this class. The result
+    ''' Counts how many of the first BranchCount entries of PazarOgt are True for this class. The result
     ''' is 0 when none are.
     ''' </summary>
     Public Function CountAvailableHours(ByVal Sinif As Integer) As Integer
@@ -44,7 +44,7 @@ Partial Friend Class TimetableForm
         Dim I As Short
 
         Adet = 0
-        For I = 0 To ScheduleData.Plan.DayCount - 1
+        For I = 0 To ScheduleData.Plan.BranchCount - 1
             If ScheduleData.CellStyles(Sinif).Hides(I) Then
                 Adet = Adet + 1
             End If
@@ -382,10 +382,10 @@ Partial Friend Class TimetableForm
             ScheduleGrid.MergeCol(0) = True
 
             ' Section columns start at 2, after the day and hour label columns.
-            For B = 0 To ScheduleData.Plan.StartPeriod - 1
+            For B = 0 To ScheduleData.Plan.TeacherCount - 1
                 ScheduleGrid.TextMatrix(0, 2 + B) = ScheduleData.RoomGrids(B).Teacher
             Next B
-            For sat_sayac = 0 To ScheduleData.Plan.StartPeriod - 1
+            For sat_sayac = 0 To ScheduleData.Plan.TeacherCount - 1
                 For kol_sayac = 0 To ScheduleData.RoomInfo.Count - 1
                     ' DersProgrami is indexed by the hour counted across the whole week, so hour
                     ' kol_sayac is shown on grid row kol_sayac + 1.
@@ -408,7 +408,7 @@ Partial Friend Class TimetableForm
             ' The 2 is the block length. A start hour is tried only if both orun11 and orun11 + 1
             ' can take path's lesson in section sube.
             If CanAssignLesson(orun11, orun11 + 1, sube, 2, "re_organise_case2_rtxm", path, "neden_müsait_deil_unknown") Then
-                For orun1 = 0 To ScheduleData.Plan.DayCount - 1                    'orun1-> icerisinden ders alınan subeler
+                For orun1 = 0 To ScheduleData.Plan.BranchCount - 1                    'orun1-> icerisinden ders alınan subeler
                     If orun1 <> sube Then
                         If ScheduleData.LessonDays(orun1).Marks(orun11) = True Then
                             If ScheduleData.LessonDays(orun1).Keys(orun11) = 2 Then
@@ -472,7 +472,7 @@ Partial Friend Class TimetableForm
         FillEmptySlots = False
 
         ' The section being filled is skipped. Blocks are borrowed only from other sections.
-        For sbn = 0 To ScheduleData.Plan.DayCount - 1
+        For sbn = 0 To ScheduleData.Plan.BranchCount - 1
             If sbn = sube Then
                 Continue For
             End If

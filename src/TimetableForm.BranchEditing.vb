@@ -15,7 +15,7 @@ Partial Friend Class TimetableForm
     Private Sub SaveBranch(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AddBranchButton.Click
         If ScheduleData.IsLoaded = True Then
             If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
-                If ScheduleData.Plan.DayCount = 32 Then
+                If ScheduleData.Plan.BranchCount = 32 Then
                     MsgBox("Tanımlanabilen maksimum şube sayısı 32 dir.")
                     Exit Sub
                 End If
@@ -49,8 +49,8 @@ Partial Friend Class TimetableForm
                 End If
                 FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
                 FileGet(1, ScheduleData.CodeList, 1)
-                ScheduleData.Plan.DayCount = ScheduleData.CodeList.Names(2)
-                If ScheduleData.Plan.DayCount <> 0 Then ReDim Preserve ScheduleData.LessonDays(ScheduleData.Plan.DayCount - 1)
+                ScheduleData.Plan.BranchCount = ScheduleData.CodeList.Names(2)
+                If ScheduleData.Plan.BranchCount <> 0 Then ReDim Preserve ScheduleData.LessonDays(ScheduleData.Plan.BranchCount - 1)
                 FilterCombo.Items.Add("Tümü")
                 x = 1
                 Do
@@ -100,10 +100,10 @@ Partial Friend Class TimetableForm
                         End If
                         ScheduleData.CodeList.Names(42) = True
                         FilePut(1, ScheduleData.CodeList, x)
-                        ScheduleData.CodeList.Names(0) = ScheduleData.Plan.StartPeriod
-                        ScheduleData.CodeList.Names(1) = ScheduleData.Plan.Mode
-                        ScheduleData.CodeList.Names(2) = ScheduleData.Plan.DayCount + 1
-                        ScheduleData.CodeList.Names(3) = ScheduleData.Plan.PeriodCount
+                        ScheduleData.CodeList.Names(0) = ScheduleData.Plan.TeacherCount
+                        ScheduleData.CodeList.Names(1) = ScheduleData.Plan.CourseCount
+                        ScheduleData.CodeList.Names(2) = ScheduleData.Plan.BranchCount + 1
+                        ScheduleData.CodeList.Names(3) = ScheduleData.Plan.AssignmentCount
                         ScheduleData.CodeList.Names(41) = "Sayılar"
                         ScheduleData.CodeList.Names(42) = True
                         FilePut(1, ScheduleData.CodeList, 1)
@@ -207,7 +207,7 @@ Partial Friend Class TimetableForm
 
     Private Sub DeleteBranch(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DeleteBranchButton.Click
         If ScheduleData.IsLoaded = True Then
-            If ScheduleData.Plan.PeriodCount > 0 Then
+            If ScheduleData.Plan.AssignmentCount > 0 Then
                 MsgBox("Ders Dağılımı sekmesinden bütün atamaları sildikten sonra bu işlemi gerçekleştirebilirsiniz.", MsgBoxStyle.Information) : Exit Sub
             End If
             If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
@@ -232,10 +232,10 @@ Partial Friend Class TimetableForm
                                     ScheduleData.CodeList.Names(2) = BranchComboBox.SelectedItem
                                     ScheduleData.CodeList.Names(42) = False
                                     FilePut(1, ScheduleData.CodeList, x)
-                                    ScheduleData.CodeList.Names(0) = ScheduleData.Plan.StartPeriod
-                                    ScheduleData.CodeList.Names(1) = ScheduleData.Plan.Mode
-                                    ScheduleData.CodeList.Names(2) = ScheduleData.Plan.DayCount - 1
-                                    ScheduleData.CodeList.Names(3) = ScheduleData.Plan.PeriodCount
+                                    ScheduleData.CodeList.Names(0) = ScheduleData.Plan.TeacherCount
+                                    ScheduleData.CodeList.Names(1) = ScheduleData.Plan.CourseCount
+                                    ScheduleData.CodeList.Names(2) = ScheduleData.Plan.BranchCount - 1
+                                    ScheduleData.CodeList.Names(3) = ScheduleData.Plan.AssignmentCount
                                     ScheduleData.CodeList.Names(41) = "Sayılar"
                                     ScheduleData.CodeList.Names(42) = True
                                     FilePut(1, ScheduleData.CodeList, 1)
@@ -279,9 +279,9 @@ Partial Friend Class TimetableForm
 
     Private Sub LoadTeacherReport(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TeacherListMenuItem.Click
         Views.TeacherList.MSFlexGrid1.Clear()
-        Views.TeacherList.MSFlexGrid1.Rows = ScheduleData.Plan.StartPeriod + 2 : Views.TeacherList.MSFlexGrid1.FixedRows = 1 : Views.TeacherList.MSFlexGrid1.Cols = 3 : Views.TeacherList.MSFlexGrid1.FixedCols = 0
+        Views.TeacherList.MSFlexGrid1.Rows = ScheduleData.Plan.TeacherCount + 2 : Views.TeacherList.MSFlexGrid1.FixedRows = 1 : Views.TeacherList.MSFlexGrid1.Cols = 3 : Views.TeacherList.MSFlexGrid1.FixedCols = 0
         Views.TeacherList.MSFlexGrid1.set_ColAlignment(0, 2)
-        Views.TeacherList.MSFlexGrid1.Height = VB6.TwipsToPixelsY(ScheduleData.Plan.StartPeriod * 350)
+        Views.TeacherList.MSFlexGrid1.Height = VB6.TwipsToPixelsY(ScheduleData.Plan.TeacherCount * 350)
         Views.TeacherList.MSFlexGrid1.set_TextMatrix(0, 0, "Sıra No") : Views.TeacherList.MSFlexGrid1.set_TextMatrix(0, 1, "Adı Soyadı") : Views.TeacherList.MSFlexGrid1.set_TextMatrix(0, 2, "Alanı")
         Views.TeacherList.MSFlexGrid1.Top = VB6.TwipsToPixelsY(2000)
         Views.TeacherList.MSFlexGrid1.set_ColWidth(1, 4000) : Views.TeacherList.MSFlexGrid1.set_ColWidth(2, 4000)
@@ -298,7 +298,7 @@ Partial Friend Class TimetableForm
         Views.TeacherList.Label7.Top = VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(Views.TeacherList.MSFlexGrid1.Top) + VB6.PixelsToTwipsY(Views.TeacherList.MSFlexGrid1.Height) + 300)
         Views.TeacherList.Label6.Top = VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(Views.TeacherList.Label7.Top) + VB6.PixelsToTwipsY(Views.TeacherList.Label7.Height) + 0)
         Dim x As Short
-        For x = 0 To ScheduleData.Plan.StartPeriod - 1
+        For x = 0 To ScheduleData.Plan.TeacherCount - 1
             Views.TeacherList.MSFlexGrid1.set_TextMatrix(x + 1, 0, x + 1)
             Views.TeacherList.MSFlexGrid1.set_TextMatrix(x + 1, 1, ScheduleData.RoomGrids(x).Subject)
             Views.TeacherList.MSFlexGrid1.set_TextMatrix(x + 1, 2, ScheduleData.RoomGrids(x).Location)

@@ -17,8 +17,8 @@ Partial Friend Class TimetableForm
         FileListView.Items.Clear()
         For index = 0 To Plan.Rows - 1
             FileListView.Items.Add(index + 1)
-            FileListView.Items.Item(index).SubItems.Add(Plan.Courses(index).Name)
-            FileListView.Items.Item(index).SubItems.Add(Plan.Courses(index).Code)
+            FileListView.Items.Item(index).SubItems.Add(Plan.Grades(index).Name)
+            FileListView.Items.Item(index).SubItems.Add(Plan.Grades(index).Code)
         Next
         LanguageComboBox.SelectedItem = Plan.Footnote
     End Sub
@@ -48,8 +48,8 @@ Partial Friend Class TimetableForm
             ' file must not hold more active sections than this number. Record 1 is also scanned
             ' again by the loop.
             FileGet(1, CodeList, 1)
-            Plan.DayCount = CodeList.Names(2)
-            If (Plan.DayCount <> 0) Then ReDim LessonDays(Plan.DayCount - 1)
+            Plan.BranchCount = CodeList.Names(2)
+            If (Plan.BranchCount <> 0) Then ReDim LessonDays(Plan.BranchCount - 1)
             If Not FilterCombo.Items.Contains("Tümü") Then FilterCombo.Items.Add("Tümü")
             i = 1
             count = 0
@@ -190,7 +190,7 @@ Partial Friend Class TimetableForm
             BranchComboBox2.Items.Clear()
             BranchFilterComboBox.Items.Clear()
             BranchFilterComboBox.Items.Add("Tüm Şubeler")
-            For i = 0 To Plan.DayCount - 1
+            For i = 0 To Plan.BranchCount - 1
                 BranchFilterComboBox.Items.Add(LessonDays(i).Title)
                 BranchComboBox2.Items.Add(LessonDays(i).Title)
             Next
@@ -205,7 +205,7 @@ Partial Friend Class TimetableForm
             ' weekly is text, but + with a numeric operand adds numerically, so it ends up holding
             ' the sum.
             weekly = 0
-            For i = 0 To Plan.Mode - 1
+            For i = 0 To Plan.CourseCount - 1
                 '******************************haftalık toplam ders sayısını hesaplıyoruz
                 weekly = weekly + DayGroups(i).Starts(0)
 
@@ -235,7 +235,7 @@ Partial Friend Class TimetableForm
             j = 0
             total = 0
             weekly = 0
-            For i = 0 To Plan.Mode - 1
+            For i = 0 To Plan.CourseCount - 1
                 '******************************haftalık toplam ders sayısını hesaplıyoruz
                 weekly = weekly + DayGroups(i).Starts(1)
 
@@ -260,7 +260,7 @@ Partial Friend Class TimetableForm
             k = 0
             j = 0
             weekly = 0
-            For i = 0 To Plan.Mode - 1
+            For i = 0 To Plan.CourseCount - 1
                 '******************************haftalık toplam ders sayısını hesaplıyoruz
                 weekly = weekly + DayGroups(i).Starts(2)
 
@@ -285,7 +285,7 @@ Partial Friend Class TimetableForm
             j = 0
 
             weekly = 0
-            For i = 0 To Plan.Mode - 1
+            For i = 0 To Plan.CourseCount - 1
                 '******************************haftalık toplam ders sayısını hesaplıyoruz
                 weekly = weekly + DayGroups(i).Starts(3)
 
@@ -315,7 +315,7 @@ Partial Friend Class TimetableForm
         End If
 
         ' This shows the count stored in record 1, not the number of records found.
-        Label10.Text = "Kayıtlı " & Plan.DayCount & "  şube bulunmaktadır."
+        Label10.Text = "Kayıtlı " & Plan.BranchCount & "  şube bulunmaktadır."
         FillSlotList("şubelerim")
     End Sub
     ''' <summary>
@@ -436,8 +436,8 @@ Partial Friend Class TimetableForm
         Dim subject, branch As Int32
         Dim total As Int32
         total = 0
-        For subject = 0 To Plan.PeriodCount - 1
-            For branch = 0 To Plan.DayCount - 1
+        For subject = 0 To Plan.AssignmentCount - 1
+            For branch = 0 To Plan.BranchCount - 1
                 If CellStyles(subject).Hides(branch) = True Then
                     total = total + DayGroups(CellStyles(subject).Row).Starts(LessonDays(branch).Kind - Plan.Version)
                 End If
@@ -510,7 +510,7 @@ Partial Friend Class TimetableForm
 
     ''' <summary>
     ''' Labels the grid and starts the distribution timer. The grid must already have at least 5 *
-    ''' MaxLoad + 1 rows and 2 + DayCount or 2 + StartPeriod columns.
+    ''' MaxLoad + 1 rows and 2 + BranchCount or 2 + TeacherCount columns.
     ''' </summary>
     Public Sub StartDistribution()
         Dim day As Int32
@@ -535,14 +535,14 @@ Partial Friend Class TimetableForm
         ' cell.
         ScheduleGrid.set_MergeCol(0, True)
         If BranchColumnRadio.Checked Then
-            For column = 0 To Plan.DayCount - 1
+            For column = 0 To Plan.BranchCount - 1
                 ' Columns from 2 onward hold either sections or teachers, depending on the radio
                 ' choice.
                 ScheduleGrid.set_TextMatrix(0, 2 + column, LessonDays(column).Subject)
             Next
         End If
         If ByTeacherRadio.Checked Then
-            For column = 0 To Plan.StartPeriod - 1
+            For column = 0 To Plan.TeacherCount - 1
                 ScheduleGrid.set_TextMatrix(0, 2 + column, RoomGrids(column).Subject)
             Next
         End If

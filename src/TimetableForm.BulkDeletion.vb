@@ -4,11 +4,11 @@ Partial Class TimetableForm
 
     Private Sub DeleteAllCourses(a As Object, b As EventArgs) Handles DeleteCoursesButton.Click
         If IsLoaded Then
-            If Plan.PeriodCount > 0 Then
+            If Plan.AssignmentCount > 0 Then
                 MsgBox("Ders Dağılımı sekmesinden bütün atamaları sildikten sonra bu işlemi gerçekleştirebilirsiniz.", MsgBoxStyle.Information)
             Else
                 If CurrentSemester <> "Hazırlanılıyor..." And CurrentSemester <> "Dağıtılıyor..." Then
-                    If Plan.Mode > 0 Then
+                    If Plan.CourseCount > 0 Then
                         Dim secim As Integer
                         secim = MsgBox("Kayıtlı bütün dersleri silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
                         If secim = 6 Then
@@ -67,10 +67,10 @@ Partial Class TimetableForm
                                     CodeList.Names(38) = Val(ExtraValue4.Text)
                                     CodeList.Names(42) = "False"
                                     FilePut(1, CodeList, kayitno)
-                                    CodeList.Names(0) = Plan.StartPeriod
+                                    CodeList.Names(0) = Plan.TeacherCount
                                     CodeList.Names(1) = 0
-                                    CodeList.Names(2) = Plan.DayCount
-                                    CodeList.Names(3) = Plan.PeriodCount
+                                    CodeList.Names(2) = Plan.BranchCount
+                                    CodeList.Names(3) = Plan.AssignmentCount
                                     CodeList.Names(41) = "Sayılar"
                                     CodeList.Names(42) = True
                                     FilePut(1, CodeList, 1)
@@ -97,7 +97,7 @@ Partial Class TimetableForm
 
     Private Sub DeleteAllBranches(a As Object, b As EventArgs) Handles DeleteBranchesButton.Click
         If IsLoaded Then
-            If Plan.PeriodCount > 0 Then
+            If Plan.AssignmentCount > 0 Then
                 MsgBox("Ders Dağılımı sekmesinden bütün atamaları sildikten sonra bu işlemi gerçekleştirebilirsiniz.", MsgBoxStyle.Information)
             Else
                 If CurrentSemester <> "Hazırlanılıyor..." And CurrentSemester <> "Dağıtılıyor..." Then
@@ -127,10 +127,10 @@ Partial Class TimetableForm
                                 End If
                                 kayitno += 1
                             Loop
-                            CodeList.Names(0) = Plan.StartPeriod
-                            CodeList.Names(1) = Plan.Mode
+                            CodeList.Names(0) = Plan.TeacherCount
+                            CodeList.Names(1) = Plan.CourseCount
                             CodeList.Names(2) = 0
-                            CodeList.Names(3) = Plan.PeriodCount
+                            CodeList.Names(3) = Plan.AssignmentCount
                             CodeList.Names(41) = "Sayılar"
                             CodeList.Names(42) = True
                             FilePut(1, CodeList, 1)

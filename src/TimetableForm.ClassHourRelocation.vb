@@ -189,12 +189,12 @@ Partial Friend Class TimetableForm
         ' 6, so a new value of 5 needs Count of at least 11.
         If Me.AssignmentList2.SelectedItems.Count = 0 OrElse Me.AssignmentList2.SelectedItems(0).Index = -1 Then
             total = 0
-            For index = 0 To ScheduleData.Plan.Mode - 1
+            For index = 0 To ScheduleData.Plan.CourseCount - 1
                 total = total + ScheduleData.DayGroups(index).Starts(0)
             Next
         Else
             total = 0
-            For index = 0 To ScheduleData.Plan.Mode - 1
+            For index = 0 To ScheduleData.Plan.CourseCount - 1
                 If Not Me.AssignmentList2.SelectedItems(0).Index = index Then total = total + ScheduleData.DayGroups(index).Starts(0)
             Next
         End If
@@ -238,12 +238,12 @@ Partial Friend Class TimetableForm
         If Me.AssignmentList2.SelectedItems.Count > 1 Then
             If Me.AssignmentList2.SelectedItems(0).Index = -1 Then
                 total = 0
-                For i As System.Int16 = 0 To ScheduleData.Plan.Mode - 1
+                For i As System.Int16 = 0 To ScheduleData.Plan.CourseCount - 1
                     total = total + ScheduleData.DayGroups(i).Starts(0)
                 Next
             Else
                 total = 0
-                For i As System.Int16 = 0 To ScheduleData.Plan.Mode - 1
+                For i As System.Int16 = 0 To ScheduleData.Plan.CourseCount - 1
                     If Not Me.AssignmentList2.SelectedItems(0).Index = i Then total = total + ScheduleData.DayGroups(i).Starts(0)
                 Next
             End If
@@ -367,7 +367,7 @@ Partial Friend Class TimetableForm
         ' Sections are tried in turn. In each one only the first slot that passes the filters and
         ' lock checks is tried; if no target works for it, the search goes on with the next
         ' section.
-        For otherSection = 0 To ScheduleData.Plan.DayCount - 1
+        For otherSection = 0 To ScheduleData.Plan.BranchCount - 1
             If otherSection = sectionIndex Then Continue For
 
             For slot = 0 To ScheduleData.RoomInfo.Count - 1
@@ -539,7 +539,7 @@ lkj_128:
         Dim oldSlot As Integer
         Dim lessonCode As Integer
 
-        For otherSection = 0 To ScheduleData.Plan.DayCount - 1
+        For otherSection = 0 To ScheduleData.Plan.BranchCount - 1
             If otherSection = sectionIndex Then Continue For
 
             For slot = 0 To ScheduleData.RoomInfo.Count - 1
@@ -616,7 +616,7 @@ brk:
         Dim candidate As Integer
 
 
-        For otherSection = 0 To ScheduleData.Plan.DayCount - 1
+        For otherSection = 0 To ScheduleData.Plan.BranchCount - 1
             If otherSection = sectionIndex Then Continue For
 
             For slot = 0 To ScheduleData.RoomInfo.Count - 1
@@ -721,7 +721,7 @@ dsa:
         Dim slot As Integer
         Dim candidate As Integer
         Dim caller As String = "re_organise_case1"
-        For otherSection = 0 To ScheduleData.Plan.DayCount - 1
+        For otherSection = 0 To ScheduleData.Plan.BranchCount - 1
             If otherSection = sectionIndex Then Continue For
 
             For slot = 0 To ScheduleData.RoomInfo.Count - 1

@@ -165,7 +165,7 @@ Partial Class TimetableForm
     Dim groupIdx, cellIdx, n, count, pos, code, teacherCode As Integer
     Dim lessonName, groupName, ownerName As String
     Dim row, total As Integer
-    For groupIdx = 0 To ScheduleData.Plan.StartPeriod - 1
+    For groupIdx = 0 To ScheduleData.Plan.TeacherCount - 1
       For cellIdx = 0 To ScheduleData.RoomInfo.Count - 1
         mark0 = False
         mark1 = False
@@ -238,7 +238,7 @@ Partial Class TimetableForm
       Next
     Next
     My.Forms.form_report_after.TeacherList.Items.Clear()
-    For groupIdx = 0 To ScheduleData.Plan.DayCount - 1
+    For groupIdx = 0 To ScheduleData.Plan.BranchCount - 1
       For cellIdx = 0 To ScheduleData.RoomInfo.Count - 1
         mark0 = False
         mark1 = False
@@ -357,7 +357,7 @@ Partial Class TimetableForm
     Dim groupIdx, cellIdx, n, count, pos, code, teacherCode As Integer
     Dim lessonName, groupName, ownerName As String
     Dim row, total As Integer
-    For groupIdx = 0 To ScheduleData.Plan.StartPeriod - 1
+    For groupIdx = 0 To ScheduleData.Plan.TeacherCount - 1
       For cellIdx = 0 To ScheduleData.RoomInfo.Count - 1
         mark0 = False
         mark1 = False
@@ -430,7 +430,7 @@ Partial Class TimetableForm
       Next
     Next
     My.Forms.form_report_after.TeacherList.Items.Clear()
-    For groupIdx = 0 To ScheduleData.Plan.DayCount - 1
+    For groupIdx = 0 To ScheduleData.Plan.BranchCount - 1
       For cellIdx = 0 To ScheduleData.RoomInfo.Count - 1
         mark0 = False
         mark1 = False

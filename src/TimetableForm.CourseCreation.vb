@@ -72,8 +72,8 @@ Partial Friend Class TimetableForm
                 End If
                 FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
                 FileGet(1, ScheduleData.CodeList, 1)
-                ScheduleData.Plan.Mode = ScheduleData.CodeList.Names(1)
-                If ScheduleData.Plan.Mode <> 0 Then ReDim Preserve ScheduleData.DayGroups(ScheduleData.Plan.Mode - 1)
+                ScheduleData.Plan.CourseCount = ScheduleData.CodeList.Names(1)
+                If ScheduleData.Plan.CourseCount <> 0 Then ReDim Preserve ScheduleData.DayGroups(ScheduleData.Plan.CourseCount - 1)
                 FilterCombo.Items.Add("Tümü")
                 Dim dn As Short
                 dn = 1
@@ -152,10 +152,10 @@ Partial Friend Class TimetableForm
                         ScheduleData.CodeList.Names(39) = Val(ExtraValue4.Text)
                         ScheduleData.CodeList.Names(42) = True
                         FilePut(1, ScheduleData.CodeList, dn)
-                        ScheduleData.CodeList.Names(0) = ScheduleData.Plan.StartPeriod
-                        ScheduleData.CodeList.Names(1) = ScheduleData.Plan.Mode + 1
-                        ScheduleData.CodeList.Names(2) = ScheduleData.Plan.DayCount
-                        ScheduleData.CodeList.Names(3) = ScheduleData.Plan.PeriodCount
+                        ScheduleData.CodeList.Names(0) = ScheduleData.Plan.TeacherCount
+                        ScheduleData.CodeList.Names(1) = ScheduleData.Plan.CourseCount + 1
+                        ScheduleData.CodeList.Names(2) = ScheduleData.Plan.BranchCount
+                        ScheduleData.CodeList.Names(3) = ScheduleData.Plan.AssignmentCount
                         ScheduleData.CodeList.Names(41) = "Sayılar"
                         ScheduleData.CodeList.Names(42) = True
                         FilePut(1, ScheduleData.CodeList, 1)
@@ -179,7 +179,7 @@ Partial Friend Class TimetableForm
             If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
                 Dim isChecked As Boolean, dn, df As Short
                 If AssignmentList.SelectedItems.Count <> 0 Then
-                    If ScheduleData.Plan.PeriodCount <> 0 Then
+                    If ScheduleData.Plan.AssignmentCount <> 0 Then
                         If ClassComboBox.Text = "" Then MsgBox("Öğretmen girilmedi") : Exit Sub
                         If CourseComboBox.Text = "" Then MsgBox("Ders girilmedi") : Exit Sub
                         If ComboBox2.Text = "" Then MsgBox("Ders Sayısı girilmedi") : Exit Sub
@@ -196,7 +196,7 @@ Partial Friend Class TimetableForm
                                     ScheduleData.CodeList.Names(1) = ClassComboBox.SelectedIndex
                                     ScheduleData.CodeList.Names(2) = CourseComboBox.SelectedIndex
                                     ScheduleData.CodeList.Names(3) = ComboBox2.SelectedItem
-                                    For df = 0 To ScheduleData.Plan.DayCount - 1
+                                    For df = 0 To ScheduleData.Plan.BranchCount - 1
                                         isChecked = SlotList.Items(df).Checked
                                         ScheduleData.CodeList.Names(5 + df) = SlotList.Items(df).Checked
                                     Next

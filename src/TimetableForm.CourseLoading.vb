@@ -25,11 +25,11 @@ Partial Friend Class TimetableForm
             Try
             ' Record 1 is the header. Its field 1 holds the course count that sizes DayGroups.
             FileGet(1, ScheduleData.CodeList, 1)
-            ScheduleData.Plan.Mode = ScheduleData.CodeList.Names(1)
+            ScheduleData.Plan.CourseCount = ScheduleData.CodeList.Names(1)
             ' When the count is 0 the array keeps its previous bounds. Since DayGroups(row) and
             ' Plan.BackColors(row) are indexed by shown row, the number of records that pass the filter
             ' must not exceed this count.
-            If ScheduleData.Plan.Mode <> 0 Then ReDim ScheduleData.DayGroups(ScheduleData.Plan.Mode - 1)
+            If ScheduleData.Plan.CourseCount <> 0 Then ReDim ScheduleData.DayGroups(ScheduleData.Plan.CourseCount - 1)
             If Not FilterCombo.Items.Contains("Tümü") Then FilterCombo.Items.Add("Tümü")
             Dim recordNo As Integer
             row = 0
@@ -335,6 +335,6 @@ Partial Friend Class TimetableForm
         End If
         ' The label shows the header count, not the number of rows that passed the filter, so the
         ' two can differ.
-        Label6.Text = "Kayıtlı " & ScheduleData.Plan.Mode & "  ders bulunmaktadır."
+        Label6.Text = "Kayıtlı " & ScheduleData.Plan.CourseCount & "  ders bulunmaktadır."
     End Sub
 End Class

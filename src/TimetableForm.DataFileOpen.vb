@@ -77,7 +77,7 @@ Partial Friend Class TimetableForm
         SelectMatchingItem(SelectionBox, "7")
         FilePut(1, ScheduleData.CodeList, 2)
         Dim subeNo As Short
-        For subeNo = 0 To ScheduleData.Plan.DayCount - 1
+        For subeNo = 0 To ScheduleData.Plan.BranchCount - 1
             SaveBranchWeights(ScheduleData.LessonDays(subeNo).Title, flags)
         Next subeNo
     End Sub
@@ -289,7 +289,7 @@ Partial Friend Class TimetableForm
         ShowUnderfilledWarnings("program Events Load")
 
         BranchComboBox2.Items.Clear()
-        For qwer = 0 To ScheduleData.Plan.DayCount - 1
+        For qwer = 0 To ScheduleData.Plan.BranchCount - 1
             BranchComboBox2.Items.Add(ScheduleData.LessonDays(qwer).Title)
         Next qwer
 
@@ -298,9 +298,9 @@ Partial Friend Class TimetableForm
 
             Case Is = "İlkokul"
                 For qwer = 0 To ScheduleData.Plan.Rows - 1
-                    ScheduleData.Plan.Courses(qwer).Name = CStr(qwer + 1) & ". Sınıf"
-                    ScheduleData.Plan.Courses(qwer).Code = CStr(qwer + 1)
-                    BranchComboBox.Items.Add(ScheduleData.Plan.Courses(qwer).Name)
+                    ScheduleData.Plan.Grades(qwer).Name = CStr(qwer + 1) & ". Sınıf"
+                    ScheduleData.Plan.Grades(qwer).Code = CStr(qwer + 1)
+                    BranchComboBox.Items.Add(ScheduleData.Plan.Grades(qwer).Name)
                 Next qwer
                 AssignmentList2.Columns(4).Text = "HDS_1.Sınıf"
                 AssignmentList2.Columns(5).Text = "HDS_2.Sınıf"
@@ -317,9 +317,9 @@ Partial Friend Class TimetableForm
 
             Case Is = "Ortaokul"
                 For qwer = 0 To ScheduleData.Plan.Rows - 1
-                    ScheduleData.Plan.Courses(qwer).Name = CStr(qwer + 5) & ". Sınıf"
-                    ScheduleData.Plan.Courses(qwer).Code = CStr(qwer + 5)
-                    BranchComboBox.Items.Add(ScheduleData.Plan.Courses(qwer).Name)
+                    ScheduleData.Plan.Grades(qwer).Name = CStr(qwer + 5) & ". Sınıf"
+                    ScheduleData.Plan.Grades(qwer).Code = CStr(qwer + 5)
+                    BranchComboBox.Items.Add(ScheduleData.Plan.Grades(qwer).Name)
                 Next qwer
                 AssignmentList2.Columns(4).Text = "HDS_5.Sınıf"
                 AssignmentList2.Columns(5).Text = "HDS_6.Sınıf"
@@ -336,9 +336,9 @@ Partial Friend Class TimetableForm
 
             Case Is = "Lise"
                 For qwer = 0 To ScheduleData.Plan.Rows - 1
-                    ScheduleData.Plan.Courses(qwer).Name = CStr(qwer + 9) & ". Sınıf"
-                    ScheduleData.Plan.Courses(qwer).Code = CStr(qwer + 9)
-                    BranchComboBox.Items.Add(ScheduleData.Plan.Courses(qwer).Name)
+                    ScheduleData.Plan.Grades(qwer).Name = CStr(qwer + 9) & ". Sınıf"
+                    ScheduleData.Plan.Grades(qwer).Code = CStr(qwer + 9)
+                    BranchComboBox.Items.Add(ScheduleData.Plan.Grades(qwer).Name)
                 Next qwer
                 AssignmentList2.Columns(4).Text = "HDS_9.Sınıf"
                 AssignmentList2.Columns(5).Text = "HDS_10.Sınıf"
@@ -359,13 +359,13 @@ Partial Friend Class TimetableForm
         RefreshSlotList()
 
         If BranchColumnRadio.Checked = True Then
-            For qwer = 0 To ScheduleData.Plan.DayCount - 1
+            For qwer = 0 To ScheduleData.Plan.BranchCount - 1
                 ScheduleGrid.set_TextMatrix(0, 2 + qwer, ScheduleData.LessonDays(qwer).Subject)
             Next qwer
         End If
 
         If ByTeacherRadio.Checked = True Then
-            For qwer = 0 To ScheduleData.Plan.StartPeriod - 1
+            For qwer = 0 To ScheduleData.Plan.TeacherCount - 1
                 ScheduleGrid.set_TextMatrix(0, 2 + qwer, ScheduleData.RoomGrids(qwer).Subject)
             Next qwer
         End If
@@ -376,9 +376,9 @@ Partial Friend Class TimetableForm
         Me.InitializeCells("veri_dosyası_aç_qwdc")
 
         If ScheduleData.IsLoaded Then
-            If ScheduleData.Plan.StartPeriod = 0 Then MsgBox("Kayıtlı öğretmen bulunmamaktadır. Ögretmenler sekmesinden öğretmen ekleyebilirsiniz.")
-            If ScheduleData.Plan.Mode = 0 Then MsgBox("Kayıtlı ders bulunmamaktadır. Dersler sekmesinden ders ekleyebilirsiniz.")
-            If ScheduleData.Plan.DayCount = 0 Then MsgBox("Kayıtlı şube bulunmamaktadır. Şubeler sekmesinden şube ekleyebilirsiniz.")
+            If ScheduleData.Plan.TeacherCount = 0 Then MsgBox("Kayıtlı öğretmen bulunmamaktadır. Ögretmenler sekmesinden öğretmen ekleyebilirsiniz.")
+            If ScheduleData.Plan.CourseCount = 0 Then MsgBox("Kayıtlı ders bulunmamaktadır. Dersler sekmesinden ders ekleyebilirsiniz.")
+            If ScheduleData.Plan.BranchCount = 0 Then MsgBox("Kayıtlı şube bulunmamaktadır. Şubeler sekmesinden şube ekleyebilirsiniz.")
         End If
 
         AssignmentProgress.Maximum = CountTotalLessons("şubelerim")

@@ -173,7 +173,7 @@ Partial Friend Class TimetableForm
 
         ''''''Şube listesi içini güncelle
         BranchComboBox2.Items.Clear()
-        For i = 0 To Plan.DayCount - 1
+        For i = 0 To Plan.BranchCount - 1
             BranchComboBox2.Items.Add(LessonDays(i).Title)
         Next
         ''''''Düzey listesi içini güncelle
@@ -181,9 +181,9 @@ Partial Friend Class TimetableForm
         Select Case Plan.Footnote
             Case "İlkokul"
                 For i = 0 To Plan.Rows - 1
-                    Plan.Courses(i).Name = i + 1 & ". Sınıf"
-                    Plan.Courses(i).Code = i + 1
-                    BranchComboBox.Items.Add(Plan.Courses(i).Name)
+                    Plan.Grades(i).Name = i + 1 & ". Sınıf"
+                    Plan.Grades(i).Code = i + 1
+                    BranchComboBox.Items.Add(Plan.Grades(i).Name)
                 Next
                 '''''Hds listesini düzenle
                 Dim labels_indexs() As String = {"HDS_1.Sınıf", "HDS_2.Sınıf", "HDS_3.Sınıf", "HDS_4.Sınıf", "Dağılım_Şekli_1.Sınıf", "Dağılım_Şekli_2.Sınıf", "Dağılım_Şekli_3.Sınıf", "Dağılım_Şekli_4.Sınıf"}
@@ -197,9 +197,9 @@ Partial Friend Class TimetableForm
                 DetailsGroup.Text = "4. Sınıflar için"
             Case "Ortaokul"
                 For i = 0 To Plan.Rows - 1
-                    Plan.Courses(i).Name = i + 5 & ". Sınıf"
-                    Plan.Courses(i).Code = i + 5
-                    BranchComboBox.Items.Add(Plan.Courses(i).Name)
+                    Plan.Grades(i).Name = i + 5 & ". Sınıf"
+                    Plan.Grades(i).Code = i + 5
+                    BranchComboBox.Items.Add(Plan.Grades(i).Name)
                 Next
                 '''''Hds listesini düzenle
                 Dim labels_indexs() As String = {"HDS_5.Sınıf", "HDS_6.Sınıf", "HDS_7.Sınıf", "HDS_8.Sınıf", "Dağılım_Şekli_5.Sınıf", "Dağılım_Şekli_6.Sınıf", "Dağılım_Şekli_7.Sınıf", "Dağılım_Şekli_8.Sınıf"}
@@ -213,9 +213,9 @@ Partial Friend Class TimetableForm
                 DetailsGroup.Text = "8. Sınıflar için"
             Case "Lise"
                 For i = 0 To Plan.Rows - 1
-                    Plan.Courses(i).Name = i + 9 & ". Sınıf"
-                    Plan.Courses(i).Code = i + 9
-                    BranchComboBox.Items.Add(Plan.Courses(i).Name)
+                    Plan.Grades(i).Name = i + 9 & ". Sınıf"
+                    Plan.Grades(i).Code = i + 9
+                    BranchComboBox.Items.Add(Plan.Grades(i).Name)
                 Next
                 '''''Hds listesini düzenle
                 Dim labels_indexs() As String = {"HDS_9.Sınıf", "HDS_10.Sınıf", "HDS_11.Sınıf", "HDS_12.Sınıf", "Dağılım_Şekli_9.Sınıf", "Dağılım_Şekli_10.Sınıf", "Dağılım_Şekli_11.Sınıf", "Dağılım_Şekli_12.Sınıf"}
@@ -233,13 +233,13 @@ Partial Friend Class TimetableForm
 
         ''''''Grid başlıkları
         If BranchColumnRadio.Checked = True Then
-            For i = 0 To Plan.DayCount - 1
+            For i = 0 To Plan.BranchCount - 1
                 ScheduleGrid.TextMatrix(0, 2 + i) = LessonDays(i).Subject
             Next
         End If
 
         If ByTeacherRadio.Checked = True Then
-            For i = 0 To Plan.StartPeriod - 1
+            For i = 0 To Plan.TeacherCount - 1
                 ScheduleGrid.TextMatrix(0, 2 + i) = RoomGrids(i).Teacher
             Next
         End If
@@ -249,13 +249,13 @@ Partial Friend Class TimetableForm
 
         ''''''''Öğretmen veya ders tanımlaması unutulmuş mu ilk kez uygulama açılınca kontrol et
         If IsLoaded = True Then
-            If Plan.StartPeriod = 0 Then
+            If Plan.TeacherCount = 0 Then
                 MsgBox("Kayıtlı öğretmen bulunmamaktadır. Ögretmenler sekmesinden öğretmen ekleyebilirsiniz.")
             End If
-            If Plan.Mode = 0 Then
+            If Plan.CourseCount = 0 Then
                 MsgBox("Kayıtlı ders bulunmamaktadır. Dersler sekmesinden ders ekleyebilirsiniz.")
             End If
-            If Plan.DayCount = 0 Then
+            If Plan.BranchCount = 0 Then
                 MsgBox("Kayıtlı şube bulunmamaktadır. Şubeler sekmesinden şube ekleyebilirsiniz.")
             End If
         End If
@@ -270,9 +270,9 @@ Partial Friend Class TimetableForm
 
     Private Sub FillBuffers(tümünden As Boolean, ögretmenden As Boolean, sayfa As String, ders_sayısı1 As Integer)
 
-        Dim by_yedek(Plan.StartPeriod) As NameList
-        Dim bs_yedek(Plan.DayCount) As NameList
-        Dim bay_yedek(Plan.PeriodCount) As NameList
+        Dim by_yedek(Plan.TeacherCount) As NameList
+        Dim bs_yedek(Plan.BranchCount) As NameList
+        Dim bay_yedek(Plan.AssignmentCount) As NameList
 
         'Tümden kaydet 4 geçici değişken tutucu
         If ögretmenden = False Then
@@ -285,21 +285,21 @@ Partial Friend Class TimetableForm
         End If
 
 
-        For i = 0 To Plan.StartPeriod - 1
+        For i = 0 To Plan.TeacherCount - 1
             by_yedek(i).Initialize()
             For k = 0 To 499
                 by_yedek(i).Names(k) = ""
             Next
         Next
 
-        For i = 0 To Plan.DayCount - 1
+        For i = 0 To Plan.BranchCount - 1
             bs_yedek(i).Initialize()
             For k = 0 To 499
                 bs_yedek(i).Names(k) = ""
             Next
         Next
 
-        For i = 0 To Plan.PeriodCount - 1
+        For i = 0 To Plan.AssignmentCount - 1
             bay_yedek(i).Initialize()
             For k = 0 To 499
                 bay_yedek(i).Names(k) = ""
@@ -309,7 +309,7 @@ Partial Friend Class TimetableForm
 
 
         ' ''kaydedilecek index no
-        For i = 0 To Plan.StartPeriod - 1
+        For i = 0 To Plan.TeacherCount - 1
             For k = 0 To RoomInfo.Count - 1
                 by_yedek(i).Names(100 + k) = RoomGrids(i).Names(k)
                 by_yedek(i).Names(150 + k) = RoomGrids(i).Codes(k)
@@ -320,7 +320,7 @@ Partial Friend Class TimetableForm
             Next
         Next
 
-        For i = 0 To Plan.DayCount - 1
+        For i = 0 To Plan.BranchCount - 1
             For k = 0 To RoomInfo.Count - 1
                 bs_yedek(i).Names(100 + k) = LessonDays(i).Labels(k)
                 bs_yedek(i).Names(150 + k) = LessonDays(i).Texts(k)
@@ -333,7 +333,7 @@ Partial Friend Class TimetableForm
             Next
         Next
 
-        For i = 0 To Plan.PeriodCount - 1
+        For i = 0 To Plan.AssignmentCount - 1
             For k = 0 To RoomInfo.Count - 1
                 bay_yedek(i).Names(100 + k) = CellStyles(i).Marks(k)
             Next
@@ -361,7 +361,7 @@ Partial Friend Class TimetableForm
             FilePut(1, CodeList, 1)
         End If
 
-        For i = 0 To Plan.StartPeriod - 1
+        For i = 0 To Plan.TeacherCount - 1
             j = 1
             Do While Not EOF(1)
 
@@ -387,7 +387,7 @@ Partial Friend Class TimetableForm
         Next
 
 
-        For i = 0 To Plan.DayCount - 1
+        For i = 0 To Plan.BranchCount - 1
             j = 1
             Do While Not EOF(1)
 
@@ -414,7 +414,7 @@ Partial Friend Class TimetableForm
             Loop
         Next
 
-        For i = 0 To Plan.PeriodCount - 1
+        For i = 0 To Plan.AssignmentCount - 1
             j = 1
             Do While Not EOF(1)
 
@@ -447,7 +447,7 @@ Partial Friend Class TimetableForm
 
         Dim Sayıcı As Integer = 0
 
-        For i = 0 To Plan.DayCount - 1
+        For i = 0 To Plan.BranchCount - 1
             For j = 0 To RoomInfo.Count - 1
                 If j <> 7 And j <> 15 And j <> 23 And j <> 31 And j <> 49 Then
                     If LessonDays(i).Names(j) = "" Then

@@ -592,9 +592,9 @@ Partial Friend Class TimetableForm
             ' show it once per day.
             Me.ScheduleGrid.set_MergeCol(0, True)
             Dim i As Short
-            For i = 0 To (ScheduleData.Plan.DayCount - 1)
+            For i = 0 To (ScheduleData.Plan.BranchCount - 1)
                 ' Class names start at column 2, because columns 0 and 1 hold the day and hour
-                ' labels. The grid needs DayCount + 2 columns.
+                ' labels. The grid needs BranchCount + 2 columns.
                 Me.ScheduleGrid.set_TextMatrix(1, i + 2, ScheduleData.LessonDays(i).Title)
             Next
             Call ScheduleData.RenderGrid(3, "5653453rjkjk")
@@ -673,7 +673,7 @@ Partial Friend Class TimetableForm
                 Dim dolu_ders As String
                 ' Every entry sharing the teacher's GroupIndex is scanned, including oğretmen_no
                 ' itself, so its own filled slots also block.
-                For i = 0 To ScheduleData.Plan.PeriodCount - 1
+                For i = 0 To ScheduleData.Plan.AssignmentCount - 1
                     '------------------------ aynı GÜNMÜ -----------------------------------
                     If ScheduleData.CellStyles(i).Hours = ScheduleData.CellStyles(oğretmen_no).Hours Then
                         '------------------------ aynı GÜN -----------------------------------

@@ -304,7 +304,7 @@ Partial Class TimetableForm
             For lf4 = 0 To 49
                 ScheduleGrid.set_TextMatrix(lf4 + 1, 1, lf4 & ". Saat")
             Next
-            For lf1 = 0 To Plan.DayCount - 1
+            For lf1 = 0 To Plan.BranchCount - 1
                 ScheduleGrid.set_TextMatrix(0, 2 + lf1, LessonDays(lf1).Title)
             Next
             RenderGrid(1, "klo...")

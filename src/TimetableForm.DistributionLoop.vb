@@ -67,7 +67,7 @@ Partial Friend Class TimetableForm
             KeepBlocksWithinDay = CheckBox1.Checked
             ScheduleData.IsDirty = OptionCheckBox5.Checked
 
-            If ScheduleData.Plan.PeriodCount Then
+            If ScheduleData.Plan.AssignmentCount Then
                 If Not (ScheduleData.IsPrinting = False Or a = False) Then
                     GoTo kk8
                 End If
@@ -80,14 +80,14 @@ kk3:
                     End If
                 End If
                 'İkili ders öbeklerinde kısıtlama var mı kontrol edildi
-                For tmp3 = 0 To ScheduleData.Plan.DayCount - 1
+                For tmp3 = 0 To ScheduleData.Plan.BranchCount - 1
                     If CountDoubleHours(tmp3) > CountAdjacentSlots(tmp3) Then
                         MsgBox(ScheduleData.LessonDays(tmp3).Title & " şubesinin ikili ders öbekleri alanlarında daralma bulunmakta. Bu şubenin açık-kapalı saatlerini kontrol ediniz")
                         GoTo kk4
                     End If
                 Next
                 'Atanan öğretmenlerde sorun yok mu kontrol edildi
-                For tmp3 = 0 To ScheduleData.Plan.StartPeriod - 1
+                For tmp3 = 0 To ScheduleData.Plan.TeacherCount - 1
                     tmp6 = CountLessons(tmp3, 1)
                     tmp4 = CountOpenHoursOfTeacher(tmp3)
                     If tmp6 > tmp4 Then
@@ -97,9 +97,9 @@ kk3:
                 Next
 
                 'Atanan şubelerde sorun yok mu kontrol edildi
-                For tmp2 = 0 To ScheduleData.Plan.DayCount - 1
+                For tmp2 = 0 To ScheduleData.Plan.BranchCount - 1
                     tmp6 = 0
-                    For tmp5 = 0 To ScheduleData.Plan.Mode - 1
+                    For tmp5 = 0 To ScheduleData.Plan.CourseCount - 1
                         tmp6 = tmp6 + ScheduleData.DayGroups(tmp5).Starts(ScheduleData.LessonDays(tmp2).Kind - ScheduleData.Plan.Version)
                     Next
                     tmp4 = 0
@@ -158,11 +158,11 @@ kk3:
                 InputTextBox7.Text = Counter32
                 InputTextBox8.Text = BranchDoubleHoursWeight
 
-                For grp = 0 To ScheduleData.Plan.Mode - 1
+                For grp = 0 To ScheduleData.Plan.CourseCount - 1
                     For tmp1 = 0 To 3
                         For tmp = 0 To ScheduleData.DayGroups(grp).Ends(tmp1) - 1
                             If ScheduleData.DayGroups(grp).Days(tmp1).Flags(tmp) = 2 Then
-                                For sb = 0 To ScheduleData.Plan.DayCount - 1
+                                For sb = 0 To ScheduleData.Plan.BranchCount - 1
                                     If ScheduleData.LessonDays(sb).Kind - ScheduleData.Plan.Version = tmp1 Then
                                         ScheduleData.LessonDays(sb).Span = ScheduleData.LessonDays(sb).Span + 1
                                     End If
@@ -209,9 +209,9 @@ kk3:
                                         If ValidateDoubleLessons() Then
                                             ClearUnlockedCells()
                                             IncludeTeachersCheckBox.Checked = True
-                                            For k = 0 To ScheduleData.Plan.DayCount - 1
+                                            For k = 0 To ScheduleData.Plan.BranchCount - 1
                                                 tmp6 = 0
-                                                For tmp5 = 0 To ScheduleData.Plan.Mode - 1
+                                                For tmp5 = 0 To ScheduleData.Plan.CourseCount - 1
                                                     tmp6 = tmp6 + ScheduleData.DayGroups(tmp5).Starts(ScheduleData.LessonDays(k).Kind - ScheduleData.Plan.Version)
                                                 Next
                                                 tmp4 = 0
@@ -484,7 +484,7 @@ kk1:
                                                             End If
 
                                                             uc = uc + 1
-                                                            If uc > ScheduleData.Plan.DayCount - 1 Then
+                                                            If uc > ScheduleData.Plan.BranchCount - 1 Then
                                                                 i = 0
                                                                 Exit Do
                                                             End If
@@ -500,7 +500,7 @@ kk1:
                                                     End If
 
                                                     k = k + 1
-                                                    If k > ScheduleData.Plan.PeriodCount - 1 Then
+                                                    If k > ScheduleData.Plan.AssignmentCount - 1 Then
                                                         ilkDers = 0
                                                         Exit Do
                                                     End If

@@ -76,7 +76,7 @@ Partial Class TimetableForm
                         If CheckTeacherConflict(clu, clu, clx, "case2_senaryo01_fghi", yard_mesaj) Then
                             ' Each class cls holding a single lesson of teacher clr at hour clu is
                             ' tried. That lesson must move so clr is free at clu.
-                            For cls = 0 To ScheduleData.Plan.DayCount - 1
+                            For cls = 0 To ScheduleData.Plan.BranchCount - 1
                                 'eğer diğer subelerde ayni öğretmen ayni saatte derse girecekse
                                 If ScheduleData.LessonDays(cls).Marks(clu) = True Then
                                     If ScheduleData.CellStyles(ScheduleData.LessonDays(cls).Weights(clu)).Hours = clr Then
@@ -167,7 +167,7 @@ ikici:
                     If clu <> i Then
                         yard_mesaj = "Öğretmenin bu saati uygun değil."
                         If CheckTeacherConflict(clu, clu, clx, "case2_senaryo01_fgzo", yard_mesaj) Then
-                            For cls = 0 To ScheduleData.Plan.DayCount - 1
+                            For cls = 0 To ScheduleData.Plan.BranchCount - 1
 
                                 'eğer diğer subelerde ayni öğretmen ayni saatte derse girecekse
                                 If ScheduleData.LessonDays(cls).Marks(clu) = True Then
@@ -376,7 +376,7 @@ cıkk:
 
             Else
 
-                For clq = 0 To ScheduleData.Plan.DayCount - 1
+                For clq = 0 To ScheduleData.Plan.BranchCount - 1
 
                     'şubelere bakıyorum......
                     If ScheduleData.LessonDays(clq).Marks(i) = True Then
@@ -433,7 +433,7 @@ cık:
             yard_mesaj = "Öğretmenin bu saati uygun değil."
             If CheckTeacherConflict(i, i, ve_ogr_no_s, "case2_senaryo02lll", yard_mesaj) Then
 
-                For clq = 0 To ScheduleData.Plan.DayCount - 1
+                For clq = 0 To ScheduleData.Plan.BranchCount - 1
 
                     'şubelere bakıyorum......
                     If ScheduleData.LessonDays(clq).Marks(i + 1) = True Then
@@ -647,12 +647,12 @@ cık2s:
                 ogr_hckr_sy = 25
         End Select
         'öğretmenleri dersleri
-        For clr = 0 To ScheduleData.Plan.StartPeriod - 1
+        For clr = 0 To ScheduleData.Plan.TeacherCount - 1
             ' The count runs across every course and class of the teacher. For example, 13
             ' course-class pairs with 2 double blocks each give 26 and fail.
             hocanın_ikili_ders_varmı = 0
             een = ScheduleData.RoomGrids(clr).Subject
-            For cls = 0 To ScheduleData.Plan.PeriodCount - 1
+            For cls = 0 To ScheduleData.Plan.AssignmentCount - 1
                 mtn1 = ScheduleData.CellStyles(cls).Room
 
                 ' Teachers are matched by Id here, while the placement methods compare names.
@@ -660,7 +660,7 @@ cık2s:
                     'subeleri dersleri....
                     ders_No = ScheduleData.CellStyles(cls).Row
 
-                    For ilk_Sub_nuk = 0 To ScheduleData.Plan.DayCount - 1
+                    For ilk_Sub_nuk = 0 To ScheduleData.Plan.BranchCount - 1
                         If ScheduleData.CellStyles(cls).Hides(ilk_Sub_nuk) Then
                             ' Grade - Version turns the grade into a zero-based index. For
                             ' example, grade 11 with Version 9 reads index 2. Classes whose

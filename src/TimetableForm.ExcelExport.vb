@@ -458,7 +458,7 @@ Partial Friend Class TimetableForm
                 Dim ix As Long
                 ' Number of class columns on the overview. LessonDays must have at least this many
                 ' entries.
-                sayi = ScheduleData.Plan.DayCount
+                sayi = ScheduleData.Plan.BranchCount
 
                 With excelBook.Worksheets
                     ' Fixed name; the assignment fails if a class or teacher sheet already has
@@ -540,7 +540,7 @@ Partial Friend Class TimetableForm
                 ' example, 20 classes gives 6.95 each.
                 For j1 = 1 To sayi
                     xrng = xUsedRange.Cells(1, 1 + j1)
-                    xrng.ColumnWidth = 139 / ScheduleData.Plan.DayCount
+                    xrng.ColumnWidth = 139 / ScheduleData.Plan.BranchCount
                 Next
                 ' The day rows share 690 points of height. For example, i = 8 gives 690 / 41 ≈
                 ' 16.8 points per row.
@@ -606,7 +606,7 @@ Partial Friend Class TimetableForm
 
                 For gunNo = 0 To 4
                     For j1 = 0 To i - 1
-                        For sutun = 0 To ScheduleData.Plan.DayCount - 1
+                        For sutun = 0 To ScheduleData.Plan.BranchCount - 1
                             If ScheduleData.LessonDays(sutun).Marks(gunNo * 10 + j1) = True Then
                                 ' Overview cells use the short lesson and short teacher forms to
                                 ' fit the narrow class columns.
@@ -674,40 +674,40 @@ Partial Friend Class TimetableForm
                 ' The principal's column is about three quarters of the way across the class
                 ' columns. For example, 20 classes gives 4 + 20 / 4 * 3 = 19. With 10 classes the
                 ' value is fractional: 11.5.
-                excelSheet.Cells(ScheduleData.Plan.MaxLoad * 5 + 4, 4 + ScheduleData.Plan.DayCount / 4 * 3) = ScheduleData.Plan.Caption
-                xUsedRange = excelSheet.Range(harferibul(4 + ScheduleData.Plan.DayCount / 4 * 3) & ScheduleData.Plan.MaxLoad * 5 + 4)
+                excelSheet.Cells(ScheduleData.Plan.MaxLoad * 5 + 4, 4 + ScheduleData.Plan.BranchCount / 4 * 3) = ScheduleData.Plan.Caption
+                xUsedRange = excelSheet.Range(harferibul(4 + ScheduleData.Plan.BranchCount / 4 * 3) & ScheduleData.Plan.MaxLoad * 5 + 4)
                 xUsedRange.Font.Size = 16
                 xUsedRange.HorizontalAlignment = Excel.Constants.xlCenter
                 xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                With excelSheet.Range(harferibul(4 + ScheduleData.Plan.DayCount / 4 * 3) & ScheduleData.Plan.MaxLoad * 5 + 4, harferibul(4 + ScheduleData.Plan.DayCount / 4 * 3) & ScheduleData.Plan.MaxLoad * 5 + 4)
+                With excelSheet.Range(harferibul(4 + ScheduleData.Plan.BranchCount / 4 * 3) & ScheduleData.Plan.MaxLoad * 5 + 4, harferibul(4 + ScheduleData.Plan.BranchCount / 4 * 3) & ScheduleData.Plan.MaxLoad * 5 + 4)
                     .Merge()
                 End With
 
                 ' "/" is floating-point division, and storing the result in a Long rounds it to a
                 ' whole column. For example, 20 classes gives 4 + 15 = column 19.
-                ix = 4 + ScheduleData.Plan.DayCount / 4 * 3
+                ix = 4 + ScheduleData.Plan.BranchCount / 4 * 3
                 excelSheet.Cells(ScheduleData.Plan.MaxLoad * 5 + 5, Int(ix)) = "Okul Müdürü"
-                xUsedRange = excelSheet.Range(harferibul(4 + ScheduleData.Plan.DayCount / 4 * 3) & ScheduleData.Plan.MaxLoad * 5 + 5)
+                xUsedRange = excelSheet.Range(harferibul(4 + ScheduleData.Plan.BranchCount / 4 * 3) & ScheduleData.Plan.MaxLoad * 5 + 5)
                 xUsedRange.Font.Size = 16
                 xUsedRange.HorizontalAlignment = Excel.Constants.xlCenter
                 xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                With excelSheet.Range(harferibul(4 + ScheduleData.Plan.DayCount / 4 * 3) & ScheduleData.Plan.MaxLoad * 5 + 5, harferibul(4 + ScheduleData.Plan.DayCount / 4 * 3) & ScheduleData.Plan.MaxLoad * 5 + 5)
+                With excelSheet.Range(harferibul(4 + ScheduleData.Plan.BranchCount / 4 * 3) & ScheduleData.Plan.MaxLoad * 5 + 5, harferibul(4 + ScheduleData.Plan.BranchCount / 4 * 3) & ScheduleData.Plan.MaxLoad * 5 + 5)
                     .Merge()
                 End With
 
                 'En sağa alınan tarih yazısı -----------------------
-                excelSheet.Cells(1, ScheduleData.Plan.DayCount + 3) = Now.ToString
-                xUsedRange = excelSheet.Range(harferibul(ScheduleData.Plan.DayCount + 3) & 1, harferibul(ScheduleData.Plan.DayCount + 4) & 1)
+                excelSheet.Cells(1, ScheduleData.Plan.BranchCount + 3) = Now.ToString
+                xUsedRange = excelSheet.Range(harferibul(ScheduleData.Plan.BranchCount + 3) & 1, harferibul(ScheduleData.Plan.BranchCount + 4) & 1)
                 xUsedRange.Font.Size = 12
                 xUsedRange.HorizontalAlignment = Excel.Constants.xlLeft
                 xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                With excelSheet.Range(harferibul(ScheduleData.Plan.DayCount + 3) & 1, harferibul(ScheduleData.Plan.DayCount + 4) & 1)
+                With excelSheet.Range(harferibul(ScheduleData.Plan.BranchCount + 3) & 1, harferibul(ScheduleData.Plan.BranchCount + 4) & 1)
                     .Merge()
                 End With
 
                 ' Applied last over the whole grid so that text in the narrow columns wraps inside
                 ' the fixed widths.
-                xUsedRange = excelSheet.Range("A1", harferibul(4 + ScheduleData.Plan.DayCount) & ScheduleData.Plan.MaxLoad * 5 + 2)
+                xUsedRange = excelSheet.Range("A1", harferibul(4 + ScheduleData.Plan.BranchCount) & ScheduleData.Plan.MaxLoad * 5 + 2)
                 xUsedRange.WrapText = True  '<--- EN ÖNEMLİSİ
             End If
 
@@ -718,7 +718,7 @@ Partial Friend Class TimetableForm
                 Dim ix As Long
                 ' Number of teacher columns on the overview. RoomGrids must have at least this
                 ' many entries.
-                sayi = ScheduleData.Plan.StartPeriod
+                sayi = ScheduleData.Plan.TeacherCount
 
                 With excelBook.Worksheets
                     Dim yeniSayfa As Object = CType(.Add(.Item(1), Type.Missing, Type.Missing, Type.Missing), Excel.Worksheet)
@@ -791,7 +791,7 @@ Partial Friend Class TimetableForm
                 ' 30 teachers gives (155 - 15) / 30 ≈ 4.67 each.
                 For j1 = 1 To sayi
                     xrng = xUsedRange.Cells(1, 1 + j1)
-                    xrng.ColumnWidth = (155 - Int(ScheduleData.Plan.StartPeriod / 2)) / ScheduleData.Plan.StartPeriod
+                    xrng.ColumnWidth = (155 - Int(ScheduleData.Plan.TeacherCount / 2)) / ScheduleData.Plan.TeacherCount
                 Next
                 For j1 = 1 To 5 * i + 2
                     xrng = xUsedRange.Cells(j1, 1)
@@ -844,7 +844,7 @@ Partial Friend Class TimetableForm
 
                 For gunNo = 0 To 4
                     For j1 = 0 To i - 1
-                        For sutun = 0 To ScheduleData.Plan.StartPeriod - 1
+                        For sutun = 0 To ScheduleData.Plan.TeacherCount - 1
                             If ScheduleData.RoomGrids(sutun).Marks(gunNo * 10 + j1) = True Then
                                 excelSheet.Cells(3 + gunNo * i + j1, 5 + sutun) = ScheduleData.RoomGrids(sutun).Labels(gunNo * 10 + j1) & "-" & ScheduleData.RoomGrids(sutun).Codes(gunNo * 10 + j1)
                             Else
@@ -907,7 +907,7 @@ Partial Friend Class TimetableForm
 
                 ' "/" is floating-point division, and storing the result in a Long rounds it to
                 ' even. For example, 30 teachers gives 4 + 22.5 = 26.5, which becomes column 26.
-                ix = 4 + ScheduleData.Plan.StartPeriod / 4 * 3
+                ix = 4 + ScheduleData.Plan.TeacherCount / 4 * 3
                 excelSheet.Cells(ScheduleData.Plan.MaxLoad * 5 + 4, ix) = ScheduleData.Plan.Caption
                 xUsedRange = excelSheet.Range(harferibul(ix) & ScheduleData.Plan.MaxLoad * 5 + 4)
                 xUsedRange.Font.Size = 16
@@ -927,18 +927,18 @@ Partial Friend Class TimetableForm
                 End With
 
                 'En sağa alınan tarih yazısı -----------------------
-                excelSheet.Cells(1, ScheduleData.Plan.StartPeriod + 3) = Now.ToString
-                xUsedRange = excelSheet.Range(harferibul(ScheduleData.Plan.StartPeriod + 3) & 1, harferibul(ScheduleData.Plan.StartPeriod + 4) & 1)
+                excelSheet.Cells(1, ScheduleData.Plan.TeacherCount + 3) = Now.ToString
+                xUsedRange = excelSheet.Range(harferibul(ScheduleData.Plan.TeacherCount + 3) & 1, harferibul(ScheduleData.Plan.TeacherCount + 4) & 1)
                 xUsedRange.Font.Size = 12
                 xUsedRange.HorizontalAlignment = Excel.Constants.xlLeft
                 xUsedRange.VerticalAlignment = Excel.Constants.xlCenter
-                With excelSheet.Range(harferibul(ScheduleData.Plan.StartPeriod + 3) & 1, harferibul(ScheduleData.Plan.StartPeriod + 4) & 1)
+                With excelSheet.Range(harferibul(ScheduleData.Plan.TeacherCount + 3) & 1, harferibul(ScheduleData.Plan.TeacherCount + 4) & 1)
                     .Merge()
                 End With
 
                 ' Applied last over the whole grid so that text in the narrow columns wraps inside
                 ' the fixed widths.
-                xUsedRange = excelSheet.Range("A1", harferibul(4 + ScheduleData.Plan.StartPeriod) & ScheduleData.Plan.MaxLoad * 5 + 2)
+                xUsedRange = excelSheet.Range("A1", harferibul(4 + ScheduleData.Plan.TeacherCount) & ScheduleData.Plan.MaxLoad * 5 + 2)
                 xUsedRange.WrapText = True  '<--- EN ÖNEMLİSİ
             End If
 

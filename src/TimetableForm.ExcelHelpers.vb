@@ -32,7 +32,7 @@ Partial Friend Class TimetableForm
     ''' </summary>
     Private Function AllAssignmentsPlaced() As Boolean
         Dim index As Short
-        For index = 0 To ScheduleData.Plan.PeriodCount - 1
+        For index = 0 To ScheduleData.Plan.AssignmentCount - 1
             If ScheduleData.CellStyles(index).Visible = False Then
                 Return False
             End If

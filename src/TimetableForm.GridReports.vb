@@ -17,11 +17,11 @@ Partial Friend Class TimetableForm
         Views.DefInstance.ScheduleGrid.FixedRows = 1
         Views.DefInstance.ScheduleGrid.Cols = 3
         Views.DefInstance.ScheduleGrid.FixedCols = 2
-        Views.DefInstance.ScheduleGrid.Cols = ScheduleData.Plan.StartPeriod + Views.DefInstance.ScheduleGrid.FixedCols
+        Views.DefInstance.ScheduleGrid.Cols = ScheduleData.Plan.TeacherCount + Views.DefInstance.ScheduleGrid.FixedCols
         ' The 36 data rows must cover every row written below, so 5 * MaxLoad must stay at or
         ' below 36.
         Views.DefInstance.ScheduleGrid.Rows = 36 + Views.DefInstance.ScheduleGrid.FixedRows
-        For i = 0 To ScheduleData.Plan.StartPeriod - 1
+        For i = 0 To ScheduleData.Plan.TeacherCount - 1
             Views.DefInstance.ScheduleGrid.set_TextMatrix(1, 2 + i, ScheduleData.RoomGrids(i).Subject)
         Next i
         Views.DefInstance.ScheduleGrid.Width = VB6.TwipsToPixelsX(20000)
@@ -69,7 +69,7 @@ Partial Friend Class TimetableForm
         ' This lets column 0 merge adjacent cells holding the same day name, so each day label
         ' spans its hours.
         Views.DefInstance.ScheduleGrid.set_MergeCol(0, True)
-        For i = 0 To ScheduleData.Plan.StartPeriod - 1
+        For i = 0 To ScheduleData.Plan.TeacherCount - 1
             Views.DefInstance.ScheduleGrid.set_TextMatrix(0, i + 2, ScheduleData.RoomGrids(i).Subject)
             For se = 0 To ScheduleData.RoomInfo.Count - 1
                 If se Mod 10 < ScheduleData.Plan.MaxLoad Then Views.DefInstance.ScheduleGrid.set_TextMatrix(ScheduleData.ToColumn(CByte(se)) + 1, i + 2, ScheduleData.RoomGrids(i).Names(se) & "  " & ScheduleData.RoomGrids(i).Labels(se))
@@ -92,9 +92,9 @@ Partial Friend Class TimetableForm
         Views.DefInstance.ScheduleGrid.FixedRows = 1
         Views.DefInstance.ScheduleGrid.Cols = 3
         Views.DefInstance.ScheduleGrid.FixedCols = 2
-        Views.DefInstance.ScheduleGrid.Cols = ScheduleData.Plan.DayCount + Views.DefInstance.ScheduleGrid.FixedCols
+        Views.DefInstance.ScheduleGrid.Cols = ScheduleData.Plan.BranchCount + Views.DefInstance.ScheduleGrid.FixedCols
         Views.DefInstance.ScheduleGrid.Rows = 36 + Views.DefInstance.ScheduleGrid.FixedRows
-        For i = 0 To ScheduleData.Plan.DayCount - 1
+        For i = 0 To ScheduleData.Plan.BranchCount - 1
             Views.DefInstance.ScheduleGrid.set_TextMatrix(0, 2 + i, ScheduleData.LessonDays(i).Title)
         Next i
         Views.DefInstance.ScheduleGrid.Width = VB6.TwipsToPixelsX(20200)
@@ -128,7 +128,7 @@ Partial Friend Class TimetableForm
             i = i + 1
         Loop Until i > 4
         Views.DefInstance.ScheduleGrid.set_MergeCol(0, True)
-        For i = 0 To ScheduleData.Plan.DayCount - 1
+        For i = 0 To ScheduleData.Plan.BranchCount - 1
             For se = 0 To ScheduleData.RoomInfo.Count - 1
                 If se Mod 10 < ScheduleData.Plan.MaxLoad Then Views.DefInstance.ScheduleGrid.set_TextMatrix(ScheduleData.ToColumn(CByte(se)) + 1, i + 2, ScheduleData.LessonDays(i).Codes(se) & "---" & ScheduleData.LessonDays(i).Texts(se))
             Next
@@ -297,7 +297,7 @@ Partial Friend Class TimetableForm
                 SlotButtons(index + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
                 UpdateBranchField(ScheduleData.LessonDays(k).Title, index, False)
                 top = 0
-                For i = 0 To ScheduleData.Plan.Mode - 1
+                For i = 0 To ScheduleData.Plan.CourseCount - 1
                     ' The branch's weekly hours are summed over all groups. The level is shifted
                     ' so that Version maps to entry 0; for example, level 10 with Version 9
                     ' reads entry 1.

@@ -27,7 +27,7 @@ Partial Friend Class TimetableForm
 
         If BranchColumnRadio.Checked Then
             ' Columns here are classes, one per LessonDays entry, starting at column 2.
-            For sutun As Int16 = 0 To ScheduleData.Plan.DayCount - 1
+            For sutun As Int16 = 0 To ScheduleData.Plan.BranchCount - 1
                 ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Title)
             Next sutun
             ScheduleData.RenderGrid(1, "qwpozm")
@@ -50,7 +50,7 @@ Partial Friend Class TimetableForm
                 Next l
             Next i
             ' Columns here are rooms, one per RoomGrids entry, at column room + 2.
-            For sutun As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
+            For sutun As Int16 = 0 To ScheduleData.Plan.TeacherCount - 1
                 ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Teacher)
             Next sutun
 
@@ -62,7 +62,7 @@ Partial Friend Class TimetableForm
                 ' both cleared no cell is filled and only the headers remain. This one shows the
                 ' lesson, coloured by its day group.
                 If Instance.IncludeTeachersCheckBox.Checked And Not Instance.BranchesCheckBox.Checked Then
-                    For room As Integer = 0 To ScheduleData.Plan.StartPeriod - 1
+                    For room As Integer = 0 To ScheduleData.Plan.TeacherCount - 1
                         For gun As Byte = 0 To 4
                             For saat As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
                                 ' Slots in the data arrays advance 10 per day whatever MaxLoad
@@ -92,7 +92,7 @@ Partial Friend Class TimetableForm
                 ' BranchesCheckBox alone shows the teacher, coloured with the class's own colour.
                 ' A fixed hour has a ClassIndex of -1 after a reopen or a run, and is left uncoloured.
                 If Not Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
-                    For room As Integer = 0 To ScheduleData.Plan.StartPeriod - 1
+                    For room As Integer = 0 To ScheduleData.Plan.TeacherCount - 1
                         For gun As Byte = 0 To 4
                             For saat As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
                                 ' Same slot mapping as the first pass: gun * 10 + saat.
@@ -114,7 +114,7 @@ Partial Friend Class TimetableForm
                 ' With both boxes checked a cell reads teacher, a dash, then lesson, coloured from
                 ' CellStyles through StyleIndex.
                 If Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
-                    For room As Integer = 0 To ScheduleData.Plan.StartPeriod - 1
+                    For room As Integer = 0 To ScheduleData.Plan.TeacherCount - 1
                         For gun As Byte = 0 To 4
                             For saat As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
                                 slot = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + (10 - ScheduleData.Plan.MaxLoad) * gun
@@ -135,7 +135,7 @@ Partial Friend Class TimetableForm
             Else
                 ' Same three combinations as above, limited to rooms of the selected branch.
                 If Instance.IncludeTeachersCheckBox.Checked And Not Instance.BranchesCheckBox.Checked Then
-                    For room As Integer = 0 To ScheduleData.Plan.StartPeriod - 1
+                    For room As Integer = 0 To ScheduleData.Plan.TeacherCount - 1
                         If ScheduleData.RoomGrids(room).Subject = Instance.FilterCombo.SelectedItem Then
                             For gun As Byte = 0 To 4
                                 For saat As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
@@ -156,7 +156,7 @@ Partial Friend Class TimetableForm
                     Next room
                 End If
                 If Not Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
-                    For room As Integer = 0 To ScheduleData.Plan.StartPeriod - 1
+                    For room As Integer = 0 To ScheduleData.Plan.TeacherCount - 1
                         If ScheduleData.RoomGrids(room).Subject = Instance.FilterCombo.SelectedItem Then
                             For gun As Byte = 0 To 4
                                 For saat As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
@@ -177,7 +177,7 @@ Partial Friend Class TimetableForm
                     Next room
                 End If
                 If Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
-                    For room As Integer = 0 To ScheduleData.Plan.StartPeriod - 1
+                    For room As Integer = 0 To ScheduleData.Plan.TeacherCount - 1
                         If ScheduleData.RoomGrids(room).Subject = Instance.FilterCombo.SelectedItem Then
                             For gun As Byte = 0 To 4
                                 For saat As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
@@ -231,12 +231,12 @@ Partial Friend Class TimetableForm
         Next i
         ScheduleGrid.set_MergeCol(0, True)
         If BranchColumnRadio.Checked Then
-            For sutun As Int16 = 0 To ScheduleData.Plan.DayCount - 1
+            For sutun As Int16 = 0 To ScheduleData.Plan.BranchCount - 1
                 ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Title)
             Next sutun
         End If
         If ByTeacherRadio.Checked Then
-            For sutun As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
+            For sutun As Int16 = 0 To ScheduleData.Plan.TeacherCount - 1
                 ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Teacher)
             Next sutun
         End If
@@ -309,12 +309,12 @@ Partial Friend Class TimetableForm
             Next i
             ScheduleGrid.set_MergeCol(0, True)
             If BranchColumnRadio.Checked Then
-                For sutun As Int16 = 0 To ScheduleData.Plan.DayCount - 1
+                For sutun As Int16 = 0 To ScheduleData.Plan.BranchCount - 1
                     ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Title)
                 Next sutun
             End If
             If ByTeacherRadio.Checked Then
-                For sutun As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
+                For sutun As Int16 = 0 To ScheduleData.Plan.TeacherCount - 1
                     ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Teacher)
                 Next sutun
             End If
@@ -328,7 +328,7 @@ Partial Friend Class TimetableForm
                 Next l
             Next i
             ScheduleGrid.set_MergeCol(0, True)
-            For sutun As Int16 = 0 To ScheduleData.Plan.DayCount - 1
+            For sutun As Int16 = 0 To ScheduleData.Plan.BranchCount - 1
                 ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Title)
             Next sutun
             ' Setting these boxes raises CheckedChanged when a value actually changes; a change to
@@ -343,7 +343,7 @@ Partial Friend Class TimetableForm
         ' when ByTeacherRadio is checked.
         If mode = 2 Then
             If ByTeacherRadio.Checked Then
-                For sutun As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
+                For sutun As Int16 = 0 To ScheduleData.Plan.TeacherCount - 1
                     ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Teacher)
                 Next sutun
             End If
@@ -371,12 +371,12 @@ Partial Friend Class TimetableForm
             Next i
             ScheduleGrid.set_MergeCol(0, True)
             If BranchColumnRadio.Checked Then
-                For sutun As Int16 = 0 To ScheduleData.Plan.DayCount - 1
+                For sutun As Int16 = 0 To ScheduleData.Plan.BranchCount - 1
                     ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Title)
                 Next sutun
             End If
             If ByTeacherRadio.Checked Then
-                For sutun As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
+                For sutun As Int16 = 0 To ScheduleData.Plan.TeacherCount - 1
                     ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Teacher)
                 Next sutun
             End If
@@ -390,7 +390,7 @@ Partial Friend Class TimetableForm
                 Next l
             Next i
             ScheduleGrid.set_MergeCol(0, True)
-            For sutun As Int16 = 0 To ScheduleData.Plan.DayCount - 1
+            For sutun As Int16 = 0 To ScheduleData.Plan.BranchCount - 1
                 ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Title)
             Next sutun
             Instance.OverrideCheckBox.Checked = True
@@ -400,7 +400,7 @@ Partial Friend Class TimetableForm
         End If
         If mode = 2 Then
             If ByTeacherRadio.Checked Then
-                For sutun As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
+                For sutun As Int16 = 0 To ScheduleData.Plan.TeacherCount - 1
                     ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Teacher)
                 Next sutun
             End If

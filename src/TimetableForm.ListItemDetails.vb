@@ -14,7 +14,7 @@ Partial Friend Class TimetableForm
         AssignmentListView.Items.Clear()
         Dim ax As String
         Dim say = 0
-        For i = 0 To ScheduleData.Plan.Mode - 1
+        For i = 0 To ScheduleData.Plan.CourseCount - 1
             ' The Hours column for a course is its grade minus the plan's first grade. Only
             ' classes with at least one hour for this course are listed.
             If (ScheduleData.DayGroups(i).Starts(ScheduleData.LessonDays(k).Kind - ScheduleData.Plan.Version)) > 0 Then
@@ -26,7 +26,7 @@ Partial Friend Class TimetableForm
                 AssignmentListView.Items(say).SubItems.Add(ScheduleData.DayGroups(i).Starts(ScheduleData.LessonDays(k).Kind - ScheduleData.Plan.Version))
                 ' Only the first assignment of this class that selects course k adds a teacher
                 ' column. If none matches, the row has no teacher cell.
-                For j = 0 To ScheduleData.Plan.PeriodCount - 1
+                For j = 0 To ScheduleData.Plan.AssignmentCount - 1
                     If ScheduleData.CellStyles(j).Room = ScheduleData.DayGroups(i).Subject Then
                         If ScheduleData.CellStyles(j).Hides(k) = True Then
                             ax = ScheduleData.RoomGrids(ScheduleData.CellStyles(j).Hours).Subject
@@ -54,7 +54,7 @@ Partial Friend Class TimetableForm
         Dim j As Integer
         ' SlotList must hold one item per branch, in LessonDays order, because Selected(j) maps
         ' directly onto SlotList.Items(j).
-        For j = 0 To ScheduleData.Plan.DayCount - 1
+        For j = 0 To ScheduleData.Plan.BranchCount - 1
             If ScheduleData.CellStyles(k).Hides(j) = True Then
                 SlotList.Items(j).Checked = True
             Else
@@ -63,7 +63,7 @@ Partial Friend Class TimetableForm
         Next
         Dim i As Integer
         Dim hocanin_ders_sayisi As Integer
-        For i = 0 To ScheduleData.Plan.PeriodCount - 1
+        For i = 0 To ScheduleData.Plan.AssignmentCount - 1
             If ScheduleData.CellStyles(i).Room = Me.CourseComboBox.SelectedItem Then
                 hocanin_ders_sayisi = hocanin_ders_sayisi + ScheduleData.CellStyles(i).Column
             End If
@@ -71,8 +71,8 @@ Partial Friend Class TimetableForm
         Dim toplam_kapasite As Integer
         Dim a As Integer
         Dim b As Short
-        For a = 0 To ScheduleData.Plan.Mode - 1
-            For b = 0 To ScheduleData.Plan.DayCount - 1
+        For a = 0 To ScheduleData.Plan.CourseCount - 1
+            For b = 0 To ScheduleData.Plan.BranchCount - 1
                 If ScheduleData.DayGroups(a).Subject = Me.CourseComboBox.SelectedItem Then
                     toplam_kapasite = toplam_kapasite + ScheduleData.DayGroups(a).Starts(ScheduleData.LessonDays(b).Kind - ScheduleData.Plan.Version)
                 End If
@@ -290,10 +290,10 @@ Partial Friend Class TimetableForm
         Dim hocaninbolamk As Integer
         Dim i, k As Integer
         Dim kelimece As String
-        For i = 0 To ScheduleData.Plan.DayCount - 1
+        For i = 0 To ScheduleData.Plan.BranchCount - 1
             k = 0
             hocaninbolamk = 0
-            For j = 0 To ScheduleData.Plan.Mode - 1
+            For j = 0 To ScheduleData.Plan.CourseCount - 1
                 ' This adds up the hours every class needs for course i, using the same grade
                 ' offset as the class details list.
                 k = k + ScheduleData.DayGroups(j).Starts(ScheduleData.LessonDays(i).Kind - ScheduleData.Plan.Version)

@@ -31,11 +31,11 @@ Partial Friend Class TimetableForm
                 Dim rightMargin As Byte = 200
                 Dim lessonFontSize As Single = 6F
                 Dim roomFontSize As Single = 6F
-                If ScheduleData.Plan.DayCount Then lessonFontSize = 48 / ScheduleData.Plan.DayCount + 5
-                If ScheduleData.Plan.StartPeriod Then roomFontSize = 48 / ScheduleData.Plan.StartPeriod + 5
+                If ScheduleData.Plan.BranchCount Then lessonFontSize = 48 / ScheduleData.Plan.BranchCount + 5
+                If ScheduleData.Plan.TeacherCount Then roomFontSize = 48 / ScheduleData.Plan.TeacherCount + 5
                 If lessonFontSize < 5 Then lessonFontSize = 5
                 If roomFontSize < 5 Then roomFontSize = 5
-                Select Case ScheduleData.Plan.DayCount
+                Select Case ScheduleData.Plan.BranchCount
                     Case 1
                         lessonFontSize = 8
                     Case 2
@@ -144,12 +144,12 @@ Partial Friend Class TimetableForm
                         ' Columns are the rotated title, the group label, the period label, then
                         ' one column per entry in LessonDays. The header row and every body row
                         ' must add up to this count, or cells shift into the wrong columns.
-                        Dim classTable As New PdfPTable(ScheduleData.Plan.DayCount + 3)
+                        Dim classTable As New PdfPTable(ScheduleData.Plan.BranchCount + 3)
                         Dim classTitleTable As New PdfPTable(1)
                         Dim introTable As New PdfPTable(1)
                         Dim classSignTable As New PdfPTable(4)
 
-                        Dim classWidths(ScheduleData.Plan.DayCount + 2) As Integer
+                        Dim classWidths(ScheduleData.Plan.BranchCount + 2) As Integer
 
                         Dim introCell As New PdfPCell(New Phrase(New Chunk(" ... ")))
 
@@ -167,12 +167,12 @@ Partial Friend Class TimetableForm
                         doc.NewPage()
                         doc.Add(introTable)
 
-                        For col As Short = 0 To ScheduleData.Plan.DayCount + 2
+                        For col As Short = 0 To ScheduleData.Plan.BranchCount + 2
                             ' Every column gets the same value, and SetWidths uses the values only
                             ' as proportions, so all d + 3 columns end up equally wide. The
-                            ' leftMargin value cancels out. Plan.DayCount must be nonzero for this
+                            ' leftMargin value cancels out. Plan.BranchCount must be nonzero for this
                             ' division. With d = 12, 200 / 12 rounds to 17 for each column.
-                            classWidths(col) = (leftMargin + classTable.TotalWidth - 0) / (ScheduleData.Plan.DayCount)
+                            classWidths(col) = (leftMargin + classTable.TotalWidth - 0) / (ScheduleData.Plan.BranchCount)
                         Next
 
                         classTable.SetWidths(classWidths)
@@ -231,7 +231,7 @@ Partial Friend Class TimetableForm
 
                         ' One header cell per class column, in the same order the body loop reads
                         ' LessonDays.
-                        For dayIndex As Short = 0 To ScheduleData.Plan.DayCount - 1
+                        For dayIndex As Short = 0 To ScheduleData.Plan.BranchCount - 1
                             cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.LessonDays(dayIndex).Subject, whiteHeaderFont)))
 
                             cell.HorizontalAlignment = 1
@@ -303,7 +303,7 @@ Partial Friend Class TimetableForm
                             End If
 
                             ' dersler yazılıyor
-                            For classIndex As Short = 0 To ScheduleData.Plan.DayCount - 1
+                            For classIndex As Short = 0 To ScheduleData.Plan.BranchCount - 1
                                 ' Only slots flagged in r are filled. Other slots show "-" in this
                                 ' table and stay blank in the room table.
                                 If ScheduleData.LessonDays(classIndex).Marks(slot) Then
@@ -369,17 +369,17 @@ Partial Friend Class TimetableForm
                     If printRoomTable = True Then
                         ' Columns are the rotated title, the group label, the period label, then
                         ' one column per entry in RoomGrids. The header and body rows must fill
-                        ' exactly Plan.StartPeriod + 3 cells per row.
-                        Dim roomTable As New PdfPTable(ScheduleData.Plan.StartPeriod + 3)
+                        ' exactly Plan.TeacherCount + 3 cells per row.
+                        Dim roomTable As New PdfPTable(ScheduleData.Plan.TeacherCount + 3)
                         Dim roomTitleTable As New PdfPTable(1)
                         Dim roomSignTable As New PdfPTable(4)
 
-                        Dim roomWidths(ScheduleData.Plan.StartPeriod + 2) As Integer
-                        For col As Short = 0 To ScheduleData.Plan.StartPeriod + 2
+                        Dim roomWidths(ScheduleData.Plan.TeacherCount + 2) As Integer
+                        For col As Short = 0 To ScheduleData.Plan.TeacherCount + 2
                             ' Same equal-width rule as the class overview: every column gets the
-                            ' same value, so only the column count matters. Plan.StartPeriod must be nonzero
+                            ' same value, so only the column count matters. Plan.TeacherCount must be nonzero
                             ' for this division.
-                            roomWidths(col) = (rightMargin + roomTable.TotalWidth - 0) / (ScheduleData.Plan.StartPeriod)
+                            roomWidths(col) = (rightMargin + roomTable.TotalWidth - 0) / (ScheduleData.Plan.TeacherCount)
                         Next
 
                         roomTable.SetWidths(roomWidths)
@@ -423,7 +423,7 @@ Partial Friend Class TimetableForm
                         cell.BackgroundColor = New BaseColor(139, 193, 176)
                         roomTable.AddCell(cell)
 
-                        For roomIndex As Short = 0 To ScheduleData.Plan.StartPeriod - 1
+                        For roomIndex As Short = 0 To ScheduleData.Plan.TeacherCount - 1
                             cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomGrids(roomIndex).Teacher, whiteHeaderFont)))
 
                             cell.HorizontalAlignment = 1
@@ -471,9 +471,9 @@ Partial Friend Class TimetableForm
                             End If
 
                             ' dersler yazılıyor
-                            For roomIndex As Short = 0 To ScheduleData.Plan.StartPeriod - 1
+                            For roomIndex As Short = 0 To ScheduleData.Plan.TeacherCount - 1
                                 ' Only slots flagged in m are filled. Unflagged slots get an empty
-                                ' cell so the row still has Plan.StartPeriod cells.
+                                ' cell so the row still has Plan.TeacherCount cells.
                                 If ScheduleData.RoomGrids(roomIndex).Marks(slot) Then
                                     cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomGrids(roomIndex).Codes(slot) & "-" & ScheduleData.RoomGrids(roomIndex).Texts(slot), roomFont)))
                                 Else

@@ -99,7 +99,7 @@ Partial Friend Class TimetableForm
             result = False
             message = CStr(endSlot + 1) & ".saatte sabit atanan ders bulunmaktadır."
         Else
-            For i = 0 To ScheduleData.Plan.PeriodCount - 1
+            For i = 0 To ScheduleData.Plan.AssignmentCount - 1
                 If ScheduleData.CellStyles(i).Hours = ScheduleData.CellStyles(cellIndex).Hours Then
                     For hour = startSlot To endSlot
                         If Not ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Flags(hour) Then
@@ -122,7 +122,7 @@ Partial Friend Class TimetableForm
         Dim total As Short = 0
         Dim i As Short
         Dim gridIndex As Short = ScheduleData.CellStyles(cellIndex).Hours
-        For i = 0 To ScheduleData.Plan.PeriodCount - 1
+        For i = 0 To ScheduleData.Plan.AssignmentCount - 1
             If ScheduleData.CellStyles(i).Hours = gridIndex Then total += ScheduleData.CellStyles(i).Column
         Next i
         Return total
@@ -135,7 +135,7 @@ Partial Friend Class TimetableForm
     Public Sub ApplyAssignments()
         Dim i As Integer
         Dim slot As Short
-        For i = 0 To ScheduleData.Plan.PeriodCount - 1
+        For i = 0 To ScheduleData.Plan.AssignmentCount - 1
             For slot = 0 To ScheduleData.RoomInfo.Count - 1
                 If ScheduleData.CellStyles(i).Locks(slot) Then
                     If Not ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Selected(slot) Then ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Names(slot) = ScheduleData.LessonDays(ScheduleData.CellStyles(i).Sizes(slot)).Title
@@ -152,13 +152,13 @@ Partial Friend Class TimetableForm
     End Sub
 
     ''' <summary>
-    ''' Runs over Plan.StartPeriod rows rather than Plan.PeriodCount cells. Hours with o set are kept, and p is left
+    ''' Runs over Plan.TeacherCount rows rather than Plan.AssignmentCount cells. Hours with o set are kept, and p is left
     ''' unchanged.
     ''' </summary>
     Public Sub ClearUnlockedCells()
         Dim i As Integer
         Dim slot As Short
-        For i = 0 To ScheduleData.Plan.StartPeriod - 1
+        For i = 0 To ScheduleData.Plan.TeacherCount - 1
             For slot = 0 To ScheduleData.RoomInfo.Count - 1
                 If Not ScheduleData.RoomGrids(i).Selected(slot) Then
                     ScheduleData.RoomGrids(i).Labels(slot) = ""
@@ -178,7 +178,7 @@ Partial Friend Class TimetableForm
         Dim total As Integer = 0
         lessonCount = 0
         Dim i As Short
-        For i = 0 To ScheduleData.Plan.PeriodCount - 1
+        For i = 0 To ScheduleData.Plan.AssignmentCount - 1
             If ScheduleData.CellStyles(i).Hours = gridIndex Then
                 lessonCount += 1
                 total += ScheduleData.CellStyles(i).Column
@@ -201,11 +201,11 @@ Partial Friend Class TimetableForm
         Dim openTeachers, openBranches, slot, i As Short
         For slot = 0 To ScheduleData.RoomInfo.Count - 1
             openTeachers = 0
-            For i = 0 To ScheduleData.Plan.StartPeriod - 1
+            For i = 0 To ScheduleData.Plan.TeacherCount - 1
                 If ScheduleData.RoomGrids(i).Flags(slot) Then openTeachers += 1
             Next i
             openBranches = 0
-            For i = 0 To ScheduleData.Plan.DayCount - 1
+            For i = 0 To ScheduleData.Plan.BranchCount - 1
                 If ScheduleData.LessonDays(i).Active(slot) Then openBranches += 1
             Next i
             If openBranches > openTeachers Then
@@ -232,15 +232,15 @@ Partial Friend Class TimetableForm
         Dim courseHours As Integer
         Dim totalHours As Integer = 0
         Dim openHours As Integer
-        For i = 0 To ScheduleData.Plan.Mode - 1
+        For i = 0 To ScheduleData.Plan.CourseCount - 1
             courseHours = 0
-            For j = 0 To ScheduleData.Plan.PeriodCount - 1
+            For j = 0 To ScheduleData.Plan.AssignmentCount - 1
                 If ScheduleData.CellStyles(j).Room = ScheduleData.DayGroups(i).Subject Then courseHours += ScheduleData.CellStyles(j).Column
             Next j
             totalHours += courseHours
         Next i
         openHours = 0
-        For i = 0 To ScheduleData.Plan.DayCount - 1
+        For i = 0 To ScheduleData.Plan.BranchCount - 1
             For j = 0 To ScheduleData.RoomInfo.Count - 1
                 If ScheduleData.LessonDays(i).Active(j) Then openHours += 1
             Next j
@@ -262,15 +262,15 @@ Partial Friend Class TimetableForm
         Dim courseHours As Integer
         Dim totalHours As Integer = 0
         Dim openHours As Integer
-        For i = 0 To ScheduleData.Plan.Mode - 1
+        For i = 0 To ScheduleData.Plan.CourseCount - 1
             courseHours = 0
-            For j = 0 To ScheduleData.Plan.PeriodCount - 1
+            For j = 0 To ScheduleData.Plan.AssignmentCount - 1
                 If ScheduleData.CellStyles(j).Room = ScheduleData.DayGroups(i).Subject Then courseHours += ScheduleData.CellStyles(j).Column
             Next j
             totalHours += courseHours
         Next i
         openHours = 0
-        For i = 0 To ScheduleData.Plan.StartPeriod - 1
+        For i = 0 To ScheduleData.Plan.TeacherCount - 1
             For j = 0 To ScheduleData.RoomInfo.Count - 1
                 If ScheduleData.RoomGrids(i).Flags(j) Then openHours += 1
             Next j
@@ -289,11 +289,11 @@ Partial Friend Class TimetableForm
     Public Function ValidateCourseOverlaps() As Boolean
         Dim result As Boolean = True
         Dim i, j, k As Integer
-        For i = 0 To ScheduleData.Plan.PeriodCount - 1
-            For j = 0 To ScheduleData.Plan.PeriodCount - 1
+        For i = 0 To ScheduleData.Plan.AssignmentCount - 1
+            For j = 0 To ScheduleData.Plan.AssignmentCount - 1
                 If Not i = j Then
                     If ScheduleData.DayGroups(ScheduleData.CellStyles(i).Row).Subject = ScheduleData.DayGroups(ScheduleData.CellStyles(j).Row).Subject Then
-                        For k = 0 To ScheduleData.Plan.DayCount - 1
+                        For k = 0 To ScheduleData.Plan.BranchCount - 1
                             If ScheduleData.CellStyles(i).Hides(k) And ScheduleData.CellStyles(j).Hides(k) Then
                                 MsgBox(ScheduleData.LessonDays(k).Title & " şubesi  hem " & ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Subject & " " & ScheduleData.DayGroups(ScheduleData.CellStyles(i).Row).Subject & " dersine açık. Hem de " & ScheduleData.RoomGrids(ScheduleData.CellStyles(j).Hours).Subject & " " & ScheduleData.DayGroups(ScheduleData.CellStyles(j).Row).Subject & " dersine açık.")
                                 result = False
@@ -315,9 +315,9 @@ Partial Friend Class TimetableForm
         Dim result As Boolean = True
         Dim i, j As Integer
         Dim sum As Short
-        For i = 0 To ScheduleData.Plan.PeriodCount - 1
+        For i = 0 To ScheduleData.Plan.AssignmentCount - 1
             sum = 0
-            For j = 0 To ScheduleData.Plan.DayCount - 1
+            For j = 0 To ScheduleData.Plan.BranchCount - 1
                 ' CByte throws OverflowException if LessonDays(j).Kind - Plan.Version falls outside 0 to
                 ' 255. sum is a Short and overflows above 32767.
                 If ScheduleData.CellStyles(i).Hides(j) Then sum += ScheduleData.DayGroups(ScheduleData.CellStyles(i).Row).Starts(CByte(ScheduleData.LessonDays(j).Kind - ScheduleData.Plan.Version))

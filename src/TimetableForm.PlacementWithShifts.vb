@@ -269,12 +269,12 @@ Partial Friend Class TimetableForm
         Dim ogr_i, saat As Integer
         Dim ogrt_no As Short
 
-        For ogr_i = 0 To ScheduleData.Plan.Mode - 1
+        For ogr_i = 0 To ScheduleData.Plan.CourseCount - 1
             ' Here saat is a grade, not an hour. It runs 5, 6, 7 and 8, and it also indexes
             ' GradeLimits.
             saat = 5
             Do
-                For ogrt_no = 0 To ScheduleData.Plan.DayCount - 1
+                For ogrt_no = 0 To ScheduleData.Plan.BranchCount - 1
                     ' CByte throws OverflowException when Grade - Version is below 0 or above
                     ' 255. Example: Grade 7 with Version 2 gives 5, which matches in the first
                     ' pass.
@@ -556,11 +556,11 @@ further:
 
         FindScheduleConflicts = False
         Dim sube_i, saat, j As Integer
-        For sube_i = 0 To ScheduleData.Plan.DayCount - 1
+        For sube_i = 0 To ScheduleData.Plan.BranchCount - 1
             For saat = 0 To ScheduleData.RoomInfo.Count - 1  'bu saat
                 ' -1 marks an empty hour, so it is never reported as a clash.
                 If ScheduleData.LessonDays(sube_i).Weights(saat) <> -1 Then
-                    For j = 0 To ScheduleData.Plan.DayCount - 1
+                    For j = 0 To ScheduleData.Plan.BranchCount - 1
                         If sube_i <> j Then
                             If ScheduleData.LessonDays(sube_i).Weights(saat) = ScheduleData.LessonDays(j).Weights(saat) Then
                                 FindScheduleConflicts = True

@@ -127,9 +127,9 @@ Partial Friend Class TimetableForm
         Dim saat As Integer
         Dim kayit1 As Integer
         Dim kayit2 As Integer
-        For kayit1 = 0 To ScheduleData.Plan.DayCount - 1
+        For kayit1 = 0 To ScheduleData.Plan.BranchCount - 1
             For saat = 0 To ScheduleData.RoomInfo.Count - 1
-                For kayit2 = 0 To ScheduleData.Plan.DayCount - 1
+                For kayit2 = 0 To ScheduleData.Plan.BranchCount - 1
                     ' A dsno of 0 or less is treated as an empty slot and never counts as a clash.
                     If ScheduleData.LessonDays(kayit1).Weights(saat) > 0 Then
                         If ScheduleData.LessonDays(kayit2).Weights(saat) > 0 Then
@@ -154,9 +154,9 @@ Partial Friend Class TimetableForm
         Next
         ' The second pass works the other way round: two different RoomGrids entries that point at
         ' the same section in the same period.
-        For kayit1 = 0 To ScheduleData.Plan.StartPeriod - 1
+        For kayit1 = 0 To ScheduleData.Plan.TeacherCount - 1
             For saat = 0 To ScheduleData.RoomInfo.Count - 1
-                For kayit2 = 0 To ScheduleData.Plan.StartPeriod - 1
+                For kayit2 = 0 To ScheduleData.Plan.TeacherCount - 1
                     ' A sube value of -1 or less marks a free period for that entry.
                     If ScheduleData.RoomGrids(kayit2).Counts(saat) > -1 Then
                         If ScheduleData.RoomGrids(kayit1).Counts(saat) > -1 Then
@@ -190,7 +190,7 @@ Partial Friend Class TimetableForm
         Dim kayitno_okul2 As Integer
         Dim asdersyeri As Integer
         Dim brans_isim As String
-        ' ı and ı2 are separate variables from i. ı and ı2 index sections (up to DayCount), while
+        ' ı and ı2 are separate variables from i. ı and ı2 index sections (up to BranchCount), while
         ' i, j and j2 index periods, so they must not be merged.
         Dim i, ı, j, ı2, j2 As Integer
         For i = 0 To ScheduleData.RoomInfo.Count - 1
@@ -219,7 +219,7 @@ Partial Friend Class TimetableForm
                         If CheckTeacherConflict(i + 1, i + 1, ders, "case2_senaryo5_eee", "Öğretmenin bu saati uygun değil.") = False Then
                             ' The first lesson to move is the teacher's active lesson at i in
                             ' section ı. It must have load 1 and not be marked dush.
-                            For ı = 0 To ScheduleData.Plan.DayCount - 1
+                            For ı = 0 To ScheduleData.Plan.BranchCount - 1
                                 If ScheduleData.LessonDays(ı).Marks(i) Then
                                     If ScheduleData.LessonDays(ı).Keys(i) = 1 Then
                                         If ScheduleData.LessonDays(ı).Locks(i) = False Then
@@ -232,7 +232,7 @@ Partial Friend Class TimetableForm
                                                         ' The teacher check at j uses ders, because the
                                                         ' moved lesson has the same teacher name as ders.
                                                         If CheckTeacherConflict(j, j, ders, "case2_senaryo5_ggg", "Öğretmenin bu saati uygun değil.") Then
-                                                            For ı2 = 0 To ScheduleData.Plan.DayCount - 1
+                                                            For ı2 = 0 To ScheduleData.Plan.BranchCount - 1
                                                                 If ScheduleData.LessonDays(ı2).Marks(i + 1) Then
                                                                     If ScheduleData.LessonDays(ı2).Keys(i + 1) = 1 Then
                                                                         If ScheduleData.LessonDays(ı2).Locks(i + 1) = False Then
@@ -290,7 +290,7 @@ Partial Friend Class TimetableForm
     Public Function HasPendingRestrictions(ByVal kaynak As String) As Boolean
         HasPendingRestrictions = False
         Dim i As Integer
-        For i = 0 To ScheduleData.Plan.DayCount - 1
+        For i = 0 To ScheduleData.Plan.BranchCount - 1
             If ScheduleData.LessonDays(i).Keys(6) = 2 Then
                 If ScheduleData.LessonDays(i).BlockStarts(6) Then
                     HasPendingRestrictions = True
@@ -449,7 +449,7 @@ Partial Friend Class TimetableForm
                     ' j must not be i+1, because that period is kept for ders.
                     If i + 1 <> j Then
                         If IsSlotAvailable(j, j, sube, "case2_senaryo6", varmi_sube, "Şubenin bu saati uygun değil.") Then
-                            For k = 0 To ScheduleData.Plan.DayCount - 1
+                            For k = 0 To ScheduleData.Plan.BranchCount - 1
                                 If ScheduleData.LessonDays(k).Marks(j) Then
                                     If ScheduleData.LessonDays(k).Keys(j) = 1 Then
                                         If ScheduleData.LessonDays(k).Locks(j) = False Then
@@ -535,7 +535,7 @@ Partial Friend Class TimetableForm
                     ' j must not be i, which is kept for the first hour of ders.
                     If i <> j Then
                         If IsSlotAvailable(j, j, sube, "case2_senaryo6", varmi_sube, "Şubenin bu saati uygun değil.") Then
-                            For k = 0 To ScheduleData.Plan.DayCount - 1
+                            For k = 0 To ScheduleData.Plan.BranchCount - 1
                                 If ScheduleData.LessonDays(k).Marks(j) Then
                                     If ScheduleData.LessonDays(k).Keys(j) = 1 Then
                                         If ScheduleData.CellStyles(varmi_sube).Hours = ScheduleData.CellStyles(ScheduleData.LessonDays(k).Weights(j)).Hours Then

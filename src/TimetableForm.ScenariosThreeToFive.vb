@@ -99,7 +99,7 @@ Partial Friend Class TimetableForm
         TryPlaceScenarioFour = False
         For slot = 0 To ScheduleData.RoomInfo.Count - 1
             If IsSlotAvailable(slot, slot, branch, "case1_senaryo4_cdkj", course, "Şubenin bu saati uygun değil.") Then
-                For otherBranch = 0 To ScheduleData.Plan.DayCount - 1
+                For otherBranch = 0 To ScheduleData.Plan.BranchCount - 1
                     If ScheduleData.LessonDays(otherBranch).Keys(slot) = 1 Then
                         ' Only lessons whose s flag is clear are moved.
                         If Not ScheduleData.LessonDays(otherBranch).Locks(slot) Then
@@ -290,13 +290,13 @@ Partial Friend Class TimetableForm
     End Function
 
     ''' <summary>
-    ''' Counts the two-hour entries (Flags = 2) of the branch across all Plan.Mode day groups.
+    ''' Counts the two-hour entries (Flags = 2) of the branch across all Plan.CourseCount day groups.
     ''' </summary>
     Public Function CountDoubleHours(ByVal branch As Integer) As Integer
         Dim day As Integer
         Dim count As Integer = 0
         Dim j As Integer
-        For day = 0 To ScheduleData.Plan.Mode - 1
+        For day = 0 To ScheduleData.Plan.CourseCount - 1
             ' The DayGroups row is the branch's e offset by Plan.Version. With e = 12 and r = 10, row 2
             ' is read.
             For j = 0 To ScheduleData.DayGroups(day).Ends(ScheduleData.LessonDays(branch).Kind - ScheduleData.Plan.Version) - 1
@@ -380,8 +380,8 @@ Partial Friend Class TimetableForm
         TeacherLoadWeight = start
         Counter30 = start
         DoubleBlockWeight = start
-        ' Counter31 starts at Plan.DayCount, the LessonDays count the branch loops use, not at start.
-        Counter31 = ScheduleData.Plan.DayCount
+        ' Counter31 starts at Plan.BranchCount, the LessonDays count the branch loops use, not at start.
+        Counter31 = ScheduleData.Plan.BranchCount
         CourseHoursWeight = start
         Counter32 = start
         Counter33 = start
@@ -426,7 +426,7 @@ Partial Friend Class TimetableForm
     ''' single block produces. Only the first such hour found is shown, with the branch c and slot.
     ''' </summary>
     Public Function FindDoubleBlockConflict() As Integer
-        For p As Integer = 0 To ScheduleData.Plan.DayCount - 1
+        For p As Integer = 0 To ScheduleData.Plan.BranchCount - 1
             For s As Integer = 0 To 49
                 If ScheduleData.LessonDays(p).Keys(s) = 2 Then
                     If ScheduleData.LessonDays(p).Keys(s + 1) = 2 Then
@@ -497,7 +497,7 @@ Partial Friend Class TimetableForm
         Dim i As Integer
         Dim j As Integer
         Dim Ul_degs10 As Byte
-        For i = 0 To ScheduleData.Plan.Mode - 1
+        For i = 0 To ScheduleData.Plan.CourseCount - 1
             For j = 0 To ScheduleData.DayGroups(i).Ends(ScheduleData.LessonDays(sb).Kind - ScheduleData.Plan.Version) - 1
                 If ScheduleData.DayGroups(i).Days(ScheduleData.LessonDays(sb).Kind - ScheduleData.Plan.Version).Flags(j) = 2 Then
                     Ul_degs10 = Ul_degs10 + 1
@@ -532,7 +532,7 @@ Partial Friend Class TimetableForm
         Dim j As Int32
         Dim toplamAralk As Int32 = 0
         Dim Ul_degs10 As String
-        For i = 0 To ScheduleData.Plan.PeriodCount - 1
+        For i = 0 To ScheduleData.Plan.AssignmentCount - 1
             If ScheduleData.CellStyles(i).Hours = s_turu Then
                 For j = 0 To 49
                     If ScheduleData.CellStyles(i).Locks(j) = True Then
@@ -554,7 +554,7 @@ Partial Friend Class TimetableForm
         Dim j As Int32
         Dim toplamAralk As Int32 = 0
         Dim Ul_degs10 As String
-        For i = 0 To ScheduleData.Plan.StartPeriod - 1
+        For i = 0 To ScheduleData.Plan.TeacherCount - 1
             If ScheduleData.RoomGrids(i).Index = s_turu Then
                 For j = 0 To 49
                     If ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Flags(j) = False Then
@@ -576,7 +576,7 @@ Partial Friend Class TimetableForm
         Dim j As Int32
         Dim toplamAralk As Int32 = 0
         Dim Ul_degs10 As String
-        For i = 0 To ScheduleData.Plan.StartPeriod - 1
+        For i = 0 To ScheduleData.Plan.TeacherCount - 1
             If ScheduleData.RoomGrids(i).Index = s_turu Then
                 For j = 0 To 49
                     If ScheduleData.RoomGrids(i).Flags(j) = True Then
@@ -611,7 +611,7 @@ Partial Friend Class TimetableForm
     Public Function AverageSingleSlots(sbgr As Int32) As Int32
         Dim i As Int32
         Dim j As Int32
-        For i = 0 To ScheduleData.Plan.Mode - 1
+        For i = 0 To ScheduleData.Plan.CourseCount - 1
             For j = 0 To ScheduleData.DayGroups(i).Ends(ScheduleData.LessonDays(sbgr).Kind - ScheduleData.Plan.Version) - 1
                 If ScheduleData.DayGroups(i).Days(ScheduleData.LessonDays(sbgr).Kind - ScheduleData.Plan.Version).Flags(j) = 1 Then
                     Counter12 = Counter12 + 1

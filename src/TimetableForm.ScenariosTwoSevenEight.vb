@@ -59,7 +59,7 @@ Partial Class TimetableForm
                                 If Not targetHour = hour Then
                                     If IsSlotAvailable(targetHour, targetHour, sectionIndex, tag & " case2_senaryo7_ccc", movedCourse, "Şubenin bu saati uygun değil.") Then
                                         If CheckTeacherConflict(targetHour, targetHour, movedCourse, tag & " case2_senaryo7_ddd", "Öğretmenin bu saati uygun değil.") Then
-                                            For otherSection = 0 To ScheduleData.Plan.DayCount - 1
+                                            For otherSection = 0 To ScheduleData.Plan.BranchCount - 1
                                                 ' This looks for the section where the teacher (e)
                                                 ' of courseIndex is teaching a single-hour lesson at
                                                 ' hour. That booking has to be moved out before the
@@ -169,7 +169,7 @@ Partial Class TimetableForm
                                 If Not targetHour = hour + 1 Then
                                     If IsSlotAvailable(targetHour, targetHour, sectionIndex, tag & " case2_senaryo7_ppp", movedCourse, "Şubenin bu saati uygun değil.") Then
                                         If CheckTeacherConflict(targetHour, targetHour, movedCourse, tag & " case2_senaryo7_rrr", "Öğretmenin bu saati uygun değil.") Then
-                                            For otherSection = 0 To ScheduleData.Plan.DayCount - 1
+                                            For otherSection = 0 To ScheduleData.Plan.BranchCount - 1
                                                 If ScheduleData.LessonDays(otherSection).Keys(hour + 1) = 1 Then
                                                     If ScheduleData.CellStyles(ScheduleData.LessonDays(otherSection).Weights(hour + 1)).Hours = ScheduleData.CellStyles(courseIndex).Hours Then
                                                         otherCourse = ScheduleData.LessonDays(otherSection).Weights(hour + 1)
@@ -263,7 +263,7 @@ Partial Class TimetableForm
                                 If Not targetHour = hour Then
                                     If IsSlotAvailable(targetHour, targetHour, sectionIndex, "case2_senaryo8_ddd", movedCourse, "Şubenin bu saati uygun değil.") Then
                                         If CheckTeacherConflict(targetHour, targetHour, movedCourse, "case2_senaryo8_eee", "Öğretmenin bu saati uygun değil.") Then
-                                            For otherSection = 0 To ScheduleData.Plan.DayCount - 1
+                                            For otherSection = 0 To ScheduleData.Plan.BranchCount - 1
                                                 ' Unlike scenario seven, the section being scheduled
                                                 ' is never treated as the other section.
                                                 If Not otherSection = sectionIndex Then
@@ -334,7 +334,7 @@ Partial Class TimetableForm
                                 If Not targetHour = hour + 1 Then
                                     If IsSlotAvailable(targetHour, targetHour, sectionIndex, "case2_senaryo8_sss", movedCourse, "Şubenin bu saati uygun değil.") Then
                                         If CheckTeacherConflict(targetHour, targetHour, movedCourse, "case2_senaryo8_ttt", "Öğretmenin bu saati uygun değil.") Then
-                                            For otherSection = 0 To ScheduleData.Plan.DayCount - 1
+                                            For otherSection = 0 To ScheduleData.Plan.BranchCount - 1
                                                 If Not otherSection = sectionIndex Then
                                                     If ScheduleData.LessonDays(otherSection).Keys(hour) = 1 Then
                                                         If ScheduleData.CellStyles(ScheduleData.LessonDays(otherSection).Weights(hour)).Hours = ScheduleData.CellStyles(courseIndex).Hours Then
@@ -390,12 +390,12 @@ Partial Class TimetableForm
     Public Function CountOverlappingSlots(ByVal teacherId As Integer) As Integer
         Dim sectionIdx, courseIdx, groupIndex, periodIdx As Integer
         CountOverlappingSlots = 0
-        ' Plan.PeriodCount bounds the course list and Plan.DayCount the section list. The other methods use the
+        ' Plan.AssignmentCount bounds the course list and Plan.BranchCount the section list. The other methods use the
         ' same bounds.
-        For courseIdx = 0 To ScheduleData.Plan.PeriodCount - 1
+        For courseIdx = 0 To ScheduleData.Plan.AssignmentCount - 1
             If ScheduleData.CellStyles(courseIdx).Hours = teacherId Then
                 groupIndex = ScheduleData.CellStyles(courseIdx).Row
-                For sectionIdx = 0 To ScheduleData.Plan.DayCount - 1
+                For sectionIdx = 0 To ScheduleData.Plan.BranchCount - 1
                     If ScheduleData.CellStyles(courseIdx).Hides(sectionIdx) Then
                         ' The section's e value minus Plan.Version picks the row in the course's
                         ' DayGroups entry. Rows with f of zero or less are skipped.
@@ -425,7 +425,7 @@ Partial Class TimetableForm
         Dim teacherName As String = ScheduleData.RoomGrids(ScheduleData.CellStyles(courseIndex).Hours).Subject
         For hour = 0 To ScheduleData.RoomInfo.Count - 1
             If IsSlotAvailable(hour, hour, sectionIndex, "case1_senaryo2_qqq", courseIndex, "Şubenin bu saati uygun değil.") Then
-                For otherSection = 0 To ScheduleData.Plan.DayCount - 1
+                For otherSection = 0 To ScheduleData.Plan.BranchCount - 1
                     ' An x value of 2 marks part of a two-hour lesson. Only a block taught by the
                     ' same teacher as courseIndex is a candidate.
                     If ScheduleData.LessonDays(otherSection).Keys(hour) = 2 Then

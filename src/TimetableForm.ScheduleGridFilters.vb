@@ -76,12 +76,12 @@ Partial Friend Class TimetableForm
                 ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 0, ScheduleData.RoomInfo.Names(rowDay))
             Next
         Next
-        For headerIndex = 0 To ScheduleData.Plan.StartPeriod - 1
+        For headerIndex = 0 To ScheduleData.Plan.TeacherCount - 1
             ScheduleGrid.set_TextMatrix(0, 2 + headerIndex, ScheduleData.RoomGrids(headerIndex).Teacher)
         Next
         If FilterCombo.SelectedIndex = 0 Then
             If Instance.IncludeTeachersCheckBox.Checked And Not Instance.BranchesCheckBox.Checked Then
-                For teacherIndex = 0 To ScheduleData.Plan.StartPeriod - 1
+                For teacherIndex = 0 To ScheduleData.Plan.TeacherCount - 1
                     For dayIndex = 0 To 4
                         For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
                             cellText = ""
@@ -99,7 +99,7 @@ Partial Friend Class TimetableForm
                 Next
             End If
             If Not Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
-                For teacherIndex = 0 To ScheduleData.Plan.StartPeriod - 1
+                For teacherIndex = 0 To ScheduleData.Plan.TeacherCount - 1
                     For dayIndex = 0 To 4
                         For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
                             cellText = ""
@@ -117,7 +117,7 @@ Partial Friend Class TimetableForm
                 Next
             End If
             If Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
-                For teacherIndex = 0 To ScheduleData.Plan.StartPeriod - 1
+                For teacherIndex = 0 To ScheduleData.Plan.TeacherCount - 1
                     For dayIndex = 0 To 4
                         For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
                             If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then
@@ -136,7 +136,7 @@ Partial Friend Class TimetableForm
             End If
         Else
             If Instance.IncludeTeachersCheckBox.Checked And Not Instance.BranchesCheckBox.Checked Then
-                For teacherIndex = 0 To ScheduleData.Plan.StartPeriod - 1
+                For teacherIndex = 0 To ScheduleData.Plan.TeacherCount - 1
                     If ScheduleData.RoomGrids(teacherIndex).Subject = Instance.FilterCombo.SelectedItem Then
                         For dayIndex = 0 To 4
                             For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
@@ -156,7 +156,7 @@ Partial Friend Class TimetableForm
                 Next
             End If
             If Not Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
-                For teacherIndex = 0 To ScheduleData.Plan.StartPeriod - 1
+                For teacherIndex = 0 To ScheduleData.Plan.TeacherCount - 1
                     If ScheduleData.RoomGrids(teacherIndex).Subject = Instance.FilterCombo.SelectedItem Then
                         For dayIndex = 0 To 4
                             For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
@@ -176,7 +176,7 @@ Partial Friend Class TimetableForm
                 Next
             End If
             If Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
-                For teacherIndex = 0 To ScheduleData.Plan.StartPeriod - 1
+                For teacherIndex = 0 To ScheduleData.Plan.TeacherCount - 1
                     If ScheduleData.RoomGrids(teacherIndex).Subject = Instance.FilterCombo.SelectedItem Then
                         For dayIndex = 0 To 4
                             For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
@@ -236,12 +236,12 @@ Partial Friend Class TimetableForm
         Next
         ScheduleGrid.set_MergeCol(0, True)
         If BranchColumnRadio.Checked Then
-            For columnIndex = 0 To ScheduleData.Plan.DayCount - 1
+            For columnIndex = 0 To ScheduleData.Plan.BranchCount - 1
                 ScheduleGrid.set_TextMatrix(0, 2 + columnIndex, ScheduleData.LessonDays(columnIndex).Subject)
             Next
         End If
         If ByTeacherRadio.Checked Then
-            For columnIndex = 0 To ScheduleData.Plan.StartPeriod - 1
+            For columnIndex = 0 To ScheduleData.Plan.TeacherCount - 1
                 ScheduleGrid.set_TextMatrix(0, 2 + columnIndex, ScheduleData.RoomGrids(columnIndex).Teacher)
             Next
         End If
@@ -304,17 +304,17 @@ Partial Friend Class TimetableForm
             ScheduleGrid.set_MergeCol(0, True)
         End If
         If BranchColumnRadio.Checked Then
-            For index = 0 To ScheduleData.Plan.DayCount - 1
+            For index = 0 To ScheduleData.Plan.BranchCount - 1
                 ScheduleGrid.set_TextMatrix(0, 2 + index, ScheduleData.LessonDays(index).Subject)
             Next
         End If
         If ByTeacherRadio.Checked Then
-            For index = 0 To ScheduleData.Plan.StartPeriod - 1
+            For index = 0 To ScheduleData.Plan.TeacherCount - 1
                 ScheduleGrid.set_TextMatrix(0, 2 + index, ScheduleData.RoomGrids(index).Teacher)
             Next
         End If
         If Not OverrideCheckBox.Checked Then
-            For teacherIndex = 0 To ScheduleData.Plan.DayCount - 1
+            For teacherIndex = 0 To ScheduleData.Plan.BranchCount - 1
                 For index = 0 To 49
                     If dayIndex = 3 Then
                         If ScheduleData.LessonDays(index).Locks(dayIndex) Then
@@ -371,17 +371,17 @@ Partial Friend Class TimetableForm
                 ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 0, ScheduleData.RoomInfo.Names(rowDay))
             Next
         Next
-        For headerIndex = 0 To ScheduleData.Plan.DayCount - 1
+        For headerIndex = 0 To ScheduleData.Plan.BranchCount - 1
             ScheduleGrid.set_TextMatrix(0, 2 + headerIndex, ScheduleData.LessonDays(headerIndex).Title)
         Next
         If FilterCombo.SelectedIndex = 0 Then
-            For branchIndex = 0 To ScheduleData.Plan.DayCount - 1
+            For branchIndex = 0 To ScheduleData.Plan.BranchCount - 1
                 For slotIndex = 0 To ScheduleData.RoomInfo.Count - 1
                     ScheduleGrid.set_TextMatrix(slotIndex + 1, branchIndex + 2, ScheduleData.LessonDays(branchIndex).Labels(slotIndex))
                 Next
             Next
         Else
-            For branchIndex = 0 To ScheduleData.Plan.DayCount - 1
+            For branchIndex = 0 To ScheduleData.Plan.BranchCount - 1
                 For slotIndex = 0 To ScheduleData.RoomInfo.Count - 1
                     If ScheduleData.LessonDays(branchIndex).Texts(slotIndex) = FilterCombo.SelectedItem Then
                         ScheduleGrid.set_TextMatrix(slotIndex + 1, branchIndex + 2, ScheduleData.LessonDays(branchIndex).Labels(slotIndex))
@@ -393,11 +393,11 @@ Partial Friend Class TimetableForm
 
     Private Sub DeleteAllTeachers(ByVal sender As Object, ByVal e As EventArgs) Handles aip.Click
         If ScheduleData.IsLoaded Then
-            If ScheduleData.Plan.PeriodCount > 0 Then
+            If ScheduleData.Plan.AssignmentCount > 0 Then
                 MsgBox("Ders Dağılımı sekmesinden bütün atamaları sildikten sonra bu işlemi gerçekleştirebilirsiniz.", MsgBoxStyle.Information)
             Else
                 If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
-                    If ScheduleData.Plan.StartPeriod > 0 Then
+                    If ScheduleData.Plan.TeacherCount > 0 Then
                         Dim recordIndex As Integer
                         Dim answer As Short = MsgBox("Kayıtlı bütün öğretmenleri silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
                         If answer = MsgBoxResult.Yes Then
@@ -408,9 +408,9 @@ Partial Friend Class TimetableForm
                             End If
                             FileOpen(1, ScheduleData.FilePath, OpenMode.Random, OpenAccess.Default, OpenShare.Default, 5000)
                             FileGet(1, ScheduleData.CodeList, 1)
-                            ScheduleData.Plan.StartPeriod = CByte(ScheduleData.CodeList.Names(0))
-                            If ScheduleData.Plan.StartPeriod <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.StartPeriod - 1)
-                            If ScheduleData.Plan.StartPeriod <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.StartPeriod - 1)
+                            ScheduleData.Plan.TeacherCount = CByte(ScheduleData.CodeList.Names(0))
+                            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.TeacherCount - 1)
+                            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.TeacherCount - 1)
                             FilterCombo.Items.Add("Tümü")
                             recordIndex = 1
                             Do Until EOF(1)
@@ -423,9 +423,9 @@ Partial Friend Class TimetableForm
                                     ScheduleData.CodeList.Names(42) = CStr(False)
                                     FilePut(1, ScheduleData.CodeList, recordIndex)
                                     ScheduleData.CodeList.Names(0) = CStr(0)
-                                    ScheduleData.CodeList.Names(1) = CStr(ScheduleData.Plan.Mode)
-                                    ScheduleData.CodeList.Names(2) = CStr(ScheduleData.Plan.DayCount)
-                                    ScheduleData.CodeList.Names(3) = CStr(ScheduleData.Plan.PeriodCount)
+                                    ScheduleData.CodeList.Names(1) = CStr(ScheduleData.Plan.CourseCount)
+                                    ScheduleData.CodeList.Names(2) = CStr(ScheduleData.Plan.BranchCount)
+                                    ScheduleData.CodeList.Names(3) = CStr(ScheduleData.Plan.AssignmentCount)
                                     ScheduleData.CodeList.Names(41) = "Sayılar"
                                     ScheduleData.CodeList.Names(42) = CStr(True)
                                     FilePut(1, ScheduleData.CodeList, 1)

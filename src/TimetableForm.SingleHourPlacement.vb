@@ -298,14 +298,14 @@ tekrar:
     End Function
 
     ''' <summary>
-    ''' Repeats the same test Plan.StartPeriod times, always on CellStyles(1); the loop index is not used. If
+    ''' Repeats the same test Plan.TeacherCount times, always on CellStyles(1); the loop index is not used. If
     ''' h is below i, value is shown and End stops the whole application at once. Otherwise callers
     ''' always get 0.
     ''' </summary>
     Public Function CheckLessonLimit(value As Integer) As Integer
 
         Dim sh As Integer
-        For sh = 0 To ScheduleData.Plan.StartPeriod - 1
+        For sh = 0 To ScheduleData.Plan.TeacherCount - 1
             If ScheduleData.CellStyles(1).Column < ScheduleData.CellStyles(1).Span Then
                 MsgBox(value)
                 End
@@ -324,7 +324,7 @@ tekrar:
 
         Dim hak As Boolean = True, i As Short
 
-        For i = 0 To ScheduleData.Plan.Mode - 1
+        For i = 0 To ScheduleData.Plan.CourseCount - 1
             ' atom - Plan.Version must be a valid index into every DayGroups(i).Starts.
             If CountMatchingSlots(sectionIndex, lessonIndex) > ScheduleData.DayGroups(i).Starts(atom - ScheduleData.Plan.Version) Then
                 hak = False

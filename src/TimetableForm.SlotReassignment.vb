@@ -13,7 +13,7 @@ Partial Class TimetableForm
         ' hours are preferred.
         For e = 0 To ScheduleData.RoomInfo.Count - 1
             If IsSlotAvailable(e, e, sube_no, "case1_senaryo1_111", ogretmen_no, "Şubenin bu saati uygun değil.") = True Then
-                For f = 0 To ScheduleData.Plan.DayCount - 1
+                For f = 0 To ScheduleData.Plan.BranchCount - 1
                     ' Only an unlocked class lesson at hour e can be moved, and only when its
                     ' teacher has the same branch as the incoming teacher.
                     If ScheduleData.LessonDays(f).Keys(e) = 1 Then ' ******* sınıf dersi geldi *****

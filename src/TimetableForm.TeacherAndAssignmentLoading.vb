@@ -25,10 +25,10 @@ Partial Friend Class TimetableForm
             FileGet(1, ScheduleData.CodeList, 1)
             ' Record 1 is the header, and its column 0 holds the teacher count. CByte limits it to
             ' 0–255 and throws on non-numeric text.
-            ScheduleData.Plan.StartPeriod = CByte(ScheduleData.CodeList.Names(0))
+            ScheduleData.Plan.TeacherCount = CByte(ScheduleData.CodeList.Names(0))
 
-            If ScheduleData.Plan.StartPeriod <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.StartPeriod - 1)
-            If ScheduleData.Plan.StartPeriod <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.StartPeriod - 1)
+            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.TeacherCount - 1)
+            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.TeacherCount - 1)
 
             FilterCombo.Items.Add("Tüm Öğretmenler")
 
@@ -128,8 +128,8 @@ Partial Friend Class TimetableForm
 
             ' The divisor is the header count, not the number of rows listed. Example: 4 teachers
             ' with 45 lessons in total show 11.25.
-            ItemList.Items.Add("Ortalama Ders Sayısı: " & CStr(Math.Round(lessonSum / ScheduleData.Plan.StartPeriod, 2)))
-            ItemList.Items.Add("Ortalama İkili Öbek Sayısı: " & CStr(Math.Round(groupSum / ScheduleData.Plan.StartPeriod, 2)))
+            ItemList.Items.Add("Ortalama Ders Sayısı: " & CStr(Math.Round(lessonSum / ScheduleData.Plan.TeacherCount, 2)))
+            ItemList.Items.Add("Ortalama İkili Öbek Sayısı: " & CStr(Math.Round(groupSum / ScheduleData.Plan.TeacherCount, 2)))
 
             FileClose(1)
             ' The filter shows every teacher again, as after opening a file. Its handler stays out of it: it
@@ -140,7 +140,7 @@ Partial Friend Class TimetableForm
         End If
 
         ' This runs even when no file is loaded, and then it shows the count read earlier.
-        CountLabel.Text = "Kayıtlı " & CStr(ScheduleData.Plan.StartPeriod) & "  öğretmen bulunmaktadır."
+        CountLabel.Text = "Kayıtlı " & CStr(ScheduleData.Plan.TeacherCount) & "  öğretmen bulunmaktadır."
 
     End Sub
 
@@ -156,9 +156,9 @@ Partial Friend Class TimetableForm
         If ScheduleData.IsLoaded = True Then
             ItemList.Items.Clear()
 
-            ' Relies on RoomGrids and ResultsListView already holding StartPeriod entries from
+            ' Relies on RoomGrids and ResultsListView already holding TeacherCount entries from
             ' LoadTeachers. The file is not read.
-            For teacher = 1 To ScheduleData.Plan.StartPeriod
+            For teacher = 1 To ScheduleData.Plan.TeacherCount
                 lessons = CountLessons(ScheduleData.RoomGrids(teacher - 1).Index, groupLessons)
                 lessonSum = lessonSum + lessons
                 ResultsListView.Items(teacher - 1).SubItems.Add(CStr(lessons))
@@ -168,8 +168,8 @@ Partial Friend Class TimetableForm
                 groupSum = groupSum + groups
             Next
 
-            ItemList.Items.Add("Ortalama Ders Sayısı: " & CStr(Math.Round(lessonSum / ScheduleData.Plan.StartPeriod, 2)))
-            ItemList.Items.Add("Ortalama İkili Öbek Sayısı: " & CStr(Math.Round(groupSum / ScheduleData.Plan.StartPeriod, 2)))
+            ItemList.Items.Add("Ortalama Ders Sayısı: " & CStr(Math.Round(lessonSum / ScheduleData.Plan.TeacherCount, 2)))
+            ItemList.Items.Add("Ortalama İkili Öbek Sayısı: " & CStr(Math.Round(groupSum / ScheduleData.Plan.TeacherCount, 2)))
 
         End If
 
@@ -195,10 +195,10 @@ Partial Friend Class TimetableForm
             Dim rowNo, count, slot As Integer
 
             FileGet(1, ScheduleData.CodeList, 1)
-            ScheduleData.Plan.StartPeriod = CByte(ScheduleData.CodeList.Names(0))
+            ScheduleData.Plan.TeacherCount = CByte(ScheduleData.CodeList.Names(0))
 
-            If ScheduleData.Plan.StartPeriod <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.StartPeriod - 1)
-            If ScheduleData.Plan.StartPeriod <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.StartPeriod - 1)
+            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.TeacherCount - 1)
+            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.TeacherCount - 1)
 
             FilterCombo.Items.Add("Tümü")
 
@@ -250,7 +250,7 @@ Partial Friend Class TimetableForm
             FileClose(1)
         End If
 
-        CountLabel.Text = "Kayıtlı " & CStr(ScheduleData.Plan.StartPeriod) & "  öğretmen bulunmaktadır."
+        CountLabel.Text = "Kayıtlı " & CStr(ScheduleData.Plan.TeacherCount) & "  öğretmen bulunmaktadır."
 
     End Sub
 
@@ -268,9 +268,9 @@ Partial Friend Class TimetableForm
 
             FileGet(1, ScheduleData.CodeList, 1)
             ' In the header, column 3 holds the assignment count. CByte limits it to 0–255.
-            ScheduleData.Plan.PeriodCount = CByte(ScheduleData.CodeList.Names(3))
+            ScheduleData.Plan.AssignmentCount = CByte(ScheduleData.CodeList.Names(3))
 
-            If ScheduleData.Plan.PeriodCount <> 0 Then ReDim ScheduleData.CellStyles(ScheduleData.Plan.PeriodCount - 1)
+            If ScheduleData.Plan.AssignmentCount <> 0 Then ReDim ScheduleData.CellStyles(ScheduleData.Plan.AssignmentCount - 1)
 
             rowNo = 1
             count = 0
@@ -516,7 +516,7 @@ Partial Friend Class TimetableForm
             Loop
             FileClose(1)
 
-            AssignmentTotalLabel.Text = "Toplam " & CStr(ScheduleData.Plan.PeriodCount) & " atama bulunmaktadır."
+            AssignmentTotalLabel.Text = "Toplam " & CStr(ScheduleData.Plan.AssignmentCount) & " atama bulunmaktadır."
 
             total = CountTotalLessons("atananlarım")
             AssignedCountLabel.Text = CStr(total)
@@ -525,7 +525,7 @@ Partial Friend Class TimetableForm
             AssignmentProgress.Maximum = total
 
             ' Atamaların ders yükü ve ikili öbek yükü hesaplanır.
-            For slot = 0 To ScheduleData.Plan.PeriodCount - 1
+            For slot = 0 To ScheduleData.Plan.AssignmentCount - 1
                 AssignmentList.Items(slot).SubItems.Add(CStr(CountLessons(ScheduleData.CellStyles(slot).Hours, groupLessons)))
                 AssignmentList.Items(slot).SubItems.Add(CStr(CountOverlappingSlots(ScheduleData.CellStyles(slot).Hours)))
             Next
@@ -557,7 +557,7 @@ Partial Friend Class TimetableForm
 
             ' Öğretmenin bu saatinin derse uygun olup olmadığı kontrol ediliyor.
             If CheckTeacherConflict(z, z, a, "yer_değiştir_case1", "Öğretmenin bu saati uygun değil.") Then
-                For t = 0 To ScheduleData.Plan.DayCount - 1
+                For t = 0 To ScheduleData.Plan.BranchCount - 1
                     If ScheduleData.LessonDays(t).Active(z) Then
                         ' Only slots in state 1 are considered, both for section t at z and for
                         ' section t at d.

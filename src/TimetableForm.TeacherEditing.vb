@@ -55,10 +55,10 @@ Partial Class TimetableForm
                 FileOpen(1, FilePath, OpenMode.Random, OpenAccess.Default, OpenShare.Default, 5000)
 
                 FileGet(1, CodeList, 1)
-                Plan.StartPeriod = CodeList.Names(0)
+                Plan.TeacherCount = CodeList.Names(0)
 
-                If Plan.StartPeriod <> 0 Then
-                    ReDim Preserve RoomGrids(Plan.StartPeriod - 1)
+                If Plan.TeacherCount <> 0 Then
+                    ReDim Preserve RoomGrids(Plan.TeacherCount - 1)
                 End If
 
                 FilterCombo.Items.Add("Tümü")
@@ -116,10 +116,10 @@ Partial Class TimetableForm
                         CodeList.Names(42) = True
                         FilePut(1, CodeList, recordNo)
 
-                        CodeList.Names(0) = Plan.StartPeriod + 1
-                        CodeList.Names(1) = Plan.Mode
-                        CodeList.Names(2) = Plan.DayCount
-                        CodeList.Names(3) = Plan.PeriodCount
+                        CodeList.Names(0) = Plan.TeacherCount + 1
+                        CodeList.Names(1) = Plan.CourseCount
+                        CodeList.Names(2) = Plan.BranchCount
+                        CodeList.Names(3) = Plan.AssignmentCount
                         CodeList.Names(41) = "Sayılar" 'tipi
                         CodeList.Names(42) = True
                         FilePut(1, CodeList, 1)
@@ -157,7 +157,7 @@ Partial Class TimetableForm
         Dim xPos As Integer = 8600 - 2100
         Dim yPos As Integer = 10080
 
-        For index As Short = 0 To Plan.DayCount - 1
+        For index As Short = 0 To Plan.BranchCount - 1
             xPos = xPos + 600
             If xPos > 8600 Then
                 xPos = 8600 - 2100
@@ -170,13 +170,13 @@ Partial Class TimetableForm
 
     Private Sub DeleteTeacher(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteTeacherButton.Click
         If IsLoaded = True Then
-            If Plan.PeriodCount > 0 Then
+            If Plan.AssignmentCount > 0 Then
                 MsgBox("Ders Dağılımı sekmesinden bütün atamaları sildikten sonra bu işlemi gerçekleştirebilirsiniz.", MsgBoxStyle.Information)
                 Exit Sub
             End If
 
             If CurrentSemester <> "Hazırlanılıyor..." And CurrentSemester <> "Dağıtılıyor..." Then
-                If Plan.StartPeriod > 0 Then 'başlığın altı boş ise kayıt bulunmamıştır uyarısı yap
+                If Plan.TeacherCount > 0 Then 'başlığın altı boş ise kayıt bulunmamıştır uyarısı yap
                     If ResultsListView.SelectedItems.Count <> 0 Then
                         If IsPrinting = True Then
                             If MsgBox(SlotLabels(3), MsgBoxStyle.OkCancel) = vbCancel Then
@@ -191,14 +191,14 @@ Partial Class TimetableForm
                             FileOpen(1, FilePath, OpenMode.Random, OpenAccess.Default, OpenShare.Default, 5000)
 
                             FileGet(1, CodeList, 1)
-                            Plan.StartPeriod = CodeList.Names(0)
+                            Plan.TeacherCount = CodeList.Names(0)
 
-                            If Plan.StartPeriod <> 0 Then
-                                ReDim RoomGrids(Plan.StartPeriod - 1)
+                            If Plan.TeacherCount <> 0 Then
+                                ReDim RoomGrids(Plan.TeacherCount - 1)
                             End If
 
-                            If Plan.StartPeriod <> 0 Then
-                                ReDim RoomGrids(Plan.StartPeriod - 1)
+                            If Plan.TeacherCount <> 0 Then
+                                ReDim RoomGrids(Plan.TeacherCount - 1)
                             End If
 
 
@@ -217,10 +217,10 @@ Partial Class TimetableForm
                                         CodeList.Names(42) = False
                                         FilePut(1, CodeList, i)
 
-                                        CodeList.Names(0) = Plan.StartPeriod - 1
-                                        CodeList.Names(1) = Plan.Mode
-                                        CodeList.Names(2) = Plan.DayCount
-                                        CodeList.Names(3) = Plan.PeriodCount
+                                        CodeList.Names(0) = Plan.TeacherCount - 1
+                                        CodeList.Names(1) = Plan.CourseCount
+                                        CodeList.Names(2) = Plan.BranchCount
+                                        CodeList.Names(3) = Plan.AssignmentCount
                                         CodeList.Names(41) = "Sayılar"
                                         CodeList.Names(42) = True
                                         FilePut(1, CodeList, 1)

@@ -63,7 +63,7 @@ Partial Friend Class TimetableForm
         Dim slot As Short
         Dim index As Short
         Dim filled As Short
-        For index = 0 To ScheduleData.Plan.PeriodCount - 1
+        For index = 0 To ScheduleData.Plan.AssignmentCount - 1
             If ScheduleData.CellStyles(index).Visible = True Then
                 filled = 0
                 For slot = 0 To ScheduleData.RoomInfo.Count - 1
@@ -132,7 +132,7 @@ Partial Friend Class TimetableForm
                 Next
             Next
         End If
-        For dayIdx As Integer = 0 To ScheduleData.Plan.DayCount - 1
+        For dayIdx As Integer = 0 To ScheduleData.Plan.BranchCount - 1
             For slotIdx As Short = 0 To ScheduleData.RoomInfo.Count - 1
                 If ScheduleData.LessonDays(dayIdx).Locks(slotIdx) = False Then
                     ScheduleData.LessonDays(dayIdx).Steps(slotIdx) = -1
@@ -165,7 +165,7 @@ Partial Friend Class TimetableForm
             Next
         Next
         If resetFixed = True Then
-            For itemIdx As Integer = 0 To ScheduleData.Plan.PeriodCount - 1
+            For itemIdx As Integer = 0 To ScheduleData.Plan.AssignmentCount - 1
                 For slotIdx As Short = 0 To ScheduleData.RoomInfo.Count - 1
                     ScheduleData.CellStyles(itemIdx).Sizes(slotIdx) = -1
                     ScheduleData.CellStyles(itemIdx).Locks(slotIdx) = False
@@ -176,7 +176,7 @@ Partial Friend Class TimetableForm
                 ScheduleData.CellStyles(itemIdx).Visible = False
             Next
         Else
-            For itemIdx As Integer = 0 To ScheduleData.Plan.PeriodCount - 1
+            For itemIdx As Integer = 0 To ScheduleData.Plan.AssignmentCount - 1
                 For slotIdx As Short = 0 To ScheduleData.RoomInfo.Count - 1
                     If ScheduleData.CellStyles(itemIdx).Marks(slotIdx) = True Then
                         ScheduleData.CellStyles(itemIdx).Sizes(slotIdx) = -1
@@ -191,7 +191,7 @@ Partial Friend Class TimetableForm
             Next
         End If
         If resetFixed = True Then
-            For itemIdx As Integer = 0 To ScheduleData.Plan.StartPeriod - 1
+            For itemIdx As Integer = 0 To ScheduleData.Plan.TeacherCount - 1
                 For slotIdx As Short = 0 To ScheduleData.RoomInfo.Count - 1
                     ScheduleData.RoomGrids(itemIdx).Names(slotIdx) = ""
                     ScheduleData.RoomGrids(itemIdx).Codes(slotIdx) = ""
@@ -203,7 +203,7 @@ Partial Friend Class TimetableForm
                 Next
             Next
         Else
-            For itemIdx As Integer = 0 To ScheduleData.Plan.StartPeriod - 1
+            For itemIdx As Integer = 0 To ScheduleData.Plan.TeacherCount - 1
                 For slotIdx As Short = 0 To ScheduleData.RoomInfo.Count - 1
                     If ScheduleData.RoomGrids(itemIdx).Selected(slotIdx) = False Then
                         ScheduleData.RoomGrids(itemIdx).Names(slotIdx) = ""
@@ -222,7 +222,7 @@ Partial Friend Class TimetableForm
             ButtonGroup(buttonIdx + 1).Text = ""
         Next
         mode = 2
-        For dayIdx As Integer = 0 To ScheduleData.Plan.DayCount - 1
+        For dayIdx As Integer = 0 To ScheduleData.Plan.BranchCount - 1
             slot = 0
             Do
                 If mode = 2 Then
@@ -261,7 +261,7 @@ Partial Friend Class TimetableForm
         Next
 
         If ScheduleData.IsPrinting Then
-            For index = 0 To ScheduleData.Plan.DayCount - 1
+            For index = 0 To ScheduleData.Plan.BranchCount - 1
                 For slot = 0 To ScheduleData.RoomInfo.Count - 1
                     If ScheduleData.LessonDays(index).Marks(slot) = True Then
                         ScheduleData.LessonDays(index).Aliases(slot) = ",Atama Yok"
@@ -288,7 +288,7 @@ Partial Friend Class TimetableForm
                 Next slot
             Next index
         Else
-            For index = 0 To ScheduleData.Plan.DayCount - 1
+            For index = 0 To ScheduleData.Plan.BranchCount - 1
                 For slot = 0 To ScheduleData.RoomInfo.Count - 1
                     If ScheduleData.LessonDays(index).Locks(slot) = True Then
                         ScheduleData.LessonDays(index).Aliases(slot) = ",Atama Yok"
@@ -322,13 +322,13 @@ Partial Friend Class TimetableForm
             Next index
         End If
 
-        For index = 0 To ScheduleData.Plan.PeriodCount - 1
+        For index = 0 To ScheduleData.Plan.AssignmentCount - 1
             ScheduleData.CellStyles(index).Visible = False
             ScheduleData.CellStyles(index).Span = 0
         Next index
 
         If ScheduleData.IsPrinting Then
-            For index = 0 To ScheduleData.Plan.StartPeriod - 1
+            For index = 0 To ScheduleData.Plan.TeacherCount - 1
                 For slot = 0 To ScheduleData.RoomInfo.Count - 1
                     If ScheduleData.RoomGrids(index).Marks(slot) = False Then
                         ScheduleData.RoomGrids(index).Names(slot) = ""
@@ -339,7 +339,7 @@ Partial Friend Class TimetableForm
                 Next slot
             Next index
         Else
-            For index = 0 To ScheduleData.Plan.StartPeriod - 1
+            For index = 0 To ScheduleData.Plan.TeacherCount - 1
                 For slot = 0 To ScheduleData.RoomInfo.Count - 1
                     If ScheduleData.RoomGrids(index).Selected(slot) = True Then
                         ScheduleData.RoomGrids(index).Counts(slot) = -1
@@ -510,14 +510,14 @@ Partial Friend Class TimetableForm
 
         ComboBox2.Items.Clear()
 
-        For styleIdx As Integer = 0 To ScheduleData.Plan.PeriodCount - 1
+        For styleIdx As Integer = 0 To ScheduleData.Plan.AssignmentCount - 1
             If ScheduleData.CellStyles(styleIdx).Room = CourseComboBox.SelectedItem Then
                 usedHours = usedHours + ScheduleData.CellStyles(styleIdx).Column
             End If
         Next
 
-        For groupIdx As Integer = 0 To ScheduleData.Plan.Mode - 1
-            For dayIdx As Int16 = 0 To ScheduleData.Plan.DayCount - 1
+        For groupIdx As Integer = 0 To ScheduleData.Plan.CourseCount - 1
+            For dayIdx As Int16 = 0 To ScheduleData.Plan.BranchCount - 1
                 If ScheduleData.DayGroups(groupIdx).Subject = CourseComboBox.SelectedItem Then
                     availableHours = availableHours + ScheduleData.DayGroups(groupIdx).Starts(CByte(ScheduleData.LessonDays(dayIdx).Kind - ScheduleData.Plan.Version))
                 End If
@@ -552,14 +552,14 @@ Partial Friend Class TimetableForm
         Dim availableHours As Int32
         Dim usedHours As Int32
 
-        For styleIdx As Integer = 0 To ScheduleData.Plan.PeriodCount - 1
+        For styleIdx As Integer = 0 To ScheduleData.Plan.AssignmentCount - 1
             If ScheduleData.CellStyles(styleIdx).Room = CourseComboBox.SelectedItem Then
                 usedHours = usedHours + ScheduleData.CellStyles(styleIdx).Column
             End If
         Next
 
-        For groupIdx As Integer = 0 To ScheduleData.Plan.Mode - 1
-            For dayIdx As Int16 = 0 To ScheduleData.Plan.DayCount - 1
+        For groupIdx As Integer = 0 To ScheduleData.Plan.CourseCount - 1
+            For dayIdx As Int16 = 0 To ScheduleData.Plan.BranchCount - 1
                 If ScheduleData.DayGroups(groupIdx).Subject = CourseComboBox.SelectedItem Then
                     availableHours = availableHours + ScheduleData.DayGroups(groupIdx).Starts(CByte(ScheduleData.LessonDays(dayIdx).Kind - ScheduleData.Plan.Version))
                 End If

@@ -68,7 +68,7 @@ Partial Friend Class ders_ata
         Dim i As Object
 
         'Öğretmenleri TeacherBox'a doldur.
-        For i = 0 To ScheduleData.Plan.PeriodCount - 1
+        For i = 0 To ScheduleData.Plan.AssignmentCount - 1
             ' Teachers are added in CellStyles order from 0, which the lesson lookup relies on.
             TeacherBox.Items.Add(ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Subject)
         Next i

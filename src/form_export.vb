@@ -15,12 +15,12 @@ Public Class form_export
 		BranchListBox.Items.Clear()
 		' Items are added in index order, so list position i matches LessonDays(i); a count of
 		' zero leaves the list empty.
-		For i As Int16 = 0 To ScheduleData.Plan.DayCount - 1
+		For i As Int16 = 0 To ScheduleData.Plan.BranchCount - 1
 			BranchListBox.Items.Add(ScheduleData.LessonDays(i).Title)
 		Next
 
 		TeacherListBox.Items.Clear()
-		For i As Int16 = 0 To ScheduleData.Plan.StartPeriod - 1
+		For i As Int16 = 0 To ScheduleData.Plan.TeacherCount - 1
 			TeacherListBox.Items.Add(ScheduleData.RoomGrids(i).Subject)
 		Next
 

@@ -8,7 +8,7 @@ Public Class report_before
         Dim sor_say As Integer = 0
         Dim p As Long
         Dim mt, ogt, gn As Integer
-        For p = 0 To ScheduleData.Plan.DayCount - 1
+        For p = 0 To ScheduleData.Plan.BranchCount - 1
             ' A branch is flagged when it needs more double-hour blocks than it has adjacent open
             ' slots.
             If TimetableForm.CountDoubleHours(CInt(p)) > TimetableForm.CountAdjacentSlots(CInt(p)) Then
@@ -17,9 +17,9 @@ Public Class report_before
                 ResultList.Items(sor_say - 1).SubItems.Add(ScheduleData.LessonDays(CInt(p)).Title & " şubesinin ikili ders öbekleri alanlarında daralma bulunmakta. Bu şubenin açık-kapalı saatlerini kontrol ediniz")
             End If
         Next
-        For j = 0 To ScheduleData.Plan.DayCount - 1
+        For j = 0 To ScheduleData.Plan.BranchCount - 1
             iDersToplam = 0
-            For m = 0 To ScheduleData.Plan.Mode - 1
+            For m = 0 To ScheduleData.Plan.CourseCount - 1
                 ' Lesson hours are indexed by the branch's LessonKey offset by Version, summed
                 ' over all groups.
                 iDersToplam = iDersToplam + ScheduleData.DayGroups(m).Starts(ScheduleData.LessonDays(j).Kind - ScheduleData.Plan.Version)
@@ -39,7 +39,7 @@ Public Class report_before
 
 
         'verilen tum saatler, butun sube ve ogretmen atamasi toplami ogretmenin yapabildigi saat sayisindan fazla olamaz.
-        For j = 0 To ScheduleData.Plan.StartPeriod - 1
+        For j = 0 To ScheduleData.Plan.TeacherCount - 1
             iDersToplam = TimetableForm.CountLessons(j, 1)
             iAcilAkş = TimetableForm.CountOpenHoursOfTeacher(CShort(j))
             If iDersToplam > iAcilAkş Then
@@ -48,7 +48,7 @@ Public Class report_before
                 ResultList.Items(sor_say - 1).SubItems.Add(ScheduleData.RoomGrids(j).Subject & "  öğretmenine açık saat sayısından daha fazla ders atanmış.")
             End If
         Next
-        For ogt = 0 To ScheduleData.Plan.StartPeriod - 1
+        For ogt = 0 To ScheduleData.Plan.TeacherCount - 1
             For gn = 0 To ScheduleData.RoomInfo.Count - 1 'gunluk
                 For mt = ScheduleData.Plan.MaxLoad To 9 'max derse gore
 

@@ -137,7 +137,7 @@ Public Class DistributionTests
     ''' tables agree with the branches', each assignment has all its hours in each of its branches.</summary>
     Private Shared Sub AssertTimetableHolds()
         Dim taken As New HashSet(Of (Integer, Integer))
-        For b = 0 To ScheduleData.Plan.DayCount - 1
+        For b = 0 To ScheduleData.Plan.BranchCount - 1
             For Each lesson In Lessons(b)
                 Dim teacher = ScheduleData.CellStyles(lesson.Assignment).Hours
                 Assert.True(taken.Add((teacher, lesson.Slot)), $"teacher {teacher} twice at hour {lesson.Slot}")
@@ -145,13 +145,13 @@ Public Class DistributionTests
                 Assert.True(ScheduleData.RoomGrids(teacher).Marks(lesson.Slot), $"teacher {teacher} free at {lesson.Slot}")
             Next
         Next
-        For t = 0 To ScheduleData.Plan.StartPeriod - 1
+        For t = 0 To ScheduleData.Plan.TeacherCount - 1
             Dim teacher = t
             Assert.Equal(taken.Where(Function(x) x.Item1 = teacher).Count(), Enumerable.Range(0, 50).Count(Function(s) ScheduleData.RoomGrids(teacher).Marks(s)))
         Next
-        For a = 0 To ScheduleData.Plan.PeriodCount - 1
+        For a = 0 To ScheduleData.Plan.AssignmentCount - 1
             Dim style = ScheduleData.CellStyles(a)
-            For b = 0 To ScheduleData.Plan.DayCount - 1
+            For b = 0 To ScheduleData.Plan.BranchCount - 1
                 Dim assignment = a
                 Dim wanted = If(style.Hides(b), ScheduleData.DayGroups(style.Row).Starts(ScheduleData.LessonDays(b).Kind - ScheduleData.Plan.Version), 0)
                 Assert.Equal(wanted, Lessons(b).Count(Function(x) x.Assignment = assignment))
