@@ -54,15 +54,15 @@ Friend Class LessonAssignForm
 	''' </summary>
 	Private Sub TeacherComboBox_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TeacherComboBox.SelectedIndexChanged
 		LessonComboBox.Items.Clear()
-		LessonComboBox.Items.Add(ScheduleData.CellStyles(TeacherComboBox.SelectedIndex).Room)
+		LessonComboBox.Items.Add(ScheduleData.Assignments(TeacherComboBox.SelectedIndex).Room)
 		LessonComboBox.SelectedIndex = 0
 		SlotComboBox.Items.Clear()
 		SlotComboBox.Enabled = True
 		Dim ders_say As Integer
 		' If the group has no slot options, the loop does not run, no slot is selected, and Assign
 		' asks for a slot.
-		For ders_say = 0 To ScheduleData.DayGroups(ScheduleData.CellStyles(TeacherComboBox.SelectedIndex).Row).Ends(ScheduleData.LessonDays(CInt(Val(FirstTextBox.Tag))).Kind - ScheduleData.Plan.Version) - 1
-			SlotComboBox.Items.Add(CStr(ScheduleData.DayGroups(ScheduleData.CellStyles(TeacherComboBox.SelectedIndex).Row).Days(ScheduleData.LessonDays(CInt(Val(FirstTextBox.Tag))).Kind - ScheduleData.Plan.Version).Flags(ders_say)))
+		For ders_say = 0 To ScheduleData.Courses(ScheduleData.Assignments(TeacherComboBox.SelectedIndex).Row).Ends(ScheduleData.Branches(CInt(Val(FirstTextBox.Tag))).Kind - ScheduleData.Plan.Version) - 1
+			SlotComboBox.Items.Add(CStr(ScheduleData.Courses(ScheduleData.Assignments(TeacherComboBox.SelectedIndex).Row).Days(ScheduleData.Branches(CInt(Val(FirstTextBox.Tag))).Kind - ScheduleData.Plan.Version).Flags(ders_say)))
 		Next 
 		If SlotComboBox.Items.Count > 0 Then SlotComboBox.SelectedIndex = 0
 	End Sub
@@ -90,52 +90,52 @@ Friend Class LessonAssignForm
 				sbs = Val(FirstTextBox.Tag)
 				gun = TeacherComboBox.SelectedIndex
 				saat = Val(SecondTextBox.Tag)
-				If ScheduleData.CellStyles(gun).Hides(sbs) = True Then
+				If ScheduleData.Assignments(gun).Hides(sbs) = True Then
 					Dim dilim As Integer = CInt(SlotComboBox.SelectedItem)
 					' Placement continues only while h exceeds i; otherwise the teacher gets no
 					' more lessons.
-					If ScheduleData.CellStyles(gun).Column > ScheduleData.CellStyles(gun).Span Then
+					If ScheduleData.Assignments(gun).Column > ScheduleData.Assignments(gun).Span Then
 						' Only slot values "1" and "2" have cases; any other value places nothing
 						' and shows no message.
 						Select Case SlotComboBox.SelectedItem
 							Case CStr(1)
 								'1 saatlik olduğu için dilimi uygun mu diye bakılmıyor
-								If ScheduleData.CellStyles(gun).Locks(saat) = False Then
+								If ScheduleData.Assignments(gun).Locks(saat) = False Then
 									If TimetableForm.Instance.IsSlotAvailable(saat, saat, sbs, "", gun, kont_hata) = True Then
 										If TimetableForm.Instance.CheckTeacherConflict(saat, saat, gun, "", kont_hata2) = True Then
 											' False lets placement go on; on True, dv_h supplies
 											' the text appended to the message.
-											If ScheduleData.CheckQuota(toplam, verilen, sbs, ScheduleData.CellStyles(gun).Row, 1, dv_h) = False Then
-												If ScheduleData.IsCourseAvailable(saat, sbs, ScheduleData.CellStyles(gun).Room, gun) = True Then
+											If ScheduleData.CheckQuota(toplam, verilen, sbs, ScheduleData.Assignments(gun).Row, 1, dv_h) = False Then
+												If ScheduleData.IsCourseAvailable(saat, sbs, ScheduleData.Assignments(gun).Room, gun) = True Then
 													'--ders saatine ders yerleştir--
-													TimetableForm.Instance.AppState(saat, sbs, gun, 1, True, ScheduleData.LessonDays(sbs).Aliases(saat), "ders_ata_auto_qwe", sbe)
-													ScheduleData.LessonDays(sbs).Locks(saat) = True
-													ScheduleData.CellStyles(gun).Marks(saat) = True
-													ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Selected(saat) = True
+													TimetableForm.Instance.AppState(saat, sbs, gun, 1, True, ScheduleData.Branches(sbs).Aliases(saat), "ders_ata_auto_qwe", sbe)
+													ScheduleData.Branches(sbs).Locks(saat) = True
+													ScheduleData.Assignments(gun).Marks(saat) = True
+													ScheduleData.Teachers(ScheduleData.Assignments(gun).Hours).Selected(saat) = True
 													' j must be raised before SaveAssignment, which
 													' writes j into the assigned record.
-													ScheduleData.CellStyles(gun).Kind = ScheduleData.CellStyles(gun).Kind + 1
-													SaveAssignment(ScheduleData.CellStyles(gun).Hours, sbs, saat, ScheduleData.CellStyles(gun).Row, gun)
+													ScheduleData.Assignments(gun).Kind = ScheduleData.Assignments(gun).Kind + 1
+													SaveAssignment(ScheduleData.Assignments(gun).Hours, sbs, saat, ScheduleData.Assignments(gun).Row, gun)
 													Call ScheduleData.RenderGrid(2, "872536hjhh")
 												Else
-													MsgBox(ScheduleData.LessonDays(sbs).Title & "  şubesinin nin  " & ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(saat)) & " günü  " & ScheduleData.CellStyles(gun).Room & " dersi var!")
+													MsgBox(ScheduleData.Branches(sbs).Title & "  şubesinin nin  " & ScheduleData.Week.Names(ScheduleData.FindGroupIndex(saat)) & " günü  " & ScheduleData.Assignments(gun).Room & " dersi var!")
 												End If
 											Else
-												MsgBox(ScheduleData.LessonDays(sbs).Title & " şubesine " & ScheduleData.CellStyles(gun).Room & dv_h)
+												MsgBox(ScheduleData.Branches(sbs).Title & " şubesine " & ScheduleData.Assignments(gun).Room & dv_h)
 											End If
 										Else
-											MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Subject & " için " & kont_hata2)
+											MsgBox(ScheduleData.Teachers(ScheduleData.Assignments(gun).Hours).Subject & " için " & kont_hata2)
 										End If
 									Else
-										MsgBox(ScheduleData.LessonDays(sbs).Title & "  şubesi için: " & kont_hata)
+										MsgBox(ScheduleData.Branches(sbs).Title & "  şubesi için: " & kont_hata)
 									End If
 								Else
-									MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Subject & "'ın bu dersi dolu!")
+									MsgBox(ScheduleData.Teachers(ScheduleData.Assignments(gun).Hours).Subject & "'ın bu dersi dolu!")
 								End If
 								'2 SAAT
 							Case CStr(2)
-								If ScheduleData.CheckQuota(toplam, verilen, sbs, ScheduleData.CellStyles(gun).Row, 2, dv_h) = False Then
-									Call ScheduleData.CheckQuota(toplam, verilen, sbs, ScheduleData.CellStyles(gun).Row, 2, dv_h)
+								If ScheduleData.CheckQuota(toplam, verilen, sbs, ScheduleData.Assignments(gun).Row, 2, dv_h) = False Then
+									Call ScheduleData.CheckQuota(toplam, verilen, sbs, ScheduleData.Assignments(gun).Row, 2, dv_h)
 									' Example: with toplam 4 and verilen 3, 3 + 2 = 5 exceeds 4,
 									' so the pair is refused.
 									If verilen + 2 <= toplam Then
@@ -144,46 +144,46 @@ Friend Class LessonAssignForm
 										If saat + 1 <> 40 Then
 											If TimetableForm.Instance.IsSlotAvailable(saat, saat + 1, sbs, "", gun, kont_hata) = True Then
 												If TimetableForm.Instance.CheckTeacherConflict(saat, saat + 1, gun, "", kont_hata2) = True Then
-													If ScheduleData.CellStyles(gun).Locks(saat) = False Then
-														If ScheduleData.CellStyles(gun).Locks(saat + 1) = False Then
+													If ScheduleData.Assignments(gun).Locks(saat) = False Then
+														If ScheduleData.Assignments(gun).Locks(saat + 1) = False Then
 															' Both hours must fall in the same day group.
 															If ScheduleData.FindGroupIndex(saat) = ScheduleData.FindGroupIndex(saat + 1) Then
-																If ScheduleData.IsCourseAvailable(saat, sbs, ScheduleData.CellStyles(gun).Room, gun) = True Then
+																If ScheduleData.IsCourseAvailable(saat, sbs, ScheduleData.Assignments(gun).Room, gun) = True Then
 																	'---ilk saata---
-																	TimetableForm.Instance.AppState(saat, sbs, gun, 2, True, ScheduleData.LessonDays(sbs).Aliases(saat), "ders_ata_auto_wert", sbe)
+																	TimetableForm.Instance.AppState(saat, sbs, gun, 2, True, ScheduleData.Branches(sbs).Aliases(saat), "ders_ata_auto_wert", sbe)
 																	'---ikinci saata---
-																	TimetableForm.Instance.AppState(saat + 1, sbs, gun, 2, False, ScheduleData.LessonDays(sbs).Aliases(saat), "ders_ata_auto_erty", sbe)
+																	TimetableForm.Instance.AppState(saat + 1, sbs, gun, 2, False, ScheduleData.Branches(sbs).Aliases(saat), "ders_ata_auto_erty", sbe)
 																	' Raised by 2 before both saves, so each save writes
 																	' the final count.
-																	ScheduleData.CellStyles(gun).Kind = ScheduleData.CellStyles(gun).Kind + 2
-																	ScheduleData.LessonDays(sbs).Locks(saat) = True
-																	ScheduleData.LessonDays(sbs).Locks(saat + 1) = True
-																	ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Selected(saat) = True
-																	ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Selected(saat + 1) = True
-																	ScheduleData.CellStyles(gun).Marks(saat) = True
-																	ScheduleData.CellStyles(gun).Marks(saat + 1) = True
+																	ScheduleData.Assignments(gun).Kind = ScheduleData.Assignments(gun).Kind + 2
+																	ScheduleData.Branches(sbs).Locks(saat) = True
+																	ScheduleData.Branches(sbs).Locks(saat + 1) = True
+																	ScheduleData.Teachers(ScheduleData.Assignments(gun).Hours).Selected(saat) = True
+																	ScheduleData.Teachers(ScheduleData.Assignments(gun).Hours).Selected(saat + 1) = True
+																	ScheduleData.Assignments(gun).Marks(saat) = True
+																	ScheduleData.Assignments(gun).Marks(saat + 1) = True
 																	' Each call opens and closes the file, so the two
 																	' hours become separate writes.
-																	Call SaveAssignment(ScheduleData.CellStyles(gun).Hours, sbs, saat, ScheduleData.CellStyles(gun).Row, gun)
-																	Call SaveAssignment(ScheduleData.CellStyles(gun).Hours, sbs, saat + 1, ScheduleData.CellStyles(gun).Row, gun)
+																	Call SaveAssignment(ScheduleData.Assignments(gun).Hours, sbs, saat, ScheduleData.Assignments(gun).Row, gun)
+																	Call SaveAssignment(ScheduleData.Assignments(gun).Hours, sbs, saat + 1, ScheduleData.Assignments(gun).Row, gun)
 																	Call ScheduleData.RenderGrid(2, "000jjhj")
 																Else
-																	MsgBox(ScheduleData.LessonDays(sbs).Title & " şubesinin nin  " & ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(saat)) & "   " & ScheduleData.CellStyles(gun).Room & " bu dersi var!")
+																	MsgBox(ScheduleData.Branches(sbs).Title & " şubesinin nin  " & ScheduleData.Week.Names(ScheduleData.FindGroupIndex(saat)) & "   " & ScheduleData.Assignments(gun).Room & " bu dersi var!")
 																End If
 															Else
-																MsgBox("Seçilen ders saatlerinin birincisi " & ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(saat)) & "  gününe ikincisi  " & ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(saat + 1)) & "  gününe denk geliyor!")
+																MsgBox("Seçilen ders saatlerinin birincisi " & ScheduleData.Week.Names(ScheduleData.FindGroupIndex(saat)) & "  gününe ikincisi  " & ScheduleData.Week.Names(ScheduleData.FindGroupIndex(saat + 1)) & "  gününe denk geliyor!")
 															End If
 														Else
-															MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Subject & "'ın bu dersi dolu!")
+															MsgBox(ScheduleData.Teachers(ScheduleData.Assignments(gun).Hours).Subject & "'ın bu dersi dolu!")
 														End If
 													Else
-														MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Subject & "'ın bu dersi dolu!")
+														MsgBox(ScheduleData.Teachers(ScheduleData.Assignments(gun).Hours).Subject & "'ın bu dersi dolu!")
 													End If
 												Else
-													MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Subject & " için " & kont_hata2)
+													MsgBox(ScheduleData.Teachers(ScheduleData.Assignments(gun).Hours).Subject & " için " & kont_hata2)
 												End If
 											Else
-												MsgBox(ScheduleData.LessonDays(sbs).Title & "  şubesi için: " & kont_hata)
+												MsgBox(ScheduleData.Branches(sbs).Title & "  şubesi için: " & kont_hata)
 											End If
 										Else
 											MsgBox("2 saatlik bir ders son saate yerleştirilemez!")
@@ -192,14 +192,14 @@ Friend Class LessonAssignForm
 										MsgBox("Bir şubeye  " & toplam & "  saatlik bir dersten  " & verilen + 2 & "  saat verilemez!" & "Ders dilimini değiştiriniz.")
 									End If
 								Else
-									MsgBox(ScheduleData.LessonDays(sbs).Title & " şubesine " & ScheduleData.CellStyles(gun).Room & dv_h)
+									MsgBox(ScheduleData.Branches(sbs).Title & " şubesine " & ScheduleData.Assignments(gun).Room & dv_h)
 								End If
 						End Select
 					Else
-						MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Subject & "'a daha fazla ders verilemez!")
+						MsgBox(ScheduleData.Teachers(ScheduleData.Assignments(gun).Hours).Subject & "'a daha fazla ders verilemez!")
 					End If
 				Else
-					MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(gun).Hours).Subject & " öğretmenine  " & ScheduleData.LessonDays(sbs).Title & "  şubesi " & ScheduleData.DayGroups(ScheduleData.CellStyles(gun).Row).Subject & " dersi için kapalıdır!")
+					MsgBox(ScheduleData.Teachers(ScheduleData.Assignments(gun).Hours).Subject & " öğretmenine  " & ScheduleData.Branches(sbs).Title & "  şubesi " & ScheduleData.Courses(ScheduleData.Assignments(gun).Row).Subject & " dersi için kapalıdır!")
 				End If
 			Else
 				MsgBox("Ders dilimi seçiniz...")
@@ -235,9 +235,9 @@ Friend Class LessonAssignForm
 			Do While Not EOF(1)
 				FileGet(1, ScheduleData.CodeList, kayit)
 				If ScheduleData.CodeList.Names(41) = "Öğretmen" And ScheduleData.CodeList.Names(42) = "True" Then
-					' Hour fields sit in blocks of 50 from index 100, so RoomInfo.Count above 50 would
+					' Hour fields sit in blocks of 50 from index 100, so Week.Count above 50 would
 					' make the blocks overlap.
-					For saat = 0 To ScheduleData.RoomInfo.Count - 1
+					For saat = 0 To ScheduleData.Week.Count - 1
 						ScheduleData.CodeList.Names(300 + saat) = "False"
 						ScheduleData.CodeList.Names(350 + saat) = "False"
 						ScheduleData.CodeList.Names(100 + saat) = ""
@@ -257,7 +257,7 @@ Friend Class LessonAssignForm
 			Do While Not EOF(1)
 				FileGet(1, ScheduleData.CodeList, kayit)
 				If ScheduleData.CodeList.Names(41) = "Şube" And ScheduleData.CodeList.Names(42) = "True" Then
-					For saat = 0 To ScheduleData.RoomInfo.Count - 1
+					For saat = 0 To ScheduleData.Week.Count - 1
 						ScheduleData.CodeList.Names(300 + saat) = "False"
 						ScheduleData.CodeList.Names(350 + saat) = "False"
 						ScheduleData.CodeList.Names(100 + saat) = ""
@@ -276,7 +276,7 @@ Friend Class LessonAssignForm
 			Do While Not EOF(1)
 				FileGet(1, ScheduleData.CodeList, kayit)
 				If ScheduleData.CodeList.Names(41) = "Atanan" And ScheduleData.CodeList.Names(42) = "True" Then
-					For saat = 0 To ScheduleData.RoomInfo.Count - 1
+					For saat = 0 To ScheduleData.Week.Count - 1
 						ScheduleData.CodeList.Names(100 + saat) = "False"
 					Next
 					' Resets the stored count that SaveAssignment writes from j.
@@ -292,13 +292,13 @@ Friend Class LessonAssignForm
 	Private Sub LessonAssignForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		Dim drv As Integer
 		TeacherComboBox.Items.Clear()
-		' Items are added in CellStyles index order; AssignButton_Click uses SelectedIndex as that
+		' Items are added in Assignments index order; AssignButton_Click uses SelectedIndex as that
 		' index.
 		For drv = 0 To ScheduleData.Plan.AssignmentCount - 1
-			TeacherComboBox.Items.Add(ScheduleData.RoomGrids(ScheduleData.CellStyles(drv).Hours).Subject & " (" & ScheduleData.CellStyles(drv).Room & ")")
+			TeacherComboBox.Items.Add(ScheduleData.Teachers(ScheduleData.Assignments(drv).Hours).Subject & " (" & ScheduleData.Assignments(drv).Room & ")")
 		Next 
-		For drv = 0 To ScheduleData.RoomInfo.Kind - 1
-			DayComboBox.Items.Add(ScheduleData.RoomInfo.Names(drv))
+		For drv = 0 To ScheduleData.Week.Kind - 1
+			DayComboBox.Items.Add(ScheduleData.Week.Names(drv))
 		Next 
 	End Sub
 
@@ -317,13 +317,13 @@ Friend Class LessonAssignForm
 		Do While Not EOF(1)
 			FileGet(1, ScheduleData.CodeList, kayit)
 			If ScheduleData.CodeList.Names(41) = "Öğretmen" And ScheduleData.CodeList.Names(42) = "True" Then
-				If ScheduleData.CodeList.Names(0) = ScheduleData.RoomGrids(ogmk).Subject Then
+				If ScheduleData.CodeList.Names(0) = ScheduleData.Teachers(ogmk).Subject Then
 					ScheduleData.CodeList.Names(300 + dv_saat) = "True"
 					ScheduleData.CodeList.Names(350 + dv_saat) = "True"
-					ScheduleData.CodeList.Names(100 + dv_saat) = ScheduleData.LessonDays(sbsk).Title
-					ScheduleData.CodeList.Names(150 + dv_saat) = ScheduleData.LessonDays(sbsk).Subject
-					ScheduleData.CodeList.Names(200 + dv_saat) = ScheduleData.DayGroups(dvk).Subject
-					ScheduleData.CodeList.Names(250 + dv_saat) = ScheduleData.DayGroups(dvk).Teacher
+					ScheduleData.CodeList.Names(100 + dv_saat) = ScheduleData.Branches(sbsk).Title
+					ScheduleData.CodeList.Names(150 + dv_saat) = ScheduleData.Branches(sbsk).Subject
+					ScheduleData.CodeList.Names(200 + dv_saat) = ScheduleData.Courses(dvk).Subject
+					ScheduleData.CodeList.Names(250 + dv_saat) = ScheduleData.Courses(dvk).Teacher
 					FilePut(1, ScheduleData.CodeList, kayit)
 					Exit Do
 				End If
@@ -334,13 +334,13 @@ Friend Class LessonAssignForm
 		Do While Not EOF(1)
 			FileGet(1, ScheduleData.CodeList, kayit)
 			If ScheduleData.CodeList.Names(41) = "Şube" And ScheduleData.CodeList.Names(42) = "True" Then
-				If ScheduleData.CodeList.Names(0) = ScheduleData.LessonDays(sbsk).Title Then
+				If ScheduleData.CodeList.Names(0) = ScheduleData.Branches(sbsk).Title Then
 					ScheduleData.CodeList.Names(300 + dv_saat) = "True"
 					ScheduleData.CodeList.Names(350 + dv_saat) = "True"
-					ScheduleData.CodeList.Names(100 + dv_saat) = ScheduleData.RoomGrids(ogmk).Subject
-					ScheduleData.CodeList.Names(150 + dv_saat) = ScheduleData.RoomGrids(ogmk).Teacher
-					ScheduleData.CodeList.Names(200 + dv_saat) = ScheduleData.DayGroups(dvk).Subject
-					ScheduleData.CodeList.Names(250 + dv_saat) = ScheduleData.DayGroups(dvk).Teacher
+					ScheduleData.CodeList.Names(100 + dv_saat) = ScheduleData.Teachers(ogmk).Subject
+					ScheduleData.CodeList.Names(150 + dv_saat) = ScheduleData.Teachers(ogmk).Teacher
+					ScheduleData.CodeList.Names(200 + dv_saat) = ScheduleData.Courses(dvk).Subject
+					ScheduleData.CodeList.Names(250 + dv_saat) = ScheduleData.Courses(dvk).Teacher
 					ScheduleData.CodeList.Names(400 + dv_saat) = CStr(sbek)
 					FilePut(1, ScheduleData.CodeList, kayit)
 					Exit Do
@@ -353,9 +353,9 @@ Friend Class LessonAssignForm
 			FileGet(1, ScheduleData.CodeList, kayit)
 			If ScheduleData.CodeList.Names(41) = "Atanan" And ScheduleData.CodeList.Names(42) = "True" Then
 				' Names(201) receives the current j, so the caller must update j first.
-				If ScheduleData.CodeList.Names(0) = ScheduleData.CellStyles(sbek).Title Then
+				If ScheduleData.CodeList.Names(0) = ScheduleData.Assignments(sbek).Title Then
 					ScheduleData.CodeList.Names(100 + dv_saat) = "True"
-					ScheduleData.CodeList.Names(201) = CStr(ScheduleData.CellStyles(sbek).Kind)
+					ScheduleData.CodeList.Names(201) = CStr(ScheduleData.Assignments(sbek).Kind)
 					FilePut(1, ScheduleData.CodeList, kayit)
 					Exit Do
 				End If

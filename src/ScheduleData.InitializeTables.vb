@@ -7,10 +7,10 @@ Partial Module ScheduleData
     ''' level that LoadDataFile fills. The main window calls this once, in its constructor.
     ''' </summary>
     Public Sub InitializeTables()
-        RoomInfo.Kind = 5
-        RoomInfo.Names = New String() {"Pazartesi", "Salı", "Çarşamba", "Perşembe", "Cuma"}
-        RoomInfo.Codes = New Byte() {10, 10, 10, 10, 10}
-        RoomInfo.Count = 50
+        Week.Kind = 5
+        Week.Names = New String() {"Pazartesi", "Salı", "Çarşamba", "Perşembe", "Cuma"}
+        Week.Codes = New Byte() {10, 10, 10, 10, 10}
+        Week.Count = 50
         SlotLabels(0) = "Açık veri dosyası bulunmamaktadır. Lütfen önce bir veri dosyası açınız."
         SlotLabels(2) = "Görüş ve Öneri"
         SlotLabels(3) = "Dağıtılmış bir ders programı bulunmaktadır. Devam ederseniz dağıtılan program silinecektir."

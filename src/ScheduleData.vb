@@ -21,12 +21,12 @@ Module ScheduleData
     ''' so they must be sized before any call. IsCourseAvailable is the only routine here that
     ''' checks IsInitialized first.
     ''' </summary>
-    Public LessonDays() As LessonDay
-    Public CellStyles() As CellStyle
-    Public RoomGrids() As RoomGrid
-    Public DayGroups() As DayGroup
+    Public Branches() As LessonDay
+    Public Assignments() As CellStyle
+    Public Teachers() As RoomGrid
+    Public Courses() As DayGroup
     Public Plan As SchedulePlan
-    Public RoomInfo As RoomDefinition
+    Public Week As RoomDefinition
     Public IsInitialized As Boolean
     Public ContactCache As TextRecord
     ''' <summary>
@@ -41,7 +41,7 @@ Module ScheduleData
 
     ''' <summary>
     ''' Returns False when the named course already sits in another cell of the same group on
-    ''' LessonDays(day), which allows one course per group per entry. slot must be in the same 0-49
+    ''' Branches(day), which allows one course per group per entry. slot must be in the same 0-49
     ''' cell index space as Names, because both are passed to FindGroupIndex. Until IsInitialized is
     ''' set, the answer is always True.
     ''' </summary>
@@ -52,7 +52,7 @@ Module ScheduleData
             For index = 0 To 49
                 ' VB string = treats Nothing and "" as equal, so an empty name matches every
                 ' unfilled cell of the group.
-                If LessonDays(day).Names(index) = name Then
+                If Branches(day).Names(index) = name Then
                     ' The cell being tested is not skipped. Re-checking a course at a slot it
                     ' already occupies therefore reports it unavailable.
                     If FindGroupIndex(index) = FindGroupIndex(slot) Then
@@ -66,7 +66,7 @@ Module ScheduleData
     End Function
 
     ''' <summary>
-    ''' RoomInfo.Codes holds the width of each consecutive group, and RoomInfo.Kind says how many
+    ''' Week.Codes holds the width of each consecutive group, and Week.Kind says how many
     ''' groups there are. For example, widths 3, 4 and 5 give the ranges [0,3), [3,7) and [7,12), so
     ''' slot 8 returns 2. A slot past the last group, or a Kind of 0, returns 0, which cannot be
     ''' told apart from the first group.
@@ -76,14 +76,14 @@ Module ScheduleData
         Dim index As Short
         Dim start As Byte = 0
         Dim finish As Byte = 0
-        For index = 0 To RoomInfo.Kind - 1
+        For index = 0 To Week.Kind - 1
             ' start and finish are Byte, so the summed widths must stay at or below 255.
-            finish = start + RoomInfo.Codes(index)
+            finish = start + Week.Codes(index)
             If slot >= start And slot < finish Then
                 result = index
                 Exit For
             End If
-            start = start + RoomInfo.Codes(index)
+            start = start + Week.Codes(index)
         Next
         Return result
     End Function
@@ -107,11 +107,11 @@ Module ScheduleData
         Dim text As String
         If mode = 1 Then
             If TimetableForm.Instance.BranchColumnRadio.Checked Then
-                ' SelectedIndex 0 shows every column. Any other entry limits output to LessonDays
+                ' SelectedIndex 0 shows every column. Any other entry limits output to Branches
                 ' whose Title equals the selected item. Columns of other branches are skipped, not
                 ' cleared.
                 If TimetableForm.Instance.BranchFilterComboBox.SelectedIndex = 0 Then
-                    ' Codes-only view: colour comes from DayGroups, indexed by the cell's Counts
+                    ' Codes-only view: colour comes from Courses, indexed by the cell's Counts
                     ' value. With neither checkbox set, mode 1 writes nothing at all.
                     If TimetableForm.Instance.IncludeTeachersCheckBox.Checked And Not TimetableForm.Instance.BranchesCheckBox.Checked Then
                         For column = 0 To Plan.BranchCount - 1
@@ -124,9 +124,9 @@ Module ScheduleData
                                     ' MaxLoad 8, block 2 and slot 3, the cell is 23 and the row is
                                     ' 20. If MaxLoad goes above 10 the blocks overlap in storage,
                                     ' so it must stay between 1 and 10.
-                                    text = LessonDays(column).Codes(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
+                                    text = Branches(column).Codes(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
                                     TimetableForm.Instance.ScheduleGrid.set_TextMatrix(block * Plan.MaxLoad + slot + 1, column + 2, text)
-                                    If LessonDays(column).Marks(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) Then
+                                    If Branches(column).Marks(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) Then
                                         If TimetableForm.Instance.IncludeTeachersCheckBox.Checked Or TimetableForm.Instance.BranchesCheckBox.Checked Then
                                             ' MSFlexGrid applies CellBackColor to the current Row
                                             ' and Col, so both must be set before it. Moving the
@@ -134,27 +134,27 @@ Module ScheduleData
                                             ' selected cell.
                                             TimetableForm.Instance.ScheduleGrid.Col = column + 2
                                             TimetableForm.Instance.ScheduleGrid.Row = block * Plan.MaxLoad + slot + 1
-                                            If Not LessonDays(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) = -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = DayGroups(LessonDays(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
+                                            If Not Branches(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) = -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = Courses(Branches(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
                                         End If
                                     End If
                                 Next
                             Next
                         Next
                     End If
-                    ' Texts-only view: colour comes from RoomGrids, indexed by the cell's Hours
+                    ' Texts-only view: colour comes from Teachers, indexed by the cell's Hours
                     ' value.
                     If Not TimetableForm.Instance.IncludeTeachersCheckBox.Checked And TimetableForm.Instance.BranchesCheckBox.Checked Then
                         For column = 0 To Plan.BranchCount - 1
                             For block = 0 To 4
                                 For slot = 0 To Plan.MaxLoad - 1
                                     text = ""
-                                    text &= LessonDays(column).Texts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
+                                    text &= Branches(column).Texts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
                                     TimetableForm.Instance.ScheduleGrid.set_TextMatrix(block * Plan.MaxLoad + slot + 1, column + 2, text)
-                                    If LessonDays(column).Marks(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) Then
+                                    If Branches(column).Marks(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) Then
                                         If TimetableForm.Instance.IncludeTeachersCheckBox.Checked Or TimetableForm.Instance.BranchesCheckBox.Checked Then
                                             TimetableForm.Instance.ScheduleGrid.Col = column + 2
                                             TimetableForm.Instance.ScheduleGrid.Row = block * Plan.MaxLoad + slot + 1
-                                            If Not LessonDays(column).Hours(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) = -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = RoomGrids(LessonDays(column).Hours(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
+                                            If Not Branches(column).Hours(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) = -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = Teachers(Branches(column).Hours(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
                                         End If
                                     End If
                                 Next
@@ -162,21 +162,21 @@ Module ScheduleData
                         Next
                     End If
                     ' Code and text are joined by a hyphen and written only for marked cells;
-                    ' unmarked cells keep their old content. Colour comes from CellStyles through
+                    ' unmarked cells keep their old content. Colour comes from Assignments through
                     ' Weights, and only when the text part is non-empty.
                     If TimetableForm.Instance.IncludeTeachersCheckBox.Checked And TimetableForm.Instance.BranchesCheckBox.Checked Then
                         For column = 0 To Plan.BranchCount - 1
                             For block = 0 To 4
                                 For slot = 0 To Plan.MaxLoad - 1
                                     text = ""
-                                    If LessonDays(column).Marks(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) Then
-                                        text = LessonDays(column).Codes(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
+                                    If Branches(column).Marks(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) Then
+                                        text = Branches(column).Codes(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
                                         text &= "-"
-                                        text &= LessonDays(column).Texts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
+                                        text &= Branches(column).Texts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
                                         TimetableForm.Instance.ScheduleGrid.set_TextMatrix(block * Plan.MaxLoad + slot + 1, column + 2, text)
                                         TimetableForm.Instance.ScheduleGrid.Col = column + 2
                                         TimetableForm.Instance.ScheduleGrid.Row = block * Plan.MaxLoad + slot + 1
-                                        If LessonDays(column).Texts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) <> "" AndAlso LessonDays(column).Weights(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) <> -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = CellStyles(LessonDays(column).Weights(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
+                                        If Branches(column).Texts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) <> "" AndAlso Branches(column).Weights(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) <> -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = Assignments(Branches(column).Weights(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
                                     End If
                                 Next
                             Next
@@ -185,17 +185,17 @@ Module ScheduleData
                 Else
                     If TimetableForm.Instance.IncludeTeachersCheckBox.Checked And Not TimetableForm.Instance.BranchesCheckBox.Checked Then
                         For column = 0 To Plan.BranchCount - 1
-                            If LessonDays(column).Title = TimetableForm.Instance.BranchFilterComboBox.SelectedItem Then
+                            If Branches(column).Title = TimetableForm.Instance.BranchFilterComboBox.SelectedItem Then
                                 For block = 0 To 4
                                     For slot = 0 To Plan.MaxLoad - 1
                                         text = ""
-                                        text = LessonDays(column).Codes(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
+                                        text = Branches(column).Codes(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
                                         TimetableForm.Instance.ScheduleGrid.set_TextMatrix(block * Plan.MaxLoad + slot + 1, column + 2, text)
-                                        If LessonDays(column).Hours(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) <> -1 Then
+                                        If Branches(column).Hours(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) <> -1 Then
                                             If TimetableForm.Instance.IncludeTeachersCheckBox.Checked Or TimetableForm.Instance.BranchesCheckBox.Checked Then
                                                 TimetableForm.Instance.ScheduleGrid.Col = column + 2
                                                 TimetableForm.Instance.ScheduleGrid.Row = block * Plan.MaxLoad + slot + 1
-                                                TimetableForm.Instance.ScheduleGrid.CellBackColor = DayGroups(LessonDays(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
+                                                TimetableForm.Instance.ScheduleGrid.CellBackColor = Courses(Branches(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
                                             End If
                                         End If
                                     Next
@@ -205,17 +205,17 @@ Module ScheduleData
                     End If
                     If Not TimetableForm.Instance.IncludeTeachersCheckBox.Checked And TimetableForm.Instance.BranchesCheckBox.Checked Then
                         For column = 0 To Plan.BranchCount - 1
-                            If LessonDays(column).Title = TimetableForm.Instance.BranchFilterComboBox.SelectedItem Then
+                            If Branches(column).Title = TimetableForm.Instance.BranchFilterComboBox.SelectedItem Then
                                 For block = 0 To 4
                                     For slot = 0 To Plan.MaxLoad - 1
                                         text = ""
-                                        text &= LessonDays(column).Texts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
+                                        text &= Branches(column).Texts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
                                         TimetableForm.Instance.ScheduleGrid.set_TextMatrix(block * Plan.MaxLoad + slot + 1, column + 2, text)
-                                        If LessonDays(column).Hours(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) <> -1 Then
+                                        If Branches(column).Hours(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) <> -1 Then
                                             If TimetableForm.Instance.IncludeTeachersCheckBox.Checked Or TimetableForm.Instance.BranchesCheckBox.Checked Then
                                                 TimetableForm.Instance.ScheduleGrid.Col = column + 2
                                                 TimetableForm.Instance.ScheduleGrid.Row = block * Plan.MaxLoad + slot + 1
-                                                TimetableForm.Instance.ScheduleGrid.CellBackColor = RoomGrids(LessonDays(column).Hours(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
+                                                TimetableForm.Instance.ScheduleGrid.CellBackColor = Teachers(Branches(column).Hours(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
                                             End If
                                         End If
                                     Next
@@ -225,20 +225,20 @@ Module ScheduleData
                     End If
                     If TimetableForm.Instance.IncludeTeachersCheckBox.Checked And TimetableForm.Instance.BranchesCheckBox.Checked Then
                         For column = 0 To Plan.BranchCount - 1
-                            If LessonDays(column).Title = TimetableForm.Instance.BranchFilterComboBox.SelectedItem Then
+                            If Branches(column).Title = TimetableForm.Instance.BranchFilterComboBox.SelectedItem Then
                                 For block = 0 To 4
                                     For slot = 0 To Plan.MaxLoad - 1
-                                        If LessonDays(column).Marks(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) Then
+                                        If Branches(column).Marks(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) Then
                                             text = ""
-                                            text = LessonDays(column).Codes(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
+                                            text = Branches(column).Codes(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
                                             text &= "-"
-                                            text &= LessonDays(column).Texts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
+                                            text &= Branches(column).Texts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
                                             TimetableForm.Instance.ScheduleGrid.set_TextMatrix(block * Plan.MaxLoad + slot + 1, column + 2, text)
                                             TimetableForm.Instance.ScheduleGrid.Col = column + 2
                                             TimetableForm.Instance.ScheduleGrid.Row = block * Plan.MaxLoad + slot + 1
                                             ' A Weights value of -1 skips colouring. Indexing
-                                            ' CellStyles with -1 would throw.
-                                            If LessonDays(column).Weights(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) <> -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = CellStyles(LessonDays(column).Weights(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
+                                            ' Assignments with -1 would throw.
+                                            If Branches(column).Weights(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) <> -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = Assignments(Branches(column).Weights(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
                                         End If
                                     Next
                                 Next
@@ -247,26 +247,26 @@ Module ScheduleData
                     End If
                 End If
             End If
-            ' Teacher view has one grid column per RoomGrids entry, and that column count comes
-            ' from Plan.TeacherCount, not BranchCount. RoomGrids(column).Counts(cell) names the
-            ' LessonDays entry the lesson belongs to.
+            ' Teacher view has one grid column per Teachers entry, and that column count comes
+            ' from Plan.TeacherCount, not BranchCount. Teachers(column).Counts(cell) names the
+            ' Branches entry the lesson belongs to.
             If TimetableForm.Instance.ByTeacherRadio.Checked Then
                 If TimetableForm.Instance.IncludeTeachersCheckBox.Checked And Not TimetableForm.Instance.BranchesCheckBox.Checked Then
                     For column = 0 To Plan.TeacherCount - 1
                         For block = 0 To 4
                             For slot = 0 To Plan.MaxLoad - 1
                                 text = ""
-                                text = RoomGrids(column).Texts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
-                                If RoomGrids(column).Marks(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) Then
+                                text = Teachers(column).Texts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
+                                If Teachers(column).Marks(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) Then
                                     TimetableForm.Instance.ScheduleGrid.set_TextMatrix(block * Plan.MaxLoad + slot + 1, column + 2, text)
                                     If TimetableForm.Instance.IncludeTeachersCheckBox.Checked Or TimetableForm.Instance.BranchesCheckBox.Checked Then
                                         TimetableForm.Instance.ScheduleGrid.Col = column + 2
                                         TimetableForm.Instance.ScheduleGrid.Row = block * Plan.MaxLoad + slot + 1
-                                        ' This is a two-step lookup. RoomGrids Counts picks the
-                                        ' LessonDays entry, and that entry's Counts at the same
-                                        ' cell index picks the DayGroups colour. Both arrays must
+                                        ' This is a two-step lookup. Teachers Counts picks the
+                                        ' Branches entry, and that entry's Counts at the same
+                                        ' cell index picks the Courses colour. Both arrays must
                                         ' therefore share one cell index space.
-                                        If Not RoomGrids(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) = -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = DayGroups(LessonDays(RoomGrids(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
+                                        If Not Teachers(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) = -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = Courses(Branches(Teachers(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
                                     End If
                                 End If
                             Next
@@ -278,17 +278,17 @@ Module ScheduleData
                         For block = 0 To 4
                             For slot = 0 To Plan.MaxLoad - 1
                                 text = ""
-                                text &= RoomGrids(column).Codes(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
+                                text &= Teachers(column).Codes(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
                                 ' A Counts value of -1 (a fixed hour after a reopen or a run) leaves
-                                ' the cell uncoloured. It is checked before it indexes LessonDays.
-                                If RoomGrids(column).Marks(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) Then
+                                ' the cell uncoloured. It is checked before it indexes Branches.
+                                If Teachers(column).Marks(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) Then
                                     TimetableForm.Instance.ScheduleGrid.set_TextMatrix(block * Plan.MaxLoad + slot + 1, column + 2, text)
                                     If TimetableForm.Instance.IncludeTeachersCheckBox.Checked Or TimetableForm.Instance.BranchesCheckBox.Checked Then
                                         TimetableForm.Instance.ScheduleGrid.Col = column + 2
                                         TimetableForm.Instance.ScheduleGrid.Row = block * Plan.MaxLoad + slot + 1
                                         ' The colour is the referenced branch's own Tint, not a
                                         ' palette entry.
-                                        If Not RoomGrids(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) = -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = LessonDays(RoomGrids(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
+                                        If Not Teachers(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) = -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = Branches(Teachers(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
                                     End If
                                 End If
                             Next
@@ -299,17 +299,17 @@ Module ScheduleData
                     For column = 0 To Plan.TeacherCount - 1
                         For block = 0 To 4
                             For slot = 0 To Plan.MaxLoad - 1
-                                If RoomGrids(column).Marks(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) Then
+                                If Teachers(column).Marks(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) Then
                                     text = ""
-                                    text &= RoomGrids(column).Codes(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
+                                    text &= Teachers(column).Codes(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
                                     text &= "-"
-                                    text &= RoomGrids(column).Texts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
+                                    text &= Teachers(column).Texts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)
                                     TimetableForm.Instance.ScheduleGrid.set_TextMatrix(block * Plan.MaxLoad + slot + 1, column + 2, text)
                                     TimetableForm.Instance.ScheduleGrid.Col = column + 2
                                     TimetableForm.Instance.ScheduleGrid.Row = block * Plan.MaxLoad + slot + 1
-                                    ' The style index comes from the referenced LessonDays entry's
+                                    ' The style index comes from the referenced Branches entry's
                                     ' Weights at this same cell.
-                                    If Not RoomGrids(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) = -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = CellStyles(LessonDays(RoomGrids(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Weights(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
+                                    If Not Teachers(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block) = -1 Then TimetableForm.Instance.ScheduleGrid.CellBackColor = Assignments(Branches(Teachers(column).Counts(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Weights(block * Plan.MaxLoad + slot + (10 - Plan.MaxLoad) * block)).Tint
                                 End If
                             Next
                         Next
@@ -317,39 +317,39 @@ Module ScheduleData
                 End If
             End If
         End If
-        ' Walks cell indices 0 to RoomInfo.Count - 1 and maps each one through ToColumn, so
-        ' RoomInfo.Count must not exceed 50. A cell whose period part is MaxLoad or more lands on
+        ' Walks cell indices 0 to Week.Count - 1 and maps each one through ToColumn, so
+        ' Week.Count must not exceed 50. A cell whose period part is MaxLoad or more lands on
         ' a row of the next block. With MaxLoad 8, cell 9 maps to row 10, the same row as cell 11,
         ' and whichever is written last wins. No colours are set in this mode.
         If mode = 2 Then
             If TimetableForm.Instance.BranchColumnRadio.Checked Then
                 If TimetableForm.Instance.IncludeTeachersCheckBox.Checked And Not TimetableForm.Instance.BranchesCheckBox.Checked Then
                     For column = 0 To Plan.BranchCount - 1
-                        For slot = 0 To RoomInfo.Count - 1
+                        For slot = 0 To Week.Count - 1
                             text = ""
-                            text = LessonDays(column).Codes(slot)
+                            text = Branches(column).Codes(slot)
                             TimetableForm.Instance.ScheduleGrid.set_TextMatrix(ToColumn(CByte(slot)) + 1, column + 2, text)
                         Next
                     Next
                 End If
                 If Not TimetableForm.Instance.IncludeTeachersCheckBox.Checked And TimetableForm.Instance.BranchesCheckBox.Checked Then
                     For column = 0 To Plan.BranchCount - 1
-                        For slot = 0 To RoomInfo.Count - 1
+                        For slot = 0 To Week.Count - 1
                             text = ""
-                            text &= LessonDays(column).Texts(slot)
+                            text &= Branches(column).Texts(slot)
                             TimetableForm.Instance.ScheduleGrid.set_TextMatrix(ToColumn(CByte(slot)) + 1, column + 2, text)
                         Next
                     Next
                 End If
                 If TimetableForm.Instance.IncludeTeachersCheckBox.Checked And TimetableForm.Instance.BranchesCheckBox.Checked Then
                     For column = 0 To Plan.BranchCount - 1
-                        For slot = 0 To RoomInfo.Count - 1
+                        For slot = 0 To Week.Count - 1
                             text = ""
-                            text = LessonDays(column).Codes(slot)
+                            text = Branches(column).Codes(slot)
                             ' The hyphen is added only when both parts exist, so a half-filled
                             ' cell shows no stray separator.
-                            If LessonDays(column).Codes(slot) <> "" And LessonDays(column).Texts(slot) <> "" Then text &= "-"
-                            text &= LessonDays(column).Texts(slot)
+                            If Branches(column).Codes(slot) <> "" And Branches(column).Texts(slot) <> "" Then text &= "-"
+                            text &= Branches(column).Texts(slot)
                             TimetableForm.Instance.ScheduleGrid.set_TextMatrix(ToColumn(CByte(slot)) + 1, column + 2, text)
                         Next
                     Next
@@ -358,18 +358,18 @@ Module ScheduleData
                 ' lone "-". Locks does not change what is written.
                 If Not TimetableForm.Instance.IncludeTeachersCheckBox.Checked And Not TimetableForm.Instance.BranchesCheckBox.Checked Then
                     For column = 0 To Plan.BranchCount - 1
-                        For slot = 0 To RoomInfo.Count - 1
-                            If LessonDays(column).Locks(slot) Then
+                        For slot = 0 To Week.Count - 1
+                            If Branches(column).Locks(slot) Then
                                 text = ""
-                                text = LessonDays(column).Codes(slot)
+                                text = Branches(column).Codes(slot)
                                 text &= "-"
-                                text &= LessonDays(column).Texts(slot)
+                                text &= Branches(column).Texts(slot)
                                 TimetableForm.Instance.ScheduleGrid.set_TextMatrix(ToColumn(CByte(slot)) + 1, column + 2, text)
                             Else
                                 text = ""
-                                text = LessonDays(column).Codes(slot)
+                                text = Branches(column).Codes(slot)
                                 text &= "-"
-                                text &= LessonDays(column).Texts(slot)
+                                text &= Branches(column).Texts(slot)
                                 TimetableForm.Instance.ScheduleGrid.set_TextMatrix(ToColumn(CByte(slot)) + 1, column + 2, text)
                             End If
                         Next
@@ -379,53 +379,53 @@ Module ScheduleData
             If TimetableForm.Instance.ByTeacherRadio.Checked Then
                 If TimetableForm.Instance.IncludeTeachersCheckBox.Checked And Not TimetableForm.Instance.BranchesCheckBox.Checked Then
                     For column = 0 To Plan.TeacherCount - 1
-                        For slot = 0 To RoomInfo.Count - 1
+                        For slot = 0 To Week.Count - 1
                             text = ""
-                            text = RoomGrids(column).Texts(slot)
+                            text = Teachers(column).Texts(slot)
                             TimetableForm.Instance.ScheduleGrid.set_TextMatrix(ToColumn(CByte(slot)) + 1, column + 2, text)
                         Next
                     Next
                 End If
                 If Not TimetableForm.Instance.IncludeTeachersCheckBox.Checked And TimetableForm.Instance.BranchesCheckBox.Checked Then
                     For column = 0 To Plan.TeacherCount - 1
-                        For slot = 0 To RoomInfo.Count - 1
+                        For slot = 0 To Week.Count - 1
                             text = ""
-                            text &= RoomGrids(column).Codes(slot)
+                            text &= Teachers(column).Codes(slot)
                             TimetableForm.Instance.ScheduleGrid.set_TextMatrix(ToColumn(CByte(slot)) + 1, column + 2, text)
                         Next
                     Next
                 End If
                 If TimetableForm.Instance.IncludeTeachersCheckBox.Checked And TimetableForm.Instance.BranchesCheckBox.Checked Then
                     For column = 0 To Plan.TeacherCount - 1
-                        For slot = 0 To RoomInfo.Count - 1
+                        For slot = 0 To Week.Count - 1
                             text = ""
-                            text = RoomGrids(column).Texts(slot)
+                            text = Teachers(column).Texts(slot)
                             ' The teacher view reverses the order: text first, then code.
-                            If RoomGrids(column).Texts(slot) <> "" And RoomGrids(column).Codes(slot) <> "" Then text &= "-"
-                            text &= RoomGrids(column).Codes(slot)
+                            If Teachers(column).Texts(slot) <> "" And Teachers(column).Codes(slot) <> "" Then text &= "-"
+                            text &= Teachers(column).Codes(slot)
                             TimetableForm.Instance.ScheduleGrid.set_TextMatrix(ToColumn(CByte(slot)) + 1, column + 2, text)
                         Next
                     Next
                 End If
             End If
         End If
-        ' column and slot are still 0 here, so this only ever reads LessonDays(0).Marks(0) and
+        ' column and slot are still 0 here, so this only ever reads Branches(0).Marks(0) and
         ' writes it as "True" into row 1, column 2. slot is used directly as the row offset,
         ' without ToColumn.
         If mode = 3 Then
-            If LessonDays(column).Marks(slot) Then
-                TimetableForm.Instance.ScheduleGrid.set_TextMatrix(slot + 1, column + 2, CStr(LessonDays(column).Marks(slot)))
+            If Branches(column).Marks(slot) Then
+                TimetableForm.Instance.ScheduleGrid.set_TextMatrix(slot + 1, column + 2, CStr(Branches(column).Marks(slot)))
             End If
         End If
         ' Produces the same output as mode 2's branch view with both checkboxes set, but reads
         ' none of the form's radio buttons or checkboxes.
         If mode = 4 Then
             For column = 0 To Plan.BranchCount - 1
-                For slot = 0 To RoomInfo.Count - 1
+                For slot = 0 To Week.Count - 1
                     text = ""
-                    text = LessonDays(column).Codes(slot)
-                    If LessonDays(column).Codes(slot) <> "" And LessonDays(column).Texts(slot) <> "" Then text &= "-"
-                    text &= LessonDays(column).Texts(slot)
+                    text = Branches(column).Codes(slot)
+                    If Branches(column).Codes(slot) <> "" And Branches(column).Texts(slot) <> "" Then text &= "-"
+                    text &= Branches(column).Texts(slot)
                     TimetableForm.Instance.ScheduleGrid.set_TextMatrix(ToColumn(CByte(slot)) + 1, column + 2, text)
                 Next
             Next
@@ -434,8 +434,8 @@ Module ScheduleData
     End Sub
 
     ''' <summary>
-    ''' Returns True when the subject of DayGroups(groupIndex) cannot take span more hours in
-    ''' LessonDays(day). limit and used are outputs that receive the quota and the current count.
+    ''' Returns True when the subject of Courses(groupIndex) cannot take span more hours in
+    ''' Branches(day). limit and used are outputs that receive the quota and the current count.
     ''' message is set only when True is returned. It begins with a space so the caller can put the
     ''' course name in front of it. For example, with quota 4 and 3 hours placed, a span of 2 gives
     ''' 5 &gt; 4, so the result is True with the second message. A span of 1 gives 4 and passes.
@@ -445,15 +445,15 @@ Module ScheduleData
         Dim quota As Byte
         Dim count As Byte = 0
         Dim index As Byte
-        Dim subject As String = DayGroups(groupIndex).Subject
-        ' Starts has 4 entries, so LessonDays(day).Kind - Plan.Version must be between 0 and 3.
+        Dim subject As String = Courses(groupIndex).Subject
+        ' Starts has 4 entries, so Branches(day).Kind - Plan.Version must be between 0 and 3.
         ' The Short quota is stored in a Byte, so it must fit 0 to 255.
-        quota = DayGroups(groupIndex).Starts(LessonDays(day).Kind - Plan.Version)
+        quota = Courses(groupIndex).Starts(Branches(day).Kind - Plan.Version)
         limit = quota
         ' Counts every one of the 50 cells of the entry, so the quota is measured across all five
         ' blocks, not one.
         For index = 0 To 49
-            If LessonDays(day).Names(index) = subject Then count = count + 1
+            If Branches(day).Names(index) = subject Then count = count + 1
         Next
         used = count
         ' A quota of 0 is always reported as full, even for a subject with no hours yet.

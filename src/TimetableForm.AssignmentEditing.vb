@@ -32,7 +32,7 @@ Partial Friend Class TimetableForm
                             FileGet(1, ScheduleData.CodeList, 1)
                             ScheduleData.Plan.AssignmentCount = CByte(ScheduleData.CodeList.Names(3))
                             If ScheduleData.Plan.AssignmentCount <> 0 Then
-                                ReDim ScheduleData.CellStyles(ScheduleData.Plan.AssignmentCount - 1)
+                                ReDim ScheduleData.Assignments(ScheduleData.Plan.AssignmentCount - 1)
                             End If
                             FilterCombo.Items.Add("Tümü")
 
@@ -59,7 +59,7 @@ Partial Friend Class TimetableForm
                                     For sroncncc As Integer = 0 To ScheduleData.Plan.BranchCount - 1
                                         ScheduleData.CodeList.Names(5 + sroncncc) = CStr(SlotList.Items(sroncncc).Checked)
                                     Next
-                                    For sroncncx As Integer = 0 To ScheduleData.RoomInfo.Count - 1
+                                    For sroncncx As Integer = 0 To ScheduleData.Week.Count - 1
                                         ScheduleData.CodeList.Names(100 + sroncncx) = "False"
                                     Next
 

@@ -3,7 +3,7 @@ Partial Friend Class TimetableForm
 
     ''' <summary>
     ''' Tries to place the two-hour block of atom oakno_ for branch sube_. ogretmen_ indexes
-    ''' CellStyles, so it gives both the teacher (TeacherIndex) and the course. The method scores
+    ''' Assignments, so it gives both the teacher (TeacherIndex) and the course. The method scores
     ''' every start hour and takes the cheapest pair that displaces at least one lesson. It removes
     ''' those lessons, writes the block, then re-places each removed lesson. It returns True only
     ''' when every re-placement succeeded. Every exit except the two IsAborted ones clears IsOpen
@@ -97,7 +97,7 @@ Partial Friend Class TimetableForm
         yanit = CStr(1)
         If CDbl(yanit) = 6 Then ShowFixedWarning()
         If IsTraceLogEnabled Then
-            LogLine = "Atom=" & oakno_ & " Yerleştirilemeyen " & Str(eleman_) & " " & Str(ChainLength) & " " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & " " & ScheduleData.LessonDays(sube_).Title & "_şubesi " & sayax & "_sırası  Case=2"
+            LogLine = "Atom=" & oakno_ & " Yerleştirilemeyen " & Str(eleman_) & " " & Str(ChainLength) & " " & ScheduleData.Teachers(ScheduleData.Assignments(ogretmen_).Hours).Subject & " " & ScheduleData.Branches(sube_).Title & "_şubesi " & sayax & "_sırası  Case=2"
             WriteLine(1, TAB(), LogLine)
         End If
         ChainLength = ChainLength + 1
@@ -120,8 +120,8 @@ Partial Friend Class TimetableForm
 
             GoTo çıkış
         End If
-        ot = ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject
-        st = ScheduleData.CellStyles(ogretmen_).Room
+        ot = ScheduleData.Teachers(ScheduleData.Assignments(ogretmen_).Hours).Subject
+        st = ScheduleData.Assignments(ogretmen_).Room
 
         ' Pairs that fail a check keep these values, so Total 2000000 and slot Id 500000000 show
         ' as-is in the debug listing.
@@ -158,18 +158,18 @@ Partial Friend Class TimetableForm
 
         ' m is the first hour of the pair (m, m + 1). Stopping at Count − 2 keeps m + 1 in
         ' range. Count keeps m so the chosen start hour can be read back from the record.
-        For m = 0 To ScheduleData.RoomInfo.Count - 2
+        For m = 0 To ScheduleData.Week.Count - 2
             yz(m).Count = CShort(m)
             ' Start hours already marked Sunday for this atom are skipped. The marks build up while
             ' IsOpen stays set; for an atom displaced earlier they include the start hour it
             ' was removed from.
             If ScheduleData.ClassRows(oakno_).Sunday(m) = False Then
                 If CanAssignLesson(m, m, sube_, 2, "cosmos_case2_senaryo122", ogretmen_, sonuc) Then
-                    If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Selected(m) = False Then
-                        If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Selected(m + 1) = False Then
-                            If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Flags(m) Then
+                    If ScheduleData.Teachers(ScheduleData.Assignments(ogretmen_).Hours).Selected(m) = False Then
+                        If ScheduleData.Teachers(ScheduleData.Assignments(ogretmen_).Hours).Selected(m + 1) = False Then
+                            If ScheduleData.Teachers(ScheduleData.Assignments(ogretmen_).Hours).Flags(m) Then
                                 If m < 49 Then
-                                    If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Flags(m + 1) = False Then
+                                    If ScheduleData.Teachers(ScheduleData.Assignments(ogretmen_).Hours).Flags(m + 1) = False Then
                                         yz(m + 1).Note = "Öğretmenin bu saati açık değil"
                                         yz(m).Note = "Öğretmenin sonraki saati açık değil"
                                         GoTo nxt
@@ -181,8 +181,8 @@ Partial Friend Class TimetableForm
                                 psi = ScheduleData.FindGroupIndex(m)
                                 topla = ScheduleData.FindGroupIndex(m + 1)
                                 If psi = topla Then
-                                    If ScheduleData.LessonDays(sube_).Active(m) Then
-                                        If ScheduleData.LessonDays(sube_).Active(m + 1) Then
+                                    If ScheduleData.Branches(sube_).Active(m) Then
+                                        If ScheduleData.Branches(sube_).Active(m + 1) Then
                                             ' Enabled means the pair passed every check and was
                                             ' scored, not that it was chosen.
                                             yz(m).Enabled = True
@@ -203,112 +203,112 @@ Partial Friend Class TimetableForm
                                             ' (Level). Kind is 1 for a lesson in one hour and 2
                                             ' for one in Span and Span + 1. yz(m).Level counts how
                                             ' many slots were filled.
-                                            If ScheduleData.LessonDays(sube_).Keys(m) = 1 Then
+                                            If ScheduleData.Branches(sube_).Keys(m) = 1 Then
                                                 yz(m).Weeks(0).IsHidden = True
                                                 yz(m).Level = yz(m).Level + 1
-                                                yz(m).Weeks(0).StartColumn = ScheduleData.LessonDays(sube_).Weights(m)
+                                                yz(m).Weeks(0).StartColumn = ScheduleData.Branches(sube_).Weights(m)
                                                 yz(m).Weeks(0).Kind = 1
                                                 yz(m).Weeks(0).StartRow = sube_
                                                 yz(m).Weeks(0).Span = m
                                                 yz(m).Weeks(0).IsLocked = True
-                                                yz(m).Weeks(0).Level = ScheduleData.LessonDays(sube_).Steps(m)
+                                                yz(m).Weeks(0).Level = ScheduleData.Branches(sube_).Steps(m)
                                                 yz(m).Weeks(0).Remark = "aaa"
-                                                If ScheduleData.LessonDays(sube_).Keys(m + 1) = 1 Then
+                                                If ScheduleData.Branches(sube_).Keys(m + 1) = 1 Then
                                                     yz(m).Weeks(1).IsHidden = True
                                                     yz(m).Level = yz(m).Level + 1
-                                                    yz(m).Weeks(1).StartColumn = ScheduleData.LessonDays(sube_).Weights(m + 1)
+                                                    yz(m).Weeks(1).StartColumn = ScheduleData.Branches(sube_).Weights(m + 1)
                                                     yz(m).Weeks(1).Kind = 1
                                                     yz(m).Weeks(1).StartRow = sube_
                                                     yz(m).Weeks(1).Span = m + 1
                                                     yz(m).Weeks(1).IsLocked = True
-                                                    yz(m).Weeks(1).Level = ScheduleData.LessonDays(sube_).Steps(m + 1)
+                                                    yz(m).Weeks(1).Level = ScheduleData.Branches(sube_).Steps(m + 1)
                                                     yz(m).Weeks(1).Remark = "bbb"
                                                 End If
-                                                If ScheduleData.LessonDays(sube_).Keys(m + 1) = 2 Then
+                                                If ScheduleData.Branches(sube_).Keys(m + 1) = 2 Then
                                                     yz(m).Weeks(1).IsHidden = True
                                                     yz(m).Level = yz(m).Level + 1
-                                                    yz(m).Weeks(1).StartColumn = ScheduleData.LessonDays(sube_).Weights(m + 1)
+                                                    yz(m).Weeks(1).StartColumn = ScheduleData.Branches(sube_).Weights(m + 1)
                                                     yz(m).Weeks(1).Kind = 2
                                                     yz(m).Weeks(1).StartRow = sube_
                                                     yz(m).Weeks(1).Span = m + 1
                                                     yz(m).Weeks(1).IsLocked = True
-                                                    yz(m).Weeks(1).Level = ScheduleData.LessonDays(sube_).Steps(m + 1)
+                                                    yz(m).Weeks(1).Level = ScheduleData.Branches(sube_).Steps(m + 1)
                                                     yz(m).Weeks(1).Remark = "ccc"
                                                 End If
                                             End If
-                                            If ScheduleData.LessonDays(sube_).Keys(m) = 2 Then
+                                            If ScheduleData.Branches(sube_).Keys(m) = 2 Then
                                                 ' A double starting at m also covers m + 1, so
                                                 ' Weeks(1) stays empty and the same lesson is not
                                                 ' recorded twice.
-                                                If ScheduleData.LessonDays(sube_).BlockStarts(m) Then
+                                                If ScheduleData.Branches(sube_).BlockStarts(m) Then
                                                     yz(m).Weeks(0).IsHidden = True
                                                     yz(m).Level = yz(m).Level + 1
-                                                    yz(m).Weeks(0).StartColumn = ScheduleData.LessonDays(sube_).Weights(m)
+                                                    yz(m).Weeks(0).StartColumn = ScheduleData.Branches(sube_).Weights(m)
                                                     yz(m).Weeks(0).Kind = 2
                                                     yz(m).Weeks(0).StartRow = sube_
                                                     yz(m).Weeks(0).Span = m
                                                     yz(m).Weeks(0).IsLocked = True
-                                                    yz(m).Weeks(0).Level = ScheduleData.LessonDays(sube_).Steps(m)
+                                                    yz(m).Weeks(0).Level = ScheduleData.Branches(sube_).Steps(m)
                                                     yz(m).Weeks(0).Remark = "ddd"
                                                 End If
                                                 ' A double in its second hour started at m − 1, so
                                                 ' it is recorded from m − 1 and hour m + 1 is
                                                 ' checked on its own.
-                                                If ScheduleData.LessonDays(sube_).BlockStarts(m) = False Then
+                                                If ScheduleData.Branches(sube_).BlockStarts(m) = False Then
                                                     yz(m).Weeks(0).IsHidden = True
                                                     yz(m).Level = yz(m).Level + 1
-                                                    yz(m).Weeks(0).StartColumn = ScheduleData.LessonDays(sube_).Weights(m - 1)
+                                                    yz(m).Weeks(0).StartColumn = ScheduleData.Branches(sube_).Weights(m - 1)
                                                     yz(m).Weeks(0).Kind = 2
                                                     yz(m).Weeks(0).StartRow = sube_
                                                     yz(m).Weeks(0).Span = m - 1
                                                     yz(m).Weeks(0).IsLocked = False
-                                                    yz(m).Weeks(0).Level = ScheduleData.LessonDays(sube_).Steps(m - 1)
+                                                    yz(m).Weeks(0).Level = ScheduleData.Branches(sube_).Steps(m - 1)
                                                     yz(m).Weeks(0).Remark = "eee"
-                                                    If ScheduleData.LessonDays(sube_).Keys(m + 1) = 1 Then
+                                                    If ScheduleData.Branches(sube_).Keys(m + 1) = 1 Then
                                                         yz(m).Weeks(1).IsHidden = True
                                                         yz(m).Level = yz(m).Level + 1
-                                                        yz(m).Weeks(1).StartColumn = ScheduleData.LessonDays(sube_).Weights(m + 1)
+                                                        yz(m).Weeks(1).StartColumn = ScheduleData.Branches(sube_).Weights(m + 1)
                                                         yz(m).Weeks(1).Kind = 1
                                                         yz(m).Weeks(1).StartRow = sube_
                                                         yz(m).Weeks(1).Span = m + 1
                                                         yz(m).Weeks(1).IsLocked = True
-                                                        yz(m).Weeks(1).Level = ScheduleData.LessonDays(sube_).Steps(m + 1)
+                                                        yz(m).Weeks(1).Level = ScheduleData.Branches(sube_).Steps(m + 1)
                                                         yz(m).Weeks(1).Remark = "fff"
                                                     End If
-                                                    If ScheduleData.LessonDays(sube_).Keys(m + 1) = 2 Then
+                                                    If ScheduleData.Branches(sube_).Keys(m + 1) = 2 Then
                                                         yz(m).Weeks(1).IsHidden = True
                                                         yz(m).Level = yz(m).Level + 1
-                                                        yz(m).Weeks(1).StartColumn = ScheduleData.LessonDays(sube_).Weights(m + 1)
+                                                        yz(m).Weeks(1).StartColumn = ScheduleData.Branches(sube_).Weights(m + 1)
                                                         yz(m).Weeks(1).Kind = 2
                                                         yz(m).Weeks(1).StartRow = sube_
                                                         yz(m).Weeks(1).Span = m + 1
                                                         yz(m).Weeks(1).IsLocked = True
-                                                        yz(m).Weeks(1).Level = ScheduleData.LessonDays(sube_).Steps(m + 1)
+                                                        yz(m).Weeks(1).Level = ScheduleData.Branches(sube_).Steps(m + 1)
                                                         yz(m).Weeks(1).Remark = "ggg"
                                                     End If
                                                 End If
                                             End If
-                                            If ScheduleData.LessonDays(sube_).Keys(m) = 0 Then
-                                                If ScheduleData.LessonDays(sube_).Keys(m + 1) = 1 Then
+                                            If ScheduleData.Branches(sube_).Keys(m) = 0 Then
+                                                If ScheduleData.Branches(sube_).Keys(m + 1) = 1 Then
                                                     yz(m).Weeks(1).IsHidden = True
                                                     yz(m).Level = yz(m).Level + 1
-                                                    yz(m).Weeks(1).StartColumn = ScheduleData.LessonDays(sube_).Weights(m + 1)
+                                                    yz(m).Weeks(1).StartColumn = ScheduleData.Branches(sube_).Weights(m + 1)
                                                     yz(m).Weeks(1).Kind = 1
                                                     yz(m).Weeks(1).StartRow = sube_
                                                     yz(m).Weeks(1).Span = m + 1
                                                     yz(m).Weeks(1).IsLocked = True
-                                                    yz(m).Weeks(1).Level = ScheduleData.LessonDays(sube_).Steps(m + 1)
+                                                    yz(m).Weeks(1).Level = ScheduleData.Branches(sube_).Steps(m + 1)
                                                     yz(m).Weeks(1).Remark = "hhh"
                                                 End If
-                                                If ScheduleData.LessonDays(sube_).Keys(m + 1) = 2 Then
+                                                If ScheduleData.Branches(sube_).Keys(m + 1) = 2 Then
                                                     yz(m).Weeks(1).IsHidden = True
                                                     yz(m).Level = yz(m).Level + 1
-                                                    yz(m).Weeks(1).StartColumn = ScheduleData.LessonDays(sube_).Weights(m + 1)
+                                                    yz(m).Weeks(1).StartColumn = ScheduleData.Branches(sube_).Weights(m + 1)
                                                     yz(m).Weeks(1).Kind = 2
                                                     yz(m).Weeks(1).StartRow = sube_
                                                     yz(m).Weeks(1).Span = m + 1
                                                     yz(m).Weeks(1).IsLocked = True
-                                                    yz(m).Weeks(1).Level = ScheduleData.LessonDays(sube_).Steps(m + 1)
+                                                    yz(m).Weeks(1).Level = ScheduleData.Branches(sube_).Steps(m + 1)
                                                     yz(m).Weeks(1).Remark = "iii"
                                                 End If
                                             End If
@@ -316,108 +316,108 @@ Partial Friend Class TimetableForm
                                             ' teacher in this same branch is already held in
                                             ' Weeks(0) or Weeks(1), so it is dropped from the
                                             ' teacher slots.
-                                            If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Marks(m) Then
-                                                m1 = ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Counts(m)
+                                            If ScheduleData.Teachers(ScheduleData.Assignments(ogretmen_).Hours).Marks(m) Then
+                                                m1 = ScheduleData.Teachers(ScheduleData.Assignments(ogretmen_).Hours).Counts(m)
                                             End If
                                             If m1 = sube_ Then
                                                 m1 = -1
                                             End If
                                             If m1 <> -1 Then
-                                                If ScheduleData.LessonDays(m1).Keys(m) = 1 Then
+                                                If ScheduleData.Branches(m1).Keys(m) = 1 Then
                                                     yz(m).Weeks(2).IsHidden = True
                                                     yz(m).Level = yz(m).Level + 1
-                                                    yz(m).Weeks(2).StartColumn = ScheduleData.LessonDays(m1).Weights(m)
+                                                    yz(m).Weeks(2).StartColumn = ScheduleData.Branches(m1).Weights(m)
                                                     yz(m).Weeks(2).Kind = 1
                                                     yz(m).Weeks(2).StartRow = m1
                                                     yz(m).Weeks(2).Span = m
                                                     yz(m).Weeks(2).IsLocked = True
-                                                    yz(m).Weeks(2).Level = ScheduleData.LessonDays(m1).Steps(m)
+                                                    yz(m).Weeks(2).Level = ScheduleData.Branches(m1).Steps(m)
                                                     yz(m).Weeks(2).Remark = "jjj"
-                                                    If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Marks(m + 1) Then
-                                                        m2 = ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Counts(m + 1)
+                                                    If ScheduleData.Teachers(ScheduleData.Assignments(ogretmen_).Hours).Marks(m + 1) Then
+                                                        m2 = ScheduleData.Teachers(ScheduleData.Assignments(ogretmen_).Hours).Counts(m + 1)
                                                         If m2 <> sube_ Then
-                                                            If ScheduleData.LessonDays(m2).Keys(m + 1) = 1 Then
+                                                            If ScheduleData.Branches(m2).Keys(m + 1) = 1 Then
                                                                 yz(m).Weeks(3).IsHidden = True
                                                                 yz(m).Level = yz(m).Level + 1
-                                                                yz(m).Weeks(3).StartColumn = ScheduleData.LessonDays(m2).Weights(m + 1)
+                                                                yz(m).Weeks(3).StartColumn = ScheduleData.Branches(m2).Weights(m + 1)
                                                                 yz(m).Weeks(3).Kind = 1
                                                                 yz(m).Weeks(3).StartRow = m2
                                                                 yz(m).Weeks(3).Span = m + 1
                                                                 yz(m).Weeks(3).IsLocked = True
-                                                                yz(m).Weeks(3).Level = ScheduleData.LessonDays(m2).Steps(m + 1)
+                                                                yz(m).Weeks(3).Level = ScheduleData.Branches(m2).Steps(m + 1)
                                                                 yz(m).Weeks(3).Remark = "kkk"
                                                             End If
-                                                            If ScheduleData.LessonDays(m2).Keys(m + 1) = 2 Then
+                                                            If ScheduleData.Branches(m2).Keys(m + 1) = 2 Then
                                                                 yz(m).Weeks(3).IsHidden = True
                                                                 yz(m).Level = yz(m).Level + 1
-                                                                yz(m).Weeks(3).StartColumn = ScheduleData.LessonDays(m2).Weights(m + 1)
+                                                                yz(m).Weeks(3).StartColumn = ScheduleData.Branches(m2).Weights(m + 1)
                                                                 yz(m).Weeks(3).Kind = 2
                                                                 yz(m).Weeks(3).StartRow = m2
                                                                 yz(m).Weeks(3).Span = m + 1
-                                                                yz(m).Weeks(3).Level = ScheduleData.LessonDays(m2).Steps(m + 1)
+                                                                yz(m).Weeks(3).Level = ScheduleData.Branches(m2).Steps(m + 1)
                                                                 yz(m).Weeks(3).Remark = "lll"
                                                             End If
                                                         End If
                                                     End If
                                                 End If
-                                                If ScheduleData.LessonDays(m1).Keys(m) = 2 Then
+                                                If ScheduleData.Branches(m1).Keys(m) = 2 Then
                                                     ' As with the branch's own lesson, a double starting
                                                     ' at m covers m + 1, so Weeks(3) is left empty.
-                                                    If ScheduleData.LessonDays(m1).BlockStarts(m) Then
+                                                    If ScheduleData.Branches(m1).BlockStarts(m) Then
                                                         yz(m).Weeks(2).IsHidden = True
                                                         yz(m).Level = yz(m).Level + 1
 
-                                                        yanit = ScheduleData.CellStyles(ScheduleData.LessonDays(m1).Weights(m)).Room
+                                                        yanit = ScheduleData.Assignments(ScheduleData.Branches(m1).Weights(m)).Room
 
-                                                        yz(m).Weeks(2).StartColumn = ScheduleData.LessonDays(m1).Weights(m)
+                                                        yz(m).Weeks(2).StartColumn = ScheduleData.Branches(m1).Weights(m)
                                                         yz(m).Weeks(2).Kind = 2
                                                         yz(m).Weeks(2).StartRow = m1
                                                         yz(m).Weeks(2).Span = m
                                                         yz(m).Weeks(2).IsLocked = True
-                                                        yz(m).Weeks(2).Level = ScheduleData.LessonDays(m1).Steps(m)
+                                                        yz(m).Weeks(2).Level = ScheduleData.Branches(m1).Steps(m)
                                                         yz(m).Weeks(2).Remark = "mmm"
                                                     End If
-                                                    If ScheduleData.LessonDays(m1).BlockStarts(m) = False Then
+                                                    If ScheduleData.Branches(m1).BlockStarts(m) = False Then
                                                         yz(m).Weeks(2).IsHidden = True
                                                         yz(m).Level = yz(m).Level + 1
-                                                        yz(m).Weeks(2).StartColumn = ScheduleData.LessonDays(m1).Weights(m - 1)
+                                                        yz(m).Weeks(2).StartColumn = ScheduleData.Branches(m1).Weights(m - 1)
                                                         yz(m).Weeks(2).Kind = 2
                                                         yz(m).Weeks(2).StartRow = m1
                                                         yz(m).Weeks(2).Span = m - 1
                                                         yz(m).Weeks(2).IsLocked = True
-                                                        yz(m).Weeks(2).Level = ScheduleData.LessonDays(m1).Steps(m - 1)
+                                                        yz(m).Weeks(2).Level = ScheduleData.Branches(m1).Steps(m - 1)
                                                         yz(m).Weeks(2).Remark = "nnn"
-                                                        If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Marks(m + 1) Then
-                                                            yanit = ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject
+                                                        If ScheduleData.Teachers(ScheduleData.Assignments(ogretmen_).Hours).Marks(m + 1) Then
+                                                            yanit = ScheduleData.Teachers(ScheduleData.Assignments(ogretmen_).Hours).Subject
 
-                                                            m2 = ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Counts(m + 1)
+                                                            m2 = ScheduleData.Teachers(ScheduleData.Assignments(ogretmen_).Hours).Counts(m + 1)
                                                             ' Only on this path must the lesson at m + 1 also
                                                             ' belong to a cell whose teacher has this teacher's
                                                             ' name. And does not short-circuit, so
-                                                            ' LessonDays(m2) is read even when m2 equals sube_.
-                                                            If m2 <> sube_ And yanit = ScheduleData.RoomGrids(ScheduleData.CellStyles(ScheduleData.LessonDays(m2).Weights(m + 1)).Hours).Subject Then
-                                                                If ScheduleData.LessonDays(m2).Keys(m + 1) = 1 Then
+                                                            ' Branches(m2) is read even when m2 equals sube_.
+                                                            If m2 <> sube_ And yanit = ScheduleData.Teachers(ScheduleData.Assignments(ScheduleData.Branches(m2).Weights(m + 1)).Hours).Subject Then
+                                                                If ScheduleData.Branches(m2).Keys(m + 1) = 1 Then
                                                                     yz(m).Weeks(3).IsHidden = True
                                                                     yz(m).Level = yz(m).Level + 1
-                                                                    yz(m).Weeks(3).StartColumn = ScheduleData.LessonDays(m2).Weights(m + 1)
+                                                                    yz(m).Weeks(3).StartColumn = ScheduleData.Branches(m2).Weights(m + 1)
                                                                     yz(m).Weeks(3).Kind = 1
                                                                     yz(m).Weeks(3).StartRow = m2
                                                                     yz(m).Weeks(3).Span = m + 1
                                                                     yz(m).Weeks(3).IsLocked = True
-                                                                    yz(m).Weeks(3).Level = ScheduleData.LessonDays(m2).Steps(m + 1)
+                                                                    yz(m).Weeks(3).Level = ScheduleData.Branches(m2).Steps(m + 1)
                                                                     yz(m).Weeks(3).Remark = "ooo"
                                                                 End If
-                                                                If ScheduleData.LessonDays(m2).Keys(m + 1) = 2 Then
+                                                                If ScheduleData.Branches(m2).Keys(m + 1) = 2 Then
                                                                     yz(m).Weeks(3).IsHidden = True
                                                                     yz(m).Level = yz(m).Level + 1
-                                                                    yz(m).Weeks(3).StartColumn = ScheduleData.LessonDays(m2).Weights(m + 1)
+                                                                    yz(m).Weeks(3).StartColumn = ScheduleData.Branches(m2).Weights(m + 1)
                                                                     yz(m).Weeks(3).Kind = 2
                                                                     yz(m).Weeks(3).StartRow = m2
                                                                     yz(m).Weeks(3).Span = m + 1
 
                                                                     If yz(m).Weeks(3).Span = 49 Then ShowFixedWarning()
                                                                     yz(m).Weeks(3).IsLocked = True
-                                                                    yz(m).Weeks(3).Level = ScheduleData.LessonDays(m2).Steps(m + 1)
+                                                                    yz(m).Weeks(3).Level = ScheduleData.Branches(m2).Steps(m + 1)
                                                                     yz(m).Weeks(3).Remark = "ööö"
                                                                 End If
                                                             End If
@@ -429,29 +429,29 @@ Partial Friend Class TimetableForm
                                             ' there; m + 1 is still checked for a lesson in
                                             ' another branch.
                                             If m1 = -1 Then
-                                                If ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Marks(m + 1) Then
-                                                    m2 = ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Counts(m + 1)
+                                                If ScheduleData.Teachers(ScheduleData.Assignments(ogretmen_).Hours).Marks(m + 1) Then
+                                                    m2 = ScheduleData.Teachers(ScheduleData.Assignments(ogretmen_).Hours).Counts(m + 1)
                                                     If m2 <> sube_ And m2 <> -1 Then
-                                                        If ScheduleData.LessonDays(m2).Keys(m + 1) = 1 Then
+                                                        If ScheduleData.Branches(m2).Keys(m + 1) = 1 Then
                                                             yz(m).Weeks(3).IsHidden = True
                                                             yz(m).Level = yz(m).Level + 1
-                                                            yz(m).Weeks(3).StartColumn = ScheduleData.LessonDays(m2).Weights(m + 1)
+                                                            yz(m).Weeks(3).StartColumn = ScheduleData.Branches(m2).Weights(m + 1)
                                                             yz(m).Weeks(3).Kind = 1
                                                             yz(m).Weeks(3).StartRow = m2
                                                             yz(m).Weeks(3).Span = m + 1
                                                             yz(m).Weeks(3).IsLocked = True
-                                                            yz(m).Weeks(3).Level = ScheduleData.LessonDays(m2).Steps(m + 1)
+                                                            yz(m).Weeks(3).Level = ScheduleData.Branches(m2).Steps(m + 1)
                                                             yz(m).Weeks(3).Remark = "ppp"
                                                         End If
-                                                        If ScheduleData.LessonDays(m2).Keys(m + 1) = 2 Then
+                                                        If ScheduleData.Branches(m2).Keys(m + 1) = 2 Then
                                                             yz(m).Weeks(3).IsHidden = True
                                                             yz(m).Level = yz(m).Level + 1
-                                                            yz(m).Weeks(3).StartColumn = ScheduleData.LessonDays(m2).Weights(m + 1)
+                                                            yz(m).Weeks(3).StartColumn = ScheduleData.Branches(m2).Weights(m + 1)
                                                             yz(m).Weeks(3).Kind = 2
                                                             yz(m).Weeks(3).StartRow = m2
                                                             yz(m).Weeks(3).Span = m + 1
                                                             yz(m).Weeks(3).IsLocked = True
-                                                            yz(m).Weeks(3).Level = ScheduleData.LessonDays(m2).Steps(m + 1)
+                                                            yz(m).Weeks(3).Level = ScheduleData.Branches(m2).Steps(m + 1)
                                                             yz(m).Weeks(3).Remark = "rrr"
                                                         End If
                                                     End If
@@ -463,8 +463,8 @@ Partial Friend Class TimetableForm
                                             For sayx = 0 To 3
                                                 puan(sayx) = 0
                                                 If yz(m).Weeks(sayx).IsHidden = True Then
-                                                    ciftSayisi = CountAdjacentBranchSlots(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Hours)
-                                                    bolen = CountOverlappingSlots(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Hours)
+                                                    ciftSayisi = CountAdjacentBranchSlots(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Hours)
+                                                    bolen = CountOverlappingSlots(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Hours)
                                                     ' Dividing by zero would give Infinity and CInt
                                                     ' would raise OverflowException, so a zero count
                                                     ' divides by 1 instead.
@@ -477,26 +477,26 @@ Partial Friend Class TimetableForm
                                                     ' The index Level − Version must lie within
                                                     ' LessonCounts and the other per-level arrays, so
                                                     ' each branch's Level must be at least Version.
-                                                    puan(sayx) = puan(sayx) - Counter29 * ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Ends(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version)
+                                                    puan(sayx) = puan(sayx) - Counter29 * ScheduleData.Courses(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Row).Ends(ScheduleData.Branches(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version)
                                                     puan(sayx) = puan(sayx) + TeacherLoadWeight * GetTotalHours(yz(m).Weeks(sayx).StartColumn)
 
-                                                    puan(sayx) = puan(sayx) + CourseHoursWeight * ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Starts(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version)
+                                                    puan(sayx) = puan(sayx) + CourseHoursWeight * ScheduleData.Courses(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Row).Starts(ScheduleData.Branches(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version)
 
-                                                    puan(sayx) = puan(sayx) + Counter32 * CountOverlappingSlots(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Hours)
+                                                    puan(sayx) = puan(sayx) + Counter32 * CountOverlappingSlots(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Hours)
 
                                                     ' GetTotalHours must not be 0 here: the division
                                                     ' would yield Infinity or NaN and CInt then raises
                                                     ' OverflowException. The same rule applies to the
                                                     ' LessonCounts divisor below and to the value of
                                                     ' CountLessons.
-                                                    oran = CountOpenHoursOfTeacher(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Hours) / GetTotalHours(yz(m).Weeks(sayx).StartColumn)
+                                                    oran = CountOpenHoursOfTeacher(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Hours) / GetTotalHours(yz(m).Weeks(sayx).StartColumn)
                                                     puan(sayx) = CInt(puan(sayx) - Counter30 * oran)
 
-                                                    For n = 0 To ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Ends(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version) - 1
+                                                    For n = 0 To ScheduleData.Courses(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Row).Ends(ScheduleData.Branches(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version) - 1
                                                     Next
                                                     ikiliSayisi = 0
-                                                    For bz = 0 To ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Ends(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version) - 1
-                                                        If ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Days(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version).Flags(bz) = 2 Then
+                                                    For bz = 0 To ScheduleData.Courses(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Row).Ends(ScheduleData.Branches(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version) - 1
+                                                        If ScheduleData.Courses(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Row).Days(ScheduleData.Branches(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version).Flags(bz) = 2 Then
                                                             ikiliSayisi = ikiliSayisi + 1
                                                         End If
                                                     Next
@@ -505,12 +505,12 @@ Partial Friend Class TimetableForm
                                                     ' Example: DoubleBlockWeight = 10, DoubleCounts = 3 and
                                                     ' LessonCounts = 4 add CInt(30 / 4) = CInt(7.5) = 8,
                                                     ' since CInt rounds halves to even.
-                                                    puan(sayx) = CInt(puan(sayx) + (DoubleBlockWeight * ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Starts(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version)) / ScheduleData.DayGroups(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Row).Ends(ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version))
+                                                    puan(sayx) = CInt(puan(sayx) + (DoubleBlockWeight * ScheduleData.Courses(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Row).Starts(ScheduleData.Branches(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version)) / ScheduleData.Courses(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Row).Ends(ScheduleData.Branches(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version))
                                                     acikSayisi = 0
-                                                    For n = 0 To ScheduleData.RoomInfo.Count - 1
-                                                        If ScheduleData.RoomGrids(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Hours).Flags(n) Then acikSayisi = acikSayisi + 1
+                                                    For n = 0 To ScheduleData.Week.Count - 1
+                                                        If ScheduleData.Teachers(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Hours).Flags(n) Then acikSayisi = acikSayisi + 1
                                                     Next
-                                                    puan(sayx) = CInt(puan(sayx) - TeacherSlackWeight * (acikSayisi / CountLessons(ScheduleData.CellStyles(yz(m).Weeks(sayx).StartColumn).Hours, dersToplam)))
+                                                    puan(sayx) = CInt(puan(sayx) - TeacherSlackWeight * (acikSayisi / CountLessons(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Hours, dersToplam)))
 
                                                     puan(sayx) = puan(sayx) + CountDoubleHoursByte(yz(m).Weeks(sayx).StartRow) * BranchDoubleHoursWeight
 
@@ -519,8 +519,8 @@ Partial Friend Class TimetableForm
                                                     puan(sayx) = CInt(Int(puan(sayx) / ScoreDivisor))
 
                                                     subeAcik = 0
-                                                    For n = 0 To ScheduleData.RoomInfo.Count - 1
-                                                        If ScheduleData.LessonDays(yz(m).Weeks(sayx).StartRow).Active(n) Then
+                                                    For n = 0 To ScheduleData.Week.Count - 1
+                                                        If ScheduleData.Branches(yz(m).Weeks(sayx).StartRow).Active(n) Then
                                                             subeAcik = subeAcik + 1
                                                         End If
                                                     Next
@@ -638,12 +638,12 @@ nxt:
                 Next
                 If BranchColumnRadio.Checked Then
                     For m = 0 To ScheduleData.Plan.BranchCount - 1
-                        ScheduleGrid.set_TextMatrix(0, 2 + m, ScheduleData.LessonDays(m).Title)
+                        ScheduleGrid.set_TextMatrix(0, 2 + m, ScheduleData.Branches(m).Title)
                     Next
                 End If
                 If ByTeacherRadio.Checked Then
                     For m = 0 To ScheduleData.Plan.TeacherCount - 1
-                        ScheduleGrid.set_TextMatrix(0, 2 + m, ScheduleData.RoomGrids(m).Teacher)
+                        ScheduleGrid.set_TextMatrix(0, 2 + m, ScheduleData.Teachers(m).Teacher)
                     Next
                 End If
                 ScheduleData.RenderGrid(1, "belekli")
@@ -722,14 +722,14 @@ nxt:
         For r = 0 To 3
             If zz.Days(r).IsHidden Then
                 If IsTraceLogEnabled Then
-                    LogLine = "Atom=" & oakno_ & " Yerinden_Olanları_İptal_Et " & Str(eleman_) & " " & Str(ChainLength) & " " & ScheduleData.RoomGrids(ScheduleData.CellStyles(zz.Days(r).StartColumn).Hours).Subject & " " & ScheduleData.LessonDays(zz.Days(r).StartRow).Title & "_şubesi " & zz.Days(r).Span & "_sırası  Case=" & zz.Days(r).Kind
+                    LogLine = "Atom=" & oakno_ & " Yerinden_Olanları_İptal_Et " & Str(eleman_) & " " & Str(ChainLength) & " " & ScheduleData.Teachers(ScheduleData.Assignments(zz.Days(r).StartColumn).Hours).Subject & " " & ScheduleData.Branches(zz.Days(r).StartRow).Title & "_şubesi " & zz.Days(r).Span & "_sırası  Case=" & zz.Days(r).Kind
                     WriteLine(1, TAB(), LogLine)
                 End If
                 ' The removed lesson's atom is marked Sunday at its old start hour, so when this
                 ' method handles that atom its scan skips that hour.
                 ScheduleData.ClassRows(zz.Days(r).Level).Sunday(zz.Days(r).Span) = True
 
-                If ShowStepDialogs Then cevapE = CShort(MsgBox("forever=" & ChainLength & "   " & ScheduleData.LessonDays(zz.Days(r).StartRow).Title & " şubesi " & zz.Days(r).Span & " yerine " & ScheduleData.CellStyles(zz.Days(r).StartColumn).Room & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(zz.Days(r).StartColumn).Hours).Subject & " yerinden olacak... Case====" & zz.Days(r).Kind & "Atom=" & zz.Days(r).Level, MsgBoxStyle.YesNoCancel))
+                If ShowStepDialogs Then cevapE = CShort(MsgBox("forever=" & ChainLength & "   " & ScheduleData.Branches(zz.Days(r).StartRow).Title & " şubesi " & zz.Days(r).Span & " yerine " & ScheduleData.Assignments(zz.Days(r).StartColumn).Room & "  " & ScheduleData.Teachers(ScheduleData.Assignments(zz.Days(r).StartColumn).Hours).Subject & " yerinden olacak... Case====" & zz.Days(r).Kind & "Atom=" & zz.Days(r).Level, MsgBoxStyle.YesNoCancel))
                 If cevapE = 6 Then ShowFixedWarning()
                 ' A Kind 2 lesson frees Span and Span + 1. The last argument is True only on the
                 ' final ResetSlot call for a lesson.
@@ -747,22 +747,22 @@ nxt:
         Next
         If ShowStepDialogs Then yanit = CStr(MsgBox("Yerinden olanlar tamammmmm...", MsgBoxStyle.YesNoCancel))
         If cevapC = 6 Then ShowFixedWarning()
-        If ShowStepDialogs Then yanit = CStr(MsgBox("forever=" & ChainLength & "   " & ScheduleData.LessonDays(sube_).Title & " şubesi " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & "  " & ScheduleData.CellStyles(ogretmen_).Room, MsgBoxStyle.YesNoCancel))
+        If ShowStepDialogs Then yanit = CStr(MsgBox("forever=" & ChainLength & "   " & ScheduleData.Branches(sube_).Title & " şubesi " & ScheduleData.Teachers(ScheduleData.Assignments(ogretmen_).Hours).Subject & "  " & ScheduleData.Assignments(ogretmen_).Room, MsgBoxStyle.YesNoCancel))
         If cevapD = 6 Then ShowFixedWarning()
 
         ' The block takes zz.Count and zz.Count + 1; the fifth argument is True for the first hour
         ' and False for the second.
-        AppState(zz.Count, sube_, ogretmen_, 2, True, CStr(ScheduleData.LessonDays(sube_).Locks(zz.Count)), "case2_senaryo122_eee_" & Str(sayi_), oakno_)
-        AppState(zz.Count + 1, sube_, ogretmen_, 2, False, CStr(ScheduleData.LessonDays(sube_).Locks(zz.Count + 1)), "case2_senaryo122_fff_" & Str(sayi_), oakno_)
+        AppState(zz.Count, sube_, ogretmen_, 2, True, CStr(ScheduleData.Branches(sube_).Locks(zz.Count)), "case2_senaryo122_eee_" & Str(sayi_), oakno_)
+        AppState(zz.Count + 1, sube_, ogretmen_, 2, False, CStr(ScheduleData.Branches(sube_).Locks(zz.Count + 1)), "case2_senaryo122_fff_" & Str(sayi_), oakno_)
 
         If IsTraceLogEnabled Then
-            LogLine = "Atom=" & oakno_ & " Yerleştirilmeye_Çalışılanı_Yerleştir " & Str(eleman_) & " " & Str(ChainLength) & " " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & " " & ScheduleData.LessonDays(sube_).Title & "_şubesi " & sayax & "_sırası  Case=2"
+            LogLine = "Atom=" & oakno_ & " Yerleştirilmeye_Çalışılanı_Yerleştir " & Str(eleman_) & " " & Str(ChainLength) & " " & ScheduleData.Teachers(ScheduleData.Assignments(ogretmen_).Hours).Subject & " " & ScheduleData.Branches(sube_).Title & "_şubesi " & sayax & "_sırası  Case=2"
 
             WriteLine(1, TAB(), LogLine)
         End If
         Counter5 = Counter5 - 1
 
-        If ShowStepDialogs Then yanit = CStr(MsgBox("forever=" & ChainLength & "   " & ScheduleData.LessonDays(sube_).Title & " şubesi " & ScheduleData.CellStyles(ogretmen_).Room & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(ogretmen_).Hours).Subject & " yerleştirilemedi. Case====222atom= " & oakno_, MsgBoxStyle.YesNoCancel))
+        If ShowStepDialogs Then yanit = CStr(MsgBox("forever=" & ChainLength & "   " & ScheduleData.Branches(sube_).Title & " şubesi " & ScheduleData.Assignments(ogretmen_).Room & "  " & ScheduleData.Teachers(ScheduleData.Assignments(ogretmen_).Hours).Subject & " yerleştirilemedi. Case====222atom= " & oakno_, MsgBoxStyle.YesNoCancel))
         ' Each round takes the unused occupied slot with the highest Id, so re-placement runs from
         ' the highest score down. Because the test is >=, a later slot wins a tie. If fewer than
         ' four slots are occupied, later rounds find nothing and repeat the previous round's
@@ -797,12 +797,12 @@ nxt:
                             ' Doubles go through ResolveCaseTwo and singles through
                             ' TryPlaceLesson; each success is logged with LogPlacement.
                             al(r) = ResolveCaseTwo(yz(sayax).Weeks(r).StartRow, yz(sayax).Weeks(r).StartColumn, yz(sayax).Weeks(r).Level, sonyer_)
-                            If al(r) Then LogPlacement(ScheduleData.LessonDays(yz(sayax).Weeks(r).StartRow).Title, ScheduleData.RoomGrids(ScheduleData.CellStyles(yz(sayax).Weeks(r).StartColumn).Hours).Subject, ScheduleData.CellStyles(yz(sayax).Weeks(r).StartColumn).Room, 3, yz(sayax).Weeks(r).Span, yz(sayax).Weeks(r).Kind)
+                            If al(r) Then LogPlacement(ScheduleData.Branches(yz(sayax).Weeks(r).StartRow).Title, ScheduleData.Teachers(ScheduleData.Assignments(yz(sayax).Weeks(r).StartColumn).Hours).Subject, ScheduleData.Assignments(yz(sayax).Weeks(r).StartColumn).Room, 3, yz(sayax).Weeks(r).Span, yz(sayax).Weeks(r).Kind)
                             If cevapF = 6 Then ShowFixedWarning()
                         End If
                         If yz(sayax).Weeks(r).Kind = 1 Then
                             al(r) = TryPlaceLesson(yz(sayax).Weeks(r).StartColumn, yz(sayax).Weeks(r).StartRow, yz(sayax).Weeks(r).Level, sonyer_)
-                            If al(r) Then LogPlacement(ScheduleData.LessonDays(yz(sayax).Weeks(r).StartRow).Title, ScheduleData.RoomGrids(ScheduleData.CellStyles(yz(sayax).Weeks(r).StartColumn).Hours).Subject, ScheduleData.CellStyles(yz(sayax).Weeks(r).StartColumn).Room, 3, yz(sayax).Weeks(r).Span, yz(sayax).Weeks(r).Kind)
+                            If al(r) Then LogPlacement(ScheduleData.Branches(yz(sayax).Weeks(r).StartRow).Title, ScheduleData.Teachers(ScheduleData.Assignments(yz(sayax).Weeks(r).StartColumn).Hours).Subject, ScheduleData.Assignments(yz(sayax).Weeks(r).StartColumn).Room, 3, yz(sayax).Weeks(r).Span, yz(sayax).Weeks(r).Kind)
                             If cevapG = 6 Then ShowFixedWarning()
                         End If
                         ' The first failed re-placement ends the call with False and clears this

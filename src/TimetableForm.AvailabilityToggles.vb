@@ -10,29 +10,29 @@ Partial Friend Class TimetableForm
 	''' whatever r holds: yellow (QBColor 14) when set, blue (QBColor 1) otherwise.
 	''' </summary>
 	Private Sub RefreshEntryText(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OptionCheckBox4.CheckedChanged
-		' With no entry selected, LessonDays cannot be indexed, so the buttons keep whatever they
+		' With no entry selected, Branches cannot be indexed, so the buttons keep whatever they
 		' last showed.
 		If BranchComboBox2.SelectedIndex = -1 Then Exit Sub
 		Dim kk As Short
 		' Slot kk is drawn on button kk + 1 because the button array starts at 1. SlotButtons must
-		' therefore hold items 1 through RoomInfo.Count.
-		For kk = 0 To ScheduleData.RoomInfo.Count - 1
+		' therefore hold items 1 through Week.Count.
+		For kk = 0 To ScheduleData.Week.Count - 1
 			' The caption is cleared first so that slots with r false, or with neither box ticked,
 			' end up blank.
 			SlotButtons.Item(kk + 1).Text = ""
-			If ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Marks(kk) Then
+			If ScheduleData.Branches(BranchComboBox2.SelectedIndex).Marks(kk) Then
 				If OptionCheckBox4.Checked = True And OptionCheckBox3.Checked = True Then
-					SlotButtons.Item(kk + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Names(kk) & vbCrLf & ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Labels(kk)
+					SlotButtons.Item(kk + 1).Text = ScheduleData.Branches(BranchComboBox2.SelectedIndex).Names(kk) & vbCrLf & ScheduleData.Branches(BranchComboBox2.SelectedIndex).Labels(kk)
 				End If
 				If OptionCheckBox4.Checked = True And OptionCheckBox3.Checked = False Then
-					SlotButtons.Item(kk + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Names(kk)
+					SlotButtons.Item(kk + 1).Text = ScheduleData.Branches(BranchComboBox2.SelectedIndex).Names(kk)
 				End If
 				If OptionCheckBox4.Checked = False And OptionCheckBox3.Checked = True Then
-					SlotButtons.Item(kk + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Labels(kk)
+					SlotButtons.Item(kk + 1).Text = ScheduleData.Branches(BranchComboBox2.SelectedIndex).Labels(kk)
 				End If
 			End If
 			
-			If (ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Active(kk)) Then
+			If (ScheduleData.Branches(BranchComboBox2.SelectedIndex).Active(kk)) Then
 				SlotButtons.Item(kk + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Else
 				SlotButtons.Item(kk + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
@@ -47,21 +47,21 @@ Partial Friend Class TimetableForm
 	Private Sub RefreshEntryTextAndColor(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OptionCheckBox3.CheckedChanged
 		If BranchComboBox2.SelectedIndex = -1 Then Exit Sub
 		Dim ij As Short
-		For ij = 0 To ScheduleData.RoomInfo.Count - 1
+		For ij = 0 To ScheduleData.Week.Count - 1
 			SlotButtons.Item(ij + 1).Text = ""
-			If ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Marks(ij) Then
+			If ScheduleData.Branches(BranchComboBox2.SelectedIndex).Marks(ij) Then
 				If OptionCheckBox4.Checked = True And OptionCheckBox3.Checked = True Then
-					SlotButtons.Item(ij + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Names(ij) & vbCrLf & ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Labels(ij)
+					SlotButtons.Item(ij + 1).Text = ScheduleData.Branches(BranchComboBox2.SelectedIndex).Names(ij) & vbCrLf & ScheduleData.Branches(BranchComboBox2.SelectedIndex).Labels(ij)
 				End If
 				If OptionCheckBox4.Checked = True And OptionCheckBox3.Checked = False Then
-					SlotButtons.Item(ij + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Names(ij)
+					SlotButtons.Item(ij + 1).Text = ScheduleData.Branches(BranchComboBox2.SelectedIndex).Names(ij)
 				End If
 				If OptionCheckBox4.Checked = False And OptionCheckBox3.Checked = True Then
-					SlotButtons.Item(ij + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Labels(ij)
+					SlotButtons.Item(ij + 1).Text = ScheduleData.Branches(BranchComboBox2.SelectedIndex).Labels(ij)
 				End If
 			End If
 			
-			If (ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Active(ij)) Then
+			If (ScheduleData.Branches(BranchComboBox2.SelectedIndex).Active(ij)) Then
 				SlotButtons.Item(ij + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Else
 				SlotButtons.Item(ij + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
@@ -92,7 +92,7 @@ Partial Friend Class TimetableForm
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		' Stops at the first set slot, since only whether any slot is set decides the direction.
 		For k = 0 To 9
-			If ScheduleData.RoomGrids(selected).Flags(k + 10) = True Then
+			If ScheduleData.Teachers(selected).Flags(k + 10) = True Then
 				d = True
 				Exit For
 			End If
@@ -101,12 +101,12 @@ Partial Friend Class TimetableForm
 		If d Then
 			For kk = 0 To 9
 				' Each button's colour is set right after its update rather than re-read from n.
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(10 + kk), False)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(10 + kk), False)
 				ButtonGroup.Item(11 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 9
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(10 + kk), True)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(10 + kk), True)
 				ButtonGroup.Item(11 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -125,7 +125,7 @@ Partial Friend Class TimetableForm
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 9
-			If ScheduleData.RoomGrids(selected).Flags(k + 20) = True Then
+			If ScheduleData.Teachers(selected).Flags(k + 20) = True Then
 				d = True
 				Exit For
 			End If
@@ -133,12 +133,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 9
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(20 + kk), False)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(20 + kk), False)
 				ButtonGroup.Item(21 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 9
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(20 + kk), True)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(20 + kk), True)
 				ButtonGroup.Item(21 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -157,7 +157,7 @@ Partial Friend Class TimetableForm
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 9
-			If ScheduleData.RoomGrids(selected).Flags(k + 30) = True Then
+			If ScheduleData.Teachers(selected).Flags(k + 30) = True Then
 				d = True
 				Exit For
 			End If
@@ -165,12 +165,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 9
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(30 + kk), False)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(30 + kk), False)
 				ButtonGroup.Item(31 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 9
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(30 + kk), True)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(30 + kk), True)
 				ButtonGroup.Item(31 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -190,7 +190,7 @@ Partial Friend Class TimetableForm
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 9
-			If ScheduleData.RoomGrids(selected).Flags(k + 40) = True Then
+			If ScheduleData.Teachers(selected).Flags(k + 40) = True Then
 				d = True
 				Exit For
 			End If
@@ -198,19 +198,19 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 9
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(40 + kk), False)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(40 + kk), False)
 				ButtonGroup.Item(41 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 9
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(40 + kk), True)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(40 + kk), True)
 				ButtonGroup.Item(41 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
 	End Sub
 	
 	''' <summary>
-	''' Class-side counterpart of the block switch. It reads LessonDays w, writes through
+	''' Class-side counterpart of the block switch. It reads Branches w, writes through
 	''' UpdateBranchField on c, and colours SlotButtons. It covers slots 10 to 19, on buttons 11 to
 	''' 20, with the same rule that any set slot clears the block.
 	''' </summary>
@@ -224,7 +224,7 @@ Partial Friend Class TimetableForm
 		Dim k As Short
 		Dim selected As Short = BranchComboBox2.SelectedIndex
 		For k = 0 To 9
-			If ScheduleData.LessonDays(selected).Active(k + 10) = True Then
+			If ScheduleData.Branches(selected).Active(k + 10) = True Then
 				d = True
 				Exit For
 			End If
@@ -232,12 +232,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 9
-				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(10 + kk), False)
+				UpdateBranchField(ScheduleData.Branches(selected).Title, CShort(10 + kk), False)
 				SlotButtons.Item(11 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 9
-				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(10 + kk), True)
+				UpdateBranchField(ScheduleData.Branches(selected).Title, CShort(10 + kk), True)
 				SlotButtons.Item(11 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -256,7 +256,7 @@ Partial Friend Class TimetableForm
 		Dim k As Short
 		Dim selected As Short = BranchComboBox2.SelectedIndex
 		For k = 0 To 9
-			If ScheduleData.LessonDays(selected).Active(k + 20) = True Then
+			If ScheduleData.Branches(selected).Active(k + 20) = True Then
 				d = True
 				Exit For
 			End If
@@ -264,12 +264,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 9
-				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(20 + kk), False)
+				UpdateBranchField(ScheduleData.Branches(selected).Title, CShort(20 + kk), False)
 				SlotButtons.Item(21 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 9
-				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(20 + kk), True)
+				UpdateBranchField(ScheduleData.Branches(selected).Title, CShort(20 + kk), True)
 				SlotButtons.Item(21 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -288,7 +288,7 @@ Partial Friend Class TimetableForm
 		Dim k As Short
 		Dim selected As Short = BranchComboBox2.SelectedIndex
 		For k = 0 To 9
-			If ScheduleData.LessonDays(selected).Active(k + 30) = True Then
+			If ScheduleData.Branches(selected).Active(k + 30) = True Then
 				d = True
 				Exit For
 			End If
@@ -296,12 +296,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 9
-				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(30 + kk), False)
+				UpdateBranchField(ScheduleData.Branches(selected).Title, CShort(30 + kk), False)
 				SlotButtons.Item(31 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 9
-				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(30 + kk), True)
+				UpdateBranchField(ScheduleData.Branches(selected).Title, CShort(30 + kk), True)
 				SlotButtons.Item(31 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -320,7 +320,7 @@ Partial Friend Class TimetableForm
 		Dim k As Short
 		Dim selected As Short = BranchComboBox2.SelectedIndex
 		For k = 0 To 9
-			If ScheduleData.LessonDays(selected).Active(k + 40) = True Then
+			If ScheduleData.Branches(selected).Active(k + 40) = True Then
 				d = True
 				Exit For
 			End If
@@ -328,12 +328,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 9
-				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(40 + kk), False)
+				UpdateBranchField(ScheduleData.Branches(selected).Title, CShort(40 + kk), False)
 				SlotButtons.Item(41 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 9
-				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(40 + kk), True)
+				UpdateBranchField(ScheduleData.Branches(selected).Title, CShort(40 + kk), True)
 				SlotButtons.Item(41 + kk).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -357,7 +357,7 @@ Partial Friend Class TimetableForm
 		For k = 0 To 4
 			' Example for lesson 3 in ShowGroupSlot3: k = 2 gives 2 * 10 + 3 = slot 23, drawn on
 			' button 24.
-			If ScheduleData.RoomGrids(selected).Flags(k * ScheduleData.Plan.MaxLoad + 0) = True Then
+			If ScheduleData.Teachers(selected).Flags(k * ScheduleData.Plan.MaxLoad + 0) = True Then
 				d = True
 				Exit For
 			End If
@@ -365,12 +365,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 0), False)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 0), False)
 				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 0), True)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 0), True)
 				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -389,7 +389,7 @@ Partial Friend Class TimetableForm
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.RoomGrids(selected).Flags(k * ScheduleData.Plan.MaxLoad + 1) = True Then
+			If ScheduleData.Teachers(selected).Flags(k * ScheduleData.Plan.MaxLoad + 1) = True Then
 				d = True
 				Exit For
 			End If
@@ -397,12 +397,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 1), False)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 1), False)
 				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 2).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 1), True)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 1), True)
 				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 2).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -421,7 +421,7 @@ Partial Friend Class TimetableForm
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.RoomGrids(selected).Flags(k * ScheduleData.Plan.MaxLoad + 2) = True Then
+			If ScheduleData.Teachers(selected).Flags(k * ScheduleData.Plan.MaxLoad + 2) = True Then
 				d = True
 				Exit For
 			End If
@@ -429,12 +429,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 2), False)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 2), False)
 				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 3).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 2), True)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 2), True)
 				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 3).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -453,7 +453,7 @@ Partial Friend Class TimetableForm
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.RoomGrids(selected).Flags(k * ScheduleData.Plan.MaxLoad + 3) = True Then
+			If ScheduleData.Teachers(selected).Flags(k * ScheduleData.Plan.MaxLoad + 3) = True Then
 				d = True
 				Exit For
 			End If
@@ -461,12 +461,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 3), False)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 3), False)
 				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 4).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 3), True)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 3), True)
 				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 4).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -485,7 +485,7 @@ Partial Friend Class TimetableForm
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.RoomGrids(selected).Flags(k * ScheduleData.Plan.MaxLoad + 4) = True Then
+			If ScheduleData.Teachers(selected).Flags(k * ScheduleData.Plan.MaxLoad + 4) = True Then
 				d = True
 				Exit For
 			End If
@@ -493,12 +493,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 4), False)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 4), False)
 				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 5).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 4), True)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 4), True)
 				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 5).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -517,7 +517,7 @@ Partial Friend Class TimetableForm
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.RoomGrids(selected).Flags(k * ScheduleData.Plan.MaxLoad + 5) = True Then
+			If ScheduleData.Teachers(selected).Flags(k * ScheduleData.Plan.MaxLoad + 5) = True Then
 				d = True
 				Exit For
 			End If
@@ -525,12 +525,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 5), False)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 5), False)
 				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 6).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 5), True)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 5), True)
 				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 6).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -549,7 +549,7 @@ Partial Friend Class TimetableForm
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.RoomGrids(selected).Flags(k * ScheduleData.Plan.MaxLoad + 6) = True Then
+			If ScheduleData.Teachers(selected).Flags(k * ScheduleData.Plan.MaxLoad + 6) = True Then
 				d = True
 				Exit For
 			End If
@@ -557,12 +557,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 6), False)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 6), False)
 				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 7).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 6), True)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 6), True)
 				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 7).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -581,7 +581,7 @@ Partial Friend Class TimetableForm
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.RoomGrids(selected).Flags(k * ScheduleData.Plan.MaxLoad + 7) = True Then
+			If ScheduleData.Teachers(selected).Flags(k * ScheduleData.Plan.MaxLoad + 7) = True Then
 				d = True
 				Exit For
 			End If
@@ -589,12 +589,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 7), False)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 7), False)
 				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 8).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 7), True)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 7), True)
 				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 8).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -613,7 +613,7 @@ Partial Friend Class TimetableForm
 		Dim k As Short
 		Dim selected As Short = TeacherComboBox.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.RoomGrids(selected).Flags(k * ScheduleData.Plan.MaxLoad + 8) = True Then
+			If ScheduleData.Teachers(selected).Flags(k * ScheduleData.Plan.MaxLoad + 8) = True Then
 				d = True
 				Exit For
 			End If
@@ -621,12 +621,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 8), False)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 8), False)
 				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 9).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateTeacherField(ScheduleData.RoomGrids(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 8), True)
+				UpdateTeacherField(ScheduleData.Teachers(selected).Subject, CShort(kk * ScheduleData.Plan.MaxLoad + 8), True)
 				ButtonGroup.Item(kk * ScheduleData.Plan.MaxLoad + 9).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -646,7 +646,7 @@ Partial Friend Class TimetableForm
 		Dim k As Short
 		Dim selected As Short = BranchComboBox2.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.LessonDays(selected).Active(k * ScheduleData.Plan.MaxLoad + 1) = True Then
+			If ScheduleData.Branches(selected).Active(k * ScheduleData.Plan.MaxLoad + 1) = True Then
 				d = True
 				Exit For
 			End If
@@ -654,12 +654,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(kk * ScheduleData.Plan.MaxLoad + 1), False)
+				UpdateBranchField(ScheduleData.Branches(selected).Title, CShort(kk * ScheduleData.Plan.MaxLoad + 1), False)
 				SlotButtons.Item(kk * ScheduleData.Plan.MaxLoad + 2).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(kk * ScheduleData.Plan.MaxLoad + 1), True)
+				UpdateBranchField(ScheduleData.Branches(selected).Title, CShort(kk * ScheduleData.Plan.MaxLoad + 1), True)
 				SlotButtons.Item(kk * ScheduleData.Plan.MaxLoad + 2).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If
@@ -678,7 +678,7 @@ Partial Friend Class TimetableForm
 		Dim k As Short
 		Dim selected As Short = BranchComboBox2.SelectedIndex
 		For k = 0 To 4
-			If ScheduleData.LessonDays(selected).Active(k * ScheduleData.Plan.MaxLoad + 2) = True Then
+			If ScheduleData.Branches(selected).Active(k * ScheduleData.Plan.MaxLoad + 2) = True Then
 				d = True
 				Exit For
 			End If
@@ -686,12 +686,12 @@ Partial Friend Class TimetableForm
 		Dim kk As Short
 		If d Then
 			For kk = 0 To 4
-				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(kk * ScheduleData.Plan.MaxLoad + 2), False)
+				UpdateBranchField(ScheduleData.Branches(selected).Title, CShort(kk * ScheduleData.Plan.MaxLoad + 2), False)
 				SlotButtons.Item(kk * ScheduleData.Plan.MaxLoad + 3).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
 			Next kk
 		Else
 			For kk = 0 To 4
-				UpdateBranchField(ScheduleData.LessonDays(selected).Title, CShort(kk * ScheduleData.Plan.MaxLoad + 2), True)
+				UpdateBranchField(ScheduleData.Branches(selected).Title, CShort(kk * ScheduleData.Plan.MaxLoad + 2), True)
 				SlotButtons.Item(kk * ScheduleData.Plan.MaxLoad + 3).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
 			Next kk
 		End If

@@ -50,7 +50,7 @@ Partial Friend Class TimetableForm
                 FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
                 FileGet(1, ScheduleData.CodeList, 1)
                 ScheduleData.Plan.BranchCount = ScheduleData.CodeList.Names(2)
-                If ScheduleData.Plan.BranchCount <> 0 Then ReDim Preserve ScheduleData.LessonDays(ScheduleData.Plan.BranchCount - 1)
+                If ScheduleData.Plan.BranchCount <> 0 Then ReDim Preserve ScheduleData.Branches(ScheduleData.Plan.BranchCount - 1)
                 FilterCombo.Items.Add("Tümü")
                 x = 1
                 Do
@@ -264,7 +264,7 @@ Partial Friend Class TimetableForm
 
     Private Sub ResetButtonColors(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Dim x As Short
-        For x = 0 To ScheduleData.RoomInfo.Count - 1
+        For x = 0 To ScheduleData.Week.Count - 1
             SlotButtons(x).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(8))
         Next x
     End Sub
@@ -300,8 +300,8 @@ Partial Friend Class TimetableForm
         Dim x As Short
         For x = 0 To ScheduleData.Plan.TeacherCount - 1
             Views.TeacherList.MSFlexGrid1.set_TextMatrix(x + 1, 0, x + 1)
-            Views.TeacherList.MSFlexGrid1.set_TextMatrix(x + 1, 1, ScheduleData.RoomGrids(x).Subject)
-            Views.TeacherList.MSFlexGrid1.set_TextMatrix(x + 1, 2, ScheduleData.RoomGrids(x).Location)
+            Views.TeacherList.MSFlexGrid1.set_TextMatrix(x + 1, 1, ScheduleData.Teachers(x).Subject)
+            Views.TeacherList.MSFlexGrid1.set_TextMatrix(x + 1, 2, ScheduleData.Teachers(x).Location)
         Next x
         Views.TeacherList.Show()
     End Sub

@@ -24,7 +24,7 @@ Partial Friend Class TimetableForm
     End Sub
     ''' <summary>
     ''' Reads every active section record from the random-access file, each 5000 bytes long, into
-    ''' LessonDays. It then counts sections per grade level and totals weekly lessons and lesson
+    ''' Branches. It then counts sections per grade level and totals weekly lessons and lesson
     ''' blocks. Nothing is loaded unless IsLoaded is set, but the section count label is still
     ''' written.
     ''' </summary>
@@ -44,90 +44,90 @@ Partial Friend Class TimetableForm
 
             FileOpen(1, FilePath, OpenMode.Random, , , 5000)
             Try
-            ' Record 1 holds the section count in Names(2). LessonDays is sized from it, so the
+            ' Record 1 holds the section count in Names(2). Branches is sized from it, so the
             ' file must not hold more active sections than this number. Record 1 is also scanned
             ' again by the loop.
             FileGet(1, CodeList, 1)
             Plan.BranchCount = CodeList.Names(2)
-            If (Plan.BranchCount <> 0) Then ReDim LessonDays(Plan.BranchCount - 1)
+            If (Plan.BranchCount <> 0) Then ReDim Branches(Plan.BranchCount - 1)
             If Not FilterCombo.Items.Contains("Tümü") Then FilterCombo.Items.Add("Tümü")
             i = 1
             count = 0
             Do While Not EOF(1) 'subeler 
                 FileGet(1, CodeList, i)
                 ' Names(41) holds the record type and Names(42) marks the record as active. The
-                ' position among active section records becomes the LessonDays index, and the
+                ' position among active section records becomes the Branches index, and the
                 ' Update and Save methods below rely on that same order.
                 If CodeList.Names(41) = "Şube" And CodeList.Names(42) = "True" Then
                     count = count + 1
-                    LessonDays(count - 1).Initialize()
-                    LessonDays(count - 1).Index = count - 1
+                    Branches(count - 1).Initialize()
+                    Branches(count - 1).Index = count - 1
                     ' Per-slot fields live in blocks of 50 in Names, starting at offsets 50, 100,
                     ' 150 and so on. Count must stay at or below 50, or one block runs into
                     ' the next.
-                    ReDim LessonDays(count - 1).Ids(RoomInfo.Count - 1)
-                    ReDim LessonDays(count - 1).Flags(RoomInfo.Count - 1)
-                    ReDim LessonDays(count - 1).Rows(RoomInfo.Count - 1)
-                    ReDim LessonDays(count - 1).Names(RoomInfo.Count - 1)
-                    ReDim LessonDays(count - 1).Codes(RoomInfo.Count - 1)
-                    ReDim LessonDays(count - 1).Labels(RoomInfo.Count - 1)
-                    ReDim LessonDays(count - 1).Texts(RoomInfo.Count - 1)
-                    ReDim LessonDays(count - 1).Hours(RoomInfo.Count - 1)
-                    ReDim LessonDays(count - 1).Counts(RoomInfo.Count - 1)
-                    ReDim LessonDays(count - 1).Weights(RoomInfo.Count - 1)
-                    ReDim LessonDays(count - 1).Marks(RoomInfo.Count - 1)
-                    ReDim LessonDays(count - 1).Locks(RoomInfo.Count - 1)
-                    For j = 0 To RoomInfo.Count - 1
-                        LessonDays(count - 1).Locks(j) = False
+                    ReDim Branches(count - 1).Ids(Week.Count - 1)
+                    ReDim Branches(count - 1).Flags(Week.Count - 1)
+                    ReDim Branches(count - 1).Rows(Week.Count - 1)
+                    ReDim Branches(count - 1).Names(Week.Count - 1)
+                    ReDim Branches(count - 1).Codes(Week.Count - 1)
+                    ReDim Branches(count - 1).Labels(Week.Count - 1)
+                    ReDim Branches(count - 1).Texts(Week.Count - 1)
+                    ReDim Branches(count - 1).Hours(Week.Count - 1)
+                    ReDim Branches(count - 1).Counts(Week.Count - 1)
+                    ReDim Branches(count - 1).Weights(Week.Count - 1)
+                    ReDim Branches(count - 1).Marks(Week.Count - 1)
+                    ReDim Branches(count - 1).Locks(Week.Count - 1)
+                    For j = 0 To Week.Count - 1
+                        Branches(count - 1).Locks(j) = False
                     Next
-                    ReDim LessonDays(count - 1).Offsets(RoomInfo.Count - 1)
-                    ReDim LessonDays(count - 1).Visible(RoomInfo.Count - 1)
-                    ReDim LessonDays(count - 1).Active(RoomInfo.Count - 1)
-                    ReDim LessonDays(count - 1).Keys(RoomInfo.Count - 1)
-                    For j = 0 To RoomInfo.Count - 1
-                        LessonDays(count - 1).Keys(j) = 0
+                    ReDim Branches(count - 1).Offsets(Week.Count - 1)
+                    ReDim Branches(count - 1).Visible(Week.Count - 1)
+                    ReDim Branches(count - 1).Active(Week.Count - 1)
+                    ReDim Branches(count - 1).Keys(Week.Count - 1)
+                    For j = 0 To Week.Count - 1
+                        Branches(count - 1).Keys(j) = 0
                     Next
-                    ReDim LessonDays(count - 1).Aliases(RoomInfo.Count - 1)
-                    For j = 0 To RoomInfo.Count - 1
-                        LessonDays(count - 1).Aliases(j) = ""
+                    ReDim Branches(count - 1).Aliases(Week.Count - 1)
+                    For j = 0 To Week.Count - 1
+                        Branches(count - 1).Aliases(j) = ""
                     Next
-                    ReDim LessonDays(count - 1).Bytes(RoomInfo.Count - 1)
-                    For j = 0 To RoomInfo.Count - 1
-                        LessonDays(count - 1).Bytes(j) = 0
+                    ReDim Branches(count - 1).Bytes(Week.Count - 1)
+                    For j = 0 To Week.Count - 1
+                        Branches(count - 1).Bytes(j) = 0
                     Next
-                    ReDim LessonDays(count - 1).Steps(RoomInfo.Count - 1)
-                    ReDim LessonDays(count - 1).Limits(RoomInfo.Count - 1)
-                    ReDim LessonDays(count - 1).Enabled(RoomInfo.Count - 1), LessonDays(count - 1).BlockStarts(RoomInfo.Count - 1)
+                    ReDim Branches(count - 1).Steps(Week.Count - 1)
+                    ReDim Branches(count - 1).Limits(Week.Count - 1)
+                    ReDim Branches(count - 1).Enabled(Week.Count - 1), Branches(count - 1).BlockStarts(Week.Count - 1)
                     ' Plan.TextColors needs at least as many entries as there are active sections.
-                    LessonDays(count - 1).Tint = Plan.TextColors(count - 1).Tint
+                    Branches(count - 1).Tint = Plan.TextColors(count - 1).Tint
                     BranchListView.Items.Add(count)
                     BranchListView.Items.Item(count - 1).SubItems.Add(CodeList.Names(0))
                     BranchListView.Items.Item(count - 1).SubItems.Add(CodeList.Names(1))
                     BranchListView.Items.Item(count - 1).SubItems.Add(CodeList.Names(2))
                     BranchListView.Items.Item(count - 1).SubItems.Add(CodeList.Names(3))
-                    LessonDays(count - 1).Title = CodeList.Names(0)
+                    Branches(count - 1).Title = CodeList.Names(0)
                     For k = 0 To 49
                         ' Only the exact text "True" or "False" changes availability. Any other
                         ' text leaves the slot at its default of False.
                         If CodeList.Names(50 + k) = "True" Then
-                            LessonDays(count - 1).Active(k) = True
+                            Branches(count - 1).Active(k) = True
                         End If
                         If CodeList.Names(50 + k) = "False" Then
-                            LessonDays(count - 1).Active(k) = False
+                            Branches(count - 1).Active(k) = False
                         End If
                     Next
 
-                    For k = 0 To RoomInfo.Count - 1
+                    For k = 0 To Week.Count - 1
                         If CodeList.Names(50 + k) = "True" Then
-                            LessonDays(count - 1).Active(k) = True
+                            Branches(count - 1).Active(k) = True
                         End If
                         If CodeList.Names(50 + k) = "False" Then
-                            LessonDays(count - 1).Active(k) = False
+                            Branches(count - 1).Active(k) = False
                         End If
                     Next
-                    LessonDays(count - 1).Subject = CodeList.Names(1)
-                    LessonDays(count - 1).Kind = CodeList.Names(2)
-                    LessonDays(count - 1).Remark = CodeList.Names(3)
+                    Branches(count - 1).Subject = CodeList.Names(1)
+                    Branches(count - 1).Kind = CodeList.Names(2)
+                    Branches(count - 1).Remark = CodeList.Names(3)
                     kindText = CodeList.Names(2)
 
                     ' Kind is numeric text, and grade levels 5 to 8 map to Padding(0) to
@@ -146,38 +146,38 @@ Partial Friend Class TimetableForm
                             Plan.Padding(3) = Plan.Padding(3) + 1
 
                     End Select
-                    k = LessonDays(count - 1).Kind - Plan.Version
+                    k = Branches(count - 1).Kind - Plan.Version
 
-                    LessonDays(count - 1).Span = 0
+                    Branches(count - 1).Span = 0
 
-                    For j = 0 To RoomInfo.Count - 1
+                    For j = 0 To Week.Count - 1
 
                         If CodeList.Names(300 + j) = "True" Then
-                            LessonDays(count - 1).Marks(j) = True
+                            Branches(count - 1).Marks(j) = True
                         Else
-                            LessonDays(count - 1).Marks(j) = False
+                            Branches(count - 1).Marks(j) = False
                         End If
-                        LessonDays(count - 1).Labels(j) = CodeList.Names(100 + j)
-                        LessonDays(count - 1).Texts(j) = CodeList.Names(150 + j)
-                        LessonDays(count - 1).Names(j) = CodeList.Names(200 + j)
-                        LessonDays(count - 1).Codes(j) = CodeList.Names(250 + j)
+                        Branches(count - 1).Labels(j) = CodeList.Names(100 + j)
+                        Branches(count - 1).Texts(j) = CodeList.Names(150 + j)
+                        Branches(count - 1).Names(j) = CodeList.Names(200 + j)
+                        Branches(count - 1).Codes(j) = CodeList.Names(250 + j)
                         ' Field 350 serves either as a lock flag or as a count. "True" or "False"
                         ' sets Locks, and any other text is read as a count with Locks left False.
                         If CodeList.Names(350 + j) = "True" Then
-                            LessonDays(count - 1).Locks(j) = True
+                            Branches(count - 1).Locks(j) = True
                         Else
-                            LessonDays(count - 1).Locks(j) = False
+                            Branches(count - 1).Locks(j) = False
                         End If
                         If CodeList.Names(350 + j) <> "True" And CodeList.Names(350 + j) <> "False" Then
-                            LessonDays(count - 1).Counts(j) = CodeList.Names(350 + j)
+                            Branches(count - 1).Counts(j) = CodeList.Names(350 + j)
                         End If
                         ' Weights and Hours take only non-boolean text. A "True" or "False" here
                         ' leaves the default of 0.
                         If CodeList.Names(400 + j) <> "True" And CodeList.Names(400 + j) <> "False" Then
-                            LessonDays(count - 1).Weights(j) = CodeList.Names(400 + j)
+                            Branches(count - 1).Weights(j) = CodeList.Names(400 + j)
                         End If
                         If CodeList.Names(450 + j) <> "True" And CodeList.Names(450 + j) <> "False" Then
-                            LessonDays(count - 1).Hours(j) = CodeList.Names(450 + j)
+                            Branches(count - 1).Hours(j) = CodeList.Names(450 + j)
                         End If
 
                     Next
@@ -191,8 +191,8 @@ Partial Friend Class TimetableForm
             BranchFilterComboBox.Items.Clear()
             BranchFilterComboBox.Items.Add("Tüm Şubeler")
             For i = 0 To Plan.BranchCount - 1
-                BranchFilterComboBox.Items.Add(LessonDays(i).Title)
-                BranchComboBox2.Items.Add(LessonDays(i).Title)
+                BranchFilterComboBox.Items.Add(Branches(i).Title)
+                BranchComboBox2.Items.Add(Branches(i).Title)
             Next
             ShowUnderfilledWarnings("şubelerim")
 
@@ -207,16 +207,16 @@ Partial Friend Class TimetableForm
             weekly = 0
             For i = 0 To Plan.CourseCount - 1
                 '******************************haftalık toplam ders sayısını hesaplıyoruz
-                weekly = weekly + DayGroups(i).Starts(0)
+                weekly = weekly + Courses(i).Starts(0)
 
                 '******************************ogretmen saatlerini doldurma oranı için gerekli bilgileri hesaplıyoruz
                 For slot = 0 To 9
-                    If DayGroups(i).Days(0).Flags(slot) = 1 Then
+                    If Courses(i).Days(0).Flags(slot) = 1 Then
                         k = k + 1
                     End If
                 Next
                 For slot = 0 To 9
-                    If DayGroups(i).Days(0).Flags(slot) = 2 Then
+                    If Courses(i).Days(0).Flags(slot) = 2 Then
                         j = j + 1
                     End If
                 Next
@@ -237,16 +237,16 @@ Partial Friend Class TimetableForm
             weekly = 0
             For i = 0 To Plan.CourseCount - 1
                 '******************************haftalık toplam ders sayısını hesaplıyoruz
-                weekly = weekly + DayGroups(i).Starts(1)
+                weekly = weekly + Courses(i).Starts(1)
 
                 '******************************ogretmen saatlerini doldurma oranı için gerekli bilgileri hesaplıyoruz
                 For slot = 0 To 9
-                    If DayGroups(i).Days(1).Flags(slot) = 1 Then
+                    If Courses(i).Days(1).Flags(slot) = 1 Then
                         k = k + 1
                     End If
                 Next
                 For slot = 0 To 9
-                    If DayGroups(i).Days(1).Flags(slot) = 2 Then
+                    If Courses(i).Days(1).Flags(slot) = 2 Then
                         j = j + 1
                     End If
                 Next
@@ -262,16 +262,16 @@ Partial Friend Class TimetableForm
             weekly = 0
             For i = 0 To Plan.CourseCount - 1
                 '******************************haftalık toplam ders sayısını hesaplıyoruz
-                weekly = weekly + DayGroups(i).Starts(2)
+                weekly = weekly + Courses(i).Starts(2)
 
                 '******************************ogretmen saatlerini doldurma oranı için gerekli bilgileri hesaplıyoruz
                 For slot = 0 To 9
-                    If DayGroups(i).Days(2).Flags(slot) = 1 Then
+                    If Courses(i).Days(2).Flags(slot) = 1 Then
                         k = k + 1
                     End If
                 Next
                 For slot = 0 To 9
-                    If DayGroups(i).Days(2).Flags(slot) = 2 Then
+                    If Courses(i).Days(2).Flags(slot) = 2 Then
                         j = j + 1
                     End If
                 Next
@@ -287,16 +287,16 @@ Partial Friend Class TimetableForm
             weekly = 0
             For i = 0 To Plan.CourseCount - 1
                 '******************************haftalık toplam ders sayısını hesaplıyoruz
-                weekly = weekly + DayGroups(i).Starts(3)
+                weekly = weekly + Courses(i).Starts(3)
 
                 '******************************ogretmen saatlerini doldurma oranı için gerekli bilgileri hesaplıyoruz
                 For slot = 0 To 9
-                    If DayGroups(i).Days(3).Flags(slot) = 1 Then
+                    If Courses(i).Days(3).Flags(slot) = 1 Then
                         k = k + 1
                     End If
                 Next
                 For slot = 0 To 9
-                    If DayGroups(i).Days(3).Flags(slot) = 2 Then
+                    If Courses(i).Days(3).Flags(slot) = 2 Then
                         j = j + 1
                     End If
                 Next
@@ -321,7 +321,7 @@ Partial Friend Class TimetableForm
     ''' <summary>
     ''' Writes one availability slot for the teacher named in TeacherComboBox. That text must match
     ''' an active teacher record. foundIndex counts active teacher records in file order, the same
-    ''' order as RoomGrids.
+    ''' order as Teachers.
     ''' </summary>
     Public Sub UpdateTeacherField(recordName As String, slot As Int16, value As String)
         Dim recordNumber As Int16
@@ -350,7 +350,7 @@ Partial Friend Class TimetableForm
         'solda workpanel listesinin doğru olması için. Yani ataması yapıldıktan sonra
         'eğer öğretmenin atanabilirliği sıfırlanmıs olsa öğretmen listesinden silinir
         'dolayısıyla atanamaz.
-        RoomGrids(foundIndex).Flags(slot) = value
+        Teachers(foundIndex).Flags(slot) = value
         ' Teacher availability uses the same offset 50 block as section availability.
         CodeList.Names(50 + slot) = value
         FilePut(1, CodeList, recordNumber)
@@ -359,7 +359,7 @@ Partial Friend Class TimetableForm
     End Sub
     ''' <summary>
     ''' Stores the whole availability table of the section chosen in BranchComboBox2, both in
-    ''' LessonDays and in the file. The Boolean flags are written as "True" or "False", which are
+    ''' Branches and in the file. The Boolean flags are written as "True" or "False", which are
     ''' the spellings LoadRecords reads back.
     ''' </summary>
     Public Sub SaveBranchWeights(recordName As String, ByRef table As FlagTable)
@@ -384,9 +384,9 @@ Partial Friend Class TimetableForm
             End If
             recordNumber = recordNumber + 1
         Loop
-        For slot = 0 To RoomInfo.Count - 1
+        For slot = 0 To Week.Count - 1
 
-            LessonDays(foundIndex).Active(slot) = table.Flags(slot)
+            Branches(foundIndex).Active(slot) = table.Flags(slot)
 
             CodeList.Names(50 + slot) = table.Flags(slot)
         Next
@@ -420,7 +420,7 @@ Partial Friend Class TimetableForm
             End If
             recordNumber = recordNumber + 1
         Loop
-        LessonDays(foundIndex).Active(slot) = value
+        Branches(foundIndex).Active(slot) = value
         CodeList.Names(50 + slot) = value
         FilePut(1, CodeList, recordNumber)
         FileClose(1)
@@ -438,8 +438,8 @@ Partial Friend Class TimetableForm
         total = 0
         For subject = 0 To Plan.AssignmentCount - 1
             For branch = 0 To Plan.BranchCount - 1
-                If CellStyles(subject).Hides(branch) = True Then
-                    total = total + DayGroups(CellStyles(subject).Row).Starts(LessonDays(branch).Kind - Plan.Version)
+                If Assignments(subject).Hides(branch) = True Then
+                    total = total + Courses(Assignments(subject).Row).Starts(Branches(branch).Kind - Plan.Version)
                 End If
             Next branch
         Next subject
@@ -454,12 +454,12 @@ Partial Friend Class TimetableForm
         Dim result As Boolean
         result = False
         If slot = 0 Then
-            If LessonDays(branch).Marks(1) Then result = True
+            If Branches(branch).Marks(1) Then result = True
         Else
-            If slot = RoomInfo.Count Then
-                If LessonDays(branch).Marks(RoomInfo.Count - 1) Then result = True
+            If slot = Week.Count Then
+                If Branches(branch).Marks(Week.Count - 1) Then result = True
             Else
-                If LessonDays(branch).Marks(slot - 1) Or LessonDays(branch).Marks(slot + 1) Then result = True
+                If Branches(branch).Marks(slot - 1) Or Branches(branch).Marks(slot + 1) Then result = True
             End If
         End If
         IsEitherNeighborSet = result
@@ -471,13 +471,13 @@ Partial Friend Class TimetableForm
         Dim result As Boolean
         result = False
         If slot = 0 Then
-            If LessonDays(branch).Marks(1) Then result = True
+            If Branches(branch).Marks(1) Then result = True
         Else
-            If slot = RoomInfo.Count Then
-                If LessonDays(branch).Marks(RoomInfo.Count - 1) Then result = True
+            If slot = Week.Count Then
+                If Branches(branch).Marks(Week.Count - 1) Then result = True
             Else
-                If LessonDays(branch).Marks(slot - 1) Then
-                    If LessonDays(branch).Marks(slot + 1) Then result = True
+                If Branches(branch).Marks(slot - 1) Then
+                    If Branches(branch).Marks(slot + 1) Then result = True
                 End If
             End If
         End If
@@ -493,7 +493,7 @@ Partial Friend Class TimetableForm
         PaymentGroup.Enabled = True
         FourthGroupBox.Enabled = True
         FifthGroupBox.Enabled = True
-        For slot = 0 To RoomInfo.Count - 1
+        For slot = 0 To Week.Count - 1
             ' The button arrays are addressed from 1 to Count, one button per slot.
             SlotButtons(slot + 1).Text = ""
 
@@ -527,7 +527,7 @@ Partial Friend Class TimetableForm
                 ' name and column 1 the hour name. Exactly five days are laid out, so Names
                 ' needs at least five entries.
                 ScheduleGrid.set_TextMatrix(day * Plan.MaxLoad + hour + 1, 1, hour + 1 & ". Saat")
-                ScheduleGrid.set_TextMatrix(day * Plan.MaxLoad + hour + 1, 0, RoomInfo.Names(day))
+                ScheduleGrid.set_TextMatrix(day * Plan.MaxLoad + hour + 1, 0, Week.Names(day))
             Next 'hour
         Next 'day
 
@@ -538,12 +538,12 @@ Partial Friend Class TimetableForm
             For column = 0 To Plan.BranchCount - 1
                 ' Columns from 2 onward hold either sections or teachers, depending on the radio
                 ' choice.
-                ScheduleGrid.set_TextMatrix(0, 2 + column, LessonDays(column).Subject)
+                ScheduleGrid.set_TextMatrix(0, 2 + column, Branches(column).Subject)
             Next
         End If
         If ByTeacherRadio.Checked Then
             For column = 0 To Plan.TeacherCount - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + column, RoomGrids(column).Subject)
+                ScheduleGrid.set_TextMatrix(0, 2 + column, Teachers(column).Subject)
             Next
         End If
         OverrideCheckBox.Checked = False

@@ -214,43 +214,43 @@ Partial Class TimetableForm
             Dim sayaç As Short
             Dim seciliçöküntüsiralı As Short
             seciliçöküntüsiralı = AssignmentList2.SelectedItems(0).Index
-            CourseCode.Text = DayGroups(seciliçöküntüsiralı).Title
-            CourseName.Text = DayGroups(seciliçöküntüsiralı).Subject
-            CourseBox.Text = DayGroups(seciliçöküntüsiralı).Teacher
-            ClassWeeklyHoursCombo.SelectedIndex = DayGroups(seciliçöküntüsiralı).Starts(0)
-            ClassCountComboBox.SelectedIndex = DayGroups(seciliçöküntüsiralı).Starts(1)
-            ClassComboBox2.SelectedIndex = DayGroups(seciliçöküntüsiralı).Starts(2)
-            ClassCombo.SelectedIndex = DayGroups(seciliçöküntüsiralı).Starts(3)
+            CourseCode.Text = Courses(seciliçöküntüsiralı).Title
+            CourseName.Text = Courses(seciliçöküntüsiralı).Subject
+            CourseBox.Text = Courses(seciliçöküntüsiralı).Teacher
+            ClassWeeklyHoursCombo.SelectedIndex = Courses(seciliçöküntüsiralı).Starts(0)
+            ClassCountComboBox.SelectedIndex = Courses(seciliçöküntüsiralı).Starts(1)
+            ClassComboBox2.SelectedIndex = Courses(seciliçöküntüsiralı).Starts(2)
+            ClassCombo.SelectedIndex = Courses(seciliçöküntüsiralı).Starts(3)
             For x = 0 To 6
                 ClassPeriodCombos(x).Items.Clear()
-                For sayaç = 0 To DayGroups(seciliçöküntüsiralı).Days(0).Flags(x)
+                For sayaç = 0 To Courses(seciliçöküntüsiralı).Days(0).Flags(x)
                     ClassPeriodCombos(x).Items.Add(CStr(sayaç))
                 Next
                 CategorySelectors(x).Items.Clear()
-                For sayaç = 0 To DayGroups(seciliçöküntüsiralı).Days(1).Flags(x)
+                For sayaç = 0 To Courses(seciliçöküntüsiralı).Days(1).Flags(x)
                     CategorySelectors(x).Items.Add(CStr(sayaç))
                 Next
                 Grade3Days(x).Items.Clear()
-                For sayaç = 0 To DayGroups(seciliçöküntüsiralı).Days(2).Flags(x)
+                For sayaç = 0 To Courses(seciliçöküntüsiralı).Days(2).Flags(x)
                     Grade3Days(x).Items.Add(CStr(sayaç))
                 Next
                 Grade4Days(x).Items.Clear()
-                For sayaç = 0 To DayGroups(seciliçöküntüsiralı).Days(3).Flags(x)
+                For sayaç = 0 To Courses(seciliçöküntüsiralı).Days(3).Flags(x)
                     Grade4Days(x).Items.Add(CStr(sayaç))
                 Next
-                SelectMatchingItem(ClassPeriodCombos(x), DayGroups(seciliçöküntüsiralı).Days(0).Flags(x))
-                SelectMatchingItem(CategorySelectors(x), DayGroups(seciliçöküntüsiralı).Days(1).Flags(x))
-                SelectMatchingItem(Grade3Days(x), DayGroups(seciliçöküntüsiralı).Days(2).Flags(x))
-                SelectMatchingItem(Grade4Days(x), DayGroups(seciliçöküntüsiralı).Days(3).Flags(x))
+                SelectMatchingItem(ClassPeriodCombos(x), Courses(seciliçöküntüsiralı).Days(0).Flags(x))
+                SelectMatchingItem(CategorySelectors(x), Courses(seciliçöküntüsiralı).Days(1).Flags(x))
+                SelectMatchingItem(Grade3Days(x), Courses(seciliçöküntüsiralı).Days(2).Flags(x))
+                SelectMatchingItem(Grade4Days(x), Courses(seciliçöküntüsiralı).Days(3).Flags(x))
             Next
-            ExtraValue1.Text = DayGroups(seciliçöküntüsiralı).Ends(0)
-            ElectiveHours.Text = DayGroups(seciliçöküntüsiralı).Ends(1)
-            ActivityHours.Text = DayGroups(seciliçöküntüsiralı).Ends(2)
-            ExtraValue4.Text = DayGroups(seciliçöküntüsiralı).Ends(3)
-            If DayGroups(seciliçöküntüsiralı).Ends(0) = 0 Then ClassScheduleSummaryBox.Text = "0"
-            If DayGroups(seciliçöküntüsiralı).Ends(1) = 0 Then Group1SummaryBox.Text = "0"
-            If DayGroups(seciliçöküntüsiralı).Ends(2) = 0 Then Group2SummaryBox.Text = "0"
-            If DayGroups(seciliçöküntüsiralı).Ends(3) = 0 Then CodeTextBox2.Text = "0"
+            ExtraValue1.Text = Courses(seciliçöküntüsiralı).Ends(0)
+            ElectiveHours.Text = Courses(seciliçöküntüsiralı).Ends(1)
+            ActivityHours.Text = Courses(seciliçöküntüsiralı).Ends(2)
+            ExtraValue4.Text = Courses(seciliçöküntüsiralı).Ends(3)
+            If Courses(seciliçöküntüsiralı).Ends(0) = 0 Then ClassScheduleSummaryBox.Text = "0"
+            If Courses(seciliçöküntüsiralı).Ends(1) = 0 Then Group1SummaryBox.Text = "0"
+            If Courses(seciliçöküntüsiralı).Ends(2) = 0 Then Group2SummaryBox.Text = "0"
+            If Courses(seciliçöküntüsiralı).Ends(3) = 0 Then CodeTextBox2.Text = "0"
         End If
     End Sub
 

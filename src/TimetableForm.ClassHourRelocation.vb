@@ -174,7 +174,7 @@ Partial Friend Class TimetableForm
     End Sub
     ''' <summary>
     ''' Restarts the whole chain when the weekly hours change, after checking that all groups
-    ''' together still fit in RoomInfo.Count.
+    ''' together still fit in Week.Count.
     ''' </summary>
     Private Sub OnLessonListSelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClassWeeklyHoursCombo.TextChanged
         Dim index As System.Int16 = 0
@@ -190,17 +190,17 @@ Partial Friend Class TimetableForm
         If Me.AssignmentList2.SelectedItems.Count = 0 OrElse Me.AssignmentList2.SelectedItems(0).Index = -1 Then
             total = 0
             For index = 0 To ScheduleData.Plan.CourseCount - 1
-                total = total + ScheduleData.DayGroups(index).Starts(0)
+                total = total + ScheduleData.Courses(index).Starts(0)
             Next
         Else
             total = 0
             For index = 0 To ScheduleData.Plan.CourseCount - 1
-                If Not Me.AssignmentList2.SelectedItems(0).Index = index Then total = total + ScheduleData.DayGroups(index).Starts(0)
+                If Not Me.AssignmentList2.SelectedItems(0).Index = index Then total = total + ScheduleData.Courses(index).Starts(0)
             Next
         End If
         ' Val of an empty box is 0, so clearing the hours compares only the other groups with
         ' Count and, if that passes, leaves every combo disabled.
-        If (total + Val(Me.ClassWeeklyHoursCombo.Text)) <= ScheduleData.RoomInfo.Count Then
+        If (total + Val(Me.ClassWeeklyHoursCombo.Text)) <= ScheduleData.Week.Count Then
 
             If Val(Me.ClassWeeklyHoursCombo.Text) > 0 Then
                 Me.ClassPeriodCombos(0).Enabled = True
@@ -239,17 +239,17 @@ Partial Friend Class TimetableForm
             If Me.AssignmentList2.SelectedItems(0).Index = -1 Then
                 total = 0
                 For i As System.Int16 = 0 To ScheduleData.Plan.CourseCount - 1
-                    total = total + ScheduleData.DayGroups(i).Starts(0)
+                    total = total + ScheduleData.Courses(i).Starts(0)
                 Next
             Else
                 total = 0
                 For i As System.Int16 = 0 To ScheduleData.Plan.CourseCount - 1
-                    If Not Me.AssignmentList2.SelectedItems(0).Index = i Then total = total + ScheduleData.DayGroups(i).Starts(0)
+                    If Not Me.AssignmentList2.SelectedItems(0).Index = i Then total = total + ScheduleData.Courses(i).Starts(0)
                 Next
             End If
         End If
 
-        If (total + Val(Me.ClassWeeklyHoursCombo.Text)) <= ScheduleData.RoomInfo.Count Then
+        If (total + Val(Me.ClassWeeklyHoursCombo.Text)) <= ScheduleData.Week.Count Then
             If Val(Me.ClassWeeklyHoursCombo.Text) > 0 Then
                 Me.ClassPeriodCombos(0).Enabled = True
             Else
@@ -370,35 +370,35 @@ Partial Friend Class TimetableForm
         For otherSection = 0 To ScheduleData.Plan.BranchCount - 1
             If otherSection = sectionIndex Then Continue For
 
-            For slot = 0 To ScheduleData.RoomInfo.Count - 1
+            For slot = 0 To ScheduleData.Week.Count - 1
 
-                If Not ScheduleData.LessonDays(otherSection).Marks(slot) = True Then Continue For
-                If Not ScheduleData.LessonDays(otherSection).Counts(slot) = ScheduleData.CellStyles(teacherIndex).Row Then Continue For
+                If Not ScheduleData.Branches(otherSection).Marks(slot) = True Then Continue For
+                If Not ScheduleData.Branches(otherSection).Counts(slot) = ScheduleData.Assignments(teacherIndex).Row Then Continue For
 
-                If Not ScheduleData.LessonDays(otherSection).Labels(slot) = ScheduleData.RoomGrids(ScheduleData.CellStyles(teacherIndex).Hours).Subject Then Continue For
+                If Not ScheduleData.Branches(otherSection).Labels(slot) = ScheduleData.Teachers(ScheduleData.Assignments(teacherIndex).Hours).Subject Then Continue For
 
-                blockLength = ScheduleData.LessonDays(otherSection).Keys(slot)
+                blockLength = ScheduleData.Branches(otherSection).Keys(slot)
 
                 ' A double block is taken only from its first cell, and only when neither of its
                 ' two cells is locked, so a pair is never split.
-                If ScheduleData.LessonDays(otherSection).Keys(slot) = 2 Then
-                    If ScheduleData.LessonDays(otherSection).BlockStarts(slot) Then
-                        If Not ScheduleData.LessonDays(otherSection).Locks(slot) Then
-                            If Not ScheduleData.LessonDays(otherSection).Locks(slot + 1) Then
+                If ScheduleData.Branches(otherSection).Keys(slot) = 2 Then
+                    If ScheduleData.Branches(otherSection).BlockStarts(slot) Then
+                        If Not ScheduleData.Branches(otherSection).Locks(slot) Then
+                            If Not ScheduleData.Branches(otherSection).Locks(slot + 1) Then
 
                                 oldSlot = slot
-                                oldTeacher = ScheduleData.LessonDays(otherSection).Weights(slot)
-                                partner = ScheduleData.LessonDays(otherSection).Offsets(slot)
+                                oldTeacher = ScheduleData.Branches(otherSection).Weights(slot)
+                                partner = ScheduleData.Branches(otherSection).Offsets(slot)
                                 GoTo lkj_128
 
                             End If
                         End If
                     End If
                 Else
-                    If Not ScheduleData.LessonDays(otherSection).Locks(slot) Then
+                    If Not ScheduleData.Branches(otherSection).Locks(slot) Then
                         If IsSlotAvailable(slot, slot, otherSection, "boşlukları_doldur2_case2_tybn", oldTeacher, "Şubenin bu saati uygun değil.") Then
                             oldSlot = slot
-                            oldTeacher = ScheduleData.LessonDays(otherSection).Weights(slot)
+                            oldTeacher = ScheduleData.Branches(otherSection).Weights(slot)
                             GoTo lkj_128
                         End If
                     End If
@@ -414,16 +414,16 @@ lkj_128:
                 Case 2
 
                     ' Stops at Count - 2 so that candidate + 1 is still a valid slot.
-                    For candidate = 0 To ScheduleData.RoomInfo.Count - 2
+                    For candidate = 0 To ScheduleData.Week.Count - 2
                         If IsSlotAvailable(candidate, candidate + 1, otherSection, "boslukları_doldur2_case2_ghza", oldTeacher, "Şubenin bu saati uygun değil.") Then
                             If CheckTeacherConflict(candidate, candidate + 1, teacherIndex, "boslukları_doldur2_case2_üüzx", "Öğretmenin bu saati uygun değil.") Then
                                 newSlot = candidate
-                                newTeacher = ScheduleData.LessonDays(otherSection).Weights(candidate)
+                                newTeacher = ScheduleData.Branches(otherSection).Weights(candidate)
 
                                 ' Both cells of the new pair must be free for teacherIndex, on top
                                 ' of the conflict check.
-                                If ScheduleData.CellStyles(teacherIndex).Locks(newSlot) = False Then
-                                    If ScheduleData.CellStyles(teacherIndex).Locks(newSlot + 1) = False Then
+                                If ScheduleData.Assignments(teacherIndex).Locks(newSlot) = False Then
+                                    If ScheduleData.Assignments(teacherIndex).Locks(newSlot + 1) = False Then
                                         ' The vacated pair in sectionIndex must also accept
                                         ' teacherIndex before anything is written.
                                         If IsSlotAvailable(oldSlot, oldSlot + 1, sectionIndex, "boslukları_doldur2_case2_jksw", teacherIndex, "Şubenin bu saati uygun değil.") Then
@@ -437,11 +437,11 @@ lkj_128:
                                             ' The other section keeps its teacher and partner but
                                             ' moves to newSlot. The vacated pair then goes to
                                             ' teacherIndex under lessonId in sectionIndex.
-                                            AppState(newSlot, otherSection, oldTeacher, 2, True, ScheduleData.LessonDays(otherSection).Aliases(newSlot), "boşlukları_doldur2_case2_cvfp", partner)
-                                            AppState(newSlot + 1, otherSection, oldTeacher, 2, False, ScheduleData.LessonDays(otherSection).Aliases(newSlot + 1), "boşlukları_doldur2_case2_sdşp", partner)
+                                            AppState(newSlot, otherSection, oldTeacher, 2, True, ScheduleData.Branches(otherSection).Aliases(newSlot), "boşlukları_doldur2_case2_cvfp", partner)
+                                            AppState(newSlot + 1, otherSection, oldTeacher, 2, False, ScheduleData.Branches(otherSection).Aliases(newSlot + 1), "boşlukları_doldur2_case2_sdşp", partner)
 
-                                            AppState(oldSlot, sectionIndex, teacherIndex, 2, True, ScheduleData.LessonDays(otherSection).Aliases(oldSlot), "boşlukları_doldur2_case2_dfçö", lessonId)
-                                            AppState(oldSlot + 1, sectionIndex, teacherIndex, 2, False, ScheduleData.LessonDays(otherSection).Aliases(oldSlot + 1), "boşlukları_doldur2_case2_ttmm", lessonId)
+                                            AppState(oldSlot, sectionIndex, teacherIndex, 2, True, ScheduleData.Branches(otherSection).Aliases(oldSlot), "boşlukları_doldur2_case2_dfçö", lessonId)
+                                            AppState(oldSlot + 1, sectionIndex, teacherIndex, 2, False, ScheduleData.Branches(otherSection).Aliases(oldSlot + 1), "boşlukları_doldur2_case2_ttmm", lessonId)
                                             TryRelocateClassHour = True
                                             GoTo çıkış
                                         End If
@@ -453,17 +453,17 @@ lkj_128:
                 Case 1
 
                     ' A single hour can land on any slot, so candidates run to Count - 1.
-                    For candidate = 0 To ScheduleData.RoomInfo.Count - 1
+                    For candidate = 0 To ScheduleData.Week.Count - 1
                         If IsSlotAvailable(candidate, candidate, otherSection, "boslukları_doldur2_case2_yypp", oldTeacher, "Şubenin bu saati uygun değil.") Then
                             If CheckTeacherConflict(candidate, candidate, teacherIndex, "boslukları_doldur2_case2_xxpp", "Öğretmenin bu saati uygun değil.") Then
                                 newSlot = candidate
-                                newTeacher = ScheduleData.LessonDays(otherSection).Weights(candidate)
-                                If ScheduleData.CellStyles(teacherIndex).Locks(newSlot) = False Then
+                                newTeacher = ScheduleData.Branches(otherSection).Weights(candidate)
+                                If ScheduleData.Assignments(teacherIndex).Locks(newSlot) = False Then
                                     If IsSlotAvailable(oldSlot, oldSlot + 1, sectionIndex, "boslukları_doldur2_case2_rrcv", oldTeacher, "Şubenin bu saati uygun değil.") Then
                                         ResetSlot(oldSlot, otherSection, oldTeacher, "boşlukları_doldur2_case2_eeww", True)
-                                        AppState(newSlot, otherSection, oldTeacher, 1, True, ScheduleData.LessonDays(otherSection).Aliases(newSlot), "boşlukları_doldur2_case2_ffgk", partner)
-                                        AppState(oldSlot, sectionIndex, oldTeacher, 2, True, ScheduleData.LessonDays(sectionIndex).Aliases(oldSlot), "boşlukları_doldur2_case2_ggkl", partner)
-                                        AppState(oldSlot + 1, sectionIndex, oldTeacher, 2, False, ScheduleData.LessonDays(sectionIndex).Aliases(oldSlot + 1), "boşlukları_doldur2_case2_hfbm", partner)
+                                        AppState(newSlot, otherSection, oldTeacher, 1, True, ScheduleData.Branches(otherSection).Aliases(newSlot), "boşlukları_doldur2_case2_ffgk", partner)
+                                        AppState(oldSlot, sectionIndex, oldTeacher, 2, True, ScheduleData.Branches(sectionIndex).Aliases(oldSlot), "boşlukları_doldur2_case2_ggkl", partner)
+                                        AppState(oldSlot + 1, sectionIndex, oldTeacher, 2, False, ScheduleData.Branches(sectionIndex).Aliases(oldSlot + 1), "boşlukları_doldur2_case2_hfbm", partner)
                                         TryRelocateClassHour = True
                                         GoTo çıkış
                                     End If
@@ -493,13 +493,13 @@ lkj_128:
         Dim newSlot As Integer
         Dim otherTeacher As Integer
 
-        For slot = 0 To ScheduleData.RoomInfo.Count - 1
+        For slot = 0 To ScheduleData.Week.Count - 1
             ' Only single hours are moved, so no pair is split.
-            If ScheduleData.LessonDays(sectionIndex).Keys(slot) = 1 Then
-                If Not ScheduleData.LessonDays(sectionIndex).Weights(slot) = teacherIndex Then
+            If ScheduleData.Branches(sectionIndex).Keys(slot) = 1 Then
+                If Not ScheduleData.Branches(sectionIndex).Weights(slot) = teacherIndex Then
                     If CheckTeacherConflict(slot, slot, teacherIndex, "jfjga_89?", message) Then
-                        otherTeacher = ScheduleData.LessonDays(sectionIndex).Weights(slot)
-                        For freeSlot = 0 To ScheduleData.RoomInfo.Count - 1
+                        otherTeacher = ScheduleData.Branches(sectionIndex).Weights(slot)
+                        For freeSlot = 0 To ScheduleData.Week.Count - 1
                             ' The first slot that both the other teacher and the section accept is
                             ' used.
                             If CheckTeacherConflict(freeSlot, freeSlot, otherTeacher, "jhdf_54", message) Then
@@ -542,21 +542,21 @@ lkj_128:
         For otherSection = 0 To ScheduleData.Plan.BranchCount - 1
             If otherSection = sectionIndex Then Continue For
 
-            For slot = 0 To ScheduleData.RoomInfo.Count - 1
+            For slot = 0 To ScheduleData.Week.Count - 1
 
-                If Not ScheduleData.LessonDays(otherSection).Marks(slot) = True Then Continue For
-                If Not ScheduleData.LessonDays(otherSection).Counts(slot) = ScheduleData.CellStyles(teacherIndex).Row Then Continue For
-                If Not ScheduleData.LessonDays(otherSection).Labels(slot) = ScheduleData.RoomGrids(ScheduleData.CellStyles(teacherIndex).Hours).Subject Then Continue For
+                If Not ScheduleData.Branches(otherSection).Marks(slot) = True Then Continue For
+                If Not ScheduleData.Branches(otherSection).Counts(slot) = ScheduleData.Assignments(teacherIndex).Row Then Continue For
+                If Not ScheduleData.Branches(otherSection).Labels(slot) = ScheduleData.Teachers(ScheduleData.Assignments(teacherIndex).Hours).Subject Then Continue For
                 ' Double blocks are skipped, so this routine only ever moves single hours.
-                If Not ScheduleData.LessonDays(otherSection).Keys(slot) = 1 Then Continue For
+                If Not ScheduleData.Branches(otherSection).Keys(slot) = 1 Then Continue For
 
                 ' A locked slot is passed over, and the scan goes on with the next slot of the
                 ' same section.
-                If Not ScheduleData.LessonDays(otherSection).Locks(slot) Then
+                If Not ScheduleData.Branches(otherSection).Locks(slot) Then
 
                     oldSlot = slot
-                    lessonTeacher = ScheduleData.LessonDays(otherSection).Weights(slot)
-                    lessonCode = ScheduleData.LessonDays(otherSection).Steps(slot)
+                    lessonTeacher = ScheduleData.Branches(otherSection).Weights(slot)
+                    lessonCode = ScheduleData.Branches(otherSection).Steps(slot)
 
                     GoTo adf_23
                 End If
@@ -567,22 +567,22 @@ adf_23:
 
             ' newSlot must suit the moved lesson's teacher in its own section and be free for
             ' teacherIndex. oldSlot must then accept teacherIndex in sectionIndex.
-            For candidate = 0 To ScheduleData.RoomInfo.Count - 1
+            For candidate = 0 To ScheduleData.Week.Count - 1
 
                 If IsSlotAvailable(candidate, candidate, otherSection, "boşlukları_doldur_case1_aaaaaaa", lessonTeacher, "Şubenin bu saati uygun değil.") Then
                     If CheckTeacherConflict(candidate, candidate, teacherIndex, "bosluklar_doldur_case1", "Öğretmenin bu saati uygun değil.") Then
 
                         newSlot = candidate
-                        otherTeacher = ScheduleData.LessonDays(otherSection).Weights(candidate)
-                        otherCode = ScheduleData.LessonDays(otherSection).Steps(candidate)
-                        If ScheduleData.CellStyles(teacherIndex).Locks(newSlot) = False Then
+                        otherTeacher = ScheduleData.Branches(otherSection).Weights(candidate)
+                        otherCode = ScheduleData.Branches(otherSection).Steps(candidate)
+                        If ScheduleData.Assignments(teacherIndex).Locks(newSlot) = False Then
                             If IsSlotAvailable(oldSlot, oldSlot, sectionIndex, "boşlukları_doldur_case1", teacherIndex, "Şubenin bu saati uygun değil.") Then
                                 ResetSlot(oldSlot, otherSection, lessonTeacher, "boşlukları_doldur_case1_222222222", True)
                                 ' The moved lesson keeps its code. The slot it left takes lessonId
                                 ' in sectionIndex.
-                                AppState(newSlot, otherSection, lessonTeacher, 1, True, ScheduleData.LessonDays(otherSection).Aliases(newSlot), "boşlukları_doldur_case1_11111", lessonCode)
+                                AppState(newSlot, otherSection, lessonTeacher, 1, True, ScheduleData.Branches(otherSection).Aliases(newSlot), "boşlukları_doldur_case1_11111", lessonCode)
 
-                                AppState(oldSlot, sectionIndex, teacherIndex, 1, True, ScheduleData.LessonDays(sectionIndex).Aliases(oldSlot), "boşlukları_doldur_case1_3333333", lessonId)
+                                AppState(oldSlot, sectionIndex, teacherIndex, 1, True, ScheduleData.Branches(sectionIndex).Aliases(oldSlot), "boşlukları_doldur_case1_3333333", lessonId)
 
                                 TryMoveLessonToFreeSlot = True
                                 GoTo brk
@@ -619,21 +619,21 @@ brk:
         For otherSection = 0 To ScheduleData.Plan.BranchCount - 1
             If otherSection = sectionIndex Then Continue For
 
-            For slot = 0 To ScheduleData.RoomInfo.Count - 1
+            For slot = 0 To ScheduleData.Week.Count - 1
 
-                If Not ScheduleData.LessonDays(otherSection).Marks(slot) = True Then Continue For
-                If Not ScheduleData.LessonDays(otherSection).Counts(slot) = ScheduleData.CellStyles(teacherIndex).Row Then Continue For
-                If Not ScheduleData.LessonDays(otherSection).Labels(slot) = ScheduleData.RoomGrids(ScheduleData.CellStyles(teacherIndex).Hours).Subject Then Continue For
+                If Not ScheduleData.Branches(otherSection).Marks(slot) = True Then Continue For
+                If Not ScheduleData.Branches(otherSection).Counts(slot) = ScheduleData.Assignments(teacherIndex).Row Then Continue For
+                If Not ScheduleData.Branches(otherSection).Labels(slot) = ScheduleData.Teachers(ScheduleData.Assignments(teacherIndex).Hours).Subject Then Continue For
 
-                blockLength = ScheduleData.LessonDays(otherSection).Keys(slot)
+                blockLength = ScheduleData.Branches(otherSection).Keys(slot)
 
                 ' Only the first cell of a block qualifies, so a double block is always moved
                 ' whole.
-                If ScheduleData.LessonDays(otherSection).BlockStarts(slot) Then
-                    If Not ScheduleData.LessonDays(otherSection).Locks(slot) Then
+                If ScheduleData.Branches(otherSection).BlockStarts(slot) Then
+                    If Not ScheduleData.Branches(otherSection).Locks(slot) Then
                         oldSlot = slot
-                        lessonTeacher = ScheduleData.LessonDays(otherSection).Weights(slot)
-                        lessonCode = ScheduleData.LessonDays(otherSection).Steps(slot)
+                        lessonTeacher = ScheduleData.Branches(otherSection).Weights(slot)
+                        lessonCode = ScheduleData.Branches(otherSection).Steps(slot)
                         GoTo klm
                     End If
                 End If
@@ -643,21 +643,21 @@ klm:
             Select Case blockLength
                 Case 1
 
-                    For candidate = 0 To ScheduleData.RoomInfo.Count - 1
+                    For candidate = 0 To ScheduleData.Week.Count - 1
                         If IsSlotAvailable(candidate, candidate, otherSection, "boşlukları_doldur2_case1_uyt", lessonTeacher, "Şubenin bu saati uygun değil.") Then
                             If CheckTeacherConflict(candidate, candidate, teacherIndex, "boslukları_doldur2_case1_bvc", "Öğretmenin bu saati uygun değil.") Then
                                 newSlot = candidate
-                                otherTeacher = ScheduleData.LessonDays(otherSection).Weights(candidate)
-                                otherCode = ScheduleData.LessonDays(otherSection).Steps(candidate)
+                                otherTeacher = ScheduleData.Branches(otherSection).Weights(candidate)
+                                otherCode = ScheduleData.Branches(otherSection).Steps(candidate)
 
-                                If ScheduleData.CellStyles(teacherIndex).Locks(newSlot) = False Then
+                                If ScheduleData.Assignments(teacherIndex).Locks(newSlot) = False Then
                                     If IsSlotAvailable(oldSlot, oldSlot, sectionIndex, "boşlukları_doldur2_case1_gfd", lessonTeacher, "Şubenin bu saati uygun değil.") Then
 
                                         ResetSlot(oldSlot, otherSection, lessonTeacher, "boşlukları_doldur2_case1_lkj", True)
 
-                                        AppState(newSlot, otherSection, lessonTeacher, 1, True, ScheduleData.LessonDays(otherSection).Aliases(newSlot), "boşlukları_doldur2_case1_tre", lessonCode)
+                                        AppState(newSlot, otherSection, lessonTeacher, 1, True, ScheduleData.Branches(otherSection).Aliases(newSlot), "boşlukları_doldur2_case1_tre", lessonCode)
 
-                                        AppState(oldSlot, sectionIndex, lessonTeacher, 1, True, ScheduleData.LessonDays(sectionIndex).Aliases(oldSlot), "boşlukları_doldur2_case1_mnbv", lessonCode)
+                                        AppState(oldSlot, sectionIndex, lessonTeacher, 1, True, ScheduleData.Branches(sectionIndex).Aliases(oldSlot), "boşlukları_doldur2_case1_mnbv", lessonCode)
 
                                         TryRescheduleBlockedLesson = True
                                         GoTo dsa
@@ -669,14 +669,14 @@ klm:
                 Case 2
 
                     ' Stops at Count - 2 so that candidate + 1 is a valid slot.
-                    For candidate = 0 To ScheduleData.RoomInfo.Count - 2
+                    For candidate = 0 To ScheduleData.Week.Count - 2
                         If IsSlotAvailable(candidate, candidate + 1, otherSection, "boşlukları_doldur2_case1_dsa", lessonTeacher, "Şubenin bu saati uygun değil.") Then
                             If IsSlotAvailable(candidate + 1, candidate + 1, otherSection, "boşlukları_doldur2_case1_şlk", lessonTeacher, "Şubenin bu saati uygun değil.") Then
                                 If CheckTeacherConflict(candidate, candidate + 1, teacherIndex, "boslukları_doldur2_case1_jhy", "Öğretmenin bu saati uygun değil.") Then
                                     newSlot = candidate
-                                    otherTeacher = ScheduleData.LessonDays(otherSection).Weights(candidate)
-                                    otherCode = ScheduleData.LessonDays(otherSection).Steps(candidate)
-                                    If ScheduleData.CellStyles(teacherIndex).Locks(newSlot) = False Then
+                                    otherTeacher = ScheduleData.Branches(otherSection).Weights(candidate)
+                                    otherCode = ScheduleData.Branches(otherSection).Steps(candidate)
+                                    If ScheduleData.Assignments(teacherIndex).Locks(newSlot) = False Then
 
                                         If IsSlotAvailable(oldSlot, oldSlot, sectionIndex, "boşlukları_doldur2_case1_loe", lessonTeacher, "Şubenin bu saati uygun değil.") Then
 
@@ -686,10 +686,10 @@ klm:
                                             ResetSlot(oldSlot, otherSection, lessonTeacher, "boşlukları_doldur2_case1_ghop", False)
                                             ResetSlot(oldSlot + 1, otherSection, lessonTeacher, "boşlukları_doldur2_case1_ccqq", True)
 
-                                            AppState(newSlot, otherSection, lessonTeacher, 2, True, ScheduleData.LessonDays(otherSection).Aliases(newSlot), "boşlukları_doldur2_case1_llzz", lessonCode)
-                                            AppState(newSlot + 1, otherSection, lessonTeacher, 2, False, ScheduleData.LessonDays(otherSection).Aliases(newSlot + 1), "boşlukları_doldur2_case1_olza", lessonCode)
+                                            AppState(newSlot, otherSection, lessonTeacher, 2, True, ScheduleData.Branches(otherSection).Aliases(newSlot), "boşlukları_doldur2_case1_llzz", lessonCode)
+                                            AppState(newSlot + 1, otherSection, lessonTeacher, 2, False, ScheduleData.Branches(otherSection).Aliases(newSlot + 1), "boşlukları_doldur2_case1_olza", lessonCode)
 
-                                            AppState(oldSlot, sectionIndex, lessonTeacher, 1, True, ScheduleData.LessonDays(sectionIndex).Aliases(oldSlot), "boşlukları_doldur2_case1_ghpğ", lessonCode)
+                                            AppState(oldSlot, sectionIndex, lessonTeacher, 1, True, ScheduleData.Branches(sectionIndex).Aliases(oldSlot), "boşlukları_doldur2_case1_ghpğ", lessonCode)
 
                                             TryRescheduleBlockedLesson = True
                                             GoTo dsa
@@ -724,28 +724,28 @@ dsa:
         For otherSection = 0 To ScheduleData.Plan.BranchCount - 1
             If otherSection = sectionIndex Then Continue For
 
-            For slot = 0 To ScheduleData.RoomInfo.Count - 1
-                If Not ScheduleData.LessonDays(otherSection).Marks(slot) = True Then Continue For
-                If Not ScheduleData.CellStyles(ScheduleData.LessonDays(otherSection).Weights(slot)).Hours = ScheduleData.CellStyles(teacherIndex).Hours Then Continue For
-                If Not ScheduleData.LessonDays(otherSection).Keys(slot) = 1 Then Continue For
+            For slot = 0 To ScheduleData.Week.Count - 1
+                If Not ScheduleData.Branches(otherSection).Marks(slot) = True Then Continue For
+                If Not ScheduleData.Assignments(ScheduleData.Branches(otherSection).Weights(slot)).Hours = ScheduleData.Assignments(teacherIndex).Hours Then Continue For
+                If Not ScheduleData.Branches(otherSection).Keys(slot) = 1 Then Continue For
 
                 firstSlot = slot
-                firstTeacher = ScheduleData.LessonDays(otherSection).Weights(slot)
-                firstCode = ScheduleData.LessonDays(otherSection).Steps(slot)
+                firstTeacher = ScheduleData.Branches(otherSection).Weights(slot)
+                firstCode = ScheduleData.Branches(otherSection).Steps(slot)
                 GoTo klmn
             Next
             Continue For
 
 klmn:
-            For candidate = 0 To ScheduleData.RoomInfo.Count - 1
-                If Not ScheduleData.LessonDays(otherSection).Marks(candidate) = True Then Continue For
+            For candidate = 0 To ScheduleData.Week.Count - 1
+                If Not ScheduleData.Branches(otherSection).Marks(candidate) = True Then Continue For
                 ' Because of this opposite category test, secondSlot can never be firstSlot.
-                If ScheduleData.CellStyles(ScheduleData.LessonDays(otherSection).Weights(candidate)).Hours = ScheduleData.CellStyles(teacherIndex).Hours Then Continue For
-                If Not ScheduleData.LessonDays(otherSection).Keys(candidate) = 1 Then Continue For
+                If ScheduleData.Assignments(ScheduleData.Branches(otherSection).Weights(candidate)).Hours = ScheduleData.Assignments(teacherIndex).Hours Then Continue For
+                If Not ScheduleData.Branches(otherSection).Keys(candidate) = 1 Then Continue For
 
                 secondSlot = candidate
-                secondTeacher = ScheduleData.LessonDays(otherSection).Weights(candidate)
-                secondCode = ScheduleData.LessonDays(otherSection).Steps(candidate)
+                secondTeacher = ScheduleData.Branches(otherSection).Weights(candidate)
+                secondCode = ScheduleData.Branches(otherSection).Steps(candidate)
 
                 ' teacherIndex must be free at secondSlot, and secondTeacher free at firstSlot,
                 ' before anything changes.
@@ -760,12 +760,12 @@ klmn:
 
                             ResetSlot(secondSlot, otherSection, firstTeacher, "re_organise_case1_asd", True)
 
-                            AppState(secondSlot, otherSection, firstTeacher, 1, True, ScheduleData.LessonDays(otherSection).Aliases(secondSlot), "re_organise_case1_zxc", firstCode)
+                            AppState(secondSlot, otherSection, firstTeacher, 1, True, ScheduleData.Branches(otherSection).Aliases(secondSlot), "re_organise_case1_zxc", firstCode)
 
-                            AppState(firstSlot, otherSection, secondTeacher, 1, True, ScheduleData.LessonDays(otherSection).Aliases(firstSlot), "re_organise_case1_fgh", secondCode)
+                            AppState(firstSlot, otherSection, secondTeacher, 1, True, ScheduleData.Branches(otherSection).Aliases(firstSlot), "re_organise_case1_fgh", secondCode)
                             ' sectionIndex gets teacherIndex at firstSlot under lessonId. This is
                             ' the same time the swap gave to secondTeacher in the other section.
-                            AppState(firstSlot, sectionIndex, teacherIndex, 1, True, ScheduleData.LessonDays(otherSection).Aliases(firstSlot), "re_organise_case1_fgh", lessonId)
+                            AppState(firstSlot, sectionIndex, teacherIndex, 1, True, ScheduleData.Branches(otherSection).Aliases(firstSlot), "re_organise_case1_fgh", lessonId)
                             TryReorganiseLessons = True
                             GoTo rt
                         End If

@@ -27,7 +27,7 @@ Partial Friend Class TimetableForm
     ''' * MaxLoad + 3, so with 10 periods a day the flags are 3, 13, 23, 33 and 43.
     ''' </summary>
     Private Sub RefreshSlotColors3(ByVal sender As Object, ByVal e As System.EventArgs) Handles PeriodButton3.Click
-        ' A SelectedIndex of -1 means no class is chosen, so there is no LessonDays row to read or
+        ' A SelectedIndex of -1 means no class is chosen, so there is no Branches row to read or
         ' update.
         If Me.BranchComboBox2.SelectedIndex = -1 Then Exit Sub
         Dim found As Boolean = False
@@ -36,7 +36,7 @@ Partial Friend Class TimetableForm
         ' reads MaxLoad sees 10 after any click.
         ScheduleData.Plan.MaxLoad = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
         Dim dayIndex As Int16
-        For dayIndex = 0 To 4 : With ScheduleData.LessonDays(branchIndex)
+        For dayIndex = 0 To 4 : With ScheduleData.Branches(branchIndex)
             ' Stops at the first set day. Only "at least one set" matters for the decision.
             If .Active(dayIndex * ScheduleData.Plan.MaxLoad + 3) Then found = True : Exit For
         End With : Next
@@ -48,13 +48,13 @@ Partial Friend Class TimetableForm
                 ' The button index is always the flag index plus one. Flag 23 (Wednesday, period
                 ' 3) colours button 24. The other handlers keep the same offset, which makes
                 ' period 9 on day 4 use flag 49 and button 50.
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 3, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 4).BackColor = ColorTranslator.FromOle(QBColor(1))
+                UpdateBranchField(ScheduleData.Branches(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 3, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 4).BackColor = ColorTranslator.FromOle(QBColor(1))
             Next
         Else
             For dayIndex = 0 To 4
                 ' The new state is passed as the text "True" or "False" that CStr gives for a
                 ' Boolean. QBColor(14) is the standard light yellow and marks a lesson slot.
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 3, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 4).BackColor = ColorTranslator.FromOle(QBColor(14))
+                UpdateBranchField(ScheduleData.Branches(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 3, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 4).BackColor = ColorTranslator.FromOle(QBColor(14))
             Next
         End If
     End Sub
@@ -68,16 +68,16 @@ Partial Friend Class TimetableForm
         Dim found As Boolean = False
         ScheduleData.Plan.MaxLoad = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
         Dim dayIndex As Int16
-        For dayIndex = 0 To 4 : With ScheduleData.LessonDays(branchIndex)
+        For dayIndex = 0 To 4 : With ScheduleData.Branches(branchIndex)
             If .Active(dayIndex * ScheduleData.Plan.MaxLoad + 4) Then found = True : Exit For
         End With : Next
         If found Then
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 4, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 5).BackColor = ColorTranslator.FromOle(QBColor(1))
+                UpdateBranchField(ScheduleData.Branches(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 4, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 5).BackColor = ColorTranslator.FromOle(QBColor(1))
             Next
         Else
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 4, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 5).BackColor = ColorTranslator.FromOle(QBColor(14))
+                UpdateBranchField(ScheduleData.Branches(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 4, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 5).BackColor = ColorTranslator.FromOle(QBColor(14))
             Next
         End If
     End Sub
@@ -91,16 +91,16 @@ Partial Friend Class TimetableForm
         Dim found As Boolean = False
         ScheduleData.Plan.MaxLoad = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
         Dim dayIndex As Int16
-        For dayIndex = 0 To 4 : With ScheduleData.LessonDays(branchIndex)
+        For dayIndex = 0 To 4 : With ScheduleData.Branches(branchIndex)
             If .Active(dayIndex * ScheduleData.Plan.MaxLoad + 5) Then found = True : Exit For
         End With : Next
         If found Then
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 5, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 6).BackColor = ColorTranslator.FromOle(QBColor(1))
+                UpdateBranchField(ScheduleData.Branches(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 5, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 6).BackColor = ColorTranslator.FromOle(QBColor(1))
             Next
         Else
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 5, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 6).BackColor = ColorTranslator.FromOle(QBColor(14))
+                UpdateBranchField(ScheduleData.Branches(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 5, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 6).BackColor = ColorTranslator.FromOle(QBColor(14))
             Next
         End If
     End Sub
@@ -114,16 +114,16 @@ Partial Friend Class TimetableForm
         Dim found As Boolean = False
         ScheduleData.Plan.MaxLoad = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
         Dim dayIndex As Int16
-        For dayIndex = 0 To 4 : With ScheduleData.LessonDays(branchIndex)
+        For dayIndex = 0 To 4 : With ScheduleData.Branches(branchIndex)
             If .Active(dayIndex * ScheduleData.Plan.MaxLoad + 6) Then found = True : Exit For
         End With : Next
         If found Then
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 6, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 7).BackColor = ColorTranslator.FromOle(QBColor(1))
+                UpdateBranchField(ScheduleData.Branches(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 6, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 7).BackColor = ColorTranslator.FromOle(QBColor(1))
             Next
         Else
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 6, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 7).BackColor = ColorTranslator.FromOle(QBColor(14))
+                UpdateBranchField(ScheduleData.Branches(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 6, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 7).BackColor = ColorTranslator.FromOle(QBColor(14))
             Next
         End If
     End Sub
@@ -137,16 +137,16 @@ Partial Friend Class TimetableForm
         Dim found As Boolean = False
         ScheduleData.Plan.MaxLoad = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
         Dim dayIndex As Int16
-        For dayIndex = 0 To 4 : With ScheduleData.LessonDays(branchIndex)
+        For dayIndex = 0 To 4 : With ScheduleData.Branches(branchIndex)
             If .Active(dayIndex * ScheduleData.Plan.MaxLoad + 7) Then found = True : Exit For
         End With : Next
         If found Then
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 7, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 8).BackColor = ColorTranslator.FromOle(QBColor(1))
+                UpdateBranchField(ScheduleData.Branches(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 7, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 8).BackColor = ColorTranslator.FromOle(QBColor(1))
             Next
         Else
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 7, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 8).BackColor = ColorTranslator.FromOle(QBColor(14))
+                UpdateBranchField(ScheduleData.Branches(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 7, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 8).BackColor = ColorTranslator.FromOle(QBColor(14))
             Next
         End If
     End Sub
@@ -160,16 +160,16 @@ Partial Friend Class TimetableForm
         Dim found As Boolean = False
         ScheduleData.Plan.MaxLoad = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
         Dim dayIndex As Int16
-        For dayIndex = 0 To 4 : With ScheduleData.LessonDays(branchIndex)
+        For dayIndex = 0 To 4 : With ScheduleData.Branches(branchIndex)
             If .Active(dayIndex * ScheduleData.Plan.MaxLoad + 8) Then found = True : Exit For
         End With : Next
         If found Then
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 8, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 9).BackColor = ColorTranslator.FromOle(QBColor(1))
+                UpdateBranchField(ScheduleData.Branches(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 8, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 9).BackColor = ColorTranslator.FromOle(QBColor(1))
             Next
         Else
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 8, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 9).BackColor = ColorTranslator.FromOle(QBColor(14))
+                UpdateBranchField(ScheduleData.Branches(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 8, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 9).BackColor = ColorTranslator.FromOle(QBColor(14))
             Next
         End If
     End Sub
@@ -183,16 +183,16 @@ Partial Friend Class TimetableForm
         Dim found As Boolean = False
         ScheduleData.Plan.MaxLoad = 10 : Dim branchIndex As Int16 : branchIndex = Me.BranchComboBox2.SelectedIndex
         Dim dayIndex As Int16
-        For dayIndex = 0 To 4 : With ScheduleData.LessonDays(branchIndex)
+        For dayIndex = 0 To 4 : With ScheduleData.Branches(branchIndex)
             If .Active(dayIndex * ScheduleData.Plan.MaxLoad + 9) Then found = True : Exit For
         End With : Next
         If found Then
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 9, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 10).BackColor = ColorTranslator.FromOle(QBColor(1))
+                UpdateBranchField(ScheduleData.Branches(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 9, CStr(False)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 10).BackColor = ColorTranslator.FromOle(QBColor(1))
             Next
         Else
             For dayIndex = 0 To 4
-                UpdateBranchField(ScheduleData.LessonDays(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 9, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 10).BackColor = ColorTranslator.FromOle(QBColor(14))
+                UpdateBranchField(ScheduleData.Branches(branchIndex).Title, dayIndex * ScheduleData.Plan.MaxLoad + 9, CStr(True)) : Me.SlotButtons(dayIndex * ScheduleData.Plan.MaxLoad + 10).BackColor = ColorTranslator.FromOle(QBColor(14))
             Next
         End If
     End Sub

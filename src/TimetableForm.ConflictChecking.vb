@@ -166,7 +166,7 @@ Partial Class TimetableForm
     Dim lessonName, groupName, ownerName As String
     Dim row, total As Integer
     For groupIdx = 0 To ScheduleData.Plan.TeacherCount - 1
-      For cellIdx = 0 To ScheduleData.RoomInfo.Count - 1
+      For cellIdx = 0 To ScheduleData.Week.Count - 1
         mark0 = False
         mark1 = False
         mark2 = False
@@ -195,16 +195,16 @@ Partial Class TimetableForm
         marks(7) = False
         marks(8) = False
         marks(9) = False
-        If ScheduleData.RoomGrids(groupIdx).Marks(cellIdx) Then
-          code = ScheduleData.RoomGrids(groupIdx).Counts(cellIdx)
-          lessonName = ScheduleData.RoomGrids(groupIdx).Texts(cellIdx)
-          groupName = ScheduleData.RoomGrids(groupIdx).Names(cellIdx)
-          ownerName = ScheduleData.RoomGrids(groupIdx).Title
+        If ScheduleData.Teachers(groupIdx).Marks(cellIdx) Then
+          code = ScheduleData.Teachers(groupIdx).Counts(cellIdx)
+          lessonName = ScheduleData.Teachers(groupIdx).Texts(cellIdx)
+          groupName = ScheduleData.Teachers(groupIdx).Names(cellIdx)
+          ownerName = ScheduleData.Teachers(groupIdx).Title
           count = 0
           For n = 0 To 9
             pos = ScheduleData.FindGroupIndex(cellIdx) * 10 + n
-            If ScheduleData.RoomGrids(groupIdx).Names(pos) = groupName And groupName <> "" And ScheduleData.RoomGrids(groupIdx).Marks(pos) Then
-              If ScheduleData.RoomGrids(groupIdx).Texts(pos) = lessonName And lessonName <> "" Then
+            If ScheduleData.Teachers(groupIdx).Names(pos) = groupName And groupName <> "" And ScheduleData.Teachers(groupIdx).Marks(pos) Then
+              If ScheduleData.Teachers(groupIdx).Texts(pos) = lessonName And lessonName <> "" Then
                 count = count + 1
                 slots(n) = CShort(pos)
                 marks(n) = True
@@ -239,7 +239,7 @@ Partial Class TimetableForm
     Next
     My.Forms.form_report_after.TeacherList.Items.Clear()
     For groupIdx = 0 To ScheduleData.Plan.BranchCount - 1
-      For cellIdx = 0 To ScheduleData.RoomInfo.Count - 1
+      For cellIdx = 0 To ScheduleData.Week.Count - 1
         mark0 = False
         mark1 = False
         mark2 = False
@@ -268,15 +268,15 @@ Partial Class TimetableForm
         marks(7) = False
         marks(8) = False
         marks(9) = False
-        If ScheduleData.LessonDays(groupIdx).Marks(cellIdx) Then
-          teacherCode = ScheduleData.LessonDays(groupIdx).Index
-          lessonName = ScheduleData.LessonDays(groupIdx).Codes(cellIdx)
-          ownerName = ScheduleData.LessonDays(groupIdx).Labels(cellIdx)
-          groupName = ScheduleData.LessonDays(groupIdx).Title
+        If ScheduleData.Branches(groupIdx).Marks(cellIdx) Then
+          teacherCode = ScheduleData.Branches(groupIdx).Index
+          lessonName = ScheduleData.Branches(groupIdx).Codes(cellIdx)
+          ownerName = ScheduleData.Branches(groupIdx).Labels(cellIdx)
+          groupName = ScheduleData.Branches(groupIdx).Title
           count = 0
           For n = 0 To 9
             pos = ScheduleData.FindGroupIndex(cellIdx) * 10 + n
-            If ScheduleData.LessonDays(groupIdx).Labels(pos) = ownerName And ownerName <> "" And ScheduleData.LessonDays(groupIdx).Marks(pos) Then
+            If ScheduleData.Branches(groupIdx).Labels(pos) = ownerName And ownerName <> "" And ScheduleData.Branches(groupIdx).Marks(pos) Then
               count = count + 1
               slots(n) = CShort(pos)
               marks(n) = True
@@ -312,7 +312,7 @@ Partial Class TimetableForm
       My.Forms.form_report_after.BranchList.Items.Add(CStr(row + 1))
       If ScheduleData.TimeSlots(row).Label = "sube" Then
         My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).Code & " şubesinin ")
-        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.RoomInfo.Names(ScheduleData.TimeSlots(row).EndHour) & " günü ")
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.Week.Names(ScheduleData.TimeSlots(row).EndHour) & " günü ")
         My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(CStr(ScheduleData.TimeSlots(row).StartMinute) & " saat ")
         My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).Name & " dersi yerleşti.")
         My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(" dersi bulunmakta.")
@@ -321,7 +321,7 @@ Partial Class TimetableForm
     For row = 0 To ScheduleData.CurrentPeriodIndex - 1
       If ScheduleData.TimeSlotCache(row).Label = "ogretmen" Then
         My.Forms.form_report_after.TeacherList.Items.Add(CStr(row + 1))
-        My.Forms.form_report_after.TeacherList.Items(row).SubItems.Add(ScheduleData.TimeSlotCache(row).Code & " in " & ScheduleData.LessonDays(ScheduleData.TimeSlotCache(row).EndMinute).Title & " şubesinde 1 günde (" & ScheduleData.RoomInfo.Names(ScheduleData.TimeSlotCache(row).EndHour) & ") " & CStr(ScheduleData.TimeSlotCache(row).StartMinute) & " saat dersi bulunmakta.")
+        My.Forms.form_report_after.TeacherList.Items(row).SubItems.Add(ScheduleData.TimeSlotCache(row).Code & " in " & ScheduleData.Branches(ScheduleData.TimeSlotCache(row).EndMinute).Title & " şubesinde 1 günde (" & ScheduleData.Week.Names(ScheduleData.TimeSlotCache(row).EndHour) & ") " & CStr(ScheduleData.TimeSlotCache(row).StartMinute) & " saat dersi bulunmakta.")
       End If
     Next
     ' The form is kept between reports, so a report with pile-ups turns back on what an ideal
@@ -358,7 +358,7 @@ Partial Class TimetableForm
     Dim lessonName, groupName, ownerName As String
     Dim row, total As Integer
     For groupIdx = 0 To ScheduleData.Plan.TeacherCount - 1
-      For cellIdx = 0 To ScheduleData.RoomInfo.Count - 1
+      For cellIdx = 0 To ScheduleData.Week.Count - 1
         mark0 = False
         mark1 = False
         mark2 = False
@@ -387,16 +387,16 @@ Partial Class TimetableForm
         marks(7) = False
         marks(8) = False
         marks(9) = False
-        If ScheduleData.RoomGrids(groupIdx).Marks(cellIdx) Then
-          code = ScheduleData.RoomGrids(groupIdx).Counts(cellIdx)
-          lessonName = ScheduleData.RoomGrids(groupIdx).Texts(cellIdx)
-          groupName = ScheduleData.RoomGrids(groupIdx).Names(cellIdx)
-          ownerName = ScheduleData.RoomGrids(groupIdx).Title
+        If ScheduleData.Teachers(groupIdx).Marks(cellIdx) Then
+          code = ScheduleData.Teachers(groupIdx).Counts(cellIdx)
+          lessonName = ScheduleData.Teachers(groupIdx).Texts(cellIdx)
+          groupName = ScheduleData.Teachers(groupIdx).Names(cellIdx)
+          ownerName = ScheduleData.Teachers(groupIdx).Title
           count = 0
           For n = 0 To 9
             pos = ScheduleData.FindGroupIndex(cellIdx) * 10 + n
-            If ScheduleData.RoomGrids(groupIdx).Names(pos) = groupName And groupName <> "" And ScheduleData.RoomGrids(groupIdx).Marks(pos) Then
-              If ScheduleData.RoomGrids(groupIdx).Texts(pos) = lessonName And lessonName <> "" Then
+            If ScheduleData.Teachers(groupIdx).Names(pos) = groupName And groupName <> "" And ScheduleData.Teachers(groupIdx).Marks(pos) Then
+              If ScheduleData.Teachers(groupIdx).Texts(pos) = lessonName And lessonName <> "" Then
                 count = count + 1
                 slots(n) = CShort(pos)
                 marks(n) = True
@@ -431,7 +431,7 @@ Partial Class TimetableForm
     Next
     My.Forms.form_report_after.TeacherList.Items.Clear()
     For groupIdx = 0 To ScheduleData.Plan.BranchCount - 1
-      For cellIdx = 0 To ScheduleData.RoomInfo.Count - 1
+      For cellIdx = 0 To ScheduleData.Week.Count - 1
         mark0 = False
         mark1 = False
         mark2 = False
@@ -460,15 +460,15 @@ Partial Class TimetableForm
         marks(7) = False
         marks(8) = False
         marks(9) = False
-        If ScheduleData.LessonDays(groupIdx).Marks(cellIdx) Then
-          teacherCode = ScheduleData.LessonDays(groupIdx).Index
-          lessonName = ScheduleData.LessonDays(groupIdx).Codes(cellIdx)
-          ownerName = ScheduleData.LessonDays(groupIdx).Labels(cellIdx)
-          groupName = ScheduleData.LessonDays(groupIdx).Title
+        If ScheduleData.Branches(groupIdx).Marks(cellIdx) Then
+          teacherCode = ScheduleData.Branches(groupIdx).Index
+          lessonName = ScheduleData.Branches(groupIdx).Codes(cellIdx)
+          ownerName = ScheduleData.Branches(groupIdx).Labels(cellIdx)
+          groupName = ScheduleData.Branches(groupIdx).Title
           count = 0
           For n = 0 To 9
             pos = ScheduleData.FindGroupIndex(cellIdx) * 10 + n
-            If ScheduleData.LessonDays(groupIdx).Labels(pos) = ownerName And ownerName <> "" And ScheduleData.LessonDays(groupIdx).Marks(pos) Then
+            If ScheduleData.Branches(groupIdx).Labels(pos) = ownerName And ownerName <> "" And ScheduleData.Branches(groupIdx).Marks(pos) Then
               count = count + 1
               slots(n) = CShort(pos)
               marks(n) = True
@@ -504,7 +504,7 @@ Partial Class TimetableForm
       My.Forms.form_report_after.BranchList.Items.Add(CStr(row + 1))
       If ScheduleData.TimeSlots(row).Label = "sube" Then
         My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).Code & " şubesinin ")
-        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.RoomInfo.Names(ScheduleData.TimeSlots(row).EndHour) & " günü ")
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.Week.Names(ScheduleData.TimeSlots(row).EndHour) & " günü ")
         My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(CStr(ScheduleData.TimeSlots(row).StartMinute) & " saat ")
         My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).Name & " dersi yerleşti.")
         My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(" dersi bulunmakta.")
@@ -513,7 +513,7 @@ Partial Class TimetableForm
     For row = 0 To ScheduleData.CurrentPeriodIndex - 1
       If ScheduleData.TimeSlotCache(row).Label = "ogretmen" Then
         My.Forms.form_report_after.TeacherList.Items.Add(CStr(row + 1))
-        My.Forms.form_report_after.TeacherList.Items(row).SubItems.Add(ScheduleData.TimeSlotCache(row).Code & " in " & ScheduleData.LessonDays(ScheduleData.TimeSlotCache(row).EndMinute).Title & " şubesinde 1 günde (" & ScheduleData.RoomInfo.Names(ScheduleData.TimeSlotCache(row).EndHour) & ") " & CStr(ScheduleData.TimeSlotCache(row).StartMinute) & " saat dersi bulunmakta.")
+        My.Forms.form_report_after.TeacherList.Items(row).SubItems.Add(ScheduleData.TimeSlotCache(row).Code & " in " & ScheduleData.Branches(ScheduleData.TimeSlotCache(row).EndMinute).Title & " şubesinde 1 günde (" & ScheduleData.Week.Names(ScheduleData.TimeSlotCache(row).EndHour) & ") " & CStr(ScheduleData.TimeSlotCache(row).StartMinute) & " saat dersi bulunmakta.")
       End If
     Next
     If My.Forms.form_report_after.BranchList.Items.Count = 0 Then

@@ -73,7 +73,7 @@ Partial Friend Class TimetableForm
                 FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
                 FileGet(1, ScheduleData.CodeList, 1)
                 ScheduleData.Plan.CourseCount = ScheduleData.CodeList.Names(1)
-                If ScheduleData.Plan.CourseCount <> 0 Then ReDim Preserve ScheduleData.DayGroups(ScheduleData.Plan.CourseCount - 1)
+                If ScheduleData.Plan.CourseCount <> 0 Then ReDim Preserve ScheduleData.Courses(ScheduleData.Plan.CourseCount - 1)
                 FilterCombo.Items.Add("Tümü")
                 Dim dn As Short
                 dn = 1

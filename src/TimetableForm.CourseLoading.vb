@@ -2,7 +2,7 @@ Partial Friend Class TimetableForm
     Inherits Form
 
     ''' <summary>
-    ''' Rebuilds the course list, the course picker and ScheduleData.DayGroups from the record file,
+    ''' Rebuilds the course list, the course picker and ScheduleData.Courses from the record file,
     ''' but only when ScheduleData.IsLoaded is True. The count label at the end is set either way.
     ''' </summary>
     Public Sub LoadCourses(ByVal argument As String)
@@ -23,13 +23,13 @@ Partial Friend Class TimetableForm
             ' Every record, header included, is 5000 bytes.
             FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
             Try
-            ' Record 1 is the header. Its field 1 holds the course count that sizes DayGroups.
+            ' Record 1 is the header. Its field 1 holds the course count that sizes Courses.
             FileGet(1, ScheduleData.CodeList, 1)
             ScheduleData.Plan.CourseCount = ScheduleData.CodeList.Names(1)
-            ' When the count is 0 the array keeps its previous bounds. Since DayGroups(row) and
+            ' When the count is 0 the array keeps its previous bounds. Since Courses(row) and
             ' Plan.BackColors(row) are indexed by shown row, the number of records that pass the filter
             ' must not exceed this count.
-            If ScheduleData.Plan.CourseCount <> 0 Then ReDim ScheduleData.DayGroups(ScheduleData.Plan.CourseCount - 1)
+            If ScheduleData.Plan.CourseCount <> 0 Then ReDim ScheduleData.Courses(ScheduleData.Plan.CourseCount - 1)
             If Not FilterCombo.Items.Contains("Tümü") Then FilterCombo.Items.Add("Tümü")
             Dim recordNo As Integer
             row = 0
@@ -243,74 +243,74 @@ Partial Friend Class TimetableForm
                     ' The row total uses Val, which reads a leading number and gives 0 for text
                     ' without one. Fields 3 to 6 of "4", "2", "0", "1" give 7.
                     AssignmentList2.Items.Item(row).SubItems.Add(Val(ScheduleData.CodeList.Names(3)) + Val(ScheduleData.CodeList.Names(4)) + Val(ScheduleData.CodeList.Names(5)) + Val(ScheduleData.CodeList.Names(6)))
-                    ScheduleData.DayGroups(row).Initialize()
+                    ScheduleData.Courses(row).Initialize()
                     ' Index is the shown row position, not the record number.
-                    ScheduleData.DayGroups(row).Index = row
-                    ScheduleData.DayGroups(row).Title = ScheduleData.CodeList.Names(0)
-                    ScheduleData.DayGroups(row).Subject = ScheduleData.CodeList.Names(1)
-                    ScheduleData.DayGroups(row).Teacher = ScheduleData.CodeList.Names(2)
+                    ScheduleData.Courses(row).Index = row
+                    ScheduleData.Courses(row).Title = ScheduleData.CodeList.Names(0)
+                    ScheduleData.Courses(row).Subject = ScheduleData.CodeList.Names(1)
+                    ScheduleData.Courses(row).Teacher = ScheduleData.CodeList.Names(2)
                     current = ScheduleData.CodeList.Names(3)
-                    ScheduleData.DayGroups(row).Starts(0) = ScheduleData.CodeList.Names(3)
+                    ScheduleData.Courses(row).Starts(0) = ScheduleData.CodeList.Names(3)
                     current = ScheduleData.CodeList.Names(4)
-                    ScheduleData.DayGroups(row).Starts(1) = ScheduleData.CodeList.Names(4)
+                    ScheduleData.Courses(row).Starts(1) = ScheduleData.CodeList.Names(4)
                     current = ScheduleData.CodeList.Names(5)
-                    ScheduleData.DayGroups(row).Starts(2) = ScheduleData.CodeList.Names(5)
+                    ScheduleData.Courses(row).Starts(2) = ScheduleData.CodeList.Names(5)
                     current = ScheduleData.CodeList.Names(6)
-                    ScheduleData.DayGroups(row).Starts(3) = ScheduleData.CodeList.Names(6)
+                    ScheduleData.Courses(row).Starts(3) = ScheduleData.CodeList.Names(6)
                     current = ScheduleData.CodeList.Names(36)
                     ' Ends come from fields 36 to 39, one for each of the four groups.
-                    ScheduleData.DayGroups(row).Ends(0) = ScheduleData.CodeList.Names(36)
-                    ScheduleData.DayGroups(row).Ends(1) = ScheduleData.CodeList.Names(37)
-                    ScheduleData.DayGroups(row).Ends(2) = ScheduleData.CodeList.Names(38)
-                    ScheduleData.DayGroups(row).Ends(3) = ScheduleData.CodeList.Names(39)
+                    ScheduleData.Courses(row).Ends(0) = ScheduleData.CodeList.Names(36)
+                    ScheduleData.Courses(row).Ends(1) = ScheduleData.CodeList.Names(37)
+                    ScheduleData.Courses(row).Ends(2) = ScheduleData.CodeList.Names(38)
+                    ScheduleData.Courses(row).Ends(3) = ScheduleData.CodeList.Names(39)
                     ' Each group gets 10 bytes, but only indices 0 to 6 are filled below, so 7 to
                     ' 9 stay 0. Storing a field into a Byte throws unless it converts to a whole
                     ' number from 0 to 255.
-                    ScheduleData.DayGroups(row).Days(0).Flags = New Byte(9) {}
-                    ScheduleData.DayGroups(row).Days(1).Flags = New Byte(9) {}
-                    ScheduleData.DayGroups(row).Days(2).Flags = New Byte(9) {}
-                    ScheduleData.DayGroups(row).Days(3).Flags = New Byte(9) {}
+                    ScheduleData.Courses(row).Days(0).Flags = New Byte(9) {}
+                    ScheduleData.Courses(row).Days(1).Flags = New Byte(9) {}
+                    ScheduleData.Courses(row).Days(2).Flags = New Byte(9) {}
+                    ScheduleData.Courses(row).Days(3).Flags = New Byte(9) {}
                     current = ScheduleData.CodeList.Names(7)
                     ' The slot order here matches the text built above. Group g, slot s comes from
                     ' field 7 + 7*g + s, so group 2, slot 3 is field 24.
-                    ScheduleData.DayGroups(row).Days(0).Flags(0) = ScheduleData.CodeList.Names(7)
+                    ScheduleData.Courses(row).Days(0).Flags(0) = ScheduleData.CodeList.Names(7)
                     current = ScheduleData.CodeList.Names(8)
-                    ScheduleData.DayGroups(row).Days(0).Flags(1) = ScheduleData.CodeList.Names(8)
+                    ScheduleData.Courses(row).Days(0).Flags(1) = ScheduleData.CodeList.Names(8)
                     current = ScheduleData.CodeList.Names(9)
-                    ScheduleData.DayGroups(row).Days(0).Flags(2) = ScheduleData.CodeList.Names(9)
+                    ScheduleData.Courses(row).Days(0).Flags(2) = ScheduleData.CodeList.Names(9)
                     current = ScheduleData.CodeList.Names(10)
-                    ScheduleData.DayGroups(row).Days(0).Flags(3) = ScheduleData.CodeList.Names(10)
+                    ScheduleData.Courses(row).Days(0).Flags(3) = ScheduleData.CodeList.Names(10)
                     current = ScheduleData.CodeList.Names(11)
-                    ScheduleData.DayGroups(row).Days(0).Flags(4) = ScheduleData.CodeList.Names(11)
-                    ScheduleData.DayGroups(row).Days(0).Flags(5) = ScheduleData.CodeList.Names(12)
-                    ScheduleData.DayGroups(row).Days(0).Flags(6) = ScheduleData.CodeList.Names(13)
-                    ScheduleData.DayGroups(row).Days(1).Flags(0) = ScheduleData.CodeList.Names(14)
-                    ScheduleData.DayGroups(row).Days(1).Flags(1) = ScheduleData.CodeList.Names(15)
-                    ScheduleData.DayGroups(row).Days(1).Flags(2) = ScheduleData.CodeList.Names(16)
-                    ScheduleData.DayGroups(row).Days(1).Flags(3) = ScheduleData.CodeList.Names(17)
-                    ScheduleData.DayGroups(row).Days(1).Flags(4) = ScheduleData.CodeList.Names(18)
-                    ScheduleData.DayGroups(row).Days(1).Flags(5) = ScheduleData.CodeList.Names(19)
-                    ScheduleData.DayGroups(row).Days(1).Flags(6) = ScheduleData.CodeList.Names(20)
-                    ScheduleData.DayGroups(row).Days(2).Flags(0) = ScheduleData.CodeList.Names(21)
-                    ScheduleData.DayGroups(row).Days(2).Flags(1) = ScheduleData.CodeList.Names(22)
-                    ScheduleData.DayGroups(row).Days(2).Flags(2) = ScheduleData.CodeList.Names(23)
-                    ScheduleData.DayGroups(row).Days(2).Flags(3) = ScheduleData.CodeList.Names(24)
-                    ScheduleData.DayGroups(row).Days(2).Flags(4) = ScheduleData.CodeList.Names(25)
-                    ScheduleData.DayGroups(row).Days(2).Flags(5) = ScheduleData.CodeList.Names(26)
-                    ScheduleData.DayGroups(row).Days(2).Flags(6) = ScheduleData.CodeList.Names(27)
-                    ScheduleData.DayGroups(row).Days(3).Flags(0) = ScheduleData.CodeList.Names(28)
-                    ScheduleData.DayGroups(row).Days(3).Flags(1) = ScheduleData.CodeList.Names(29)
-                    ScheduleData.DayGroups(row).Days(3).Flags(2) = ScheduleData.CodeList.Names(30)
-                    ScheduleData.DayGroups(row).Days(3).Flags(3) = ScheduleData.CodeList.Names(31)
-                    ScheduleData.DayGroups(row).Days(3).Flags(4) = ScheduleData.CodeList.Names(32)
-                    ScheduleData.DayGroups(row).Days(3).Flags(5) = ScheduleData.CodeList.Names(33)
-                    ScheduleData.DayGroups(row).Days(3).Flags(6) = ScheduleData.CodeList.Names(34)
+                    ScheduleData.Courses(row).Days(0).Flags(4) = ScheduleData.CodeList.Names(11)
+                    ScheduleData.Courses(row).Days(0).Flags(5) = ScheduleData.CodeList.Names(12)
+                    ScheduleData.Courses(row).Days(0).Flags(6) = ScheduleData.CodeList.Names(13)
+                    ScheduleData.Courses(row).Days(1).Flags(0) = ScheduleData.CodeList.Names(14)
+                    ScheduleData.Courses(row).Days(1).Flags(1) = ScheduleData.CodeList.Names(15)
+                    ScheduleData.Courses(row).Days(1).Flags(2) = ScheduleData.CodeList.Names(16)
+                    ScheduleData.Courses(row).Days(1).Flags(3) = ScheduleData.CodeList.Names(17)
+                    ScheduleData.Courses(row).Days(1).Flags(4) = ScheduleData.CodeList.Names(18)
+                    ScheduleData.Courses(row).Days(1).Flags(5) = ScheduleData.CodeList.Names(19)
+                    ScheduleData.Courses(row).Days(1).Flags(6) = ScheduleData.CodeList.Names(20)
+                    ScheduleData.Courses(row).Days(2).Flags(0) = ScheduleData.CodeList.Names(21)
+                    ScheduleData.Courses(row).Days(2).Flags(1) = ScheduleData.CodeList.Names(22)
+                    ScheduleData.Courses(row).Days(2).Flags(2) = ScheduleData.CodeList.Names(23)
+                    ScheduleData.Courses(row).Days(2).Flags(3) = ScheduleData.CodeList.Names(24)
+                    ScheduleData.Courses(row).Days(2).Flags(4) = ScheduleData.CodeList.Names(25)
+                    ScheduleData.Courses(row).Days(2).Flags(5) = ScheduleData.CodeList.Names(26)
+                    ScheduleData.Courses(row).Days(2).Flags(6) = ScheduleData.CodeList.Names(27)
+                    ScheduleData.Courses(row).Days(3).Flags(0) = ScheduleData.CodeList.Names(28)
+                    ScheduleData.Courses(row).Days(3).Flags(1) = ScheduleData.CodeList.Names(29)
+                    ScheduleData.Courses(row).Days(3).Flags(2) = ScheduleData.CodeList.Names(30)
+                    ScheduleData.Courses(row).Days(3).Flags(3) = ScheduleData.CodeList.Names(31)
+                    ScheduleData.Courses(row).Days(3).Flags(4) = ScheduleData.CodeList.Names(32)
+                    ScheduleData.Courses(row).Days(3).Flags(5) = ScheduleData.CodeList.Names(33)
+                    ScheduleData.Courses(row).Days(3).Flags(6) = ScheduleData.CodeList.Names(34)
                     ' The tint comes from Plan.BackColors at the same shown row, so Plan.BackColors must have an
                     ' entry for every shown course.
-                    ScheduleData.DayGroups(row).Tint = ScheduleData.Plan.BackColors(row).Tint
-                    ' The picker lists subjects in the same order as DayGroups, so a picker index
-                    ' equals a DayGroups index.
-                    CourseComboBox.Items.Add(ScheduleData.DayGroups(row).Subject)
+                    ScheduleData.Courses(row).Tint = ScheduleData.Plan.BackColors(row).Tint
+                    ' The picker lists subjects in the same order as Courses, so a picker index
+                    ' equals a Courses index.
+                    CourseComboBox.Items.Add(ScheduleData.Courses(row).Subject)
                     row += 1
                 End If
                 recordNo += 1

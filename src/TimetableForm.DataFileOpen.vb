@@ -78,7 +78,7 @@ Partial Friend Class TimetableForm
         FilePut(1, ScheduleData.CodeList, 2)
         Dim subeNo As Short
         For subeNo = 0 To ScheduleData.Plan.BranchCount - 1
-            SaveBranchWeights(ScheduleData.LessonDays(subeNo).Title, flags)
+            SaveBranchWeights(ScheduleData.Branches(subeNo).Title, flags)
         Next subeNo
     End Sub
 
@@ -275,7 +275,7 @@ Partial Friend Class TimetableForm
         LoadTeacherList()
         LoadRecords("MenuItem3")
 
-        For qwer = 1 To ScheduleData.RoomInfo.Count
+        For qwer = 1 To ScheduleData.Week.Count
             ButtonGroup(qwer).BackColor = ColorTranslator.FromOle(QBColor(14))
             SlotButtons(qwer).BackColor = ColorTranslator.FromOle(QBColor(14))
         Next qwer
@@ -290,7 +290,7 @@ Partial Friend Class TimetableForm
 
         BranchComboBox2.Items.Clear()
         For qwer = 0 To ScheduleData.Plan.BranchCount - 1
-            BranchComboBox2.Items.Add(ScheduleData.LessonDays(qwer).Title)
+            BranchComboBox2.Items.Add(ScheduleData.Branches(qwer).Title)
         Next qwer
 
         BranchComboBox.Items.Clear()
@@ -360,13 +360,13 @@ Partial Friend Class TimetableForm
 
         If BranchColumnRadio.Checked = True Then
             For qwer = 0 To ScheduleData.Plan.BranchCount - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + qwer, ScheduleData.LessonDays(qwer).Subject)
+                ScheduleGrid.set_TextMatrix(0, 2 + qwer, ScheduleData.Branches(qwer).Subject)
             Next qwer
         End If
 
         If ByTeacherRadio.Checked = True Then
             For qwer = 0 To ScheduleData.Plan.TeacherCount - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + qwer, ScheduleData.RoomGrids(qwer).Subject)
+                ScheduleGrid.set_TextMatrix(0, 2 + qwer, ScheduleData.Teachers(qwer).Subject)
             Next qwer
         End If
 

@@ -156,7 +156,7 @@ Partial Friend Class TimetableForm
         Call LoadTeacherList()
         Call LoadRecords("MenuItem3")
         '''renkli sınıfları ve yanıp sönen öğretmenleri hatasız tekrar yükle
-        For i = 1 To RoomInfo.Count
+        For i = 1 To Week.Count
             ButtonGroup(i).BackColor = ColorTranslator.FromOle(QBColor(14))
             SlotButtons(i).BackColor = ColorTranslator.FromOle(QBColor(14))
         Next
@@ -174,7 +174,7 @@ Partial Friend Class TimetableForm
         ''''''Şube listesi içini güncelle
         BranchComboBox2.Items.Clear()
         For i = 0 To Plan.BranchCount - 1
-            BranchComboBox2.Items.Add(LessonDays(i).Title)
+            BranchComboBox2.Items.Add(Branches(i).Title)
         Next
         ''''''Düzey listesi içini güncelle
         BranchComboBox.Items.Clear()
@@ -234,13 +234,13 @@ Partial Friend Class TimetableForm
         ''''''Grid başlıkları
         If BranchColumnRadio.Checked = True Then
             For i = 0 To Plan.BranchCount - 1
-                ScheduleGrid.TextMatrix(0, 2 + i) = LessonDays(i).Subject
+                ScheduleGrid.TextMatrix(0, 2 + i) = Branches(i).Subject
             Next
         End If
 
         If ByTeacherRadio.Checked = True Then
             For i = 0 To Plan.TeacherCount - 1
-                ScheduleGrid.TextMatrix(0, 2 + i) = RoomGrids(i).Teacher
+                ScheduleGrid.TextMatrix(0, 2 + i) = Teachers(i).Teacher
             Next
         End If
 
@@ -310,32 +310,32 @@ Partial Friend Class TimetableForm
 
         ' ''kaydedilecek index no
         For i = 0 To Plan.TeacherCount - 1
-            For k = 0 To RoomInfo.Count - 1
-                by_yedek(i).Names(100 + k) = RoomGrids(i).Names(k)
-                by_yedek(i).Names(150 + k) = RoomGrids(i).Codes(k)
-                by_yedek(i).Names(200 + k) = RoomGrids(i).Labels(k)
-                by_yedek(i).Names(250 + k) = RoomGrids(i).Texts(k)
-                by_yedek(i).Names(300 + k) = RoomGrids(i).Marks(k)
-                by_yedek(i).Names(400 + k) = RoomGrids(i).Counts(k)
+            For k = 0 To Week.Count - 1
+                by_yedek(i).Names(100 + k) = Teachers(i).Names(k)
+                by_yedek(i).Names(150 + k) = Teachers(i).Codes(k)
+                by_yedek(i).Names(200 + k) = Teachers(i).Labels(k)
+                by_yedek(i).Names(250 + k) = Teachers(i).Texts(k)
+                by_yedek(i).Names(300 + k) = Teachers(i).Marks(k)
+                by_yedek(i).Names(400 + k) = Teachers(i).Counts(k)
             Next
         Next
 
         For i = 0 To Plan.BranchCount - 1
-            For k = 0 To RoomInfo.Count - 1
-                bs_yedek(i).Names(100 + k) = LessonDays(i).Labels(k)
-                bs_yedek(i).Names(150 + k) = LessonDays(i).Texts(k)
-                bs_yedek(i).Names(200 + k) = LessonDays(i).Names(k)
-                bs_yedek(i).Names(250 + k) = LessonDays(i).Codes(k)
-                bs_yedek(i).Names(300 + k) = LessonDays(i).Marks(k)
-                bs_yedek(i).Names(350 + k) = LessonDays(i).Locks(k)
-                bs_yedek(i).Names(400 + k) = LessonDays(i).Weights(k)
-                bs_yedek(i).Names(450 + k) = LessonDays(i).Hours(k)
+            For k = 0 To Week.Count - 1
+                bs_yedek(i).Names(100 + k) = Branches(i).Labels(k)
+                bs_yedek(i).Names(150 + k) = Branches(i).Texts(k)
+                bs_yedek(i).Names(200 + k) = Branches(i).Names(k)
+                bs_yedek(i).Names(250 + k) = Branches(i).Codes(k)
+                bs_yedek(i).Names(300 + k) = Branches(i).Marks(k)
+                bs_yedek(i).Names(350 + k) = Branches(i).Locks(k)
+                bs_yedek(i).Names(400 + k) = Branches(i).Weights(k)
+                bs_yedek(i).Names(450 + k) = Branches(i).Hours(k)
             Next
         Next
 
         For i = 0 To Plan.AssignmentCount - 1
-            For k = 0 To RoomInfo.Count - 1
-                bay_yedek(i).Names(100 + k) = CellStyles(i).Marks(k)
+            For k = 0 To Week.Count - 1
+                bay_yedek(i).Names(100 + k) = Assignments(i).Marks(k)
             Next
         Next
 
@@ -368,15 +368,15 @@ Partial Friend Class TimetableForm
                 FileGet(1, CodeList, j)
 
                 If CodeList.Names(41) = "Öğretmen" And CodeList.Names(42) = "True" Then
-                    If CodeList.Names(0) = RoomGrids(i).Subject Then
+                    If CodeList.Names(0) = Teachers(i).Subject Then
 
-                        For k = 0 To RoomInfo.Count - 1
-                            CodeList.Names(100 + k) = RoomGrids(i).Names(k)
-                            CodeList.Names(150 + k) = RoomGrids(i).Codes(k)
-                            CodeList.Names(200 + k) = RoomGrids(i).Labels(k)
-                            CodeList.Names(250 + k) = RoomGrids(i).Texts(k)
-                            CodeList.Names(300 + k) = RoomGrids(i).Marks(k)
-                            CodeList.Names(400 + k) = RoomGrids(i).Counts(k)
+                        For k = 0 To Week.Count - 1
+                            CodeList.Names(100 + k) = Teachers(i).Names(k)
+                            CodeList.Names(150 + k) = Teachers(i).Codes(k)
+                            CodeList.Names(200 + k) = Teachers(i).Labels(k)
+                            CodeList.Names(250 + k) = Teachers(i).Texts(k)
+                            CodeList.Names(300 + k) = Teachers(i).Marks(k)
+                            CodeList.Names(400 + k) = Teachers(i).Counts(k)
                         Next
                         FilePut(1, CodeList, j)
                         Exit Do
@@ -394,17 +394,17 @@ Partial Friend Class TimetableForm
                 FileGet(1, CodeList, j)
 
                 If CodeList.Names(41) = "Şube" And CodeList.Names(42) = "True" Then
-                    If CodeList.Names(0) = LessonDays(i).Title Then
+                    If CodeList.Names(0) = Branches(i).Title Then
 
-                        For k = 0 To RoomInfo.Count - 1
-                            CodeList.Names(100 + k) = LessonDays(i).Labels(k)
-                            CodeList.Names(150 + k) = LessonDays(i).Texts(k)
-                            CodeList.Names(200 + k) = LessonDays(i).Names(k)
-                            CodeList.Names(250 + k) = LessonDays(i).Codes(k)
-                            CodeList.Names(300 + k) = LessonDays(i).Marks(k)
-                            CodeList.Names(350 + k) = LessonDays(i).Locks(k)
-                            CodeList.Names(400 + k) = LessonDays(i).Weights(k)
-                            CodeList.Names(450 + k) = LessonDays(i).Hours(k)
+                        For k = 0 To Week.Count - 1
+                            CodeList.Names(100 + k) = Branches(i).Labels(k)
+                            CodeList.Names(150 + k) = Branches(i).Texts(k)
+                            CodeList.Names(200 + k) = Branches(i).Names(k)
+                            CodeList.Names(250 + k) = Branches(i).Codes(k)
+                            CodeList.Names(300 + k) = Branches(i).Marks(k)
+                            CodeList.Names(350 + k) = Branches(i).Locks(k)
+                            CodeList.Names(400 + k) = Branches(i).Weights(k)
+                            CodeList.Names(450 + k) = Branches(i).Hours(k)
                         Next
                         FilePut(1, CodeList, j)
                         Exit Do
@@ -421,10 +421,10 @@ Partial Friend Class TimetableForm
                 FileGet(1, CodeList, j)
 
                 If CodeList.Names(41) = "Atanan" And CodeList.Names(42) = "True" Then
-                    If CodeList.Names(0) = CellStyles(i).Title Then
+                    If CodeList.Names(0) = Assignments(i).Title Then
 
-                        For k = 0 To RoomInfo.Count - 1
-                            CodeList.Names(100 + k) = CellStyles(i).Marks(k)
+                        For k = 0 To Week.Count - 1
+                            CodeList.Names(100 + k) = Assignments(i).Marks(k)
 
                         Next
                         FilePut(1, CodeList, j)
@@ -448,9 +448,9 @@ Partial Friend Class TimetableForm
         Dim Sayıcı As Integer = 0
 
         For i = 0 To Plan.BranchCount - 1
-            For j = 0 To RoomInfo.Count - 1
+            For j = 0 To Week.Count - 1
                 If j <> 7 And j <> 15 And j <> 23 And j <> 31 And j <> 49 Then
-                    If LessonDays(i).Names(j) = "" Then
+                    If Branches(i).Names(j) = "" Then
                         HasEmptyHours = True
                         Sayıcı = Sayıcı + 1
                     End If

@@ -585,7 +585,7 @@ Partial Friend Class TimetableForm
                     ' day's third hour lands on row 1 * 8 + 2 + 1 = 11.
                     Me.ScheduleGrid.set_TextMatrix(kk * ScheduleData.Plan.MaxLoad + k + 1, 1, CStr(k + 1) & ". Saat")
                     ' Names is read from index 1, so the first day is Names(1).
-                    Me.ScheduleGrid.set_TextMatrix(kk * ScheduleData.Plan.MaxLoad + k + 1, 0, ScheduleData.RoomInfo.Names(kk + 1))
+                    Me.ScheduleGrid.set_TextMatrix(kk * ScheduleData.Plan.MaxLoad + k + 1, 0, ScheduleData.Week.Names(kk + 1))
                 Next k
             Next kk
             ' Every hour row of a day repeats the day name in column 0, which lets the merge flag
@@ -595,7 +595,7 @@ Partial Friend Class TimetableForm
             For i = 0 To (ScheduleData.Plan.BranchCount - 1)
                 ' Class names start at column 2, because columns 0 and 1 hold the day and hour
                 ' labels. The grid needs BranchCount + 2 columns.
-                Me.ScheduleGrid.set_TextMatrix(1, i + 2, ScheduleData.LessonDays(i).Title)
+                Me.ScheduleGrid.set_TextMatrix(1, i + 2, ScheduleData.Branches(i).Title)
             Next
             Call ScheduleData.RenderGrid(3, "5653453rjkjk")
         End If
@@ -656,11 +656,11 @@ Partial Friend Class TimetableForm
     Public Function CheckTeacherConflict(ByVal xx As Integer, ByVal yy As Integer, ByVal oğretmen_no As Integer, ByVal ders_adi As String, Optional ByRef aciklama As String = "Öğretmenin bu saati uygun değil.") As Boolean
         Dim basari As Boolean = True
         '--------------------------- SABİT DERSLER GÖZ ÖNÜNDE --------------------------------
-        If ScheduleData.CellStyles(oğretmen_no).Marks(xx) Then
+        If ScheduleData.Assignments(oğretmen_no).Marks(xx) Then
             basari = False
             aciklama = CStr(xx + 1) & ". saatte sabit atanan ders bulunmaktadır."
         Else
-            If ScheduleData.CellStyles(oğretmen_no).Marks(yy) Then
+            If ScheduleData.Assignments(oğretmen_no).Marks(yy) Then
                 basari = False
                 aciklama = CStr(yy + 1) & ".saatte sabit atanan ders bulunmaktadır."
             Else '--------------------------- SABİT DERSLER GÖZ ÖNÜNDE --------------------------------
@@ -669,27 +669,27 @@ Partial Friend Class TimetableForm
                 Dim i As Integer
                 Dim subeno As Short
                 Dim dersadi1, dersadi2 As String
-                Dim ss As String = ScheduleData.RoomGrids(ScheduleData.CellStyles(oğretmen_no).Hours).Subject
+                Dim ss As String = ScheduleData.Teachers(ScheduleData.Assignments(oğretmen_no).Hours).Subject
                 Dim dolu_ders As String
                 ' Every entry sharing the teacher's GroupIndex is scanned, including oğretmen_no
                 ' itself, so its own filled slots also block.
                 For i = 0 To ScheduleData.Plan.AssignmentCount - 1
                     '------------------------ aynı GÜNMÜ -----------------------------------
-                    If ScheduleData.CellStyles(i).Hours = ScheduleData.CellStyles(oğretmen_no).Hours Then
+                    If ScheduleData.Assignments(i).Hours = ScheduleData.Assignments(oğretmen_no).Hours Then
                         '------------------------ aynı GÜN -----------------------------------
-                        dersadi1 = ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Subject
-                        dersadi2 = ScheduleData.RoomGrids(ScheduleData.CellStyles(oğretmen_no).Hours).Subject
+                        dersadi1 = ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Subject
+                        dersadi2 = ScheduleData.Teachers(ScheduleData.Assignments(oğretmen_no).Hours).Subject
                         ' The range is inclusive. If yy is less than xx, no slot is checked here.
                         For subeno = xx To yy
                             '------------------------- AYNI SAATTE DOLUMU KISMI --------------------------------
-                            If ScheduleData.CellStyles(i).Locks(subeno) Then
+                            If ScheduleData.Assignments(i).Locks(subeno) Then
                                 basari = False
                                 aciklama = CStr(subeno + 1) & ". saati dolu."
-                                dolu_ders = ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Subject
+                                dolu_ders = ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Subject
                                 Return basari
                             Else
                                 '-------------- AYNI SAATTE O ÖGRTMENİN O DERSE GİRMESİ USLUBA UYGUNMU KISMI --------------
-                                If ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Flags(subeno) = False Then
+                                If ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Flags(subeno) = False Then
                                     basari = False
                                     aciklama = CStr(subeno + 1) & ". saat kapalı."
                                     Return basari
@@ -711,20 +711,20 @@ Partial Friend Class TimetableForm
     Public Function CheckTeacherAvailability(ByVal xx As Integer, ByVal yy As Integer, ByVal oğretmen_no As Integer, ByVal ders_adi As String, ByVal dersin_baslangic_indexi As Short, Optional ByRef aciklama As String = "Öğretmenin bu saati uygun değil.") As Boolean
         Dim basari As Boolean = True
         '--------------------------- SABİT DERSLER GÖZ ÖNÜNDE --------------------------------
-        If ScheduleData.CellStyles(oğretmen_no).Marks(xx) Then
+        If ScheduleData.Assignments(oğretmen_no).Marks(xx) Then
             basari = False
             aciklama = CStr(xx + 1) & ". saatte sabit atanan ders bulunmaktadır."
         Else
-            If ScheduleData.CellStyles(oğretmen_no).Marks(yy) Then
+            If ScheduleData.Assignments(oğretmen_no).Marks(yy) Then
                 basari = False
                 aciklama = CStr(yy + 1) & ".saatte sabit atanan ders bulunmaktadır."
             Else '--------------------------- SABİT DERSLER GÖZ ÖNÜNDE --------------------------------
                 ' The room grid is chosen by the teacher entry's GroupIndex.
-                If ScheduleData.RoomGrids(ScheduleData.CellStyles(oğretmen_no).Hours).Flags(xx) = False Then
+                If ScheduleData.Teachers(ScheduleData.Assignments(oğretmen_no).Hours).Flags(xx) = False Then
                     basari = False
                     aciklama = CStr(xx + 1) & ". saat kapalı."
                 Else
-                    If ScheduleData.RoomGrids(ScheduleData.CellStyles(oğretmen_no).Hours).Flags(yy) = False Then
+                    If ScheduleData.Teachers(ScheduleData.Assignments(oğretmen_no).Hours).Flags(yy) = False Then
                         basari = False
                         aciklama = CStr(yy + 1) & ". saat kapalı."
                     Else

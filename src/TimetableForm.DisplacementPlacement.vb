@@ -17,7 +17,7 @@ Partial Class TimetableForm
         Dim neden_bos As String
         Dim op_sum_stay As Integer = CInt(Rnd(100))
         Dim bb_x_ogretmen As SByte
-        ' One record per hour index 0 to 49, so RoomInfo.Count must not exceed 50.
+        ' One record per hour index 0 to 49, so Week.Count must not exceed 50.
         Dim df1(49) As ScheduleData.PairRecord
         For lf1 = 0 To 49
             df1(lf1).Initialize()
@@ -39,7 +39,7 @@ Partial Class TimetableForm
         ' ShowStepDialogs turns on the step-by-step dialogs, and answering Yes to any of them calls
         ' ShowFixedWarning.
         If ShowStepDialogs Then
-            If MsgBox("forever=" & ChainLength & "   " & LessonDays(atom_).Title & " şubesi " & CellStyles(t).Room & "  " & RoomGrids(CellStyles(t).Hours).Subject & " yerleştirilemedi. Case====111" & "atom= " & this_x, MsgBoxStyle.YesNoCancel) = MsgBoxResult.Yes Then ShowFixedWarning()
+            If MsgBox("forever=" & ChainLength & "   " & Branches(atom_).Title & " şubesi " & Assignments(t).Room & "  " & Teachers(Assignments(t).Hours).Subject & " yerleştirilemedi. Case====111" & "atom= " & this_x, MsgBoxStyle.YesNoCancel) = MsgBoxResult.Yes Then ShowFixedWarning()
         End If
         ChainLength += 1
         If HasChanges = True Then WriteLine(112, "case1_senaryo122 " & ChainLength)
@@ -76,16 +76,16 @@ Partial Class TimetableForm
             df1(lf1).Level = 0
         Next
 
-        For lf1 = 0 To RoomInfo.Count - 1
+        For lf1 = 0 To Week.Count - 1
             neden_bos = "for_some_reason"
             If CanAssignLesson(lf1, lf1, atom_, 1, "case1_senaryo122_ghmnyz", t, neden_bos) = True Then
-                If RoomGrids(CellStyles(t).Hours).Selected(lf1) = False Then
-                    If RoomGrids(CellStyles(t).Hours).Flags(lf1) = True Then
+                If Teachers(Assignments(t).Hours).Selected(lf1) = False Then
+                    If Teachers(Assignments(t).Hours).Flags(lf1) = True Then
                         df1(lf1).Count = lf1
                         ' Hours already tried for this section during the current displacement
                         ' chain are not offered again.
                         If ClassRows(this_x).Sunday(lf1) = False Then
-                            If LessonDays(atom_).Active(lf1) = True Then
+                            If Branches(atom_).Active(lf1) = True Then
                                 df1(lf1).Enabled = True
                                 Counter15 += 1
                                 Dim y1 As Integer
@@ -94,83 +94,83 @@ Partial Class TimetableForm
                                 ' Pairs(1) the lesson the teacher gives elsewhere at this hour.
                                 ' Level counts how many of the two would have to move, from 0 to
                                 ' 2.
-                                If LessonDays(atom_).Keys(lf1) = 1 Then
+                                If Branches(atom_).Keys(lf1) = 1 Then
                                     df1(lf1).Pairs(0).IsHidden = True
                                     df1(lf1).Level += 1
-                                    df1(lf1).Pairs(0).StartColumn = LessonDays(atom_).Weights(lf1)
+                                    df1(lf1).Pairs(0).StartColumn = Branches(atom_).Weights(lf1)
                                     df1(lf1).Pairs(0).Kind = 1
                                     df1(lf1).Pairs(0).StartRow = atom_
                                     df1(lf1).Pairs(0).Span = lf1
                                     df1(lf1).Pairs(0).IsLocked = True
-                                    df1(lf1).Pairs(0).Level = LessonDays(atom_).Steps(lf1)
+                                    df1(lf1).Pairs(0).Level = Branches(atom_).Steps(lf1)
                                     df1(lf1).Pairs(0).Remark = "aaa"
                                 End If
-                                If LessonDays(atom_).Keys(lf1) = 2 Then
-                                    If LessonDays(atom_).BlockStarts(lf1) = True Then
+                                If Branches(atom_).Keys(lf1) = 2 Then
+                                    If Branches(atom_).BlockStarts(lf1) = True Then
                                         df1(lf1).Pairs(0).IsHidden = True
                                         df1(lf1).Level += 1
-                                        df1(lf1).Pairs(0).StartColumn = LessonDays(atom_).Weights(lf1)
+                                        df1(lf1).Pairs(0).StartColumn = Branches(atom_).Weights(lf1)
                                         df1(lf1).Pairs(0).Kind = 2
                                         df1(lf1).Pairs(0).StartRow = atom_
                                         df1(lf1).Pairs(0).Span = lf1
                                         df1(lf1).Pairs(0).IsLocked = True
-                                        df1(lf1).Pairs(0).Level = LessonDays(atom_).Steps(lf1)
+                                        df1(lf1).Pairs(0).Level = Branches(atom_).Steps(lf1)
                                         df1(lf1).Pairs(0).Remark = "bbb"
                                     End If
                                     ' For the second hour of a double lesson, the start hour,
                                     ' lesson and row come from the hour before, so a second hour
                                     ' must never sit at hour 0. Span always holds the start hour
                                     ' of the block.
-                                    If LessonDays(atom_).BlockStarts(lf1) = False Then
+                                    If Branches(atom_).BlockStarts(lf1) = False Then
                                         df1(lf1).Pairs(0).IsHidden = True
                                         df1(lf1).Level += 1
-                                        df1(lf1).Pairs(0).StartColumn = LessonDays(atom_).Weights(lf1 - 1)
+                                        df1(lf1).Pairs(0).StartColumn = Branches(atom_).Weights(lf1 - 1)
                                         df1(lf1).Pairs(0).Kind = 2
                                         df1(lf1).Pairs(0).StartRow = atom_
                                         df1(lf1).Pairs(0).Span = lf1 - 1
                                         df1(lf1).Pairs(0).IsLocked = False
-                                        df1(lf1).Pairs(0).Level = LessonDays(atom_).Steps(lf1 - 1)
+                                        df1(lf1).Pairs(0).Level = Branches(atom_).Steps(lf1 - 1)
                                         df1(lf1).Pairs(0).Remark = "ccc"
                                     End If
                                 End If
-                                If RoomGrids(CellStyles(t).Hours).Marks(lf1) Then y1 = RoomGrids(CellStyles(t).Hours).Counts(lf1)
+                                If Teachers(Assignments(t).Hours).Marks(lf1) Then y1 = Teachers(Assignments(t).Hours).Counts(lf1)
                                 ' If the teacher's lesson at this hour is in this same section, it
                                 ' is the lesson already recorded in Pairs(0), so it is not counted
                                 ' a second time.
                                 If y1 = atom_ Then y1 = -1
                                 If y1 <> -1 Then
-                                    If LessonDays(y1).Keys(lf1) = 1 Then
+                                    If Branches(y1).Keys(lf1) = 1 Then
                                         df1(lf1).Pairs(1).IsHidden = True
                                         df1(lf1).Level += 1
-                                        df1(lf1).Pairs(1).StartColumn = LessonDays(y1).Weights(lf1)
+                                        df1(lf1).Pairs(1).StartColumn = Branches(y1).Weights(lf1)
                                         df1(lf1).Pairs(1).Kind = 1
                                         df1(lf1).Pairs(1).StartRow = y1
                                         df1(lf1).Pairs(1).Span = lf1
                                         df1(lf1).Pairs(1).IsLocked = True
-                                        df1(lf1).Pairs(1).Level = LessonDays(y1).Steps(lf1)
+                                        df1(lf1).Pairs(1).Level = Branches(y1).Steps(lf1)
                                         df1(lf1).Pairs(1).Remark = "ddd"
                                     End If
-                                    If LessonDays(y1).Keys(lf1) = 2 Then
-                                        If LessonDays(y1).BlockStarts(lf1) = True Then
+                                    If Branches(y1).Keys(lf1) = 2 Then
+                                        If Branches(y1).BlockStarts(lf1) = True Then
                                             df1(lf1).Pairs(1).IsHidden = True
                                             df1(lf1).Level += 1
-                                            df1(lf1).Pairs(1).StartColumn = LessonDays(y1).Weights(lf1)
+                                            df1(lf1).Pairs(1).StartColumn = Branches(y1).Weights(lf1)
                                             df1(lf1).Pairs(1).Kind = 2
                                             df1(lf1).Pairs(1).StartRow = y1
                                             df1(lf1).Pairs(1).Span = lf1
                                             df1(lf1).Pairs(1).IsLocked = True
-                                            df1(lf1).Pairs(1).Level = LessonDays(y1).Steps(lf1)
+                                            df1(lf1).Pairs(1).Level = Branches(y1).Steps(lf1)
                                             df1(lf1).Pairs(1).Remark = "eee"
                                         End If
-                                        If LessonDays(y1).BlockStarts(lf1) = False Then
+                                        If Branches(y1).BlockStarts(lf1) = False Then
                                             df1(lf1).Pairs(1).IsHidden = True
                                             df1(lf1).Level += 1
-                                            df1(lf1).Pairs(1).StartColumn = LessonDays(y1).Weights(lf1 - 1)
+                                            df1(lf1).Pairs(1).StartColumn = Branches(y1).Weights(lf1 - 1)
                                             df1(lf1).Pairs(1).Kind = 2
                                             df1(lf1).Pairs(1).StartRow = y1
                                             df1(lf1).Pairs(1).Span = lf1 - 1
                                             df1(lf1).Pairs(1).IsLocked = False
-                                            df1(lf1).Pairs(1).Level = LessonDays(y1).Steps(lf1 - 1)
+                                            df1(lf1).Pairs(1).Level = Branches(y1).Steps(lf1 - 1)
                                             df1(lf1).Pairs(1).Remark = "fff"
                                         End If
                                     End If
@@ -185,8 +185,8 @@ Partial Class TimetableForm
                                     If df1(lf1).Pairs(lf2).IsHidden = True Then
 
                                         Dim zz11, zz22 As Integer
-                                        zz11 = CountAdjacentBranchSlots(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Hours)
-                                        zz22 = CountOverlappingSlots(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Hours)
+                                        zz11 = CountAdjacentBranchSlots(Assignments(df1(lf1).Pairs(lf2).StartColumn).Hours)
+                                        zz22 = CountOverlappingSlots(Assignments(df1(lf1).Pairs(lf2).StartColumn).Hours)
                                         If zz22 = 0 Then
                                             ' A zero overlap count would divide by zero, so the
                                             ' term falls back to dividing by 1.
@@ -195,33 +195,33 @@ Partial Class TimetableForm
                                             df1(lf1).Pairs(lf2).Id -= Counter30 * zz11 / zz22
                                         End If
                                         ' Level minus Plan.Version turns the section's level
-                                        ' into a zero-based row of DayGroups, so a section level
+                                        ' into a zero-based row of Courses, so a section level
                                         ' below Version indexes out of range.
-                                        df1(lf1).Pairs(lf2).Id -= Counter29 * DayGroups(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Row).Ends(LessonDays(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version)
+                                        df1(lf1).Pairs(lf2).Id -= Counter29 * Courses(Assignments(df1(lf1).Pairs(lf2).StartColumn).Row).Ends(Branches(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version)
                                         df1(lf1).Pairs(lf2).Id += TeacherLoadWeight * GetTotalHours(df1(lf1).Pairs(lf2).StartColumn)
 
 
-                                        df1(lf1).Pairs(lf2).Id += CourseHoursWeight * DayGroups(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Row).Starts(LessonDays(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version)
-                                        df1(lf1).Pairs(lf2).Id += Counter32 * CountOverlappingSlots(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Hours)
+                                        df1(lf1).Pairs(lf2).Id += CourseHoursWeight * Courses(Assignments(df1(lf1).Pairs(lf2).StartColumn).Row).Starts(Branches(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version)
+                                        df1(lf1).Pairs(lf2).Id += Counter32 * CountOverlappingSlots(Assignments(df1(lf1).Pairs(lf2).StartColumn).Hours)
 
 
                                         Dim yyy As Single
-                                        yyy = CountOpenHoursOfTeacher(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Hours) / GetTotalHours(df1(lf1).Pairs(lf2).StartColumn)
+                                        yyy = CountOpenHoursOfTeacher(Assignments(df1(lf1).Pairs(lf2).StartColumn).Hours) / GetTotalHours(df1(lf1).Pairs(lf2).StartColumn)
                                         df1(lf1).Pairs(lf2).Id -= Counter30 * yyy
                                         Dim tt_z_ds As Short = 0
-                                        For lf = 0 To DayGroups(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Row).Ends(LessonDays(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version) - 1
-                                            If DayGroups(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Row).Days(LessonDays(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version).Flags(lf) = 2 Then tt_z_ds += 1
+                                        For lf = 0 To Courses(Assignments(df1(lf1).Pairs(lf2).StartColumn).Row).Ends(Branches(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version) - 1
+                                            If Courses(Assignments(df1(lf1).Pairs(lf2).StartColumn).Row).Days(Branches(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version).Flags(lf) = 2 Then tt_z_ds += 1
                                         Next
                                         df1(lf1).Pairs(lf2).Id += DoubleBlockWeight * tt_z_ds
-                                        df1(lf1).Pairs(lf2).Id += DoubleBlockWeight * DayGroups(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Row).Starts(LessonDays(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version) / DayGroups(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Row).Ends(LessonDays(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version)
-                                        df1(lf1).Pairs(lf2).Id += LessonHoursWeight * CellStyles(df1(lf1).Pairs(lf2).StartColumn).Column
+                                        df1(lf1).Pairs(lf2).Id += DoubleBlockWeight * Courses(Assignments(df1(lf1).Pairs(lf2).StartColumn).Row).Starts(Branches(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version) / Courses(Assignments(df1(lf1).Pairs(lf2).StartColumn).Row).Ends(Branches(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version)
+                                        df1(lf1).Pairs(lf2).Id += LessonHoursWeight * Assignments(df1(lf1).Pairs(lf2).StartColumn).Column
 
                                         Dim yerdirme As Integer = 0
-                                        For lw = 0 To RoomInfo.Count - 1
-                                            If RoomGrids(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Hours).Flags(lw) = True Then yerdirme += 1
+                                        For lw = 0 To Week.Count - 1
+                                            If Teachers(Assignments(df1(lf1).Pairs(lf2).StartColumn).Hours).Flags(lw) = True Then yerdirme += 1
                                         Next
                                         Dim top_ders_say As Integer
-                                        df1(lf1).Pairs(lf2).Id -= TeacherSlackWeight * (yerdirme / CountLessons(CellStyles(df1(lf1).Pairs(lf2).StartColumn).Hours, top_ders_say))
+                                        df1(lf1).Pairs(lf2).Id -= TeacherSlackWeight * (yerdirme / CountLessons(Assignments(df1(lf1).Pairs(lf2).StartColumn).Hours, top_ders_say))
 
                                         df1(lf1).Pairs(lf2).Id += CountDoubleHoursByte(df1(lf1).Pairs(lf2).StartRow) * BranchDoubleHoursWeight
 
@@ -230,8 +230,8 @@ Partial Class TimetableForm
                                         ' becomes -3.
                                         df1(lf1).Pairs(lf2).Id = Int(df1(lf1).Pairs(lf2).Id / ScoreDivisor)
                                         Dim yyy1 As Integer = 0
-                                        For lw = 0 To RoomInfo.Count - 1
-                                            If LessonDays(df1(lf1).Pairs(lf2).StartRow).Active(lw) = True Then yyy1 += 1
+                                        For lw = 0 To Week.Count - 1
+                                            If Branches(df1(lf1).Pairs(lf2).StartRow).Active(lw) = True Then yyy1 += 1
                                         Next
                                         If df1(lf1).Pairs(lf2).Kind = 1 Then df1(lf1).Pairs(lf2).Id -= yyy1 * Counter34
                                         ' A double-hour lesson gets half the open-hour deduction.
@@ -305,7 +305,7 @@ Partial Class TimetableForm
                 ScheduleGrid.set_TextMatrix(lf4 + 1, 1, lf4 & ". Saat")
             Next
             For lf1 = 0 To Plan.BranchCount - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + lf1, LessonDays(lf1).Title)
+                ScheduleGrid.set_TextMatrix(0, 2 + lf1, Branches(lf1).Title)
             Next
             RenderGrid(1, "klo...")
             ColorRankedRows(atom_, SingleSlotScores(0), 6)
@@ -352,7 +352,7 @@ Partial Class TimetableForm
         ' the user answered Yes (6).
         If x1 = 6 Then ShowFixedWarning()
 
-        If ShowStepDialogs = True Then x2 = MsgBox(LessonDays(atom_).Title & "   " & new_stop_point & "   yerine yerleşecek...", MsgBoxStyle.YesNoCancel)
+        If ShowStepDialogs = True Then x2 = MsgBox(Branches(atom_).Title & "   " & new_stop_point & "   yerine yerleşecek...", MsgBoxStyle.YesNoCancel)
         If x2 = 6 Then ShowFixedWarning()
 
         ' Both displaced lessons are taken out before the new lesson is written, so the chosen
@@ -363,7 +363,7 @@ Partial Class TimetableForm
                 ' Marks the hour the displaced lesson is losing as visited in its own row, so its
                 ' re-placement cannot pick that same hour again.
                 ClassRows(df1(new_stop_point).Pairs(lf1).Level).Sunday(df1(new_stop_point).Pairs(lf1).Span) = True
-                If ShowStepDialogs = True Then x5 = MsgBox("forever=" & ChainLength & "   " & LessonDays(df1(new_stop_point).Pairs(lf1).StartRow).Title & " şubesi " & df1(new_stop_point).Pairs(lf1).Span & " yerine " & CellStyles(df1(new_stop_point).Pairs(lf1).StartColumn).Room & "  " & RoomGrids(CellStyles(df1(new_stop_point).Pairs(lf1).StartColumn).Hours).Subject & " yerinden olacak... Case====" & df1(new_stop_point).Pairs(lf1).Kind & "Atom=" & df1(new_stop_point).Pairs(lf1).Level, MsgBoxStyle.YesNoCancel)
+                If ShowStepDialogs = True Then x5 = MsgBox("forever=" & ChainLength & "   " & Branches(df1(new_stop_point).Pairs(lf1).StartRow).Title & " şubesi " & df1(new_stop_point).Pairs(lf1).Span & " yerine " & Assignments(df1(new_stop_point).Pairs(lf1).StartColumn).Room & "  " & Teachers(Assignments(df1(new_stop_point).Pairs(lf1).StartColumn).Hours).Subject & " yerinden olacak... Case====" & df1(new_stop_point).Pairs(lf1).Kind & "Atom=" & df1(new_stop_point).Pairs(lf1).Level, MsgBoxStyle.YesNoCancel)
                 If x5 = 6 Then ShowFixedWarning()
                 If df1(new_stop_point).Pairs(lf1).Kind = 1 Then
                     ResetSlot(df1(new_stop_point).Pairs(lf1).Span, df1(new_stop_point).Pairs(lf1).StartRow, df1(new_stop_point).Pairs(lf1).StartColumn, "iptal_et_case1_senaryo122_bbb_" & Str(op_sum_stay), True)
@@ -380,10 +380,10 @@ Partial Class TimetableForm
         If ShowStepDialogs = True Then x3 = MsgBox("Yerinden olanlar tamammmmm...", MsgBoxStyle.YesNoCancel)
         If x3 = 6 Then ShowFixedWarning()
 
-        If ShowStepDialogs = True Then x4 = MsgBox("forever=" & ChainLength & "   " & LessonDays(atom_).Title & " şubesi " & RoomGrids(CellStyles(t).Hours).Subject & "  " & CellStyles(t).Room, MsgBoxStyle.YesNoCancel)
+        If ShowStepDialogs = True Then x4 = MsgBox("forever=" & ChainLength & "   " & Branches(atom_).Title & " şubesi " & Teachers(Assignments(t).Hours).Subject & "  " & Assignments(t).Room, MsgBoxStyle.YesNoCancel)
         If x4 = 6 Then ShowFixedWarning()
 
-        AppState(df1(new_stop_point).Count, atom_, t, 1, True, LessonDays(atom_).Locks(df1(new_stop_point).Count), "case1_senaryo122_eee_" & Str(op_sum_stay), this_x)
+        AppState(df1(new_stop_point).Count, atom_, t, 1, True, Branches(atom_).Locks(df1(new_stop_point).Count), "case1_senaryo122_eee_" & Str(op_sum_stay), this_x)
         Counter5 -= 1
 
         ' A pair with nothing to move never runs its re-placement, so it counts as success.
@@ -397,43 +397,43 @@ Partial Class TimetableForm
             If df1(new_stop_point).Pairs(0).IsHidden Then
                 If df1(new_stop_point).Pairs(0).Kind = 2 Then
                     ok(0) = ResolveCaseTwo(df1(new_stop_point).Pairs(0).StartRow, df1(new_stop_point).Pairs(0).StartColumn, df1(new_stop_point).Pairs(0).Level, send_return)
-                    If ok(0) = True Then LogPlacement(LessonDays(df1(new_stop_point).Pairs(0).StartRow).Title, RoomGrids(CellStyles(df1(new_stop_point).Pairs(0).StartColumn).Hours).Subject, CellStyles(df1(new_stop_point).Pairs(0).StartColumn).Room, 3, df1(new_stop_point).Pairs(0).Span, df1(new_stop_point).Pairs(0).Kind)
+                    If ok(0) = True Then LogPlacement(Branches(df1(new_stop_point).Pairs(0).StartRow).Title, Teachers(Assignments(df1(new_stop_point).Pairs(0).StartColumn).Hours).Subject, Assignments(df1(new_stop_point).Pairs(0).StartColumn).Room, 3, df1(new_stop_point).Pairs(0).Span, df1(new_stop_point).Pairs(0).Kind)
                 End If
                 If df1(new_stop_point).Pairs(0).Kind = 1 Then
                     ok(0) = TryPlaceLesson(df1(new_stop_point).Pairs(0).StartColumn, df1(new_stop_point).Pairs(0).StartRow, df1(new_stop_point).Pairs(0).Level, "case1_senaryo122_klsdpo")
-                    If ok(0) = True Then LogPlacement(LessonDays(df1(new_stop_point).Pairs(0).StartRow).Title, RoomGrids(CellStyles(df1(new_stop_point).Pairs(0).StartColumn).Hours).Subject, CellStyles(df1(new_stop_point).Pairs(0).StartColumn).Room, 3, df1(new_stop_point).Pairs(0).Span, df1(new_stop_point).Pairs(0).Kind)
+                    If ok(0) = True Then LogPlacement(Branches(df1(new_stop_point).Pairs(0).StartRow).Title, Teachers(Assignments(df1(new_stop_point).Pairs(0).StartColumn).Hours).Subject, Assignments(df1(new_stop_point).Pairs(0).StartColumn).Room, 3, df1(new_stop_point).Pairs(0).Span, df1(new_stop_point).Pairs(0).Kind)
                 End If
             End If
 
             If df1(new_stop_point).Pairs(1).IsHidden Then
                 If df1(new_stop_point).Pairs(1).Kind = 2 Then
                     ok(1) = ResolveCaseTwo(df1(new_stop_point).Pairs(1).StartRow, df1(new_stop_point).Pairs(1).StartColumn, df1(new_stop_point).Pairs(1).Level, send_return)
-                    If ok(1) = True Then LogPlacement(LessonDays(df1(new_stop_point).Pairs(1).StartRow).Title, RoomGrids(CellStyles(df1(new_stop_point).Pairs(1).StartColumn).Hours).Subject, CellStyles(df1(new_stop_point).Pairs(1).StartColumn).Room, 3, df1(new_stop_point).Pairs(1).Span, df1(new_stop_point).Pairs(1).Kind)
+                    If ok(1) = True Then LogPlacement(Branches(df1(new_stop_point).Pairs(1).StartRow).Title, Teachers(Assignments(df1(new_stop_point).Pairs(1).StartColumn).Hours).Subject, Assignments(df1(new_stop_point).Pairs(1).StartColumn).Room, 3, df1(new_stop_point).Pairs(1).Span, df1(new_stop_point).Pairs(1).Kind)
                 End If
                 If df1(new_stop_point).Pairs(1).Kind = 1 Then
                     ok(1) = TryPlaceLesson(df1(new_stop_point).Pairs(1).StartColumn, df1(new_stop_point).Pairs(1).StartRow, df1(new_stop_point).Pairs(1).Level, "case1_senaryo122_klsdpo")
-                    If ok(1) = True Then LogPlacement(LessonDays(df1(new_stop_point).Pairs(1).StartRow).Title, RoomGrids(CellStyles(df1(new_stop_point).Pairs(1).StartColumn).Hours).Subject, CellStyles(df1(new_stop_point).Pairs(1).StartColumn).Room, 3, df1(new_stop_point).Pairs(1).Span, df1(new_stop_point).Pairs(1).Kind)
+                    If ok(1) = True Then LogPlacement(Branches(df1(new_stop_point).Pairs(1).StartRow).Title, Teachers(Assignments(df1(new_stop_point).Pairs(1).StartColumn).Hours).Subject, Assignments(df1(new_stop_point).Pairs(1).StartColumn).Room, 3, df1(new_stop_point).Pairs(1).Span, df1(new_stop_point).Pairs(1).Kind)
                 End If
             End If
         Else
             If df1(new_stop_point).Pairs(1).IsHidden Then
                 If df1(new_stop_point).Pairs(1).Kind = 2 Then
                     ok(1) = ResolveCaseTwo(df1(new_stop_point).Pairs(1).StartRow, df1(new_stop_point).Pairs(1).StartColumn, df1(new_stop_point).Pairs(1).Level, send_return)
-                    If ok(1) = True Then LogPlacement(LessonDays(df1(new_stop_point).Pairs(1).StartRow).Title, RoomGrids(CellStyles(df1(new_stop_point).Pairs(1).StartColumn).Hours).Subject, CellStyles(df1(new_stop_point).Pairs(1).StartColumn).Room, 3, df1(new_stop_point).Pairs(1).Span, df1(new_stop_point).Pairs(1).Kind)
+                    If ok(1) = True Then LogPlacement(Branches(df1(new_stop_point).Pairs(1).StartRow).Title, Teachers(Assignments(df1(new_stop_point).Pairs(1).StartColumn).Hours).Subject, Assignments(df1(new_stop_point).Pairs(1).StartColumn).Room, 3, df1(new_stop_point).Pairs(1).Span, df1(new_stop_point).Pairs(1).Kind)
                 End If
                 If df1(new_stop_point).Pairs(1).Kind = 1 Then
                     ok(1) = TryPlaceLesson(df1(new_stop_point).Pairs(1).StartColumn, df1(new_stop_point).Pairs(1).StartRow, df1(new_stop_point).Pairs(1).Level, "case1_senaryo122_klsdpo")
-                    If ok(1) = True Then LogPlacement(LessonDays(df1(new_stop_point).Pairs(1).StartRow).Title, RoomGrids(CellStyles(df1(new_stop_point).Pairs(1).StartColumn).Hours).Subject, CellStyles(df1(new_stop_point).Pairs(1).StartColumn).Room, 3, df1(new_stop_point).Pairs(1).Span, df1(new_stop_point).Pairs(1).Kind)
+                    If ok(1) = True Then LogPlacement(Branches(df1(new_stop_point).Pairs(1).StartRow).Title, Teachers(Assignments(df1(new_stop_point).Pairs(1).StartColumn).Hours).Subject, Assignments(df1(new_stop_point).Pairs(1).StartColumn).Room, 3, df1(new_stop_point).Pairs(1).Span, df1(new_stop_point).Pairs(1).Kind)
                 End If
             End If
             If df1(new_stop_point).Pairs(0).IsHidden Then
                 If df1(new_stop_point).Pairs(0).Kind = 2 Then
                     ok(0) = ResolveCaseTwo(df1(new_stop_point).Pairs(0).StartRow, df1(new_stop_point).Pairs(0).StartColumn, df1(new_stop_point).Pairs(0).Level, send_return)
-                    If ok(0) = True Then LogPlacement(LessonDays(df1(new_stop_point).Pairs(0).StartRow).Title, RoomGrids(CellStyles(df1(new_stop_point).Pairs(0).StartColumn).Hours).Subject, CellStyles(df1(new_stop_point).Pairs(0).StartColumn).Room, 3, df1(new_stop_point).Pairs(0).Span, df1(new_stop_point).Pairs(0).Kind)
+                    If ok(0) = True Then LogPlacement(Branches(df1(new_stop_point).Pairs(0).StartRow).Title, Teachers(Assignments(df1(new_stop_point).Pairs(0).StartColumn).Hours).Subject, Assignments(df1(new_stop_point).Pairs(0).StartColumn).Room, 3, df1(new_stop_point).Pairs(0).Span, df1(new_stop_point).Pairs(0).Kind)
                 End If
                 If df1(new_stop_point).Pairs(0).Kind = 1 Then
                     ok(0) = TryPlaceLesson(df1(new_stop_point).Pairs(0).StartColumn, df1(new_stop_point).Pairs(0).StartRow, df1(new_stop_point).Pairs(0).Level, "case1_senaryo122_klsdpo")
-                    If ok(0) = True Then LogPlacement(LessonDays(df1(new_stop_point).Pairs(0).StartRow).Title, RoomGrids(CellStyles(df1(new_stop_point).Pairs(0).StartColumn).Hours).Subject, CellStyles(df1(new_stop_point).Pairs(0).StartColumn).Room, 3, df1(new_stop_point).Pairs(0).Span, df1(new_stop_point).Pairs(0).Kind)
+                    If ok(0) = True Then LogPlacement(Branches(df1(new_stop_point).Pairs(0).StartRow).Title, Teachers(Assignments(df1(new_stop_point).Pairs(0).StartColumn).Hours).Subject, Assignments(df1(new_stop_point).Pairs(0).StartColumn).Room, 3, df1(new_stop_point).Pairs(0).Span, df1(new_stop_point).Pairs(0).Kind)
                 End If
 
             End If

@@ -82,7 +82,7 @@ kk3:
                 'İkili ders öbeklerinde kısıtlama var mı kontrol edildi
                 For tmp3 = 0 To ScheduleData.Plan.BranchCount - 1
                     If CountDoubleHours(tmp3) > CountAdjacentSlots(tmp3) Then
-                        MsgBox(ScheduleData.LessonDays(tmp3).Title & " şubesinin ikili ders öbekleri alanlarında daralma bulunmakta. Bu şubenin açık-kapalı saatlerini kontrol ediniz")
+                        MsgBox(ScheduleData.Branches(tmp3).Title & " şubesinin ikili ders öbekleri alanlarında daralma bulunmakta. Bu şubenin açık-kapalı saatlerini kontrol ediniz")
                         GoTo kk4
                     End If
                 Next
@@ -91,7 +91,7 @@ kk3:
                     tmp6 = CountLessons(tmp3, 1)
                     tmp4 = CountOpenHoursOfTeacher(tmp3)
                     If tmp6 > tmp4 Then
-                        MsgBox(ScheduleData.RoomGrids(tmp3).Subject & "  öğretmenine açık saat sayısından daha fazla ders atanmış. Bu öğretmenin açık-kapalı saatlerini kontrol ediniz.")
+                        MsgBox(ScheduleData.Teachers(tmp3).Subject & "  öğretmenine açık saat sayısından daha fazla ders atanmış. Bu öğretmenin açık-kapalı saatlerini kontrol ediniz.")
                         GoTo kk4
                     End If
                 Next
@@ -100,16 +100,16 @@ kk3:
                 For tmp2 = 0 To ScheduleData.Plan.BranchCount - 1
                     tmp6 = 0
                     For tmp5 = 0 To ScheduleData.Plan.CourseCount - 1
-                        tmp6 = tmp6 + ScheduleData.DayGroups(tmp5).Starts(ScheduleData.LessonDays(tmp2).Kind - ScheduleData.Plan.Version)
+                        tmp6 = tmp6 + ScheduleData.Courses(tmp5).Starts(ScheduleData.Branches(tmp2).Kind - ScheduleData.Plan.Version)
                     Next
                     tmp4 = 0
-                    For tmp5 = 0 To ScheduleData.RoomInfo.Count - 1
-                        If ScheduleData.LessonDays(tmp2).Active(tmp5) Then
+                    For tmp5 = 0 To ScheduleData.Week.Count - 1
+                        If ScheduleData.Branches(tmp2).Active(tmp5) Then
                             tmp4 = tmp4 + 1
                         End If
                     Next
                     If tmp6 > tmp4 Then
-                        MsgBox(ScheduleData.LessonDays(tmp2).Title & "  şubesine açık saat sayısından daha fazla ders atanmış.")
+                        MsgBox(ScheduleData.Branches(tmp2).Title & "  şubesine açık saat sayısından daha fazla ders atanmış.")
                         GoTo kk4
                     End If
                 Next
@@ -160,11 +160,11 @@ kk3:
 
                 For grp = 0 To ScheduleData.Plan.CourseCount - 1
                     For tmp1 = 0 To 3
-                        For tmp = 0 To ScheduleData.DayGroups(grp).Ends(tmp1) - 1
-                            If ScheduleData.DayGroups(grp).Days(tmp1).Flags(tmp) = 2 Then
+                        For tmp = 0 To ScheduleData.Courses(grp).Ends(tmp1) - 1
+                            If ScheduleData.Courses(grp).Days(tmp1).Flags(tmp) = 2 Then
                                 For sb = 0 To ScheduleData.Plan.BranchCount - 1
-                                    If ScheduleData.LessonDays(sb).Kind - ScheduleData.Plan.Version = tmp1 Then
-                                        ScheduleData.LessonDays(sb).Span = ScheduleData.LessonDays(sb).Span + 1
+                                    If ScheduleData.Branches(sb).Kind - ScheduleData.Plan.Version = tmp1 Then
+                                        ScheduleData.Branches(sb).Span = ScheduleData.Branches(sb).Span + 1
                                     End If
                                 Next sb
                             End If
@@ -212,16 +212,16 @@ kk3:
                                             For k = 0 To ScheduleData.Plan.BranchCount - 1
                                                 tmp6 = 0
                                                 For tmp5 = 0 To ScheduleData.Plan.CourseCount - 1
-                                                    tmp6 = tmp6 + ScheduleData.DayGroups(tmp5).Starts(ScheduleData.LessonDays(k).Kind - ScheduleData.Plan.Version)
+                                                    tmp6 = tmp6 + ScheduleData.Courses(tmp5).Starts(ScheduleData.Branches(k).Kind - ScheduleData.Plan.Version)
                                                 Next
                                                 tmp4 = 0
-                                                For tmp5 = 0 To ScheduleData.RoomInfo.Count - 1
-                                                    If ScheduleData.LessonDays(k).Active(tmp5) Then
+                                                For tmp5 = 0 To ScheduleData.Week.Count - 1
+                                                    If ScheduleData.Branches(k).Active(tmp5) Then
                                                         tmp4 = tmp4 + 1
                                                     End If
                                                 Next
                                                 If tmp6 > tmp4 Then
-                                                    MsgBox(ScheduleData.LessonDays(k).Title & "  şubesinin ders sayisi ile acik ders sayisi esit değil")
+                                                    MsgBox(ScheduleData.Branches(k).Title & "  şubesinin ders sayisi ile acik ders sayisi esit değil")
                                                     GoTo kk4
                                                 End If
                                             Next
@@ -256,9 +256,9 @@ kk3:
 kk1:
                                             If brz > brt Then
                                                 brt = brz
-                                                BlockingLessonInfo.Code = ScheduleData.RoomGrids(ScheduleData.CellStyles(k).Hours).Subject
-                                                BlockingLessonInfo.Teacher = ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Subject
-                                                BlockingLessonInfo.Name = ScheduleData.LessonDays(uc).Title
+                                                BlockingLessonInfo.Code = ScheduleData.Teachers(ScheduleData.Assignments(k).Hours).Subject
+                                                BlockingLessonInfo.Teacher = ScheduleData.Courses(ScheduleData.Assignments(k).Row).Subject
+                                                BlockingLessonInfo.Name = ScheduleData.Branches(uc).Title
                                                 BlockingLessonInfo.Credits = p
                                             End If
                                             brz = 0
@@ -309,15 +309,15 @@ kk1:
                                                     System.Windows.Forms.Application.DoEvents()
                                                     If IsAborted Then GoTo kk4
 
-                                                    If ScheduleData.CellStyles(k).Visible = False Then
+                                                    If ScheduleData.Assignments(k).Visible = False Then
                                                         uc = i
                                                         Do
                                                             If IsAborted Then GoTo kk4
                                                             System.Windows.Forms.Application.DoEvents()
                                                             If IsAborted Then GoTo kk4
 
-                                                            If ScheduleData.CheckQuota(kotaA, kotaB, uc, ScheduleData.CellStyles(k).Row, ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o), bry) = False Then
-                                                                If ScheduleData.CellStyles(k).Hides(uc) = True Then
+                                                            If ScheduleData.CheckQuota(kotaA, kotaB, uc, ScheduleData.Assignments(k).Row, ScheduleData.Courses(ScheduleData.Assignments(k).Row).Days(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version).Flags(o), bry) = False Then
+                                                                If ScheduleData.Assignments(k).Hides(uc) = True Then
 
                                                                     p = ilkP
                                                                     Do
@@ -332,74 +332,74 @@ kk1:
                                                                             If IsAborted Then GoTo kk4
 
                                                                             If HideSlotPrompt = False Then
-                                                                                cevap = MsgBox("kp   : " & p & "   k3 :  " & o & "   saatler(k3) :  " & ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o), MsgBoxStyle.YesNo)
+                                                                                cevap = MsgBox("kp   : " & p & "   k3 :  " & o & "   saatler(k3) :  " & ScheduleData.Courses(ScheduleData.Assignments(k).Row).Days(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version).Flags(o), MsgBoxStyle.YesNo)
                                                                             End If
                                                                             If cevap = vbYes Then HideSlotPrompt = True
 
                                                                             If HidePlacementPrompts = False Then
-                                                                                cevap = MsgBox(" saatler(k3)   " & ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o) & "  şubeler_k1).hangi_5678-5  " & (ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version) & "  şubeler_k1).subenin_adi_zxc  " & ScheduleData.LessonDays(uc).Title, MsgBoxStyle.YesNo)
+                                                                                cevap = MsgBox(" saatler(k3)   " & ScheduleData.Courses(ScheduleData.Assignments(k).Row).Days(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version).Flags(o) & "  şubeler_k1).hangi_5678-5  " & (ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version) & "  şubeler_k1).subenin_adi_zxc  " & ScheduleData.Branches(uc).Title, MsgBoxStyle.YesNo)
                                                                             End If
                                                                             If cevap = vbYes Then HidePlacementPrompts = True
 
-                                                                            If ScheduleData.RoomGrids(ScheduleData.CellStyles(k).Hours).Subject = "Ayşe KARA" Then
+                                                                            If ScheduleData.Teachers(ScheduleData.Assignments(k).Hours).Subject = "Ayşe KARA" Then
                                                                                 Counter6 = Counter7
                                                                             End If
 
                                                                             m2 = 0
 
-                                                                            x4 = CountAdjacentBranchSlots(ScheduleData.CellStyles(k).Hours)
-                                                                            x3 = CountOverlappingSlots(ScheduleData.CellStyles(k).Hours)
+                                                                            x4 = CountAdjacentBranchSlots(ScheduleData.Assignments(k).Hours)
+                                                                            x3 = CountOverlappingSlots(ScheduleData.Assignments(k).Hours)
                                                                             If x3 = 0 Then
                                                                                 m2 = m2 - Counter30 * x4 / 1 - Counter30
                                                                             Else
                                                                                 m2 = m2 - (Counter30 * x4) / x3
                                                                             End If
-                                                                            m2 = m2 + Counter29 * ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Ends(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version)
+                                                                            m2 = m2 + Counter29 * ScheduleData.Courses(ScheduleData.Assignments(k).Row).Ends(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version)
                                                                             m2 = m2 + TeacherLoadWeight * GetTotalHours(k)
-                                                                            oran = CountOpenHoursOfTeacher(ScheduleData.CellStyles(k).Hours) / GetTotalHours(k)
+                                                                            oran = CountOpenHoursOfTeacher(ScheduleData.Assignments(k).Hours) / GetTotalHours(k)
                                                                             m2 = m2 - Counter30 * oran
 
                                                                             y4 = 0
-                                                                            For yz = 0 To ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Ends(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version) - 1
-                                                                                If ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(yz) = 2 Then
+                                                                            For yz = 0 To ScheduleData.Courses(ScheduleData.Assignments(k).Row).Ends(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version) - 1
+                                                                                If ScheduleData.Courses(ScheduleData.Assignments(k).Row).Days(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version).Flags(yz) = 2 Then
                                                                                     y4 = y4 + 1
                                                                                 End If
                                                                             Next
 
                                                                             m2 = m2 + DoubleBlockWeight * y4
 
-                                                                            m2 = m2 + DoubleBlockWeight * ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Starts(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version) / ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Ends(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version)
-                                                                            m2 = m2 + CourseHoursWeight * ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Starts(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version)
-                                                                            m2 = m2 + Counter32 * CountOverlappingSlots(ScheduleData.CellStyles(k).Hours)
+                                                                            m2 = m2 + DoubleBlockWeight * ScheduleData.Courses(ScheduleData.Assignments(k).Row).Starts(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version) / ScheduleData.Courses(ScheduleData.Assignments(k).Row).Ends(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version)
+                                                                            m2 = m2 + CourseHoursWeight * ScheduleData.Courses(ScheduleData.Assignments(k).Row).Starts(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version)
+                                                                            m2 = m2 + Counter32 * CountOverlappingSlots(ScheduleData.Assignments(k).Hours)
 
                                                                             z9 = 0
-                                                                            For yw = 0 To ScheduleData.RoomInfo.Count - 1
-                                                                                If ScheduleData.RoomGrids(ScheduleData.CellStyles(k).Hours).Flags(yw) Then
+                                                                            For yw = 0 To ScheduleData.Week.Count - 1
+                                                                                If ScheduleData.Teachers(ScheduleData.Assignments(k).Hours).Flags(yw) Then
                                                                                     z9 = z9 + 1
                                                                                 End If
                                                                             Next
-                                                                            m2 = m2 - TeacherSlackWeight * (z9 / CountLessons(ScheduleData.CellStyles(k).Hours, refSayi))
+                                                                            m2 = m2 - TeacherSlackWeight * (z9 / CountLessons(ScheduleData.Assignments(k).Hours, refSayi))
                                                                             m2 = m2 + CountDoubleHoursByte(uc) * BranchDoubleHoursWeight
-                                                                            m2 = m2 + LessonHoursWeight * ScheduleData.CellStyles(k).Column
+                                                                            m2 = m2 + LessonHoursWeight * ScheduleData.Assignments(k).Column
                                                                             m2 = Int(m2 / ScoreDivisor)
 
                                                                             y3 = 0
-                                                                            For yw = 0 To ScheduleData.RoomInfo.Count - 1
-                                                                                If ScheduleData.LessonDays(uc).Active(yw) Then
+                                                                            For yw = 0 To ScheduleData.Week.Count - 1
+                                                                                If ScheduleData.Branches(uc).Active(yw) Then
                                                                                     y3 = y3 + 1
                                                                                 End If
                                                                             Next
 
-                                                                            If ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o) = 1 Then
+                                                                            If ScheduleData.Courses(ScheduleData.Assignments(k).Row).Days(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version).Flags(o) = 1 Then
                                                                                 m2 = m2 - y3 * Counter34
                                                                             End If
-                                                                            If ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o) = 2 Then
+                                                                            If ScheduleData.Courses(ScheduleData.Assignments(k).Row).Days(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version).Flags(o) = 2 Then
                                                                                 m2 = m2 - (y3 * Counter34 / 2)
                                                                             End If
 
-                                                                            If m2 = tmp And ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o) = p Then
+                                                                            If m2 = tmp And ScheduleData.Courses(ScheduleData.Assignments(k).Row).Days(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version).Flags(o) = p Then
 
-                                                                                InfoLabel1.Text = ScheduleData.RoomGrids(ScheduleData.CellStyles(k).Hours).Subject & "  " & ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o) & " saat " & ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Subject & " " & ScheduleData.LessonDays(uc).Title & " şubesine atanıyor."
+                                                                                InfoLabel1.Text = ScheduleData.Teachers(ScheduleData.Assignments(k).Hours).Subject & "  " & ScheduleData.Courses(ScheduleData.Assignments(k).Row).Days(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version).Flags(o) & " saat " & ScheduleData.Courses(ScheduleData.Assignments(k).Row).Subject & " " & ScheduleData.Branches(uc).Title & " şubesine atanıyor."
                                                                                 If brw = True Then
                                                                                     brw = False
 
@@ -423,10 +423,10 @@ kk1:
                                                                                     ScheduleData.RenderGrid(2, "poıuvbn")
                                                                                 End If
 
-                                                                                If ScheduleData.CellStyles(k).Span < ScheduleData.CellStyles(k).Column Then
-                                                                                    If ScheduleData.CheckQuota(kotaA, kotaB, uc, ScheduleData.CellStyles(k).Row, ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o), bry) = False Then
+                                                                                If ScheduleData.Assignments(k).Span < ScheduleData.Assignments(k).Column Then
+                                                                                    If ScheduleData.CheckQuota(kotaA, kotaB, uc, ScheduleData.Assignments(k).Row, ScheduleData.Courses(ScheduleData.Assignments(k).Row).Days(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version).Flags(o), bry) = False Then
 
-                                                                                        Select Case ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Days(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version).Flags(o)
+                                                                                        Select Case ScheduleData.Courses(ScheduleData.Assignments(k).Row).Days(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version).Flags(o)
 
                                                                                             Case 1
 
@@ -436,7 +436,7 @@ kk1:
                                                                                                     If IsAborted Then GoTo kk4
                                                                                                     If brz > sinir Then
                                                                                                         ScheduleData.RenderGrid(2, "hghgdshgbv")
-                                                                                                        MsgBox(ScheduleData.LessonDays(uc).Title & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(k).Hours).Subject & "  " & ScheduleData.CellStyles(k).Room & "  yerleştirilemedi devam_etttt3 Case 1")
+                                                                                                        MsgBox(ScheduleData.Branches(uc).Title & "  " & ScheduleData.Teachers(ScheduleData.Assignments(k).Hours).Subject & "  " & ScheduleData.Assignments(k).Room & "  yerleştirilemedi devam_etttt3 Case 1")
                                                                                                     End If
                                                                                                     GoTo kk1
                                                                                                 End If
@@ -453,7 +453,7 @@ kk1:
                                                                                                     If IsAborted Then GoTo kk4
                                                                                                     If brz > sinir Then
                                                                                                         ScheduleData.RenderGrid(2, "oosghagds")
-                                                                                                        MsgBox(ScheduleData.LessonDays(PendingBranchIndex).Title & "  " & ScheduleData.RoomGrids(ScheduleData.CellStyles(Counter12).Hours).Subject & "  yerleştirilemedi devam_etttt3 Case" & _pendingMode)
+                                                                                                        MsgBox(ScheduleData.Branches(PendingBranchIndex).Title & "  " & ScheduleData.Teachers(ScheduleData.Assignments(Counter12).Hours).Subject & "  yerleştirilemedi devam_etttt3 Case" & _pendingMode)
                                                                                                     End If
                                                                                                     GoTo kk1
                                                                                                 End If
@@ -464,7 +464,7 @@ kk1:
                                                                             End If
 
                                                                             o = o + 1
-                                                                            If o > ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Ends(ScheduleData.LessonDays(uc).Kind - ScheduleData.Plan.Version) + 1 Then
+                                                                            If o > ScheduleData.Courses(ScheduleData.Assignments(k).Row).Ends(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version) + 1 Then
                                                                                 j = 0
                                                                                 Exit Do
                                                                             End If
@@ -477,8 +477,8 @@ kk1:
                                                                     Loop
                                                                 End If
 
-                                                                If ScheduleData.CellStyles(k).Span = ScheduleData.CellStyles(k).Column Then
-                                                                    ScheduleData.CellStyles(k).Visible = True
+                                                                If ScheduleData.Assignments(k).Span = ScheduleData.Assignments(k).Column Then
+                                                                    ScheduleData.Assignments(k).Visible = True
                                                                     Exit Do
                                                                 End If
                                                             End If
@@ -494,8 +494,8 @@ kk1:
                                                         System.Windows.Forms.Application.DoEvents()
                                                         If IsAborted Then GoTo kk4
 
-                                                        If ScheduleData.CellStyles(k).Span = ScheduleData.CellStyles(k).Column Then
-                                                            ScheduleData.CellStyles(k).Visible = True
+                                                        If ScheduleData.Assignments(k).Span = ScheduleData.Assignments(k).Column Then
+                                                            ScheduleData.Assignments(k).Visible = True
                                                         End If
                                                     End If
 

@@ -28,22 +28,22 @@ Partial Class TimetableForm
 
         ' Stops at Count - 2 so i + 1 is always a valid hour. In this pass the single lesson
         ' to move sits at i, and the new block takes i and i + 1.
-        For i = 0 To ScheduleData.RoomInfo.Count - 2
+        For i = 0 To ScheduleData.Week.Count - 2
             med_Xs = 0
 
-            If ScheduleData.LessonDays(ve_s_no_s).Marks(i) = True Then
+            If ScheduleData.Branches(ve_s_no_s).Marks(i) = True Then
                 ' Only a single lesson (SlotKind 1) at an active hour can be displaced. If the
                 ' class cannot take the requested lesson at i + 1, this i is skipped.
-                If ScheduleData.LessonDays(ve_s_no_s).Keys(i) = 1 Then
+                If ScheduleData.Branches(ve_s_no_s).Keys(i) = 1 Then
                     yard_mesaj = "Şubenin bu saati uygun değil."
 
                     If IsSlotAvailable(i + 1, i + 1, ve_s_no_s, "case2_senaryo01_fgh123", ve_ogr_no_s, yard_mesaj) = False Then GoTo ikici
-                    clx = ScheduleData.LessonDays(ve_s_no_s).Weights(i)
-                    med_crq = ScheduleData.LessonDays(ve_s_no_s).Steps(i)
+                    clx = ScheduleData.Branches(ve_s_no_s).Weights(i)
+                    med_crq = ScheduleData.Branches(ve_s_no_s).Steps(i)
 
                     'eğer öğretmen aynıysa
-                    If ScheduleData.RoomGrids(ScheduleData.CellStyles(clx).Hours).Subject = ScheduleData.RoomGrids(ScheduleData.CellStyles(ve_ogr_no_s).Hours).Subject Then
-                        ' Teachers are matched by RoomGrids name, not by index. If the lesson at i
+                    If ScheduleData.Teachers(ScheduleData.Assignments(clx).Hours).Subject = ScheduleData.Teachers(ScheduleData.Assignments(ve_ogr_no_s).Hours).Subject Then
+                        ' Teachers are matched by Teachers name, not by index. If the lesson at i
                         ' already belongs to the same teacher, that hour is being handed back to
                         ' them, so only i + 1 is checked. Otherwise both hours are checked.
                         yard_mesaj = "Öğretmenin bu saati uygun değil."
@@ -62,10 +62,10 @@ Partial Class TimetableForm
             ' skips the search for this i.
             If med_Xs <> 0 Then
 
-                clr = ScheduleData.CellStyles(ScheduleData.LessonDays(ve_s_no_s).Weights(i)).Hours
-                cld = ScheduleData.LessonDays(ve_s_no_s).Steps(i)
+                clr = ScheduleData.Assignments(ScheduleData.Branches(ve_s_no_s).Weights(i)).Hours
+                cld = ScheduleData.Branches(ve_s_no_s).Steps(i)
 
-                For clu = 0 To ScheduleData.RoomInfo.Count - 1
+                For clu = 0 To ScheduleData.Week.Count - 1
 
                     yard_mesaj = "Şubenin bu saati uygun değil."
                     ' clu is the new hour for the displaced lesson clx. Hour i + 1 is excluded
@@ -78,13 +78,13 @@ Partial Class TimetableForm
                             ' tried. That lesson must move so clr is free at clu.
                             For cls = 0 To ScheduleData.Plan.BranchCount - 1
                                 'eğer diğer subelerde ayni öğretmen ayni saatte derse girecekse
-                                If ScheduleData.LessonDays(cls).Marks(clu) = True Then
-                                    If ScheduleData.CellStyles(ScheduleData.LessonDays(cls).Weights(clu)).Hours = clr Then
-                                        If ScheduleData.LessonDays(cls).Keys(clu) = 1 Then
-                                            ogr_drs = ScheduleData.LessonDays(cls).Weights(clu)
-                                            med_ogr_drs = ScheduleData.LessonDays(cls).Steps(clu)
+                                If ScheduleData.Branches(cls).Marks(clu) = True Then
+                                    If ScheduleData.Assignments(ScheduleData.Branches(cls).Weights(clu)).Hours = clr Then
+                                        If ScheduleData.Branches(cls).Keys(clu) = 1 Then
+                                            ogr_drs = ScheduleData.Branches(cls).Weights(clu)
+                                            med_ogr_drs = ScheduleData.Branches(cls).Steps(clu)
                                             ' bu durumda öğretmenin o saatine bakacağım...
-                                            For clv = 0 To ScheduleData.RoomInfo.Count - 1
+                                            For clv = 0 To ScheduleData.Week.Count - 1
                                                 yard_mesaj = "Şubenin bu saati uygun değil."
                                                 If IsSlotAvailable(clv, clv, cls, "case2_senaryo01_rrcc", ogr_drs, yard_mesaj) Then
                                                     ' The lesson moved in class cls may not land on hour
@@ -108,10 +108,10 @@ Partial Class TimetableForm
                                                             ' placement in this file uses. The two moved lessons
                                                             ' are written with the block numbers read before the
                                                             ' clears.
-                                                            AppState(i, ve_s_no_s, ve_ogr_no_s, 2, True, ScheduleData.LessonDays(ve_s_no_s).Aliases(i), "case2_senaryo01-adfdfw", ve_gun)
-                                                            AppState(i + 1, ve_s_no_s, ve_ogr_no_s, 2, False, ScheduleData.LessonDays(ve_s_no_s).Aliases(i + 1), "case2_senaryo01-bert", ve_gun)
-                                                            AppState(clu, ve_s_no_s, clx, 1, True, ScheduleData.LessonDays(ve_s_no_s).Aliases(clu), "case2_senaryo01-certy", med_crq)
-                                                            AppState(clv, cls, ogr_drs, 1, True, ScheduleData.LessonDays(ve_s_no_s).Aliases(i), "case2_senaryo01-dmööööö", med_ogr_drs)
+                                                            AppState(i, ve_s_no_s, ve_ogr_no_s, 2, True, ScheduleData.Branches(ve_s_no_s).Aliases(i), "case2_senaryo01-adfdfw", ve_gun)
+                                                            AppState(i + 1, ve_s_no_s, ve_ogr_no_s, 2, False, ScheduleData.Branches(ve_s_no_s).Aliases(i + 1), "case2_senaryo01-bert", ve_gun)
+                                                            AppState(clu, ve_s_no_s, clx, 1, True, ScheduleData.Branches(ve_s_no_s).Aliases(clu), "case2_senaryo01-certy", med_crq)
+                                                            AppState(clv, cls, ogr_drs, 1, True, ScheduleData.Branches(ve_s_no_s).Aliases(i), "case2_senaryo01-dmööööö", med_ogr_drs)
                                                             TryResolveSwapConflicts = True
                                                             Exit Function
                                                         End If
@@ -133,15 +133,15 @@ ikici:
 
         ' Mirror pass. The single lesson sits at i + 1 and the class must accept the requested
         ' lesson at i. The block still takes i and i + 1.
-        For i = 0 To ScheduleData.RoomInfo.Count - 2
+        For i = 0 To ScheduleData.Week.Count - 2
             med_Xs = 0
-            If ScheduleData.LessonDays(ve_s_no_s).Marks(i + 1) = True Then
-                If ScheduleData.LessonDays(ve_s_no_s).Keys(i + 1) = 1 Then
+            If ScheduleData.Branches(ve_s_no_s).Marks(i + 1) = True Then
+                If ScheduleData.Branches(ve_s_no_s).Keys(i + 1) = 1 Then
                     yard_mesaj = "Şubenin bu saati uygun değil."
                     If IsSlotAvailable(i, i, ve_s_no_s, "case2_senaryo01_cvbnm", ve_ogr_no_s, yard_mesaj) = False Then GoTo cık2s
                     'BURASI KRİTİK ÇÜNKÜ ŞUBE BİR SONRAKİNDEKİ DERSİ ALIYOR
-                    clx = ScheduleData.LessonDays(ve_s_no_s).Weights(i + 1)
-                    If ScheduleData.RoomGrids(ScheduleData.CellStyles(clx).Hours).Subject = ScheduleData.RoomGrids(ScheduleData.CellStyles(ve_ogr_no_s).Hours).Subject Then
+                    clx = ScheduleData.Branches(ve_s_no_s).Weights(i + 1)
+                    If ScheduleData.Teachers(ScheduleData.Assignments(clx).Hours).Subject = ScheduleData.Teachers(ScheduleData.Assignments(ve_ogr_no_s).Hours).Subject Then
                         yard_mesaj = "Öğretmenin bu saati uygun değil."
                         If CheckTeacherConflict(i, i, ve_ogr_no_s, "case2_senaryo01_fgii", yard_mesaj) Then
                             med_Xs = -1
@@ -157,10 +157,10 @@ ikici:
 
             If med_Xs <> 0 Then
 
-                clr = ScheduleData.CellStyles(ScheduleData.LessonDays(ve_s_no_s).Weights(i + 1)).Hours
-                clx = ScheduleData.LessonDays(ve_s_no_s).Weights(i + 1)
+                clr = ScheduleData.Assignments(ScheduleData.Branches(ve_s_no_s).Weights(i + 1)).Hours
+                clx = ScheduleData.Branches(ve_s_no_s).Weights(i + 1)
 
-                For clu = 0 To ScheduleData.RoomInfo.Count - 1
+                For clu = 0 To ScheduleData.Week.Count - 1
 
                     yard_mesaj = "Şubenin bu saati uygun değil."
                     If IsSlotAvailable(clu, clu, ve_s_no_s, "case2_senaryo01_ggpp", clx, yard_mesaj) = False Then GoTo cmd1
@@ -170,12 +170,12 @@ ikici:
                             For cls = 0 To ScheduleData.Plan.BranchCount - 1
 
                                 'eğer diğer subelerde ayni öğretmen ayni saatte derse girecekse
-                                If ScheduleData.LessonDays(cls).Marks(clu) = True Then
-                                    If ScheduleData.CellStyles(ScheduleData.LessonDays(cls).Weights(clu)).Hours = clr Then
-                                        If ScheduleData.LessonDays(cls).Keys(clu) = 1 Then
-                                            ogr_drs = ScheduleData.LessonDays(cls).Weights(clu)
+                                If ScheduleData.Branches(cls).Marks(clu) = True Then
+                                    If ScheduleData.Assignments(ScheduleData.Branches(cls).Weights(clu)).Hours = clr Then
+                                        If ScheduleData.Branches(cls).Keys(clu) = 1 Then
+                                            ogr_drs = ScheduleData.Branches(cls).Weights(clu)
                                             ' bu durumda öğretmenin o saatine bakacağım...
-                                            For clv = 0 To ScheduleData.RoomInfo.Count - 1
+                                            For clv = 0 To ScheduleData.Week.Count - 1
                                                 yard_mesaj = "Şubenin bu saati uygun değil."
                                                 If IsSlotAvailable(clv, clv, cls, "case2_senaryo01_edşl", ogr_drs, yard_mesaj) Then
                                                     If clv <> i + 1 Then
@@ -186,10 +186,10 @@ ikici:
                                                             clq = cly
                                                             ResetSlot(i + 1, ve_s_no_s, clx, "case2_senaryo01_gtyo", True)
                                                             ResetSlot(clu, cls, ogr_drs, "case2_senaryo01_bşwe", True)
-                                                            AppState(i, ve_s_no_s, ve_ogr_no_s, 2, True, ScheduleData.LessonDays(ve_s_no_s).Aliases(i), "case2_senaryo01_e", ve_gun)
-                                                            AppState(i + 1, ve_s_no_s, ve_ogr_no_s, 2, False, ScheduleData.LessonDays(ve_s_no_s).Aliases(i + 1), "case2_senaryo01_f", ve_gun)
-                                                            AppState(clu, ve_s_no_s, clx, 1, True, ScheduleData.LessonDays(ve_s_no_s).Aliases(clu), "case2_senaryo01_g", med_crq)
-                                                            AppState(clv, cls, ogr_drs, 1, True, ScheduleData.LessonDays(ve_s_no_s).Aliases(i + 1), "case2_senaryo01_h", med_ogr_drs)
+                                                            AppState(i, ve_s_no_s, ve_ogr_no_s, 2, True, ScheduleData.Branches(ve_s_no_s).Aliases(i), "case2_senaryo01_e", ve_gun)
+                                                            AppState(i + 1, ve_s_no_s, ve_ogr_no_s, 2, False, ScheduleData.Branches(ve_s_no_s).Aliases(i + 1), "case2_senaryo01_f", ve_gun)
+                                                            AppState(clu, ve_s_no_s, clx, 1, True, ScheduleData.Branches(ve_s_no_s).Aliases(clu), "case2_senaryo01_g", med_crq)
+                                                            AppState(clv, cls, ogr_drs, 1, True, ScheduleData.Branches(ve_s_no_s).Aliases(i + 1), "case2_senaryo01_h", med_ogr_drs)
                                                             TryResolveSwapConflicts = True
                                                             Exit Function
                                                         End If
@@ -315,7 +315,7 @@ cıkk:
         ' Shown only for this exact tag and only with ShowStepDialogs set.
         If yerlesti_msg = "case1_senaryo122_fgascv" And ShowStepDialogs Then
 
-            MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(se_tch_no).Hours).Subject + " öğretmeni " + ScheduleData.LessonDays(se_sub_no).Title + _
+            MsgBox(ScheduleData.Teachers(ScheduleData.Assignments(se_tch_no).Hours).Subject + " öğretmeni " + ScheduleData.Branches(se_sub_no).Title + _
                    " şubesine yerleştirildi... forti_net" + CStr(se_day_no) + " numaralı atom")
         End If
 
@@ -360,7 +360,7 @@ cıkk:
         Dim med_ogr_drs As Integer
         Dim yard_mesaj As String
 
-        For i = 0 To ScheduleData.RoomInfo.Count - 2
+        For i = 0 To ScheduleData.Week.Count - 2
 
             yard_mesaj = "Şubenin bu saati uygun değil."
             ' Both hours must be open for the class. In this pass the teacher check must return
@@ -379,16 +379,16 @@ cıkk:
                 For clq = 0 To ScheduleData.Plan.BranchCount - 1
 
                     'şubelere bakıyorum......
-                    If ScheduleData.LessonDays(clq).Marks(i) = True Then
-                        If ScheduleData.LessonDays(clq).Keys(i) = 1 Then
-                            If ScheduleData.LessonDays(clq).Locks(i) = False Then
+                    If ScheduleData.Branches(clq).Marks(i) = True Then
+                        If ScheduleData.Branches(clq).Keys(i) = 1 Then
+                            If ScheduleData.Branches(clq).Locks(i) = False Then
                                 ' Only an unfixed single lesson whose teacher has the same name as
                                 ' the requested teacher is moved.
-                                If ScheduleData.RoomGrids(ScheduleData.CellStyles(ScheduleData.LessonDays(clq).Weights(i)).Hours).Subject = ScheduleData.RoomGrids(ScheduleData.CellStyles(ve_ogr_no_s).Hours).Subject Then
-                                    ogr_drs = ScheduleData.LessonDays(clq).Weights(i)
-                                    med_ogr_drs = ScheduleData.LessonDays(clq).Steps(i)
+                                If ScheduleData.Teachers(ScheduleData.Assignments(ScheduleData.Branches(clq).Weights(i)).Hours).Subject = ScheduleData.Teachers(ScheduleData.Assignments(ve_ogr_no_s).Hours).Subject Then
+                                    ogr_drs = ScheduleData.Branches(clq).Weights(i)
+                                    med_ogr_drs = ScheduleData.Branches(clq).Steps(i)
 
-                                    For clt = 0 To ScheduleData.RoomInfo.Count - 1
+                                    For clt = 0 To ScheduleData.Week.Count - 1
                                         'bakacağım saat eğer burası değilse
                                         If clt <> i + 1 Then
                                             yard_mesaj = "Şubenin bu saati uygun değil."
@@ -403,10 +403,10 @@ cıkk:
                                                     ' "False".
                                                     ResetSlot(i, clq, ogr_drs, "case2_senaryo02fff", True)
 
-                                                    AppState(clt, clq, ogr_drs, 1, True, CStr(ScheduleData.LessonDays(clq).Locks(clt)), "case2_senaryo02ggg", med_ogr_drs)
+                                                    AppState(clt, clq, ogr_drs, 1, True, CStr(ScheduleData.Branches(clq).Locks(clt)), "case2_senaryo02ggg", med_ogr_drs)
 
-                                                    AppState(i, ve_s_no_s, ve_ogr_no_s, 2, True, CStr(ScheduleData.LessonDays(ve_s_no_s).Locks(i)), "case2_senaryo02hhh", ve_gun)
-                                                    AppState(i + 1, ve_s_no_s, ve_ogr_no_s, 2, False, CStr(ScheduleData.LessonDays(ve_s_no_s).Locks(i + 1)), "case2_senaryo02iii", ve_gun)
+                                                    AppState(i, ve_s_no_s, ve_ogr_no_s, 2, True, CStr(ScheduleData.Branches(ve_s_no_s).Locks(i)), "case2_senaryo02hhh", ve_gun)
+                                                    AppState(i + 1, ve_s_no_s, ve_ogr_no_s, 2, False, CStr(ScheduleData.Branches(ve_s_no_s).Locks(i + 1)), "case2_senaryo02iii", ve_gun)
                                                     TryPlaceSwappedLesson = True
                                                     Exit Function
                                                 End If
@@ -424,7 +424,7 @@ cık:
         Next
 
         ' Mirror pass. The blocking lesson sits at hour i + 1 and may go to any hour but i.
-        For i = 0 To ScheduleData.RoomInfo.Count - 2
+        For i = 0 To ScheduleData.Week.Count - 2
             yard_mesaj = "Şubenin bu saati uygun değil."
             If IsSlotAvailable(i, i + 1, ve_s_no_s, "case2_senaryo02jjj", ve_ogr_no_s, yard_mesaj) = False Then GoTo cık2s
             yard_mesaj = "Öğretmenin bu saati uygun değil."
@@ -436,16 +436,16 @@ cık:
                 For clq = 0 To ScheduleData.Plan.BranchCount - 1
 
                     'şubelere bakıyorum......
-                    If ScheduleData.LessonDays(clq).Marks(i + 1) = True Then
-                        If ScheduleData.LessonDays(clq).Keys(i + 1) = 1 Then
+                    If ScheduleData.Branches(clq).Marks(i + 1) = True Then
+                        If ScheduleData.Branches(clq).Keys(i + 1) = 1 Then
 
-                            If ScheduleData.LessonDays(clq).Locks(i + 1) = False Then
-                                If ScheduleData.RoomGrids(ScheduleData.CellStyles(ScheduleData.LessonDays(clq).Weights(i + 1)).Hours).Subject = ScheduleData.RoomGrids(ScheduleData.CellStyles(ve_ogr_no_s).Hours).Subject Then
+                            If ScheduleData.Branches(clq).Locks(i + 1) = False Then
+                                If ScheduleData.Teachers(ScheduleData.Assignments(ScheduleData.Branches(clq).Weights(i + 1)).Hours).Subject = ScheduleData.Teachers(ScheduleData.Assignments(ve_ogr_no_s).Hours).Subject Then
 
-                                    ogr_drs = ScheduleData.LessonDays(clq).Weights(i + 1)
-                                    med_ogr_drs = ScheduleData.LessonDays(clq).Steps(i + 1)
+                                    ogr_drs = ScheduleData.Branches(clq).Weights(i + 1)
+                                    med_ogr_drs = ScheduleData.Branches(clq).Steps(i + 1)
 
-                                    For clt = 0 To ScheduleData.RoomInfo.Count - 1
+                                    For clt = 0 To ScheduleData.Week.Count - 1
                                         'baktığım saat değilse....
                                         If clt <> i Then
                                             yard_mesaj = "Şubenin bu saati uygun değil."
@@ -457,10 +457,10 @@ cık:
                                                     ResetSlot(i + 1, clq, ogr_drs, "case2_senaryo02ooo", True)
 
                                                     'eski yere yerleştir diyorum....
-                                                    AppState(clt, clq, ogr_drs, 1, True, CStr(ScheduleData.LessonDays(clq).Locks(clt)), "case2_senaryo02ppp", med_ogr_drs)
+                                                    AppState(clt, clq, ogr_drs, 1, True, CStr(ScheduleData.Branches(clq).Locks(clt)), "case2_senaryo02ppp", med_ogr_drs)
 
-                                                    AppState(i, ve_s_no_s, ve_ogr_no_s, 2, True, CStr(ScheduleData.LessonDays(ve_s_no_s).Locks(i)), "case2_senaryo2rrr", ve_gun)
-                                                    AppState(i + 1, ve_s_no_s, ve_ogr_no_s, 2, False, CStr(ScheduleData.LessonDays(ve_s_no_s).Locks(i + 1)), "case2_senaryo2sss", ve_gun)
+                                                    AppState(i, ve_s_no_s, ve_ogr_no_s, 2, True, CStr(ScheduleData.Branches(ve_s_no_s).Locks(i)), "case2_senaryo2rrr", ve_gun)
+                                                    AppState(i + 1, ve_s_no_s, ve_ogr_no_s, 2, False, CStr(ScheduleData.Branches(ve_s_no_s).Locks(i + 1)), "case2_senaryo2sss", ve_gun)
                                                     TryPlaceSwappedLesson = True
                                                     Exit Function
                                                 End If
@@ -515,20 +515,20 @@ cık2s:
         Dim uygun As Boolean
         Dim yard_mesaj As String
 
-        For i = 0 To ScheduleData.RoomInfo.Count - 1
+        For i = 0 To ScheduleData.Week.Count - 1
             'iki saat aynı blokta ise
             If ScheduleData.FindGroupIndex(i) = ScheduleData.FindGroupIndex(i + 1) Then
-                If ScheduleData.LessonDays(ve_s_no_s).Keys(i) = 1 Then
-                    If ScheduleData.LessonDays(ve_s_no_s).Locks(i) = False Then
-                        If ScheduleData.LessonDays(ve_s_no_s).Keys(i + 1) = 1 Then
-                            If ScheduleData.LessonDays(ve_s_no_s).Locks(i + 1) = False Then
+                If ScheduleData.Branches(ve_s_no_s).Keys(i) = 1 Then
+                    If ScheduleData.Branches(ve_s_no_s).Locks(i) = False Then
+                        If ScheduleData.Branches(ve_s_no_s).Keys(i + 1) = 1 Then
+                            If ScheduleData.Branches(ve_s_no_s).Locks(i + 1) = False Then
                                 ' uygun turns True when the requested teacher can use the pair. If
                                 ' the teacher already holds one of the two hours here, only the
                                 ' other hour is checked. The last check covers both hours at once.
                                 uygun = False
 
-                                If ScheduleData.RoomGrids(ScheduleData.CellStyles(ScheduleData.LessonDays(ve_s_no_s).Weights(i)).Hours).Subject = ScheduleData.RoomGrids(ScheduleData.CellStyles(ve_ogr_no_s).Hours).Subject Then
-                                    If ScheduleData.RoomGrids(ScheduleData.CellStyles(ScheduleData.LessonDays(ve_s_no_s).Weights(i + 1)).Hours).Subject = ScheduleData.RoomGrids(ScheduleData.CellStyles(ve_ogr_no_s).Hours).Subject Then
+                                If ScheduleData.Teachers(ScheduleData.Assignments(ScheduleData.Branches(ve_s_no_s).Weights(i)).Hours).Subject = ScheduleData.Teachers(ScheduleData.Assignments(ve_ogr_no_s).Hours).Subject Then
+                                    If ScheduleData.Teachers(ScheduleData.Assignments(ScheduleData.Branches(ve_s_no_s).Weights(i + 1)).Hours).Subject = ScheduleData.Teachers(ScheduleData.Assignments(ve_ogr_no_s).Hours).Subject Then
                                         uygun = True
                                     Else
                                         yard_mesaj = "Öğretmenin bu saati uygun değil."
@@ -536,8 +536,8 @@ cık2s:
                                     End If
                                 End If
 
-                                If ScheduleData.RoomGrids(ScheduleData.CellStyles(ScheduleData.LessonDays(ve_s_no_s).Weights(i + 1)).Hours).Subject = ScheduleData.RoomGrids(ScheduleData.CellStyles(ve_ogr_no_s).Hours).Subject Then
-                                    If ScheduleData.RoomGrids(ScheduleData.CellStyles(ScheduleData.LessonDays(ve_s_no_s).Weights(i)).Hours).Subject = ScheduleData.RoomGrids(ScheduleData.CellStyles(ve_ogr_no_s).Hours).Subject Then
+                                If ScheduleData.Teachers(ScheduleData.Assignments(ScheduleData.Branches(ve_s_no_s).Weights(i + 1)).Hours).Subject = ScheduleData.Teachers(ScheduleData.Assignments(ve_ogr_no_s).Hours).Subject Then
+                                    If ScheduleData.Teachers(ScheduleData.Assignments(ScheduleData.Branches(ve_s_no_s).Weights(i)).Hours).Subject = ScheduleData.Teachers(ScheduleData.Assignments(ve_ogr_no_s).Hours).Subject Then
                                         uygun = True
                                     Else
                                         yard_mesaj = "Öğretmenin bu saati uygun değil."
@@ -549,13 +549,13 @@ cık2s:
                                 If CheckTeacherConflict(i, i + 1, ve_ogr_no_s, "case2_senaryo3_dfg", yard_mesaj) Then uygun = True
 
                                 If uygun Then
-                                    ilk_drs = ScheduleData.LessonDays(ve_s_no_s).Weights(i)
-                                    ikinci_drs = ScheduleData.LessonDays(ve_s_no_s).Weights(i + 1)
-                                    med_ilk_drs = ScheduleData.LessonDays(ve_s_no_s).Steps(i)
-                                    med_ikinci_drs = ScheduleData.LessonDays(ve_s_no_s).Steps(i + 1)
+                                    ilk_drs = ScheduleData.Branches(ve_s_no_s).Weights(i)
+                                    ikinci_drs = ScheduleData.Branches(ve_s_no_s).Weights(i + 1)
+                                    med_ilk_drs = ScheduleData.Branches(ve_s_no_s).Steps(i)
+                                    med_ikinci_drs = ScheduleData.Branches(ve_s_no_s).Steps(i + 1)
 
                                     'iki dersi ayrı ayrı başka saatlere taşı
-                                    For clu = 0 To ScheduleData.RoomInfo.Count - 1
+                                    For clu = 0 To ScheduleData.Week.Count - 1
                                         yard_mesaj = "Şubenin bu saati uygun değil."
                                         ' The two lessons must go to different hours, clu and clv.
                                         ' This loop fixes the first lesson's hour before the
@@ -563,7 +563,7 @@ cık2s:
                                         If IsSlotAvailable(clu, clu, ve_s_no_s, "case2_senaryo3_aaa", ilk_drs, yard_mesaj) Then
                                             yard_mesaj = "Öğretmenin bu saati uygun değil."
                                             If CheckTeacherConflict(clu, clu, ilk_drs, "case2_senaryo3_bbb", yard_mesaj) Then
-                                                For clv = 0 To ScheduleData.RoomInfo.Count - 1
+                                                For clv = 0 To ScheduleData.Week.Count - 1
                                                     If clv <> clu Then
                                                         yard_mesaj = "Şubenin bu saati uygun değil."
                                                         If IsSlotAvailable(clv, clv, ve_s_no_s, "case2_senaryo3_ccc", ikinci_drs, yard_mesaj) Then
@@ -574,10 +574,10 @@ cık2s:
                                                                 ' land.
                                                                 ResetSlot(i, ve_s_no_s, ilk_drs, "case2_senaryo3_eee", False)
                                                                 ResetSlot(i + 1, ve_s_no_s, ikinci_drs, "case2_senaryo3_fff", True)
-                                                                AppState(i, ve_s_no_s, ve_ogr_no_s, 2, True, CStr(ScheduleData.LessonDays(ve_s_no_s).Locks(i)), "case2_senaryo3_ggg", ve_gun)
-                                                                AppState(i + 1, ve_s_no_s, ve_ogr_no_s, 2, False, CStr(ScheduleData.LessonDays(ve_s_no_s).Locks(i + 1)), "case2_senaryo3_hhh", ve_gun)
-                                                                AppState(clu, ve_s_no_s, ilk_drs, 1, True, CStr(ScheduleData.LessonDays(ve_s_no_s).Locks(clu)), "case2_senaryo3_hhh", med_ilk_drs)
-                                                                AppState(clv, ve_s_no_s, ikinci_drs, 1, True, CStr(ScheduleData.LessonDays(ve_s_no_s).Locks(clv)), "case2_senaryo3_iii", med_ikinci_drs)
+                                                                AppState(i, ve_s_no_s, ve_ogr_no_s, 2, True, CStr(ScheduleData.Branches(ve_s_no_s).Locks(i)), "case2_senaryo3_ggg", ve_gun)
+                                                                AppState(i + 1, ve_s_no_s, ve_ogr_no_s, 2, False, CStr(ScheduleData.Branches(ve_s_no_s).Locks(i + 1)), "case2_senaryo3_hhh", ve_gun)
+                                                                AppState(clu, ve_s_no_s, ilk_drs, 1, True, CStr(ScheduleData.Branches(ve_s_no_s).Locks(clu)), "case2_senaryo3_hhh", med_ilk_drs)
+                                                                AppState(clv, ve_s_no_s, ikinci_drs, 1, True, CStr(ScheduleData.Branches(ve_s_no_s).Locks(clv)), "case2_senaryo3_iii", med_ikinci_drs)
                                                                 TrySwapAdjacentLessons = True
                                                                 Exit Function
                                                             End If
@@ -588,12 +588,12 @@ cık2s:
                                         End If
                                     Next
 
-                                    For clu = 0 To ScheduleData.RoomInfo.Count - 1
+                                    For clu = 0 To ScheduleData.Week.Count - 1
                                         yard_mesaj = "Şubenin bu saati uygun değil."
                                         If IsSlotAvailable(clu, clu, ve_s_no_s, "case2_senaryo3_jjj", ikinci_drs, yard_mesaj) Then
                                             yard_mesaj = "Öğretmenin bu saati uygun değil."
                                             If CheckTeacherConflict(clu, clu, ikinci_drs, "case2_senaryo3_kkk", yard_mesaj) Then
-                                                For clv = 0 To ScheduleData.RoomInfo.Count - 1
+                                                For clv = 0 To ScheduleData.Week.Count - 1
                                                     If clv <> clu Then
                                                         yard_mesaj = "Şubenin bu saati uygun değil."
                                                         If IsSlotAvailable(clv, clv, ve_s_no_s, "case2_senaryo3_lll", ilk_drs, yard_mesaj) Then
@@ -601,10 +601,10 @@ cık2s:
                                                             If CheckTeacherConflict(clv, clv, ilk_drs, "case2_senaryo3_mmm", yard_mesaj) Then
                                                                 ResetSlot(i, ve_s_no_s, ilk_drs, "case2_senaryo3_nnn", False)
                                                                 ResetSlot(i + 1, ve_s_no_s, ikinci_drs, "case2_senaryo3_ooo", True)
-                                                                AppState(i, ve_s_no_s, ve_ogr_no_s, 2, True, CStr(ScheduleData.LessonDays(ve_s_no_s).Locks(i)), "case2_senaryo3_ööö", ve_gun)
-                                                                AppState(i + 1, ve_s_no_s, ve_ogr_no_s, 2, False, CStr(ScheduleData.LessonDays(ve_s_no_s).Locks(i + 1)), "case2_senaryo3_ppp", ve_gun)
-                                                                AppState(clu, ve_s_no_s, ikinci_drs, 1, True, CStr(ScheduleData.LessonDays(ve_s_no_s).Locks(clu)), "case2_senaryo3_rrr", med_ikinci_drs)
-                                                                AppState(clv, ve_s_no_s, ilk_drs, 1, True, CStr(ScheduleData.LessonDays(ve_s_no_s).Locks(clv)), "case2_senaryo3_sss", med_ilk_drs)
+                                                                AppState(i, ve_s_no_s, ve_ogr_no_s, 2, True, CStr(ScheduleData.Branches(ve_s_no_s).Locks(i)), "case2_senaryo3_ööö", ve_gun)
+                                                                AppState(i + 1, ve_s_no_s, ve_ogr_no_s, 2, False, CStr(ScheduleData.Branches(ve_s_no_s).Locks(i + 1)), "case2_senaryo3_ppp", ve_gun)
+                                                                AppState(clu, ve_s_no_s, ikinci_drs, 1, True, CStr(ScheduleData.Branches(ve_s_no_s).Locks(clu)), "case2_senaryo3_rrr", med_ikinci_drs)
+                                                                AppState(clv, ve_s_no_s, ilk_drs, 1, True, CStr(ScheduleData.Branches(ve_s_no_s).Locks(clv)), "case2_senaryo3_sss", med_ilk_drs)
                                                                 TrySwapAdjacentLessons = True
                                                                 Exit Function
                                                             End If
@@ -651,31 +651,31 @@ cık2s:
             ' The count runs across every course and class of the teacher. For example, 13
             ' course-class pairs with 2 double blocks each give 26 and fail.
             hocanın_ikili_ders_varmı = 0
-            een = ScheduleData.RoomGrids(clr).Subject
+            een = ScheduleData.Teachers(clr).Subject
             For cls = 0 To ScheduleData.Plan.AssignmentCount - 1
-                mtn1 = ScheduleData.CellStyles(cls).Room
+                mtn1 = ScheduleData.Assignments(cls).Room
 
                 ' Teachers are matched by Id here, while the placement methods compare names.
-                If ScheduleData.CellStyles(cls).Hours = ScheduleData.RoomGrids(clr).Index Then
+                If ScheduleData.Assignments(cls).Hours = ScheduleData.Teachers(clr).Index Then
                     'subeleri dersleri....
-                    ders_No = ScheduleData.CellStyles(cls).Row
+                    ders_No = ScheduleData.Assignments(cls).Row
 
                     For ilk_Sub_nuk = 0 To ScheduleData.Plan.BranchCount - 1
-                        If ScheduleData.CellStyles(cls).Hides(ilk_Sub_nuk) Then
+                        If ScheduleData.Assignments(cls).Hides(ilk_Sub_nuk) Then
                             ' Grade - Version turns the grade into a zero-based index. For
                             ' example, grade 11 with Version 9 reads index 2. Classes whose
                             ' grade has no hours in this group add nothing.
-                            If ScheduleData.DayGroups(ders_No).Starts(ScheduleData.LessonDays(ilk_Sub_nuk).Kind - ScheduleData.Plan.Version) > 0 Then
+                            If ScheduleData.Courses(ders_No).Starts(ScheduleData.Branches(ilk_Sub_nuk).Kind - ScheduleData.Plan.Version) > 0 Then
                                 ' Ten block positions are read, and each one whose kind is 2 adds
                                 ' one.
                                 For gun_no = 0 To 9
-                                    If ScheduleData.DayGroups(ders_No).Days(ScheduleData.LessonDays(ilk_Sub_nuk).Kind - ScheduleData.Plan.Version).Flags(gun_no) = 2 Then
+                                    If ScheduleData.Courses(ders_No).Days(ScheduleData.Branches(ilk_Sub_nuk).Kind - ScheduleData.Plan.Version).Flags(gun_no) = 2 Then
 
                                         hocanın_ikili_ders_varmı = hocanın_ikili_ders_varmı + 1
                                         ' The check is strictly greater than, so 25 blocks pass
                                         ' and the 26th fails. The name in the message comes from
                                         ' the course's Teacher index.
-                                        If hocanın_ikili_ders_varmı > ogr_hckr_sy Then MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(cls).Hours).Subject + "'a verilen derslerin ikili ders öbeklerinde fazlalık var.Bu da ders dağıtımını imkansız yapar.") : ValidateDoubleLessons = False : Exit Function
+                                        If hocanın_ikili_ders_varmı > ogr_hckr_sy Then MsgBox(ScheduleData.Teachers(ScheduleData.Assignments(cls).Hours).Subject + "'a verilen derslerin ikili ders öbeklerinde fazlalık var.Bu da ders dağıtımını imkansız yapar.") : ValidateDoubleLessons = False : Exit Function
                                     End If
                                 Next
                             End If

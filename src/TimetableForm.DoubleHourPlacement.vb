@@ -44,7 +44,7 @@ Partial Friend Class TimetableForm
         Dim fullScan As Boolean = True
         startSlot = 0
         ' The only exits are a recorded placement or the final sweep reaching
-        ' ScheduleData.RoomInfo.Count. Every pass must advance startSlot or attempts on each round, or
+        ' ScheduleData.Week.Count. Every pass must advance startSlot or attempts on each round, or
         ' the loop never ends.
         Do
             ' This runs once and draws MaxRandomTries random slots without testing any of them. Later
@@ -52,7 +52,7 @@ Partial Friend Class TimetableForm
             If randomPass0 <> 0 Then
                 While 1
                     Randomize(DateAndTime.Timer)
-                    slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
+                    slot = 0.0! + Int(Rnd() * (ScheduleData.Week.Count - 4))
                     attempts = attempts + 1
                     If attempts > MaxRandomTries Then
                         Exit While
@@ -67,11 +67,11 @@ Partial Friend Class TimetableForm
             If scanPass1 <> 0 Then
                 ' Scans stop at d - 3 so that slot + 1 stays below the last slot. For d = 10 the
                 ' candidates are 0..7.
-                For candidate = CShort(startSlot) To ScheduleData.RoomInfo.Count - 3
+                For candidate = CShort(startSlot) To ScheduleData.Week.Count - 3
                     ' startSlot is moved past the candidate before the jump. If the teacher or
                     ' section check then rejects it, the next round resumes at the following slot.
                     ' Without this, the same slot would be retried forever.
-                    slot = candidate : If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagBothSides(sectionIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version)) Then If HasFlagBothSidesWide(lessonIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version)) Then startSlot = candidate + 1 : GoTo kızgant0
+                    slot = candidate : If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.Assignments(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagBothSides(sectionIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version)) Then If HasFlagBothSidesWide(lessonIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version)) Then startSlot = candidate + 1 : GoTo kızgant0
                 Next
                 ' startSlot and attempts go back to 0 so the next pass starts at slot 0 with its
                 ' full attempt budget.
@@ -83,7 +83,7 @@ Partial Friend Class TimetableForm
                     Randomize(DateAndTime.Timer)
                     ' Int(Rnd() * (d - 4)) gives 0..d - 5, a narrower range than the scans. For d
                     ' = 10 that is 0..5.
-                    slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
+                    slot = 0.0! + Int(Rnd() * (ScheduleData.Week.Count - 4))
                     attempts = attempts + 1
                     ' Each random pass tests at most MaxRandomTries draws. If MaxRandomTries is 0 or less, no
                     ' draw is tested and the pass ends at once.
@@ -92,14 +92,14 @@ Partial Friend Class TimetableForm
                     End If
                     ' A hit jumps without resetting attempts. A rejection further down continues
                     ' the same pass with whatever budget is left, which keeps the retries bounded.
-                    If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagBothSides(sectionIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version)) Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version)) Then GoTo kızgant0
+                    If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.Assignments(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagBothSides(sectionIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version)) Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version)) Then GoTo kızgant0
                 End While
                 randomPass1 = 0 : startSlot = 0 : attempts = 0
             End If
 
             If scanPass2 Then
-                For candidate = CShort(startSlot) To ScheduleData.RoomInfo.Count - 3
-                    slot = candidate : If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagBothSides(sectionIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version)) Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version)) Then startSlot = candidate + 1 : GoTo kızgant0
+                For candidate = CShort(startSlot) To ScheduleData.Week.Count - 3
+                    slot = candidate : If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.Assignments(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagBothSides(sectionIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version)) Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version)) Then startSlot = candidate + 1 : GoTo kızgant0
                 Next
                 scanPass2 = False : startSlot = 0 : attempts = 0
             End If
@@ -107,19 +107,19 @@ Partial Friend Class TimetableForm
             If randomPass2 <> 0 Then
                 While 1
                     Randomize(DateAndTime.Timer)
-                    slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
+                    slot = 0.0! + Int(Rnd() * (ScheduleData.Week.Count - 4))
                     attempts = attempts + 1
                     If attempts > MaxRandomTries Then
                         Exit While
                     End If
-                    If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case2_kkk") Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version)) Then GoTo kızgant0
+                    If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.Assignments(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case2_kkk") Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version)) Then GoTo kızgant0
                 End While
                 randomPass2 = 0 : startSlot = 0 : attempts = 0
             End If
 
             If scanPass3 <> 0 Then
-                For candidate = CShort(startSlot) To ScheduleData.RoomInfo.Count - 3
-                    slot = candidate : If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnornal_case2_aa") Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version)) Then startSlot = candidate + 1 : GoTo kızgant0
+                For candidate = CShort(startSlot) To ScheduleData.Week.Count - 3
+                    slot = candidate : If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.Assignments(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnornal_case2_aa") Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version)) Then startSlot = candidate + 1 : GoTo kızgant0
                 Next
                 scanPass3 = 0 : startSlot = 0 : attempts = 0
             End If
@@ -127,19 +127,19 @@ Partial Friend Class TimetableForm
             If randomPass3 <> 0 Then
                 While 1
                     Randomize(DateAndTime.Timer)
-                    slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
+                    slot = 0.0! + Int(Rnd() * (ScheduleData.Week.Count - 4))
                     attempts = attempts + 1
                     If attempts > MaxRandomTries Then
                         Exit While
                     End If
-                    If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version)) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnornal_case2_bbb") Then GoTo kızgant0
+                    If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.Assignments(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version)) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnornal_case2_bbb") Then GoTo kızgant0
                 End While
                 randomPass3 = 0 : startSlot = 0 : attempts = 0
             End If
 
             If scanPass4 <> 0 Then
-                For candidate = CShort(startSlot) To ScheduleData.RoomInfo.Count - 3
-                    slot = candidate : If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version)) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnornal_case2ccc") Then startSlot = candidate + 1 : GoTo kızgant0
+                For candidate = CShort(startSlot) To ScheduleData.Week.Count - 3
+                    slot = candidate : If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.Assignments(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version)) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnornal_case2ccc") Then startSlot = candidate + 1 : GoTo kızgant0
                 Next
                 scanPass4 = 0 : startSlot = 0 : attempts = 0
             End If
@@ -147,21 +147,21 @@ Partial Friend Class TimetableForm
             If randomPass4 <> 0 Then
                 While 1
                     Randomize(DateAndTime.Timer)
-                    slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
+                    slot = 0.0! + Int(Rnd() * (ScheduleData.Week.Count - 4))
                     attempts = attempts + 1
                     If attempts > MaxRandomTries Then
                         Exit While
                     End If
                     ' From here on the passes check only one of the two neighbour tests, so the
                     ' order of passes decides which test is given up first.
-                    If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version)) Then GoTo kızgant0
+                    If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.Assignments(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version)) Then GoTo kızgant0
                 End While
                 randomPass4 = 0 : startSlot = 0 : attempts = 0
             End If
 
             If scanPass5 <> 0 Then
-                For candidate = CShort(startSlot) To ScheduleData.RoomInfo.Count - 3
-                    slot = candidate : If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version)) Then startSlot = candidate + 1 : GoTo kızgant0
+                For candidate = CShort(startSlot) To ScheduleData.Week.Count - 3
+                    slot = candidate : If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.Assignments(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version)) Then startSlot = candidate + 1 : GoTo kızgant0
                 Next
                 scanPass5 = 0 : startSlot = 0 : attempts = 0
             End If
@@ -169,19 +169,19 @@ Partial Friend Class TimetableForm
             If randomPass5 Then
                 While 1
                     Randomize(DateAndTime.Timer)
-                    slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
+                    slot = 0.0! + Int(Rnd() * (ScheduleData.Week.Count - 4))
                     attempts = attempts + 1
                     If attempts > MaxRandomTries Then
                         Exit While
                     End If
-                    If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnornal_case2_ddd") Then GoTo kızgant0
+                    If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.Assignments(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnornal_case2_ddd") Then GoTo kızgant0
                 End While
                 randomPass5 = False : startSlot = 0 : attempts = 0
             End If
 
             If scanPass6 <> 0 Then
-                For candidate = CShort(startSlot) To ScheduleData.RoomInfo.Count - 3
-                    slot = candidate : If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnornal_case2_eee") Then startSlot = candidate + 1 : GoTo kızgant0
+                For candidate = CShort(startSlot) To ScheduleData.Week.Count - 3
+                    slot = candidate : If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.Assignments(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnornal_case2_eee") Then startSlot = candidate + 1 : GoTo kızgant0
                 Next
                 scanPass6 = 0 : startSlot = 0 : attempts = 0
             End If
@@ -189,19 +189,19 @@ Partial Friend Class TimetableForm
             If randomPass6 <> 0 Then
                 While 1
                     Randomize(DateAndTime.Timer)
-                    slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
+                    slot = 0.0! + Int(Rnd() * (ScheduleData.Week.Count - 4))
                     attempts = attempts + 1
                     If attempts > MaxRandomTries Then
                         Exit While
                     End If
-                    If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version)) Then GoTo kızgant0
+                    If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.Assignments(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version)) Then GoTo kızgant0
                 End While
                 randomPass6 = 0 : startSlot = 0 : attempts = 0
             End If
 
             If scanPass7 <> 0 Then
-                For candidate = CShort(startSlot) To ScheduleData.RoomInfo.Count - 3
-                    slot = candidate : If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version)) Then startSlot = candidate + 1 : GoTo kızgant0
+                For candidate = CShort(startSlot) To ScheduleData.Week.Count - 3
+                    slot = candidate : If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.Assignments(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasFlagEitherSideWide(lessonIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version)) Then startSlot = candidate + 1 : GoTo kızgant0
                 Next
                 scanPass7 = 0 : startSlot = 0 : attempts = 0
             End If
@@ -209,21 +209,21 @@ Partial Friend Class TimetableForm
             If randomPass7 <> 0 Then
                 While 1
                     Randomize(DateAndTime.Timer)
-                    slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
+                    slot = 0.0! + Int(Rnd() * (ScheduleData.Week.Count - 4))
                     attempts = attempts + 1
                     If attempts > MaxRandomTries Then
                         Exit While
                     End If
                     ' Only course availability and slot parity are checked here. All neighbour
                     ' rules are dropped.
-                    If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then GoTo kızgant0
+                    If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.Assignments(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then GoTo kızgant0
                 End While
                 randomPass7 = 0 : startSlot = 0 : attempts = 0
             End If
 
             If scanPass8 <> 0 Then
-                For candidate = CShort(startSlot) To ScheduleData.RoomInfo.Count - 3
-                    slot = candidate : If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then startSlot = candidate + 1 : GoTo kızgant0
+                For candidate = CShort(startSlot) To ScheduleData.Week.Count - 3
+                    slot = candidate : If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.Assignments(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then startSlot = candidate + 1 : GoTo kızgant0
                 Next
                 scanPass8 = 0 : startSlot = 0 : attempts = 0
             End If
@@ -231,19 +231,19 @@ Partial Friend Class TimetableForm
             If randomPass8 <> 0 Then
                 While 1
                     Randomize(DateAndTime.Timer)
-                    slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
+                    slot = 0.0! + Int(Rnd() * (ScheduleData.Week.Count - 4))
                     attempts = attempts + 1
                     If attempts > MaxRandomTries Then
                         Exit While
                     End If
-                    If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnornal_case2_fff") Then GoTo kızgant0
+                    If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.Assignments(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnornal_case2_fff") Then GoTo kızgant0
                 End While
                 randomPass8 = 0 : startSlot = 0 : attempts = 0
             End If
 
             If scanPass9 <> 0 Then
-                For candidate = CShort(startSlot) To ScheduleData.RoomInfo.Count - 3
-                    slot = candidate : If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnornal_case2_ggg") Then startSlot = candidate + 1 : GoTo kızgant0
+                For candidate = CShort(startSlot) To ScheduleData.Week.Count - 3
+                    slot = candidate : If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.Assignments(lessonIndex).Room, lessonIndex) Then If IsEligibleSlotParity(slot) Then If HasOtherFlagEitherSide(sectionIndex, slot, groupIndex, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnornal_case2_ggg") Then startSlot = candidate + 1 : GoTo kızgant0
                 Next
                 scanPass9 = 0 : startSlot = 0 : attempts = 0
             End If
@@ -251,13 +251,13 @@ Partial Friend Class TimetableForm
             If randomPass9 <> 0 Then
                 While 1
                     Randomize(DateAndTime.Timer)
-                    slot = 0.0! + Int(Rnd() * (ScheduleData.RoomInfo.Count - 4))
+                    slot = 0.0! + Int(Rnd() * (ScheduleData.Week.Count - 4))
                     attempts = attempts + 1
                     If attempts > MaxRandomTries Then
                         Exit While
                     End If
                     ' The last random pass checks course availability alone.
-                    If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.CellStyles(lessonIndex).Room, lessonIndex) Then GoTo kızgant0
+                    If ScheduleData.IsCourseAvailable(slot, sectionIndex, ScheduleData.Assignments(lessonIndex).Room, lessonIndex) Then GoTo kızgant0
                 End While
                 randomPass9 = 0 : startSlot = 0 : attempts = 0
             End If
@@ -268,7 +268,7 @@ Partial Friend Class TimetableForm
                 slot = startSlot
                 ' The exit test runs after the increment, so the last slot tried is d - 2 and slot
                 ' + 1 stays at d - 1 or below. For d = 10, slots 0..8 are tried.
-                startSlot = startSlot + 1 : If startSlot = ScheduleData.RoomInfo.Count Then fullScan = False : attempts = 0 : placed = False : Exit Do
+                startSlot = startSlot + 1 : If startSlot = ScheduleData.Week.Count Then fullScan = False : attempts = 0 : placed = False : Exit Do
             End If
 kızgant0:
             ' Every pass arrives here with slot set. The teacher check covers slot and slot + 1
@@ -279,15 +279,15 @@ kızgant0:
                 Dim aha_veli1 As Integer = slot : Dim cavuş1 As Integer = slot + 1 : Dim bomba1 As Integer = sectionIndex : Dim top_var_mı1 As String = "aas_asaw" : Dim bomba2 As Integer = lessonIndex : Dim kippa_var_mı1 As String = "Şubenin bu saati uygun değil." : If IsSlotAvailable(aha_veli1, cavuş1, bomba1, top_var_mı1, bomba2, kippa_var_mı1) Then
 
                     ' Both hours are recorded with kind 2. Only the first hour gets True, and each
-                    ' hour takes its own LessonDays(sectionIndex).Aliases entry.
-                    AppState(slot, sectionIndex, lessonIndex, 2, True, ScheduleData.LessonDays(sectionIndex).Aliases(slot), "normal_case222222_aaaaaaaaaaaa", placementMode)
+                    ' hour takes its own Branches(sectionIndex).Aliases entry.
+                    AppState(slot, sectionIndex, lessonIndex, 2, True, ScheduleData.Branches(sectionIndex).Aliases(slot), "normal_case222222_aaaaaaaaaaaa", placementMode)
 
-                    AppState(slot + 1, sectionIndex, lessonIndex, 2, False, ScheduleData.LessonDays(sectionIndex).Aliases(slot + 1), "normal_case22222_bbbbbbbbb", placementMode)
+                    AppState(slot + 1, sectionIndex, lessonIndex, 2, False, ScheduleData.Branches(sectionIndex).Aliases(slot + 1), "normal_case22222_bbbbbbbbb", placementMode)
                     liste(ScheduleData.FindGroupIndex(slot)) = True
 
                     ' Shows the lesson's fill count, name and lesson count after each placement
                     ' until the user answers Yes once.
-                    If HidePlacementPrompts = False Then answer = MsgBox(" dolan ders sayısı  " & ScheduleData.CellStyles(lessonIndex).Span & "    dersin adı:   " & ScheduleData.CellStyles(lessonIndex).Room & "ders sayısı: " & ScheduleData.CellStyles(lessonIndex).Column, MsgBoxStyle.YesNo)
+                    If HidePlacementPrompts = False Then answer = MsgBox(" dolan ders sayısı  " & ScheduleData.Assignments(lessonIndex).Span & "    dersin adı:   " & ScheduleData.Assignments(lessonIndex).Room & "ders sayısı: " & ScheduleData.Assignments(lessonIndex).Column, MsgBoxStyle.YesNo)
                     ' 6 is the Yes result. HidePlacementPrompts is a form field, so after one Yes the prompt is
                     ' skipped for every later placement on this form. answer is local and starts
                     ' at 0, so with HidePlacementPrompts already True this line never sets it again.

@@ -45,7 +45,7 @@ Partial Friend Class TimetableForm
                         Dim yeniSayfa As Object = CType(.Add(.Item(1), Type.Missing, Type.Missing, Type.Missing), Excel.Worksheet)
                         ' Excel requires sheet names to be unique in the workbook; assigning a
                         ' name that is already taken raises an error.
-                        sayfaAdi = StripPathWildcards(ScheduleData.LessonDays(d).Title)
+                        sayfaAdi = StripPathWildcards(ScheduleData.Branches(d).Title)
                         yeniSayfa.Name = sayfaAdi
                     End With
                     ' The sheet is looked up again by the name just assigned, so both must match
@@ -58,7 +58,7 @@ Partial Friend Class TimetableForm
                     excelSheet.Cells(1, 4) = "T.C."
                     excelSheet.Cells(2, 2) = "MİLLİ EĞİTİM BAKANLIĞI"
                     excelSheet.Cells(3, 2) = ScheduleData.Plan.Subtitle & " " & ScheduleData.Plan.Footer & " " & ScheduleData.Plan.Header & " ( " & ScheduleData.Plan.Title & " )"
-                    excelSheet.Cells(4, 2) = " " & ScheduleData.LessonDays(d).Title
+                    excelSheet.Cells(4, 2) = " " & ScheduleData.Branches(d).Title
                     excelSheet.Cells(5, 2) = ScheduleData.Plan.Notes & " Egitim-Ögretim yılında uygulanacak olan programda haftalık ders çizelgeniz aşağıya çıkarılmıstır."
 
                     xUsedRange = excelSheet.Range("b1")
@@ -154,9 +154,9 @@ Partial Friend Class TimetableForm
                             ' Each day owns a block of ten slots, so the index is day * 10 + hour.
                             ' For example, Wednesday (sutun 2) in the 4th hour (saat 3) is slot
                             ' 23. An hour count above 10 would read slots from the next day.
-                            If ScheduleData.LessonDays(d).Marks(sutun * 10 + saat) = True Then
+                            If ScheduleData.Branches(d).Marks(sutun * 10 + saat) = True Then
                                 ' The cell shows the lesson, with the teacher on a second line.
-                                excelSheet.Cells(saat + 7, 3 + sutun) = ScheduleData.LessonDays(d).Names(sutun * 10 + saat) & vbNewLine & ScheduleData.LessonDays(d).Labels(sutun * 10 + saat)
+                                excelSheet.Cells(saat + 7, 3 + sutun) = ScheduleData.Branches(d).Names(sutun * 10 + saat) & vbNewLine & ScheduleData.Branches(d).Labels(sutun * 10 + saat)
                             Else
                                 ' An empty slot gets a single space, so the cell still holds a
                                 ' value.
@@ -198,7 +198,7 @@ Partial Friend Class TimetableForm
                     ' The signature block sits two rows below the last hour row; this equals 6 + i
                     ' + 2 because i was read from the same setting. For example, i = 8 gives rows
                     ' 16 and 17.
-                    excelSheet.Cells(6 + ScheduleData.Plan.MaxLoad + 2, 3) = ScheduleData.LessonDays(d).Remark
+                    excelSheet.Cells(6 + ScheduleData.Plan.MaxLoad + 2, 3) = ScheduleData.Branches(d).Remark
                     xUsedRange = excelSheet.Range("c" & 6 + ScheduleData.Plan.MaxLoad + 2)
                     xUsedRange.Font.Size = 16
                     xUsedRange.HorizontalAlignment = Excel.Constants.xlCenter
@@ -272,9 +272,9 @@ Partial Friend Class TimetableForm
                         Dim yeniSayfa As Object = CType(.Add(.Item(1), Type.Missing, Type.Missing, Type.Missing), Excel.Worksheet)
                         ' The teacher name is used as the sheet name, so it must not repeat
                         ' another teacher's name or any class sheet's name.
-                        yeniSayfa.Name = ScheduleData.RoomGrids(d).Subject
+                        yeniSayfa.Name = ScheduleData.Teachers(d).Subject
                     End With
-                    excelSheet = CType(excelBook.Sheets(ScheduleData.RoomGrids(d).Subject), Excel.Worksheet)
+                    excelSheet = CType(excelBook.Sheets(ScheduleData.Teachers(d).Subject), Excel.Worksheet)
                     excelSheet.PageSetup.Orientation = Excel.XlPageOrientation.xlLandscape
                     For j = 0 To SlotList.Columns.Count - 1
                     Next
@@ -283,7 +283,7 @@ Partial Friend Class TimetableForm
                     excelSheet.Cells(2, 2) = "MİLLİ EĞİTİM BAKANLIĞI"
                     excelSheet.Cells(3, 2) = ScheduleData.Plan.Subtitle & " " & ScheduleData.Plan.Footer & " " & ScheduleData.Plan.Header & " ( " & ScheduleData.Plan.Title & " )"
                     ' The teacher sheet addresses the teacher by name.
-                    excelSheet.Cells(4, 2) = "Sayın. " & ScheduleData.RoomGrids(d).Subject
+                    excelSheet.Cells(4, 2) = "Sayın. " & ScheduleData.Teachers(d).Subject
                     excelSheet.Cells(5, 2) = ScheduleData.Plan.Notes & " Egitim-Ögretim yılında uygulanacak olan programda haftalık ders çizelgeniz aşağıya çıkarılmıstır."
 
                     xUsedRange = excelSheet.Range("b1")
@@ -371,9 +371,9 @@ Partial Friend Class TimetableForm
                                 .LineStyle = Excel.XlLineStyle.xlContinuous
                                 .Weight = 2.0R
                             End With
-                            If ScheduleData.RoomGrids(d).Marks(sutun * 10 + saat) = True Then
+                            If ScheduleData.Teachers(d).Marks(sutun * 10 + saat) = True Then
                                 ' The cell shows the lesson, with the class on a second line.
-                                excelSheet.Cells(saat + 7, 3 + sutun) = ScheduleData.RoomGrids(d).Labels(sutun * 10 + saat) & vbNewLine & ScheduleData.RoomGrids(d).Names(sutun * 10 + saat)
+                                excelSheet.Cells(saat + 7, 3 + sutun) = ScheduleData.Teachers(d).Labels(sutun * 10 + saat) & vbNewLine & ScheduleData.Teachers(d).Names(sutun * 10 + saat)
                             Else
                                 excelSheet.Cells(saat + 7, 3 + sutun) = " "
                             End If
@@ -456,7 +456,7 @@ Partial Friend Class TimetableForm
             If My.Forms.form_export.BranchGeneralProgramCheckBox.Checked = True Then
                 Dim sayi, j1, gunNo As Int16
                 Dim ix As Long
-                ' Number of class columns on the overview. LessonDays must have at least this many
+                ' Number of class columns on the overview. Branches must have at least this many
                 ' entries.
                 sayi = ScheduleData.Plan.BranchCount
 
@@ -601,16 +601,16 @@ Partial Friend Class TimetableForm
 
                 For j1 = 0 To sayi - 1
                     ' The class headers run along row 2, starting at column E.
-                    excelSheet.Cells(2, 5 + j1) = ScheduleData.LessonDays(j1).Title
+                    excelSheet.Cells(2, 5 + j1) = ScheduleData.Branches(j1).Title
                 Next
 
                 For gunNo = 0 To 4
                     For j1 = 0 To i - 1
                         For sutun = 0 To ScheduleData.Plan.BranchCount - 1
-                            If ScheduleData.LessonDays(sutun).Marks(gunNo * 10 + j1) = True Then
+                            If ScheduleData.Branches(sutun).Marks(gunNo * 10 + j1) = True Then
                                 ' Overview cells use the short lesson and short teacher forms to
                                 ' fit the narrow class columns.
-                                excelSheet.Cells(3 + gunNo * i + j1, 5 + sutun) = ScheduleData.LessonDays(sutun).Codes(gunNo * 10 + j1) & "-" & ScheduleData.LessonDays(sutun).Texts(gunNo * 10 + j1)
+                                excelSheet.Cells(3 + gunNo * i + j1, 5 + sutun) = ScheduleData.Branches(sutun).Codes(gunNo * 10 + j1) & "-" & ScheduleData.Branches(sutun).Texts(gunNo * 10 + j1)
                             Else
                                 excelSheet.Cells(3 + gunNo * i + j1, 5 + sutun) = "-"
                             End If
@@ -716,7 +716,7 @@ Partial Friend Class TimetableForm
             If My.Forms.form_export.TeacherGeneralProgramCheckBox.Checked = True Then
                 Dim sayi, j1, gunNo As Int16
                 Dim ix As Long
-                ' Number of teacher columns on the overview. RoomGrids must have at least this
+                ' Number of teacher columns on the overview. Teachers must have at least this
                 ' many entries.
                 sayi = ScheduleData.Plan.TeacherCount
 
@@ -839,14 +839,14 @@ Partial Friend Class TimetableForm
                 Next
 
                 For j1 = 0 To sayi - 1
-                    excelSheet.Cells(2, 5 + j1) = ScheduleData.RoomGrids(j1).Teacher
+                    excelSheet.Cells(2, 5 + j1) = ScheduleData.Teachers(j1).Teacher
                 Next
 
                 For gunNo = 0 To 4
                     For j1 = 0 To i - 1
                         For sutun = 0 To ScheduleData.Plan.TeacherCount - 1
-                            If ScheduleData.RoomGrids(sutun).Marks(gunNo * 10 + j1) = True Then
-                                excelSheet.Cells(3 + gunNo * i + j1, 5 + sutun) = ScheduleData.RoomGrids(sutun).Labels(gunNo * 10 + j1) & "-" & ScheduleData.RoomGrids(sutun).Codes(gunNo * 10 + j1)
+                            If ScheduleData.Teachers(sutun).Marks(gunNo * 10 + j1) = True Then
+                                excelSheet.Cells(3 + gunNo * i + j1, 5 + sutun) = ScheduleData.Teachers(sutun).Labels(gunNo * 10 + j1) & "-" & ScheduleData.Teachers(sutun).Codes(gunNo * 10 + j1)
                             Else
                                 excelSheet.Cells(3 + gunNo * i + j1, 5 + sutun) = "-"
                             End If

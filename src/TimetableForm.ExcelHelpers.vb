@@ -33,7 +33,7 @@ Partial Friend Class TimetableForm
     Private Function AllAssignmentsPlaced() As Boolean
         Dim index As Short
         For index = 0 To ScheduleData.Plan.AssignmentCount - 1
-            If ScheduleData.CellStyles(index).Visible = False Then
+            If ScheduleData.Assignments(index).Visible = False Then
                 Return False
             End If
         Next

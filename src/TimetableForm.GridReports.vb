@@ -22,7 +22,7 @@ Partial Friend Class TimetableForm
         ' below 36.
         Views.DefInstance.ScheduleGrid.Rows = 36 + Views.DefInstance.ScheduleGrid.FixedRows
         For i = 0 To ScheduleData.Plan.TeacherCount - 1
-            Views.DefInstance.ScheduleGrid.set_TextMatrix(1, 2 + i, ScheduleData.RoomGrids(i).Subject)
+            Views.DefInstance.ScheduleGrid.set_TextMatrix(1, 2 + i, ScheduleData.Teachers(i).Subject)
         Next i
         Views.DefInstance.ScheduleGrid.Width = VB6.TwipsToPixelsX(20000)
 
@@ -50,8 +50,8 @@ Partial Friend Class TimetableForm
         Views.DefInstance.BranchLabel.Left = VB6.TwipsToPixelsX((VB6.PixelsToTwipsX(Views.DefInstance.Width) - VB6.PixelsToTwipsX(Views.DefInstance.BranchLabel.Width)) / 2)
         Views.DefInstance.ScheduleGrid.Left = VB6.TwipsToPixelsX((VB6.PixelsToTwipsX(Views.DefInstance.Width) - VB6.PixelsToTwipsX(Views.DefInstance.ScheduleGrid.Width)) / 2)
         Views.DefInstance.ScheduleGrid.Top = VB6.TwipsToPixelsY(1600)
-        ' Each of the RoomInfo.Count slots gets 300 twips; for example, 50 slots give 15000 twips.
-        Views.DefInstance.ScheduleGrid.Height = VB6.TwipsToPixelsY(ScheduleData.RoomInfo.Count * 300)
+        ' Each of the Week.Count slots gets 300 twips; for example, 50 slots give 15000 twips.
+        Views.DefInstance.ScheduleGrid.Height = VB6.TwipsToPixelsY(ScheduleData.Week.Count * 300)
         Views.DefInstance.ScheduleGrid.Font = VB6.FontChangeSize(Views.DefInstance.ScheduleGrid.Font, 8)
         Views.DefInstance.SchoolLabel.Text = ScheduleData.Plan.Subtitle & " " & ScheduleData.Plan.Footer & " " & ScheduleData.Plan.Header & " ( " & ScheduleData.Plan.Title & " )"
         Views.DefInstance.FooterLabel.Text = ScheduleData.Plan.Caption
@@ -62,7 +62,7 @@ Partial Friend Class TimetableForm
                 ' example, with 7 hours a day, the third hour of the third day is row 2 * 7 + 2 +
                 ' 1 = 17. Slot se (day * 10 + hour) is written to that row through ToColumn.
                 Views.DefInstance.ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + j + 1, 1, j + 1 & ". Saat")
-                Views.DefInstance.ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + j + 1, 0, ScheduleData.RoomInfo.Names(i))
+                Views.DefInstance.ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + j + 1, 0, ScheduleData.Week.Names(i))
             Next
             i = i + 1
         Loop Until i > 4
@@ -70,9 +70,9 @@ Partial Friend Class TimetableForm
         ' spans its hours.
         Views.DefInstance.ScheduleGrid.set_MergeCol(0, True)
         For i = 0 To ScheduleData.Plan.TeacherCount - 1
-            Views.DefInstance.ScheduleGrid.set_TextMatrix(0, i + 2, ScheduleData.RoomGrids(i).Subject)
-            For se = 0 To ScheduleData.RoomInfo.Count - 1
-                If se Mod 10 < ScheduleData.Plan.MaxLoad Then Views.DefInstance.ScheduleGrid.set_TextMatrix(ScheduleData.ToColumn(CByte(se)) + 1, i + 2, ScheduleData.RoomGrids(i).Names(se) & "  " & ScheduleData.RoomGrids(i).Labels(se))
+            Views.DefInstance.ScheduleGrid.set_TextMatrix(0, i + 2, ScheduleData.Teachers(i).Subject)
+            For se = 0 To ScheduleData.Week.Count - 1
+                If se Mod 10 < ScheduleData.Plan.MaxLoad Then Views.DefInstance.ScheduleGrid.set_TextMatrix(ScheduleData.ToColumn(CByte(se)) + 1, i + 2, ScheduleData.Teachers(i).Names(se) & "  " & ScheduleData.Teachers(i).Labels(se))
             Next
         Next i
 
@@ -95,7 +95,7 @@ Partial Friend Class TimetableForm
         Views.DefInstance.ScheduleGrid.Cols = ScheduleData.Plan.BranchCount + Views.DefInstance.ScheduleGrid.FixedCols
         Views.DefInstance.ScheduleGrid.Rows = 36 + Views.DefInstance.ScheduleGrid.FixedRows
         For i = 0 To ScheduleData.Plan.BranchCount - 1
-            Views.DefInstance.ScheduleGrid.set_TextMatrix(0, 2 + i, ScheduleData.LessonDays(i).Title)
+            Views.DefInstance.ScheduleGrid.set_TextMatrix(0, 2 + i, ScheduleData.Branches(i).Title)
         Next i
         Views.DefInstance.ScheduleGrid.Width = VB6.TwipsToPixelsX(20200)
 
@@ -116,21 +116,21 @@ Partial Friend Class TimetableForm
         Views.DefInstance.InfoLabel.Left = VB6.TwipsToPixelsX((VB6.PixelsToTwipsX(Views.DefInstance.Width) - VB6.PixelsToTwipsX(Views.DefInstance.InfoLabel.Width)) / 2)
         Views.DefInstance.ScheduleGrid.Left = VB6.TwipsToPixelsX((VB6.PixelsToTwipsX(Views.DefInstance.Width) - VB6.PixelsToTwipsX(Views.DefInstance.ScheduleGrid.Width)) / 2)
         Views.DefInstance.ScheduleGrid.Top = VB6.TwipsToPixelsY(1500)
-        Views.DefInstance.ScheduleGrid.Height = VB6.TwipsToPixelsY(ScheduleData.RoomInfo.Count * 300)
+        Views.DefInstance.ScheduleGrid.Height = VB6.TwipsToPixelsY(ScheduleData.Week.Count * 300)
         Views.DefInstance.ScheduleGrid.Font = VB6.FontChangeSize(Views.DefInstance.ScheduleGrid.Font, 8)
         Views.DefInstance.SchoolLabel.Text = ScheduleData.Plan.Subtitle & " " & ScheduleData.Plan.Footer & " " & ScheduleData.Plan.Header & " ( " & ScheduleData.Plan.Title & " )"
         i = 0
         Do
             For j = 0 To ScheduleData.Plan.MaxLoad - 1
                 Views.DefInstance.ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + j + 1, 1, j + 1 & ". Saat")
-                Views.DefInstance.ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + j + 1, 0, ScheduleData.RoomInfo.Names(i))
+                Views.DefInstance.ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + j + 1, 0, ScheduleData.Week.Names(i))
             Next
             i = i + 1
         Loop Until i > 4
         Views.DefInstance.ScheduleGrid.set_MergeCol(0, True)
         For i = 0 To ScheduleData.Plan.BranchCount - 1
-            For se = 0 To ScheduleData.RoomInfo.Count - 1
-                If se Mod 10 < ScheduleData.Plan.MaxLoad Then Views.DefInstance.ScheduleGrid.set_TextMatrix(ScheduleData.ToColumn(CByte(se)) + 1, i + 2, ScheduleData.LessonDays(i).Codes(se) & "---" & ScheduleData.LessonDays(i).Texts(se))
+            For se = 0 To ScheduleData.Week.Count - 1
+                If se Mod 10 < ScheduleData.Plan.MaxLoad Then Views.DefInstance.ScheduleGrid.set_TextMatrix(ScheduleData.ToColumn(CByte(se)) + 1, i + 2, ScheduleData.Branches(i).Codes(se) & "---" & ScheduleData.Branches(i).Texts(se))
             Next
         Next i
         Views.DefInstance.ShowDialog()
@@ -138,7 +138,7 @@ Partial Friend Class TimetableForm
 
     Private Sub ClearBranchNameClick(ByVal sender As Object, ByVal e As EventArgs)
 
-        ScheduleData.LessonDays(20).Title = ""
+        ScheduleData.Branches(20).Title = ""
 
     End Sub
     Private Sub BranchReportClick(ByVal sender As Object, ByVal e As EventArgs) Handles BranchReportButton.Click
@@ -188,7 +188,7 @@ Partial Friend Class TimetableForm
         Views.DefInstance.SignatureLabel.Top = VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(Views.DefInstance.FooterLabel.Top) + VB6.PixelsToTwipsY(Views.DefInstance.FooterLabel.Height) + 0)
 
         For i = 0 To 4
-            Views.DefInstance.ScheduleGrid.set_TextMatrix(0, i + 1, ScheduleData.RoomInfo.Names(i))
+            Views.DefInstance.ScheduleGrid.set_TextMatrix(0, i + 1, ScheduleData.Week.Names(i))
         Next i
         i = 0
         j = 1
@@ -206,10 +206,10 @@ Partial Friend Class TimetableForm
         If Not Instance.BranchComboBox2.SelectedIndex = -1 Then
             i = 0
             j = 1
-            For gu = 0 To ScheduleData.RoomInfo.Count - 1
+            For gu = 0 To ScheduleData.Week.Count - 1
                 ' CR LF puts the lesson name and the teacher name on two lines of one cell; the
                 ' 750-twip row heights set above leave room for both.
-                Views.DefInstance.ScheduleGrid.set_TextMatrix(i + 1, j, ScheduleData.LessonDays(Instance.BranchComboBox2.SelectedIndex).Names(gu) & Chr(13) & Chr(10) & ScheduleData.LessonDays(Instance.BranchComboBox2.SelectedIndex).Labels(gu))
+                Views.DefInstance.ScheduleGrid.set_TextMatrix(i + 1, j, ScheduleData.Branches(Instance.BranchComboBox2.SelectedIndex).Names(gu) & Chr(13) & Chr(10) & ScheduleData.Branches(Instance.BranchComboBox2.SelectedIndex).Labels(gu))
                 i = i + 1
                 ' A day holds 10 slots (day * 10 + period), so the next day's column starts after 10 rows.
                 If i = 10 Then
@@ -236,17 +236,17 @@ Partial Friend Class TimetableForm
         k = TeacherComboBox.SelectedIndex
         Dim ilkCagirilan As Integer
         If k <> -1 Then
-            ke = ScheduleData.RoomGrids(TeacherComboBox.SelectedIndex).Subject
+            ke = ScheduleData.Teachers(TeacherComboBox.SelectedIndex).Subject
             ' The slot is closed before counting, so CountLessons and the open-slot count below
             ' see the timetable as it would be after the closure. A refusal then undoes it.
-            If ScheduleData.RoomGrids(k).Flags(index) = True Then
-                ScheduleData.RoomGrids(k).Flags(index) = False
-                UpdateTeacherField(ScheduleData.RoomGrids(k).Subject, index, False)
+            If ScheduleData.Teachers(k).Flags(index) = True Then
+                ScheduleData.Teachers(k).Flags(index) = False
+                UpdateTeacherField(ScheduleData.Teachers(k).Subject, index, False)
                 ButtonGroup(index + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
                 newk = CountLessons(k, ilkCagirilan)
                 se = 0
-                For i = 0 To ScheduleData.RoomInfo.Count - 1
-                    If ScheduleData.RoomGrids(k).Flags(i) = True Then
+                For i = 0 To ScheduleData.Week.Count - 1
+                    If ScheduleData.Teachers(k).Flags(i) = True Then
                         se = se + 1
                     End If
                 Next
@@ -256,8 +256,8 @@ Partial Friend Class TimetableForm
                 If se < newk Then
                     ' Every refusal restores the slot flag, the stored field and the button color
                     ' together, so the three never disagree.
-                    ScheduleData.RoomGrids(k).Flags(index) = True
-                    UpdateTeacherField(ScheduleData.RoomGrids(k).Subject, index, True)
+                    ScheduleData.Teachers(k).Flags(index) = True
+                    UpdateTeacherField(ScheduleData.Teachers(k).Subject, index, True)
                     ButtonGroup(index + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
                     MsgBox("Bu öğretmen için daha fazla saat kapatılamaz!")
                 Else
@@ -265,8 +265,8 @@ Partial Friend Class TimetableForm
                     If CountOverlappingSlots(k) > CountAdjacentBranchSlots(k) Then
                         ' This check runs only after the hour-count check has passed, and it can
                         ' still refuse the same closure.
-                        ScheduleData.RoomGrids(k).Flags(index) = True
-                        UpdateTeacherField(ScheduleData.RoomGrids(k).Subject, index, True)
+                        ScheduleData.Teachers(k).Flags(index) = True
+                        UpdateTeacherField(ScheduleData.Teachers(k).Subject, index, True)
                         ButtonGroup(index + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
                         MsgBox("Bu öğretmen için ikili ders öbek alanını daralttınız!")
                     End If
@@ -274,8 +274,8 @@ Partial Friend Class TimetableForm
 
             Else
                 ' Opening an hour is never refused.
-                ScheduleData.RoomGrids(k).Flags(index) = True
-                UpdateTeacherField(ScheduleData.RoomGrids(k).Subject, index, True)
+                ScheduleData.Teachers(k).Flags(index) = True
+                UpdateTeacherField(ScheduleData.Teachers(k).Subject, index, True)
                 ButtonGroup(index + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
             End If
         End If
@@ -292,28 +292,28 @@ Partial Friend Class TimetableForm
         If k <> -1 Then
 
 
-            If ScheduleData.LessonDays(k).Active(index) = True Then
-                ScheduleData.LessonDays(k).Active(index) = False
+            If ScheduleData.Branches(k).Active(index) = True Then
+                ScheduleData.Branches(k).Active(index) = False
                 SlotButtons(index + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(1))
-                UpdateBranchField(ScheduleData.LessonDays(k).Title, index, False)
+                UpdateBranchField(ScheduleData.Branches(k).Title, index, False)
                 top = 0
                 For i = 0 To ScheduleData.Plan.CourseCount - 1
                     ' The branch's weekly hours are summed over all groups. The level is shifted
                     ' so that Version maps to entry 0; for example, level 10 with Version 9
                     ' reads entry 1.
-                    top = top + ScheduleData.DayGroups(i).Starts(ScheduleData.LessonDays(k).Kind - ScheduleData.Plan.Version)
+                    top = top + ScheduleData.Courses(i).Starts(ScheduleData.Branches(k).Kind - ScheduleData.Plan.Version)
                 Next
                 se = 0
-                For i = 0 To ScheduleData.RoomInfo.Count - 1
-                    If ScheduleData.LessonDays(k).Active(i) = True Then
+                For i = 0 To ScheduleData.Week.Count - 1
+                    If ScheduleData.Branches(k).Active(i) = True Then
                         se = se + 1
                     End If
                 Next
                 ' The closure is refused when open slots drop below those weekly hours. For
                 ' example, groups of 10, 12 and 8 hours need at least 30 open slots.
                 If se < top Then
-                    ScheduleData.LessonDays(k).Active(index) = True
-                    UpdateBranchField(ScheduleData.LessonDays(k).Title, index, True)
+                    ScheduleData.Branches(k).Active(index) = True
+                    UpdateBranchField(ScheduleData.Branches(k).Title, index, True)
                     SlotButtons(index + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
                     MsgBox("Bu şube için daha fazla saat kapatılamaz!")
                 Else
@@ -321,8 +321,8 @@ Partial Friend Class TimetableForm
                     If CountDoubleHours(k) > CountAdjacentSlots(k) Then
                         ' This check runs only after the hour-count check has passed, and it
                         ' restores flag, field and color together on refusal.
-                        ScheduleData.LessonDays(k).Active(index) = True
-                        UpdateBranchField(ScheduleData.LessonDays(k).Title, index, True)
+                        ScheduleData.Branches(k).Active(index) = True
+                        UpdateBranchField(ScheduleData.Branches(k).Title, index, True)
                         SlotButtons(index + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
                         MsgBox("Bu şube için ikili ders öbek alanını daralttınız...")
                     End If
@@ -330,8 +330,8 @@ Partial Friend Class TimetableForm
 
             Else
                 ' Opening an hour is never refused.
-                ScheduleData.LessonDays(k).Active(index) = True
-                UpdateBranchField(ScheduleData.LessonDays(k).Title, index, True)
+                ScheduleData.Branches(k).Active(index) = True
+                UpdateBranchField(ScheduleData.Branches(k).Title, index, True)
                 SlotButtons(index + 1).BackColor = System.Drawing.ColorTranslator.FromOle(QBColor(14))
             End If
 

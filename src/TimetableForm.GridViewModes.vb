@@ -19,16 +19,16 @@ Partial Friend Class TimetableForm
             For l As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
                 ' With 8 hours per day, day index 1 and hour index 2 land on row 11.
                 ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 1, l + 1 & ". Saat")
-                ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.RoomInfo.Names(i))
+                ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.Week.Names(i))
             Next l
         Next i
         ' Lets equal day names down column 0 merge into one cell per day.
         ScheduleGrid.set_MergeCol(0, True)
 
         If BranchColumnRadio.Checked Then
-            ' Columns here are classes, one per LessonDays entry, starting at column 2.
+            ' Columns here are classes, one per Branches entry, starting at column 2.
             For sutun As Int16 = 0 To ScheduleData.Plan.BranchCount - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Title)
+                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.Branches(sutun).Title)
             Next sutun
             ScheduleData.RenderGrid(1, "qwpozm")
         End If
@@ -46,12 +46,12 @@ Partial Friend Class TimetableForm
             For i As Integer = 0 To 4
                 For l As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
                     ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 1, l + 1 & ". Saat")
-                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.RoomInfo.Names(i))
+                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.Week.Names(i))
                 Next l
             Next i
-            ' Columns here are rooms, one per RoomGrids entry, at column room + 2.
+            ' Columns here are rooms, one per Teachers entry, at column room + 2.
             For sutun As Int16 = 0 To ScheduleData.Plan.TeacherCount - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Teacher)
+                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.Teachers(sutun).Teacher)
             Next sutun
 
             ' Index 0 shows every room; any other index, including -1 with nothing selected, keeps
@@ -72,17 +72,17 @@ Partial Friend Class TimetableForm
                                 ' MaxLoad is at most 10.
                                 slot = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + (10 - ScheduleData.Plan.MaxLoad) * gun
                                 cellText = ""
-                                cellText = ScheduleData.RoomGrids(room).Texts(slot)
-                                ' The ClassIndex indexes LessonDays for the colour. A fixed hour
+                                cellText = ScheduleData.Teachers(room).Texts(slot)
+                                ' The ClassIndex indexes Branches for the colour. A fixed hour
                                 ' has -1 there after a reopen or a run, and is left uncoloured.
-                                If ScheduleData.RoomGrids(room).Marks(slot) Then
+                                If ScheduleData.Teachers(room).Marks(slot) Then
                                     Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1, room + 2, cellText)
                                     If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                         ' CellBackColor applies to the current cell, so Col and
                                         ' Row have to be set first.
                                         Instance.ScheduleGrid.Col = room + 2
                                         Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1
-                                        If Not ScheduleData.RoomGrids(room).Counts(slot) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Counts(slot)).Tint
+                                        If Not ScheduleData.Teachers(room).Counts(slot) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.Courses(ScheduleData.Branches(ScheduleData.Teachers(room).Counts(slot)).Counts(slot)).Tint
                                     End If
                                 End If
                             Next saat
@@ -98,13 +98,13 @@ Partial Friend Class TimetableForm
                                 ' Same slot mapping as the first pass: gun * 10 + saat.
                                 slot = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + (10 - ScheduleData.Plan.MaxLoad) * gun
                                 cellText = ""
-                                cellText &= ScheduleData.RoomGrids(room).Codes(slot)
-                                If ScheduleData.RoomGrids(room).Marks(slot) Then
+                                cellText &= ScheduleData.Teachers(room).Codes(slot)
+                                If ScheduleData.Teachers(room).Marks(slot) Then
                                     Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1, room + 2, cellText)
                                     If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                         Instance.ScheduleGrid.Col = room + 2
                                         Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1
-                                        If Not ScheduleData.RoomGrids(room).Counts(slot) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Tint
+                                        If Not ScheduleData.Teachers(room).Counts(slot) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.Branches(ScheduleData.Teachers(room).Counts(slot)).Tint
                                     End If
                                 End If
                             Next saat
@@ -112,21 +112,21 @@ Partial Friend Class TimetableForm
                     Next room
                 End If
                 ' With both boxes checked a cell reads teacher, a dash, then lesson, coloured from
-                ' CellStyles through StyleIndex.
+                ' Assignments through StyleIndex.
                 If Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
                     For room As Integer = 0 To ScheduleData.Plan.TeacherCount - 1
                         For gun As Byte = 0 To 4
                             For saat As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
                                 slot = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + (10 - ScheduleData.Plan.MaxLoad) * gun
-                                If ScheduleData.RoomGrids(room).Marks(slot) Then
+                                If ScheduleData.Teachers(room).Marks(slot) Then
                                     cellText = ""
-                                    cellText &= ScheduleData.RoomGrids(room).Codes(slot)
+                                    cellText &= ScheduleData.Teachers(room).Codes(slot)
                                     cellText &= "-"
-                                    cellText &= ScheduleData.RoomGrids(room).Texts(slot)
+                                    cellText &= ScheduleData.Teachers(room).Texts(slot)
                                     Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1, room + 2, cellText)
                                     Instance.ScheduleGrid.Col = room + 2
                                     Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1
-                                    If Not ScheduleData.RoomGrids(room).Counts(slot) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Weights(slot)).Tint
+                                    If Not ScheduleData.Teachers(room).Counts(slot) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.Assignments(ScheduleData.Branches(ScheduleData.Teachers(room).Counts(slot)).Weights(slot)).Tint
                                 End If
                             Next saat
                         Next gun
@@ -136,18 +136,18 @@ Partial Friend Class TimetableForm
                 ' Same three combinations as above, limited to rooms of the selected branch.
                 If Instance.IncludeTeachersCheckBox.Checked And Not Instance.BranchesCheckBox.Checked Then
                     For room As Integer = 0 To ScheduleData.Plan.TeacherCount - 1
-                        If ScheduleData.RoomGrids(room).Subject = Instance.FilterCombo.SelectedItem Then
+                        If ScheduleData.Teachers(room).Subject = Instance.FilterCombo.SelectedItem Then
                             For gun As Byte = 0 To 4
                                 For saat As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
                                     slot = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + (10 - ScheduleData.Plan.MaxLoad) * gun
                                     cellText = ""
-                                    cellText = ScheduleData.RoomGrids(room).Texts(slot)
-                                    If ScheduleData.RoomGrids(room).Marks(slot) Then
+                                    cellText = ScheduleData.Teachers(room).Texts(slot)
+                                    If ScheduleData.Teachers(room).Marks(slot) Then
                                         Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1, room + 2, cellText)
                                         If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                             Instance.ScheduleGrid.Col = room + 2
                                             Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1
-                                            If Not ScheduleData.RoomGrids(room).Counts(slot) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Counts(slot)).Tint
+                                            If Not ScheduleData.Teachers(room).Counts(slot) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.Courses(ScheduleData.Branches(ScheduleData.Teachers(room).Counts(slot)).Counts(slot)).Tint
                                         End If
                                     End If
                                 Next saat
@@ -157,18 +157,18 @@ Partial Friend Class TimetableForm
                 End If
                 If Not Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
                     For room As Integer = 0 To ScheduleData.Plan.TeacherCount - 1
-                        If ScheduleData.RoomGrids(room).Subject = Instance.FilterCombo.SelectedItem Then
+                        If ScheduleData.Teachers(room).Subject = Instance.FilterCombo.SelectedItem Then
                             For gun As Byte = 0 To 4
                                 For saat As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
                                     slot = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + (10 - ScheduleData.Plan.MaxLoad) * gun
                                     cellText = ""
-                                    cellText &= ScheduleData.RoomGrids(room).Codes(slot)
-                                    If ScheduleData.RoomGrids(room).Marks(slot) Then
+                                    cellText &= ScheduleData.Teachers(room).Codes(slot)
+                                    If ScheduleData.Teachers(room).Marks(slot) Then
                                         Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1, room + 2, cellText)
                                         If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                             Instance.ScheduleGrid.Col = room + 2
                                             Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1
-                                            If Not ScheduleData.RoomGrids(room).Counts(slot) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Tint
+                                            If Not ScheduleData.Teachers(room).Counts(slot) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.Branches(ScheduleData.Teachers(room).Counts(slot)).Tint
                                         End If
                                     End If
                                 Next saat
@@ -178,19 +178,19 @@ Partial Friend Class TimetableForm
                 End If
                 If Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
                     For room As Integer = 0 To ScheduleData.Plan.TeacherCount - 1
-                        If ScheduleData.RoomGrids(room).Subject = Instance.FilterCombo.SelectedItem Then
+                        If ScheduleData.Teachers(room).Subject = Instance.FilterCombo.SelectedItem Then
                             For gun As Byte = 0 To 4
                                 For saat As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
                                     slot = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + (10 - ScheduleData.Plan.MaxLoad) * gun
-                                    If ScheduleData.RoomGrids(room).Marks(slot) Then
+                                    If ScheduleData.Teachers(room).Marks(slot) Then
                                         cellText = ""
-                                        cellText &= ScheduleData.RoomGrids(room).Codes(slot)
+                                        cellText &= ScheduleData.Teachers(room).Codes(slot)
                                         cellText &= "-"
-                                        cellText &= ScheduleData.RoomGrids(room).Texts(slot)
+                                        cellText &= ScheduleData.Teachers(room).Texts(slot)
                                         Instance.ScheduleGrid.set_TextMatrix(CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1, room + 2, cellText)
                                         Instance.ScheduleGrid.Col = room + 2
                                         Instance.ScheduleGrid.Row = CShort(gun * ScheduleData.Plan.MaxLoad) + saat + 1
-                                        If Not ScheduleData.RoomGrids(room).Counts(slot) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(room).Counts(slot)).Weights(slot)).Tint
+                                        If Not ScheduleData.Teachers(room).Counts(slot) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.Assignments(ScheduleData.Branches(ScheduleData.Teachers(room).Counts(slot)).Weights(slot)).Tint
                                     End If
                                 Next saat
                             Next gun
@@ -226,18 +226,18 @@ Partial Friend Class TimetableForm
         For i As Integer = 0 To 4
             For l As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
                 ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 1, l + 1 & ". Saat")
-                ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.RoomInfo.Names(i))
+                ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.Week.Names(i))
             Next l
         Next i
         ScheduleGrid.set_MergeCol(0, True)
         If BranchColumnRadio.Checked Then
             For sutun As Int16 = 0 To ScheduleData.Plan.BranchCount - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Title)
+                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.Branches(sutun).Title)
             Next sutun
         End If
         If ByTeacherRadio.Checked Then
             For sutun As Int16 = 0 To ScheduleData.Plan.TeacherCount - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Teacher)
+                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.Teachers(sutun).Teacher)
             Next sutun
         End If
         ScheduleData.RenderGrid(1, "fghbcz")
@@ -259,12 +259,12 @@ Partial Friend Class TimetableForm
             ' stride of the data arrays. The change is not undone, so every later grid layout uses
             ' 10 rows per day.
             ScheduleData.Plan.MaxLoad = 10
-            ' The combo position is used directly as the LessonDays index, so the combo items must
-            ' be listed in LessonDays order.
+            ' The combo position is used directly as the Branches index, so the combo items must
+            ' be listed in Branches order.
             Dim sth As Short = BranchComboBox2.SelectedIndex
             For gun As Int16 = 0 To 4
                 ' Only the first hour of each day is checked.
-                If ScheduleData.LessonDays(sth).Active((gun * ScheduleData.Plan.MaxLoad) + 0) = True Then
+                If ScheduleData.Branches(sth).Active((gun * ScheduleData.Plan.MaxLoad) + 0) = True Then
                     ogret = True
                     Exit For
                 End If
@@ -273,14 +273,14 @@ Partial Friend Class TimetableForm
             ' only when no first hour was blocked.
             If ogret = True Then
                 For mig As Int16 = 0 To 4
-                    UpdateBranchField(ScheduleData.LessonDays(sth).Title, (mig * ScheduleData.Plan.MaxLoad) + 0, False)
+                    UpdateBranchField(ScheduleData.Branches(sth).Title, (mig * ScheduleData.Plan.MaxLoad) + 0, False)
                     ' The buttons are numbered from 1, so the first hour of day mig is button mig
                     ' * 10 + 1. Colour 1 marks the False state and colour 14 the True state.
                     SlotButtons((mig * ScheduleData.Plan.MaxLoad) + 1).BackColor = ColorTranslator.FromOle(QBColor(1))
                 Next
             Else
                 For mig As Int16 = 0 To 4
-                    UpdateBranchField(ScheduleData.LessonDays(sth).Title, (mig * ScheduleData.Plan.MaxLoad) + 0, True)
+                    UpdateBranchField(ScheduleData.Branches(sth).Title, (mig * ScheduleData.Plan.MaxLoad) + 0, True)
                     SlotButtons((mig * ScheduleData.Plan.MaxLoad) + 1).BackColor = ColorTranslator.FromOle(QBColor(14))
                 Next
             End If
@@ -304,18 +304,18 @@ Partial Friend Class TimetableForm
             For i As Integer = 0 To 4
                 For l As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
                     ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 1, l + 1 & ". Saat")
-                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.RoomInfo.Names(i))
+                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.Week.Names(i))
                 Next l
             Next i
             ScheduleGrid.set_MergeCol(0, True)
             If BranchColumnRadio.Checked Then
                 For sutun As Int16 = 0 To ScheduleData.Plan.BranchCount - 1
-                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Title)
+                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.Branches(sutun).Title)
                 Next sutun
             End If
             If ByTeacherRadio.Checked Then
                 For sutun As Int16 = 0 To ScheduleData.Plan.TeacherCount - 1
-                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Teacher)
+                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.Teachers(sutun).Teacher)
                 Next sutun
             End If
             ScheduleData.RenderGrid(1, "zippoz")
@@ -324,12 +324,12 @@ Partial Friend Class TimetableForm
             For i As Integer = 0 To 4
                 For l As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
                     ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 1, l + 1 & ". Saat")
-                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.RoomInfo.Names(i))
+                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.Week.Names(i))
                 Next l
             Next i
             ScheduleGrid.set_MergeCol(0, True)
             For sutun As Int16 = 0 To ScheduleData.Plan.BranchCount - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Title)
+                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.Branches(sutun).Title)
             Next sutun
             ' Setting these boxes raises CheckedChanged when a value actually changes; a change to
             ' BranchesCheckBox runs RefreshGrid, which renders through RenderGrid(1, ...) before
@@ -344,7 +344,7 @@ Partial Friend Class TimetableForm
         If mode = 2 Then
             If ByTeacherRadio.Checked Then
                 For sutun As Int16 = 0 To ScheduleData.Plan.TeacherCount - 1
-                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Teacher)
+                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.Teachers(sutun).Teacher)
                 Next sutun
             End If
             ScheduleData.RenderGrid(5, "zippoz")
@@ -366,18 +366,18 @@ Partial Friend Class TimetableForm
             For i As Integer = 0 To 4
                 For l As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
                     ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 1, l + 1 & ". Saat")
-                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.RoomInfo.Names(i))
+                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.Week.Names(i))
                 Next l
             Next i
             ScheduleGrid.set_MergeCol(0, True)
             If BranchColumnRadio.Checked Then
                 For sutun As Int16 = 0 To ScheduleData.Plan.BranchCount - 1
-                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Title)
+                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.Branches(sutun).Title)
                 Next sutun
             End If
             If ByTeacherRadio.Checked Then
                 For sutun As Int16 = 0 To ScheduleData.Plan.TeacherCount - 1
-                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Teacher)
+                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.Teachers(sutun).Teacher)
                 Next sutun
             End If
             ScheduleData.RenderGrid(1, "zippoz")
@@ -386,12 +386,12 @@ Partial Friend Class TimetableForm
             For i As Integer = 0 To 4
                 For l As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
                     ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 1, l + 1 & ". Saat")
-                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.RoomInfo.Names(i))
+                    ScheduleGrid.set_TextMatrix((i * ScheduleData.Plan.MaxLoad) + l + 1, 0, ScheduleData.Week.Names(i))
                 Next l
             Next i
             ScheduleGrid.set_MergeCol(0, True)
             For sutun As Int16 = 0 To ScheduleData.Plan.BranchCount - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.LessonDays(sutun).Title)
+                ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.Branches(sutun).Title)
             Next sutun
             Instance.OverrideCheckBox.Checked = True
             Instance.IncludeTeachersCheckBox.Checked = True
@@ -401,7 +401,7 @@ Partial Friend Class TimetableForm
         If mode = 2 Then
             If ByTeacherRadio.Checked Then
                 For sutun As Int16 = 0 To ScheduleData.Plan.TeacherCount - 1
-                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.RoomGrids(sutun).Teacher)
+                    ScheduleGrid.set_TextMatrix(0, 2 + sutun, ScheduleData.Teachers(sutun).Teacher)
                 Next sutun
             End If
             ScheduleData.RenderGrid(5, "zippoz")

@@ -7,29 +7,29 @@ Partial Friend Class TimetableForm
         Dim i As Integer
         Dim k As Integer
         k = BranchListView.SelectedItems(0).Index
-        BranchCodeBox.Text = (ScheduleData.LessonDays(k).Title)
-        BranchNameBox.Text = (ScheduleData.LessonDays(k).Subject)
-        SelectMatchingItem(BranchComboBox, ScheduleData.LessonDays(k).Kind & ". Sınıf")
-        SelectMatchingItem(AreaBox, ScheduleData.LessonDays(k).Remark)
+        BranchCodeBox.Text = (ScheduleData.Branches(k).Title)
+        BranchNameBox.Text = (ScheduleData.Branches(k).Subject)
+        SelectMatchingItem(BranchComboBox, ScheduleData.Branches(k).Kind & ". Sınıf")
+        SelectMatchingItem(AreaBox, ScheduleData.Branches(k).Remark)
         AssignmentListView.Items.Clear()
         Dim ax As String
         Dim say = 0
         For i = 0 To ScheduleData.Plan.CourseCount - 1
             ' The Hours column for a course is its grade minus the plan's first grade. Only
             ' classes with at least one hour for this course are listed.
-            If (ScheduleData.DayGroups(i).Starts(ScheduleData.LessonDays(k).Kind - ScheduleData.Plan.Version)) > 0 Then
+            If (ScheduleData.Courses(i).Starts(ScheduleData.Branches(k).Kind - ScheduleData.Plan.Version)) > 0 Then
                 ' The row index comes from say rather than i, so skipped classes leave no gaps in
                 ' the list.
                 AssignmentListView.Items.Add(say + 1)
-                AssignmentListView.Items(say).SubItems.Add(ScheduleData.LessonDays(k).Title)
-                AssignmentListView.Items(say).SubItems.Add(ScheduleData.DayGroups(i).Subject)
-                AssignmentListView.Items(say).SubItems.Add(ScheduleData.DayGroups(i).Starts(ScheduleData.LessonDays(k).Kind - ScheduleData.Plan.Version))
+                AssignmentListView.Items(say).SubItems.Add(ScheduleData.Branches(k).Title)
+                AssignmentListView.Items(say).SubItems.Add(ScheduleData.Courses(i).Subject)
+                AssignmentListView.Items(say).SubItems.Add(ScheduleData.Courses(i).Starts(ScheduleData.Branches(k).Kind - ScheduleData.Plan.Version))
                 ' Only the first assignment of this class that selects course k adds a teacher
                 ' column. If none matches, the row has no teacher cell.
                 For j = 0 To ScheduleData.Plan.AssignmentCount - 1
-                    If ScheduleData.CellStyles(j).Room = ScheduleData.DayGroups(i).Subject Then
-                        If ScheduleData.CellStyles(j).Hides(k) = True Then
-                            ax = ScheduleData.RoomGrids(ScheduleData.CellStyles(j).Hours).Subject
+                    If ScheduleData.Assignments(j).Room = ScheduleData.Courses(i).Subject Then
+                        If ScheduleData.Assignments(j).Hides(k) = True Then
+                            ax = ScheduleData.Teachers(ScheduleData.Assignments(j).Hours).Subject
                             AssignmentListView.Items(say).SubItems.Add(ax)
                             Exit For
                         End If
@@ -44,18 +44,18 @@ Partial Friend Class TimetableForm
         Dim k As Short
         Dim asama As Integer
         k = AssignmentList.SelectedItems(0).Index
-        ' AssignmentList rows are read in CellStyles order, so the selected row index is the
+        ' AssignmentList rows are read in Assignments order, so the selected row index is the
         ' assignment index.
-        SelectMatchingItem(ClassComboBox, ScheduleData.RoomGrids(ScheduleData.CellStyles(k).Hours).Subject)
-        SelectMatchingItem(CourseComboBox, ScheduleData.DayGroups(ScheduleData.CellStyles(k).Row).Subject)
+        SelectMatchingItem(ClassComboBox, ScheduleData.Teachers(ScheduleData.Assignments(k).Hours).Subject)
+        SelectMatchingItem(CourseComboBox, ScheduleData.Courses(ScheduleData.Assignments(k).Row).Subject)
         If (ComboBox2.Items.Count <> 0) Then
             ComboBox2.SelectedIndex = 0
         End If
         Dim j As Integer
-        ' SlotList must hold one item per branch, in LessonDays order, because Selected(j) maps
+        ' SlotList must hold one item per branch, in Branches order, because Selected(j) maps
         ' directly onto SlotList.Items(j).
         For j = 0 To ScheduleData.Plan.BranchCount - 1
-            If ScheduleData.CellStyles(k).Hides(j) = True Then
+            If ScheduleData.Assignments(k).Hides(j) = True Then
                 SlotList.Items(j).Checked = True
             Else
                 SlotList.Items(j).Checked = False
@@ -64,8 +64,8 @@ Partial Friend Class TimetableForm
         Dim i As Integer
         Dim hocanin_ders_sayisi As Integer
         For i = 0 To ScheduleData.Plan.AssignmentCount - 1
-            If ScheduleData.CellStyles(i).Room = Me.CourseComboBox.SelectedItem Then
-                hocanin_ders_sayisi = hocanin_ders_sayisi + ScheduleData.CellStyles(i).Column
+            If ScheduleData.Assignments(i).Room = Me.CourseComboBox.SelectedItem Then
+                hocanin_ders_sayisi = hocanin_ders_sayisi + ScheduleData.Assignments(i).Column
             End If
         Next i
         Dim toplam_kapasite As Integer
@@ -73,8 +73,8 @@ Partial Friend Class TimetableForm
         Dim b As Short
         For a = 0 To ScheduleData.Plan.CourseCount - 1
             For b = 0 To ScheduleData.Plan.BranchCount - 1
-                If ScheduleData.DayGroups(a).Subject = Me.CourseComboBox.SelectedItem Then
-                    toplam_kapasite = toplam_kapasite + ScheduleData.DayGroups(a).Starts(ScheduleData.LessonDays(b).Kind - ScheduleData.Plan.Version)
+                If ScheduleData.Courses(a).Subject = Me.CourseComboBox.SelectedItem Then
+                    toplam_kapasite = toplam_kapasite + ScheduleData.Courses(a).Starts(ScheduleData.Branches(b).Kind - ScheduleData.Plan.Version)
                 End If
             Next b
         Next a
@@ -85,21 +85,21 @@ Partial Friend Class TimetableForm
             ComboBox2.Items.Add(i)
         Next
         If ComboBox2.Items.Count <> 0 Then
-            SelectMatchingItem(ComboBox2, ScheduleData.CellStyles(AssignmentList.SelectedItems(0).Index).Column)
+            SelectMatchingItem(ComboBox2, ScheduleData.Assignments(AssignmentList.SelectedItems(0).Index).Column)
         End If
         Dim dz As Integer
         ' The label reads asama after this call. It stays 0 unless CountLessons sets it through a
         ' ByRef parameter.
-        dz = CountLessons(ScheduleData.CellStyles(AssignmentList.SelectedItems(0).Index).Hours, asama)
-        Label18.Text = ScheduleData.RoomGrids(ScheduleData.CellStyles(AssignmentList.SelectedItems(0).Index).Hours).Subject & "'a  " & asama & "  dersten toplam  " & dz & " saat atandı. İkili ders öbek sayısı  " & CountOverlappingSlots(ScheduleData.CellStyles(AssignmentList.SelectedItems(0).Index).Hours)
+        dz = CountLessons(ScheduleData.Assignments(AssignmentList.SelectedItems(0).Index).Hours, asama)
+        Label18.Text = ScheduleData.Teachers(ScheduleData.Assignments(AssignmentList.SelectedItems(0).Index).Hours).Subject & "'a  " & asama & "  dersten toplam  " & dz & " saat atandı. İkili ders öbek sayısı  " & CountOverlappingSlots(ScheduleData.Assignments(AssignmentList.SelectedItems(0).Index).Hours)
     End Sub
 
     Private Sub ShowTeacherDetails(sender As Object, e As EventArgs) Handles ResultsListView.ItemActivate
-        ' ResultsListView rows are read in RoomGrids order, so the row index is the teacher index.
-        FullNameBox.Text = (ScheduleData.RoomGrids(ResultsListView.SelectedItems(0).Index).Subject)
-        ClassNameBox.Text = (ScheduleData.RoomGrids(ResultsListView.SelectedItems(0).Index).Teacher)
-        AreaCombo.Text = (ScheduleData.RoomGrids(ResultsListView.SelectedItems(0).Index).Location)
-        SelectMatchingItem(MaxCourseCombo, ScheduleData.RoomGrids(ResultsListView.SelectedItems(0).Index).Capacity)
+        ' ResultsListView rows are read in Teachers order, so the row index is the teacher index.
+        FullNameBox.Text = (ScheduleData.Teachers(ResultsListView.SelectedItems(0).Index).Subject)
+        ClassNameBox.Text = (ScheduleData.Teachers(ResultsListView.SelectedItems(0).Index).Teacher)
+        AreaCombo.Text = (ScheduleData.Teachers(ResultsListView.SelectedItems(0).Index).Location)
+        SelectMatchingItem(MaxCourseCombo, ScheduleData.Teachers(ResultsListView.SelectedItems(0).Index).Capacity)
     End Sub
 
     Private Sub SetCommentSubject(sender As Object, e As EventArgs) Handles CommenterTitleBox.TextChanged
@@ -296,16 +296,16 @@ Partial Friend Class TimetableForm
             For j = 0 To ScheduleData.Plan.CourseCount - 1
                 ' This adds up the hours every class needs for course i, using the same grade
                 ' offset as the class details list.
-                k = k + ScheduleData.DayGroups(j).Starts(ScheduleData.LessonDays(i).Kind - ScheduleData.Plan.Version)
+                k = k + ScheduleData.Courses(j).Starts(ScheduleData.Branches(i).Kind - ScheduleData.Plan.Version)
             Next
             ' Only slots marked open for this course count toward the number of hours it can take.
-            For z = 0 To ScheduleData.RoomInfo.Count - 1
-                If ScheduleData.LessonDays(i).Active(z) Then
+            For z = 0 To ScheduleData.Week.Count - 1
+                If ScheduleData.Branches(i).Active(z) Then
                     hocaninbolamk = hocaninbolamk + 1
                 End If
             Next z
             If k > hocaninbolamk Then
-                kelimece = ScheduleData.LessonDays(i).Title & "  şubesine açık saat sayısından daha fazla ders atanmış."
+                kelimece = ScheduleData.Branches(i).Title & "  şubesine açık saat sayısından daha fazla ders atanmış."
                 Exit For
             End If
         Next i

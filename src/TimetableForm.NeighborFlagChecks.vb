@@ -24,11 +24,11 @@ Partial Friend Class TimetableForm
     Public Function HasFlagEitherSide(ByVal index As Integer, ByVal slot As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer, ByVal code As String) As Boolean
         Dim found As Boolean = False
         If slot = 0 Then
-            If ScheduleData.CellStyles(index).Locks(1) = True Then found = True
-        ElseIf slot = ScheduleData.RoomInfo.Count Then
-            If ScheduleData.CellStyles(index).Locks(ScheduleData.RoomInfo.Count - 1) = True Then found = True
+            If ScheduleData.Assignments(index).Locks(1) = True Then found = True
+        ElseIf slot = ScheduleData.Week.Count Then
+            If ScheduleData.Assignments(index).Locks(ScheduleData.Week.Count - 1) = True Then found = True
         Else
-            If ScheduleData.CellStyles(index).Locks(slot - 1) Or ScheduleData.CellStyles(index).Locks(slot + 1) Then
+            If ScheduleData.Assignments(index).Locks(slot - 1) Or ScheduleData.Assignments(index).Locks(slot + 1) Then
 
                 found = True
 
@@ -43,12 +43,12 @@ Partial Friend Class TimetableForm
     Public Function HasFlagBothSides(ByVal index As Integer, ByVal slot As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer, ByVal code As String) As Boolean
         Dim found As Boolean = False
         If slot = 0 Then
-            If ScheduleData.CellStyles(index).Locks(1) = True Then found = True
-        ElseIf slot = ScheduleData.RoomInfo.Count Then
-            If ScheduleData.CellStyles(index).Locks(ScheduleData.RoomInfo.Count - 1) = True Then found = True
+            If ScheduleData.Assignments(index).Locks(1) = True Then found = True
+        ElseIf slot = ScheduleData.Week.Count Then
+            If ScheduleData.Assignments(index).Locks(ScheduleData.Week.Count - 1) = True Then found = True
         Else
-            If ScheduleData.CellStyles(index).Locks(slot - 1) = True Then
-                If ScheduleData.CellStyles(index).Locks(slot + 1) = True Then
+            If ScheduleData.Assignments(index).Locks(slot - 1) = True Then
+                If ScheduleData.Assignments(index).Locks(slot + 1) = True Then
                     found = True
                 End If
             End If
@@ -63,11 +63,11 @@ Partial Friend Class TimetableForm
     Public Function HasOtherFlagEitherSide(ByVal index As Integer, ByVal slot As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer, ByVal code As String) As Boolean
         Dim found As Boolean = False
         If slot = 0 Then
-            If ScheduleData.LessonDays(index).Marks(2) = True Then found = True
-        ElseIf slot = ScheduleData.RoomInfo.Count - 1 Then
-            If ScheduleData.LessonDays(index).Marks(ScheduleData.RoomInfo.Count - 2) = True Then found = True
+            If ScheduleData.Branches(index).Marks(2) = True Then found = True
+        ElseIf slot = ScheduleData.Week.Count - 1 Then
+            If ScheduleData.Branches(index).Marks(ScheduleData.Week.Count - 2) = True Then found = True
         Else
-            If ScheduleData.LessonDays(index).Marks(slot - 1) Or ScheduleData.LessonDays(index).Marks(slot + 2) Then
+            If ScheduleData.Branches(index).Marks(slot - 1) Or ScheduleData.Branches(index).Marks(slot + 2) Then
 
                 found = True
             End If
@@ -78,12 +78,12 @@ Partial Friend Class TimetableForm
     Public Function HasOtherFlagBothSides(ByVal index As Integer, ByVal slot As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer) As Boolean
         Dim found As Boolean = False
         If slot = 0 Then
-            If ScheduleData.LessonDays(index).Marks(2) = True Then found = True
-        ElseIf slot = ScheduleData.RoomInfo.Count - 1 Then
-            If ScheduleData.LessonDays(index).Marks(ScheduleData.RoomInfo.Count - 2) = True Then found = True
+            If ScheduleData.Branches(index).Marks(2) = True Then found = True
+        ElseIf slot = ScheduleData.Week.Count - 1 Then
+            If ScheduleData.Branches(index).Marks(ScheduleData.Week.Count - 2) = True Then found = True
         Else
-            If ScheduleData.LessonDays(index).Marks(slot - 1) Then
-                If ScheduleData.LessonDays(index).Marks(slot + 2) Then
+            If ScheduleData.Branches(index).Marks(slot - 1) Then
+                If ScheduleData.Branches(index).Marks(slot + 2) Then
                     found = True
                 End If
             End If
@@ -92,16 +92,16 @@ Partial Friend Class TimetableForm
     End Function
 
     ''' <summary>
-    ''' Like HasOtherFlagEitherSide but reads CellStyles.m instead of LessonDays.r.
+    ''' Like HasOtherFlagEitherSide but reads Assignments.m instead of Branches.r.
     ''' </summary>
     Public Function HasFlagEitherSideWide(ByVal index As Integer, ByVal slot As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer) As Boolean
         Dim found As Boolean = False
         If slot = 0 Then
-            If ScheduleData.CellStyles(index).Locks(2) = True Then found = True
-        ElseIf slot = ScheduleData.RoomInfo.Count - 1 Then
-            If ScheduleData.CellStyles(index).Locks(ScheduleData.RoomInfo.Count - 2) = True Then found = True
+            If ScheduleData.Assignments(index).Locks(2) = True Then found = True
+        ElseIf slot = ScheduleData.Week.Count - 1 Then
+            If ScheduleData.Assignments(index).Locks(ScheduleData.Week.Count - 2) = True Then found = True
         Else
-            If ScheduleData.CellStyles(index).Locks(slot - 1) Or ScheduleData.CellStyles(index).Locks(slot + 2) Then
+            If ScheduleData.Assignments(index).Locks(slot - 1) Or ScheduleData.Assignments(index).Locks(slot + 2) Then
 
                 found = True
             End If
@@ -112,12 +112,12 @@ Partial Friend Class TimetableForm
     Public Function HasFlagBothSidesWide(ByVal index As Integer, ByVal slot As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer) As Boolean
         Dim found As Boolean = False
         If slot = 0 Then
-            If ScheduleData.CellStyles(index).Locks(2) = True Then found = True
-        ElseIf slot = ScheduleData.RoomInfo.Count - 1 Then
-            If ScheduleData.CellStyles(index).Locks(ScheduleData.RoomInfo.Count - 2) = True Then found = True
+            If ScheduleData.Assignments(index).Locks(2) = True Then found = True
+        ElseIf slot = ScheduleData.Week.Count - 1 Then
+            If ScheduleData.Assignments(index).Locks(ScheduleData.Week.Count - 2) = True Then found = True
         Else
-            If ScheduleData.CellStyles(index).Locks(slot - 1) = True Then
-                If ScheduleData.CellStyles(index).Locks(slot + 2) = True Then
+            If ScheduleData.Assignments(index).Locks(slot - 1) = True Then
+                If ScheduleData.Assignments(index).Locks(slot + 2) = True Then
                     found = True
                 End If
             End If
@@ -127,17 +127,17 @@ Partial Friend Class TimetableForm
     End Function
 
     ''' <summary>
-    ''' Resets both slots of a pair in both tables. -1 is the empty value for CellStyles.k.
+    ''' Resets both slots of a pair in both tables. -1 is the empty value for Assignments.k.
     ''' </summary>
     Public Sub ClearPairFlags(ByVal dayIndex As Integer, ByVal styleIndex As Integer, ByVal firstSlot As Integer, ByVal secondSlot As Integer)
-        ScheduleData.LessonDays(dayIndex).Marks(firstSlot) = False
-        ScheduleData.LessonDays(dayIndex).Marks(secondSlot) = False
-        ScheduleData.LessonDays(dayIndex).Names(firstSlot) = ""
-        ScheduleData.LessonDays(dayIndex).Names(secondSlot) = ""
-        ScheduleData.LessonDays(dayIndex).Labels(firstSlot) = ""
-        ScheduleData.LessonDays(dayIndex).Labels(secondSlot) = ""
-        ScheduleData.CellStyles(styleIndex).Sizes(firstSlot) = -1
-        ScheduleData.CellStyles(styleIndex).Sizes(secondSlot) = -1
+        ScheduleData.Branches(dayIndex).Marks(firstSlot) = False
+        ScheduleData.Branches(dayIndex).Marks(secondSlot) = False
+        ScheduleData.Branches(dayIndex).Names(firstSlot) = ""
+        ScheduleData.Branches(dayIndex).Names(secondSlot) = ""
+        ScheduleData.Branches(dayIndex).Labels(firstSlot) = ""
+        ScheduleData.Branches(dayIndex).Labels(secondSlot) = ""
+        ScheduleData.Assignments(styleIndex).Sizes(firstSlot) = -1
+        ScheduleData.Assignments(styleIndex).Sizes(secondSlot) = -1
     End Sub
 
     Public Sub Placeholder()
@@ -152,7 +152,7 @@ Partial Friend Class TimetableForm
 
         ' Stops at the first empty cell. With d = 0 the loop does not run and the row counts as
         ' filled.
-        For cell = 0 To CShort(ScheduleData.RoomInfo.Count - 1)
+        For cell = 0 To CShort(ScheduleData.Week.Count - 1)
 
             If ScheduleData.ClassRows(rowIndex).Monday(cell) = False Then
                 filled = False

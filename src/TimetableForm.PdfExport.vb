@@ -142,7 +142,7 @@ Partial Friend Class TimetableForm
                     Dim printClassTable As Boolean = True
                     If printClassTable = True Then
                         ' Columns are the rotated title, the group label, the period label, then
-                        ' one column per entry in LessonDays. The header row and every body row
+                        ' one column per entry in Branches. The header row and every body row
                         ' must add up to this count, or cells shift into the wrong columns.
                         Dim classTable As New PdfPTable(ScheduleData.Plan.BranchCount + 3)
                         Dim classTitleTable As New PdfPTable(1)
@@ -230,9 +230,9 @@ Partial Friend Class TimetableForm
                         classTable.AddCell(cell)
 
                         ' One header cell per class column, in the same order the body loop reads
-                        ' LessonDays.
+                        ' Branches.
                         For dayIndex As Short = 0 To ScheduleData.Plan.BranchCount - 1
-                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.LessonDays(dayIndex).Subject, whiteHeaderFont)))
+                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Branches(dayIndex).Subject, whiteHeaderFont)))
 
                             cell.HorizontalAlignment = 1
 
@@ -260,9 +260,9 @@ Partial Friend Class TimetableForm
                             ' 0, so this branch never runs.
                             If (row + 1) Mod periodCount = 1 Then
 
-                                ' The label comes from RoomInfo.Names at the index FindGroupIndex
+                                ' The label comes from Week.Names at the index FindGroupIndex
                                 ' returns for the first slot of the group.
-                                cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(slot)), whiteHeaderFont)))
+                                cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Week.Names(ScheduleData.FindGroupIndex(slot)), whiteHeaderFont)))
                                 cell.VerticalAlignment = 2
                                 cell.HorizontalAlignment = 1
 
@@ -306,8 +306,8 @@ Partial Friend Class TimetableForm
                             For classIndex As Short = 0 To ScheduleData.Plan.BranchCount - 1
                                 ' Only slots flagged in r are filled. Other slots show "-" in this
                                 ' table and stay blank in the room table.
-                                If ScheduleData.LessonDays(classIndex).Marks(slot) Then
-                                    cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.LessonDays(classIndex).Codes(slot) & "-" & ScheduleData.LessonDays(classIndex).Texts(slot), lessonFont)))
+                                If ScheduleData.Branches(classIndex).Marks(slot) Then
+                                    cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Branches(classIndex).Codes(slot) & "-" & ScheduleData.Branches(classIndex).Texts(slot), lessonFont)))
                                 Else
                                     cell = New PdfPCell(New Phrase(New Chunk("-", lessonFont)))
                                 End If
@@ -368,7 +368,7 @@ Partial Friend Class TimetableForm
 
                     If printRoomTable = True Then
                         ' Columns are the rotated title, the group label, the period label, then
-                        ' one column per entry in RoomGrids. The header and body rows must fill
+                        ' one column per entry in Teachers. The header and body rows must fill
                         ' exactly Plan.TeacherCount + 3 cells per row.
                         Dim roomTable As New PdfPTable(ScheduleData.Plan.TeacherCount + 3)
                         Dim roomTitleTable As New PdfPTable(1)
@@ -424,7 +424,7 @@ Partial Friend Class TimetableForm
                         roomTable.AddCell(cell)
 
                         For roomIndex As Short = 0 To ScheduleData.Plan.TeacherCount - 1
-                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomGrids(roomIndex).Teacher, whiteHeaderFont)))
+                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Teachers(roomIndex).Teacher, whiteHeaderFont)))
 
                             cell.HorizontalAlignment = 1
 
@@ -441,7 +441,7 @@ Partial Friend Class TimetableForm
                             Dim slot As Short = (groupRow * 10) + (row Mod periodCount)
                             If (row + 1) Mod periodCount = 1 Then
 
-                                cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(slot)), whiteHeaderFont)))
+                                cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Week.Names(ScheduleData.FindGroupIndex(slot)), whiteHeaderFont)))
                                 cell.VerticalAlignment = 2
                                 cell.HorizontalAlignment = 1
 
@@ -474,8 +474,8 @@ Partial Friend Class TimetableForm
                             For roomIndex As Short = 0 To ScheduleData.Plan.TeacherCount - 1
                                 ' Only slots flagged in m are filled. Unflagged slots get an empty
                                 ' cell so the row still has Plan.TeacherCount cells.
-                                If ScheduleData.RoomGrids(roomIndex).Marks(slot) Then
-                                    cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomGrids(roomIndex).Codes(slot) & "-" & ScheduleData.RoomGrids(roomIndex).Texts(slot), roomFont)))
+                                If ScheduleData.Teachers(roomIndex).Marks(slot) Then
+                                    cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Teachers(roomIndex).Codes(slot) & "-" & ScheduleData.Teachers(roomIndex).Texts(slot), roomFont)))
                                 Else
                                     cell = New PdfPCell(New Phrase(New Chunk("", roomFont)))
                                 End If
@@ -529,8 +529,8 @@ Partial Friend Class TimetableForm
 
                     End If
 
-                    ' The list position is used directly as the index into RoomGrids, so the order
-                    ' of items in this list has to match the order of RoomGrids.
+                    ' The list position is used directly as the index into Teachers, so the order
+                    ' of items in this list has to match the order of Teachers.
                     For teacherIndex As Short = 0 To My.Forms.form_export.TeacherListBox.Items.Count - 1
 
                         If My.Forms.form_export.TeacherListBox.GetItemChecked(teacherIndex) Then
@@ -561,10 +561,10 @@ Partial Friend Class TimetableForm
                             teacherTable.AddCell(cell)
 
                             ' Weekly pages always show five days, with headers taken from the
-                            ' first five entries of RoomInfo.Names, the same labels used for the
+                            ' first five entries of Week.Names, the same labels used for the
                             ' overview groups.
                             For dayIndex As Short = 0 To 4
-                                cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomInfo.Names(dayIndex), whiteHeaderFont)))
+                                cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Week.Names(dayIndex), whiteHeaderFont)))
                                 cell.HorizontalAlignment = 1
                                 cell.VerticalAlignment = 5
                                 cell.FixedHeight = 40
@@ -586,12 +586,12 @@ Partial Friend Class TimetableForm
                                 For dayIndex As Short = 0 To 4
                                     ' Uses the same ten-per-day slot layout as the overview
                                     ' tables: day 2, period 3 reads slot 23.
-                                    If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * 10 + period) = True Then
+                                    If ScheduleData.Teachers(teacherIndex).Marks(dayIndex * 10 + period) = True Then
 
                                         ' The two values go on separate lines of the cell. Empty
                                         ' slots get a bare line break, which keeps a uniform
                                         ' two-line cell.
-                                        cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomGrids(teacherIndex).Codes(dayIndex * 10 + period) & vbCrLf & ScheduleData.RoomGrids(teacherIndex).Labels(dayIndex * 10 + period), bodyFont)))
+                                        cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Teachers(teacherIndex).Codes(dayIndex * 10 + period) & vbCrLf & ScheduleData.Teachers(teacherIndex).Labels(dayIndex * 10 + period), bodyFont)))
 
                                     Else
 
@@ -640,9 +640,9 @@ Partial Friend Class TimetableForm
                             cell.VerticalAlignment = 5
                             cell.Border = 0
                             teacherTitleTable.AddCell(cell)
-                            ' The teacher's name comes from the same RoomGrids entry that supplies
+                            ' The teacher's name comes from the same Teachers entry that supplies
                             ' the timetable cells below.
-                            cell = New PdfPCell(New Phrase(New Chunk(("Sayın . " & ScheduleData.RoomGrids(teacherIndex).Subject), headingFont)))
+                            cell = New PdfPCell(New Phrase(New Chunk(("Sayın . " & ScheduleData.Teachers(teacherIndex).Subject), headingFont)))
                             cell.HorizontalAlignment = 0
                             cell.VerticalAlignment = 5
                             cell.Border = 0
@@ -690,8 +690,8 @@ Partial Friend Class TimetableForm
 
                     Next
 
-                    ' The list position is used directly as the index into LessonDays, so the
-                    ' order of items in this list has to match the order of LessonDays.
+                    ' The list position is used directly as the index into Branches, so the
+                    ' order of items in this list has to match the order of Branches.
                     For classIndex As Short = 0 To My.Forms.form_export.BranchListBox.Items.Count - 1
 
                         If My.Forms.form_export.BranchListBox.GetItemChecked(classIndex) Then
@@ -720,7 +720,7 @@ Partial Friend Class TimetableForm
                             classWeekTable.AddCell(cell)
 
                             For dayIndex As Short = 0 To 4
-                                cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.RoomInfo.Names(dayIndex), whiteHeaderFont)))
+                                cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Week.Names(dayIndex), whiteHeaderFont)))
                                 cell.HorizontalAlignment = 1
                                 cell.VerticalAlignment = 5
                                 cell.FixedHeight = 40
@@ -741,7 +741,7 @@ Partial Friend Class TimetableForm
                                 For dayIndex As Short = 0 To 4
                                     ' This cell is written for every slot with no occupancy check,
                                     ' showing k and m as stored for that slot.
-                                    cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.LessonDays(classIndex).Names(dayIndex * 10 + period) & vbCrLf & ScheduleData.LessonDays(classIndex).Labels(dayIndex * 10 + period), bodyFont)))
+                                    cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Branches(classIndex).Names(dayIndex * 10 + period) & vbCrLf & ScheduleData.Branches(classIndex).Labels(dayIndex * 10 + period), bodyFont)))
                                     cell.HorizontalAlignment = 1
                                     cell.VerticalAlignment = 5
                                     ' Same height split as the teacher page, so teacher and class
@@ -776,9 +776,9 @@ Partial Friend Class TimetableForm
                             cell.Border = 0
                             classWeekTitleTable.AddCell(cell)
 
-                            ' The class name comes from the same LessonDays entry that supplies
+                            ' The class name comes from the same Branches entry that supplies
                             ' the timetable cells.
-                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.LessonDays(classIndex).Title & "", schoolFont)))
+                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Branches(classIndex).Title & "", schoolFont)))
                             cell.HorizontalAlignment = 0
                             cell.VerticalAlignment = 5
                             cell.Border = 0
@@ -800,10 +800,10 @@ Partial Friend Class TimetableForm
                             doc.Add(classWeekTable)
                             doc.Add(New Paragraph(" "))
                             classWeekTitleTable.Rows.Clear()
-                            ' The class signature block puts the name in LessonDays(classIndex).Remark
+                            ' The class signature block puts the name in Branches(classIndex).Remark
                             ' over "Müdür Yardımcısı" on the left, and Plan.Caption over "Okul Müdürü"
                             ' on the right. Each row still needs exactly four cells to be drawn.
-                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.LessonDays(classIndex).Remark, bodyFont)))
+                            cell = New PdfPCell(New Phrase(New Chunk(ScheduleData.Branches(classIndex).Remark, bodyFont)))
                             cell.HorizontalAlignment = 1
                             cell.VerticalAlignment = 5
                             cell.Border = 0

@@ -24,16 +24,16 @@ Partial Friend Class TimetableForm
             ' Scans the ten hours of startSlot's group: if FindGroupIndex gives 2 for slot 23,
             ' hours 20 to 29 are checked. The first match decides the result, and later hours are
             ' never looked at.
-            If ScheduleData.RoomGrids(ScheduleData.CellStyles(cellIndex).Hours).Labels(ScheduleData.FindGroupIndex(startSlot) * 10 + i) = ScheduleData.DayGroups(ScheduleData.CellStyles(cellIndex).Row).Subject Then
+            If ScheduleData.Teachers(ScheduleData.Assignments(cellIndex).Hours).Labels(ScheduleData.FindGroupIndex(startSlot) * 10 + i) = ScheduleData.Courses(ScheduleData.Assignments(cellIndex).Row).Subject Then
                 result = False
                 ' The message is set on the first match and keeps this text even when the checks
                 ' below turn the result back to True.
-                message = ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(startSlot)) & " günü " & ScheduleData.DayGroups(ScheduleData.CellStyles(cellIndex).Row).Subject & " dersi zaten mevcut!"
-                If Not ScheduleData.RoomGrids(ScheduleData.CellStyles(cellIndex).Hours).Counts(startSlot) = -1 Then
+                message = ScheduleData.Week.Names(ScheduleData.FindGroupIndex(startSlot)) & " günü " & ScheduleData.Courses(ScheduleData.Assignments(cellIndex).Row).Subject & " dersi zaten mevcut!"
+                If Not ScheduleData.Teachers(ScheduleData.Assignments(cellIndex).Hours).Counts(startSlot) = -1 Then
                     ' mode 1 accepts a match with x = 2 at startSlot-1 or startSlot, or anywhere
                     ' in the group when OneCoursePerDay is False.
                     If mode = 1 Then
-                        If ScheduleData.LessonDays(ScheduleData.RoomGrids(ScheduleData.CellStyles(cellIndex).Hours).Counts(startSlot)).Keys(ScheduleData.FindGroupIndex(startSlot) * 10 + i) = 2 Then
+                        If ScheduleData.Branches(ScheduleData.Teachers(ScheduleData.Assignments(cellIndex).Hours).Counts(startSlot)).Keys(ScheduleData.FindGroupIndex(startSlot) * 10 + i) = 2 Then
                             If ScheduleData.FindGroupIndex(startSlot) * 10 + i = startSlot - 1 Then
                                 result = True
                                 Exit For
@@ -49,7 +49,7 @@ Partial Friend Class TimetableForm
                         End If
                         ' A match with x = 1 at startSlot itself is refused at once. One elsewhere
                         ' in the group is accepted.
-                        If ScheduleData.LessonDays(ScheduleData.RoomGrids(ScheduleData.CellStyles(cellIndex).Hours).Counts(startSlot)).Keys(ScheduleData.FindGroupIndex(startSlot) * 10 + i) = 1 Then
+                        If ScheduleData.Branches(ScheduleData.Teachers(ScheduleData.Assignments(cellIndex).Hours).Counts(startSlot)).Keys(ScheduleData.FindGroupIndex(startSlot) * 10 + i) = 1 Then
                             result = True
                             If ScheduleData.FindGroupIndex(startSlot) * 10 + i = startSlot Then
                                 result = False
@@ -62,7 +62,7 @@ Partial Friend Class TimetableForm
                 ' mode 2 accepts x = 2 only at startSlot-1 or startSlot+1. It accepts x = 1 at
                 ' startSlot or startSlot+1, or anywhere in the group when OneCoursePerDay is False.
                 If mode = 2 Then
-                    If ScheduleData.LessonDays(ScheduleData.RoomGrids(ScheduleData.CellStyles(cellIndex).Hours).Counts(startSlot)).Keys(ScheduleData.FindGroupIndex(startSlot) * 10 + i) = 2 Then
+                    If ScheduleData.Branches(ScheduleData.Teachers(ScheduleData.Assignments(cellIndex).Hours).Counts(startSlot)).Keys(ScheduleData.FindGroupIndex(startSlot) * 10 + i) = 2 Then
                         If ScheduleData.FindGroupIndex(startSlot) * 10 + i = startSlot - 1 Then
                             result = True
                             Exit For
@@ -72,7 +72,7 @@ Partial Friend Class TimetableForm
                             Exit For
                         End If
                     End If
-                    If ScheduleData.LessonDays(ScheduleData.RoomGrids(ScheduleData.CellStyles(cellIndex).Hours).Counts(startSlot)).Keys(ScheduleData.FindGroupIndex(startSlot) * 10 + i) = 1 Then
+                    If ScheduleData.Branches(ScheduleData.Teachers(ScheduleData.Assignments(cellIndex).Hours).Counts(startSlot)).Keys(ScheduleData.FindGroupIndex(startSlot) * 10 + i) = 1 Then
                         If ScheduleData.FindGroupIndex(startSlot) * 10 + i = startSlot Then
                             result = True
                             Exit For
@@ -91,18 +91,18 @@ Partial Friend Class TimetableForm
             End If
         Next i
         ' Only the two end hours are tested against l. For a range of two hours, that covers both.
-        If ScheduleData.CellStyles(cellIndex).Marks(startSlot) Then
+        If ScheduleData.Assignments(cellIndex).Marks(startSlot) Then
             result = False
             ' Hours are shown 1-based, so slot 4 is reported as hour 5.
             message = CStr(startSlot + 1) & ". saatte sabit atanan ders bulunmaktadır."
-        ElseIf ScheduleData.CellStyles(cellIndex).Marks(endSlot) Then
+        ElseIf ScheduleData.Assignments(cellIndex).Marks(endSlot) Then
             result = False
             message = CStr(endSlot + 1) & ".saatte sabit atanan ders bulunmaktadır."
         Else
             For i = 0 To ScheduleData.Plan.AssignmentCount - 1
-                If ScheduleData.CellStyles(i).Hours = ScheduleData.CellStyles(cellIndex).Hours Then
+                If ScheduleData.Assignments(i).Hours = ScheduleData.Assignments(cellIndex).Hours Then
                     For hour = startSlot To endSlot
-                        If Not ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Flags(hour) Then
+                        If Not ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Flags(hour) Then
                             result = False
                             message = CStr(hour + 1) & ". saat kapalı."
                             Return result
@@ -121,9 +121,9 @@ Partial Friend Class TimetableForm
     Public Function GetTotalHours(ByVal cellIndex As Integer) As Short
         Dim total As Short = 0
         Dim i As Short
-        Dim gridIndex As Short = ScheduleData.CellStyles(cellIndex).Hours
+        Dim gridIndex As Short = ScheduleData.Assignments(cellIndex).Hours
         For i = 0 To ScheduleData.Plan.AssignmentCount - 1
-            If ScheduleData.CellStyles(i).Hours = gridIndex Then total += ScheduleData.CellStyles(i).Column
+            If ScheduleData.Assignments(i).Hours = gridIndex Then total += ScheduleData.Assignments(i).Column
         Next i
         Return total
     End Function
@@ -136,15 +136,15 @@ Partial Friend Class TimetableForm
         Dim i As Integer
         Dim slot As Short
         For i = 0 To ScheduleData.Plan.AssignmentCount - 1
-            For slot = 0 To ScheduleData.RoomInfo.Count - 1
-                If ScheduleData.CellStyles(i).Locks(slot) Then
-                    If Not ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Selected(slot) Then ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Names(slot) = ScheduleData.LessonDays(ScheduleData.CellStyles(i).Sizes(slot)).Title
-                    ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Labels(slot) = ScheduleData.DayGroups(ScheduleData.CellStyles(i).Row).Subject
-                    ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Texts(slot) = ScheduleData.DayGroups(ScheduleData.CellStyles(i).Row).Teacher
-                    ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Counts(slot) = ScheduleData.CellStyles(i).Sizes(slot)
-                    If Not ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Selected(slot) Then
-                        ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Names(slot) = ScheduleData.LessonDays(ScheduleData.CellStyles(i).Sizes(slot)).Title
-                        ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Codes(slot) = ScheduleData.LessonDays(ScheduleData.CellStyles(i).Sizes(slot)).Subject
+            For slot = 0 To ScheduleData.Week.Count - 1
+                If ScheduleData.Assignments(i).Locks(slot) Then
+                    If Not ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Selected(slot) Then ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Names(slot) = ScheduleData.Branches(ScheduleData.Assignments(i).Sizes(slot)).Title
+                    ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Labels(slot) = ScheduleData.Courses(ScheduleData.Assignments(i).Row).Subject
+                    ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Texts(slot) = ScheduleData.Courses(ScheduleData.Assignments(i).Row).Teacher
+                    ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Counts(slot) = ScheduleData.Assignments(i).Sizes(slot)
+                    If Not ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Selected(slot) Then
+                        ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Names(slot) = ScheduleData.Branches(ScheduleData.Assignments(i).Sizes(slot)).Title
+                        ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Codes(slot) = ScheduleData.Branches(ScheduleData.Assignments(i).Sizes(slot)).Subject
                     End If
                 End If
             Next slot
@@ -159,12 +159,12 @@ Partial Friend Class TimetableForm
         Dim i As Integer
         Dim slot As Short
         For i = 0 To ScheduleData.Plan.TeacherCount - 1
-            For slot = 0 To ScheduleData.RoomInfo.Count - 1
-                If Not ScheduleData.RoomGrids(i).Selected(slot) Then
-                    ScheduleData.RoomGrids(i).Labels(slot) = ""
-                    ScheduleData.RoomGrids(i).Texts(slot) = ""
-                    ScheduleData.RoomGrids(i).Names(slot) = ""
-                    ScheduleData.RoomGrids(i).Codes(slot) = ""
+            For slot = 0 To ScheduleData.Week.Count - 1
+                If Not ScheduleData.Teachers(i).Selected(slot) Then
+                    ScheduleData.Teachers(i).Labels(slot) = ""
+                    ScheduleData.Teachers(i).Texts(slot) = ""
+                    ScheduleData.Teachers(i).Names(slot) = ""
+                    ScheduleData.Teachers(i).Codes(slot) = ""
                 End If
             Next slot
         Next i
@@ -179,9 +179,9 @@ Partial Friend Class TimetableForm
         lessonCount = 0
         Dim i As Short
         For i = 0 To ScheduleData.Plan.AssignmentCount - 1
-            If ScheduleData.CellStyles(i).Hours = gridIndex Then
+            If ScheduleData.Assignments(i).Hours = gridIndex Then
                 lessonCount += 1
-                total += ScheduleData.CellStyles(i).Column
+                total += ScheduleData.Assignments(i).Column
             End If
         Next i
         Return total
@@ -192,25 +192,25 @@ Partial Friend Class TimetableForm
     End Function
 
     ''' <summary>
-    ''' For each hour, this compares how many RoomGrids rows have n set with how many LessonDays
-    ''' rows have w set. Only the first hour where LessonDays is higher is asked about. Yes returns
+    ''' For each hour, this compares how many Teachers rows have n set with how many Branches
+    ''' rows have w set. Only the first hour where Branches is higher is asked about. Yes returns
     ''' True without checking later hours, and No returns False.
     ''' </summary>
     Public Function ConfirmOverloadedHours() As Boolean
         Dim result As Boolean = True
         Dim openTeachers, openBranches, slot, i As Short
-        For slot = 0 To ScheduleData.RoomInfo.Count - 1
+        For slot = 0 To ScheduleData.Week.Count - 1
             openTeachers = 0
             For i = 0 To ScheduleData.Plan.TeacherCount - 1
-                If ScheduleData.RoomGrids(i).Flags(slot) Then openTeachers += 1
+                If ScheduleData.Teachers(i).Flags(slot) Then openTeachers += 1
             Next i
             openBranches = 0
             For i = 0 To ScheduleData.Plan.BranchCount - 1
-                If ScheduleData.LessonDays(i).Active(slot) Then openBranches += 1
+                If ScheduleData.Branches(i).Active(slot) Then openBranches += 1
             Next i
             If openBranches > openTeachers Then
                 ' The hour within the day is slot+1-group*10, so slot 13 in group 1 shows as 4.
-                If MsgBox(ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(CByte(slot))) & " günü " & CStr(slot + 1 - ScheduleData.FindGroupIndex(CByte(slot)) * 10) & ". saati açık olan öğretmen sayısı " & CStr(openTeachers) & " iken, aynı saati açık olan şubelerin sayısı " & CStr(openBranches) & " dır. Bu dağıtımı riske atar. Yine de devam etmek istiyor musunuz?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                If MsgBox(ScheduleData.Week.Names(ScheduleData.FindGroupIndex(CByte(slot))) & " günü " & CStr(slot + 1 - ScheduleData.FindGroupIndex(CByte(slot)) * 10) & ". saati açık olan öğretmen sayısı " & CStr(openTeachers) & " iken, aynı saati açık olan şubelerin sayısı " & CStr(openBranches) & " dır. Bu dağıtımı riske atar. Yine de devam etmek istiyor musunuz?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     result = True
                     Exit For
                 End If
@@ -222,8 +222,8 @@ Partial Friend Class TimetableForm
     End Function
 
     ''' <summary>
-    ''' The total sums h over cells whose f equals a DayGroups d. A cell matching several DayGroups
-    ''' entries is counted once per match. Example: three LessonDays rows with 30 hours of w set
+    ''' The total sums h over cells whose f equals a Courses d. A cell matching several Courses
+    ''' entries is counted once per match. Example: three Branches rows with 30 hours of w set
     ''' each give 90, so a total of 95 fails.
     ''' </summary>
     Public Function ValidateBranchHours() As Boolean
@@ -235,14 +235,14 @@ Partial Friend Class TimetableForm
         For i = 0 To ScheduleData.Plan.CourseCount - 1
             courseHours = 0
             For j = 0 To ScheduleData.Plan.AssignmentCount - 1
-                If ScheduleData.CellStyles(j).Room = ScheduleData.DayGroups(i).Subject Then courseHours += ScheduleData.CellStyles(j).Column
+                If ScheduleData.Assignments(j).Room = ScheduleData.Courses(i).Subject Then courseHours += ScheduleData.Assignments(j).Column
             Next j
             totalHours += courseHours
         Next i
         openHours = 0
         For i = 0 To ScheduleData.Plan.BranchCount - 1
-            For j = 0 To ScheduleData.RoomInfo.Count - 1
-                If ScheduleData.LessonDays(i).Active(j) Then openHours += 1
+            For j = 0 To ScheduleData.Week.Count - 1
+                If ScheduleData.Branches(i).Active(j) Then openHours += 1
             Next j
         Next i
         If openHours < totalHours Then
@@ -253,8 +253,8 @@ Partial Friend Class TimetableForm
     End Function
 
     ''' <summary>
-    ''' Uses the same total as ValidateBranchHours, compared against hours with n set in RoomGrids
-    ''' rows instead of w in LessonDays rows.
+    ''' Uses the same total as ValidateBranchHours, compared against hours with n set in Teachers
+    ''' rows instead of w in Branches rows.
     ''' </summary>
     Public Function ValidateTeacherHours() As Boolean
         Dim result As Boolean = True
@@ -265,14 +265,14 @@ Partial Friend Class TimetableForm
         For i = 0 To ScheduleData.Plan.CourseCount - 1
             courseHours = 0
             For j = 0 To ScheduleData.Plan.AssignmentCount - 1
-                If ScheduleData.CellStyles(j).Room = ScheduleData.DayGroups(i).Subject Then courseHours += ScheduleData.CellStyles(j).Column
+                If ScheduleData.Assignments(j).Room = ScheduleData.Courses(i).Subject Then courseHours += ScheduleData.Assignments(j).Column
             Next j
             totalHours += courseHours
         Next i
         openHours = 0
         For i = 0 To ScheduleData.Plan.TeacherCount - 1
-            For j = 0 To ScheduleData.RoomInfo.Count - 1
-                If ScheduleData.RoomGrids(i).Flags(j) Then openHours += 1
+            For j = 0 To ScheduleData.Week.Count - 1
+                If ScheduleData.Teachers(i).Flags(j) Then openHours += 1
             Next j
         Next i
         If openHours < totalHours Then
@@ -292,10 +292,10 @@ Partial Friend Class TimetableForm
         For i = 0 To ScheduleData.Plan.AssignmentCount - 1
             For j = 0 To ScheduleData.Plan.AssignmentCount - 1
                 If Not i = j Then
-                    If ScheduleData.DayGroups(ScheduleData.CellStyles(i).Row).Subject = ScheduleData.DayGroups(ScheduleData.CellStyles(j).Row).Subject Then
+                    If ScheduleData.Courses(ScheduleData.Assignments(i).Row).Subject = ScheduleData.Courses(ScheduleData.Assignments(j).Row).Subject Then
                         For k = 0 To ScheduleData.Plan.BranchCount - 1
-                            If ScheduleData.CellStyles(i).Hides(k) And ScheduleData.CellStyles(j).Hides(k) Then
-                                MsgBox(ScheduleData.LessonDays(k).Title & " şubesi  hem " & ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Subject & " " & ScheduleData.DayGroups(ScheduleData.CellStyles(i).Row).Subject & " dersine açık. Hem de " & ScheduleData.RoomGrids(ScheduleData.CellStyles(j).Hours).Subject & " " & ScheduleData.DayGroups(ScheduleData.CellStyles(j).Row).Subject & " dersine açık.")
+                            If ScheduleData.Assignments(i).Hides(k) And ScheduleData.Assignments(j).Hides(k) Then
+                                MsgBox(ScheduleData.Branches(k).Title & " şubesi  hem " & ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Subject & " " & ScheduleData.Courses(ScheduleData.Assignments(i).Row).Subject & " dersine açık. Hem de " & ScheduleData.Teachers(ScheduleData.Assignments(j).Hours).Subject & " " & ScheduleData.Courses(ScheduleData.Assignments(j).Row).Subject & " dersine açık.")
                                 result = False
                                 Return result
                             End If
@@ -318,17 +318,17 @@ Partial Friend Class TimetableForm
         For i = 0 To ScheduleData.Plan.AssignmentCount - 1
             sum = 0
             For j = 0 To ScheduleData.Plan.BranchCount - 1
-                ' CByte throws OverflowException if LessonDays(j).Kind - Plan.Version falls outside 0 to
+                ' CByte throws OverflowException if Branches(j).Kind - Plan.Version falls outside 0 to
                 ' 255. sum is a Short and overflows above 32767.
-                If ScheduleData.CellStyles(i).Hides(j) Then sum += ScheduleData.DayGroups(ScheduleData.CellStyles(i).Row).Starts(CByte(ScheduleData.LessonDays(j).Kind - ScheduleData.Plan.Version))
+                If ScheduleData.Assignments(i).Hides(j) Then sum += ScheduleData.Courses(ScheduleData.Assignments(i).Row).Starts(CByte(ScheduleData.Branches(j).Kind - ScheduleData.Plan.Version))
             Next j
-            If sum > ScheduleData.CellStyles(i).Column Then
-                MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Subject & "'e " & CStr(ScheduleData.CellStyles(i).Column) & "  " & ScheduleData.CellStyles(i).Room & " dersi atanmış olmasına rağmen, " & ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Subject & "'e " & ScheduleData.CellStyles(i).Room & "  dersinde açık şubelerin  " & ScheduleData.CellStyles(i).Room & " dersi toplamı  " & CStr(sum) & "  tir")
+            If sum > ScheduleData.Assignments(i).Column Then
+                MsgBox(ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Subject & "'e " & CStr(ScheduleData.Assignments(i).Column) & "  " & ScheduleData.Assignments(i).Room & " dersi atanmış olmasına rağmen, " & ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Subject & "'e " & ScheduleData.Assignments(i).Room & "  dersinde açık şubelerin  " & ScheduleData.Assignments(i).Room & " dersi toplamı  " & CStr(sum) & "  tir")
                 result = False
                 Exit For
             End If
-            If sum < ScheduleData.CellStyles(i).Column Then
-                MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Subject & "'e " & CStr(ScheduleData.CellStyles(i).Column) & "  " & ScheduleData.CellStyles(i).Room & " dersi atanmış olmasına rağmen, " & ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Subject & "'e " & ScheduleData.CellStyles(i).Room & "  dersinde açık şubelerin  " & ScheduleData.CellStyles(i).Room & " dersi toplamı  " & CStr(sum) & "  tir")
+            If sum < ScheduleData.Assignments(i).Column Then
+                MsgBox(ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Subject & "'e " & CStr(ScheduleData.Assignments(i).Column) & "  " & ScheduleData.Assignments(i).Room & " dersi atanmış olmasına rağmen, " & ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Subject & "'e " & ScheduleData.Assignments(i).Room & "  dersinde açık şubelerin  " & ScheduleData.Assignments(i).Room & " dersi toplamı  " & CStr(sum) & "  tir")
                 result = False
                 Exit For
             End If
@@ -351,14 +351,14 @@ Partial Friend Class TimetableForm
 
         Dim bolum As Boolean = False
         TryReplaceLesson = False
-        Dim f_sube_adi As String = ScheduleData.LessonDays(ksubeno).Title
-        Dim f_ogretmen_adi As String = ScheduleData.RoomGrids(ScheduleData.CellStyles(kogretmeno).Hours).Subject
+        Dim f_sube_adi As String = ScheduleData.Branches(ksubeno).Title
+        Dim f_ogretmen_adi As String = ScheduleData.Teachers(ScheduleData.Assignments(kogretmeno).Hours).Subject
         Dim g As Integer
-        For g = 0 To ScheduleData.RoomInfo.Count - 1
+        For g = 0 To ScheduleData.Week.Count - 1
             ' The first hour where the check passes and x is 1 is taken, and the entry held there
             ' is displaced.
             If CheckTeacherConflict(g, g, kogretmeno, "yerini_al_case1") Then
-                If ScheduleData.LessonDays(ksubeno).Keys(g) = 1 Then
+                If ScheduleData.Branches(ksubeno).Keys(g) = 1 Then
                     bolum = True
                     Exit For
                 End If
@@ -373,20 +373,20 @@ Partial Friend Class TimetableForm
         ' kderslik and kdersim are read before ResetSlot so the values of the entry at g are kept
         ' for placing it again below.
         Dim ksaat As Int16 = g
-        Dim kderslik As Integer = ScheduleData.LessonDays(ksubeno).Weights(g)
-        Dim kdersim As Integer = ScheduleData.LessonDays(ksubeno).Offsets(g)
+        Dim kderslik As Integer = ScheduleData.Branches(ksubeno).Weights(g)
+        Dim kdersim As Integer = ScheduleData.Branches(ksubeno).Offsets(g)
 
         ResetSlot(g, ksubeno, kderslik, "yerini_al_case1", True)
-        AppState(g, ksubeno, kogretmeno, 1, True, ScheduleData.LessonDays(ksubeno).Aliases(g), "yerini_al_case1", saat2)
+        AppState(g, ksubeno, kogretmeno, 1, True, ScheduleData.Branches(ksubeno).Aliases(g), "yerini_al_case1", saat2)
 
         ' These fields stay set after return, on success and failure alike.
         PendingBranchIndex = ksubeno
         Counter12 = kderslik
         _pendingMode = 1
-        For h = 0 To ScheduleData.RoomInfo.Count - 1
+        For h = 0 To ScheduleData.Week.Count - 1
             If CheckTeacherConflict(h, h, kderslik, "yerini_al_case1") Then
                 If IsSlotAvailable(h, h, ksubeno, "yerini_al_case1", kderslik) Then
-                    AppState(h, ksubeno, kderslik, 1, True, ScheduleData.LessonDays(ksubeno).Aliases(h), "yerini_al_case1", kdersim)
+                    AppState(h, ksubeno, kderslik, 1, True, ScheduleData.Branches(ksubeno).Aliases(h), "yerini_al_case1", kdersim)
                     GoTo n1
                 End If
             End If
@@ -422,20 +422,20 @@ n1:
         End If
 
         Dim bolum As Boolean = False
-        Dim f_sube_adi As String = ScheduleData.LessonDays(ksubeno).Title
-        Dim f_ogretmen_adi As String = ScheduleData.RoomGrids(ScheduleData.CellStyles(kogretmeno).Hours).Subject
+        Dim f_sube_adi As String = ScheduleData.Branches(ksubeno).Title
+        Dim f_ogretmen_adi As String = ScheduleData.Teachers(ScheduleData.Assignments(kogretmeno).Hours).Subject
         Dim g2 As Integer
         Dim g As Integer
-        For g = 0 To ScheduleData.RoomInfo.Count - 1
+        For g = 0 To ScheduleData.Week.Count - 1
             If CheckTeacherConflict(g, g + 1, kogretmeno, "yaerini_al_case2") Then
-                If ScheduleData.LessonDays(ksubeno).Marks(g) = True Then
-                    If ScheduleData.LessonDays(ksubeno).BlockStarts(g) = True Then
-                        If ScheduleData.LessonDays(ksubeno).Keys(g) = 2 Then
+                If ScheduleData.Branches(ksubeno).Marks(g) = True Then
+                    If ScheduleData.Branches(ksubeno).BlockStarts(g) = True Then
+                        If ScheduleData.Branches(ksubeno).Keys(g) = 2 Then
                             If g <> kderslik1 Then
                                 If g + 1 <> kderslik1 Then
                                     If g <> kderslik2 Then
-                                        kdersadi = ScheduleData.LessonDays(ksubeno).Weights(g)
-                                        kdersim = ScheduleData.LessonDays(ksubeno).Offsets(g)
+                                        kdersadi = ScheduleData.Branches(ksubeno).Weights(g)
+                                        kdersim = ScheduleData.Branches(ksubeno).Offsets(g)
                                         bolum = True
                                         g2 = g
                                         Exit For
@@ -458,8 +458,8 @@ n1:
         ResetSlot(g + 1, ksubeno, kdersadi, "yerini_al_case2", True)
         ' The first hour of the pair gets True and the second gets False. TryRearrangeAroundGap
         ' writes its pairs the same way.
-        AppState(g, ksubeno, kogretmeno, 2, True, ScheduleData.LessonDays(ksubeno).Aliases(g), "yerini_al_case2_a", saat2)
-        AppState(g + 1, ksubeno, kogretmeno, 2, False, ScheduleData.LessonDays(ksubeno).Aliases(g + 1), "yerini_al_case2_b", saat2)
+        AppState(g, ksubeno, kogretmeno, 2, True, ScheduleData.Branches(ksubeno).Aliases(g), "yerini_al_case2_a", saat2)
+        AppState(g + 1, ksubeno, kogretmeno, 2, False, ScheduleData.Branches(ksubeno).Aliases(g + 1), "yerini_al_case2_b", saat2)
 
         PendingBranchIndex = ksubeno
         Counter12 = kdersadi
@@ -485,23 +485,23 @@ n1:
         Dim yerlestirilenler_gunu As Int32
         Dim yerlestirilenler_dersornumu As String
         Dim yerlestirilenler_dersim As Int32
-        Dim f_sube_adi As String = ScheduleData.LessonDays(ksubeno).Title
+        Dim f_sube_adi As String = ScheduleData.Branches(ksubeno).Title
         Dim g, g2 As Integer
 
         TryRearrangeAroundGap = False
-        For g = 0 To ScheduleData.RoomInfo.Count - 1
+        For g = 0 To ScheduleData.Week.Count - 1
             ' Both hours must share a FindGroupIndex group. With groups of ten, slots 9 and 10
             ' would not be paired.
             If ScheduleData.FindGroupIndex(g) = ScheduleData.FindGroupIndex(g + 1) Then
                 If IsSlotAvailable(g, g, ksubeno, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_aaa", kogretmeno) Then
-                    If ScheduleData.LessonDays(ksubeno).Marks(g + 1) = True Then
-                        If ScheduleData.LessonDays(ksubeno).Keys(g + 1) = 1 Then
-                            If ScheduleData.LessonDays(ksubeno).Locks(g + 1) = False Then
+                    If ScheduleData.Branches(ksubeno).Marks(g + 1) = True Then
+                        If ScheduleData.Branches(ksubeno).Keys(g + 1) = 1 Then
+                            If ScheduleData.Branches(ksubeno).Locks(g + 1) = False Then
                                 If CheckTeacherConflict(g, g + 1, kogretmeno, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_bbb") Then
-                                    yerlestirilenler_dersornumu = ScheduleData.LessonDays(ksubeno).Aliases(g + 1)
-                                    yerlestirilenler_gunu = ScheduleData.LessonDays(ksubeno).Weights(g + 1)
-                                    yerlestirilenler_dersim = ScheduleData.LessonDays(ksubeno).Steps(g + 1)
-                                    For g2 = 0 To ScheduleData.RoomInfo.Count - 1
+                                    yerlestirilenler_dersornumu = ScheduleData.Branches(ksubeno).Aliases(g + 1)
+                                    yerlestirilenler_gunu = ScheduleData.Branches(ksubeno).Weights(g + 1)
+                                    yerlestirilenler_dersim = ScheduleData.Branches(ksubeno).Steps(g + 1)
+                                    For g2 = 0 To ScheduleData.Week.Count - 1
                                         If Not g2 = g Then
                                             If IsSlotAvailable(g2, g2, ksubeno, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_ccc", yerlestirilenler_gunu) Then
                                                 If CheckTeacherConflict(g2, g2, yerlestirilenler_gunu, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_lllllllllll") Then
@@ -512,9 +512,9 @@ n1:
                                                     ' The neighbour is cleared first, so the moved entry
                                                     ' and the pair are written onto a freed hour.
                                                     ResetSlot(g + 1, ksubeno, yerlestirilenler_gunu, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_ddd_vvb", True)
-                                                    AppState(g2, ksubeno, yerlestirilenler_gunu, 1, True, ScheduleData.LessonDays(ksubeno).Locks(g2), "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_aaaa", yerlestirilenler_dersim)
-                                                    AppState(g, ksubeno, kogretmeno, 2, True, ScheduleData.LessonDays(ksubeno).Locks(g), "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_bbbb", saat1)
-                                                    AppState(g + 1, ksubeno, kogretmeno, 2, False, ScheduleData.LessonDays(ksubeno).Locks(g + 1), "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_cccc", saat1)
+                                                    AppState(g2, ksubeno, yerlestirilenler_gunu, 1, True, ScheduleData.Branches(ksubeno).Locks(g2), "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_aaaa", yerlestirilenler_dersim)
+                                                    AppState(g, ksubeno, kogretmeno, 2, True, ScheduleData.Branches(ksubeno).Locks(g), "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_bbbb", saat1)
+                                                    AppState(g + 1, ksubeno, kogretmeno, 2, False, ScheduleData.Branches(ksubeno).Locks(g + 1), "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_cccc", saat1)
                                                     Exit Function
                                                 End If
                                             End If
@@ -527,16 +527,16 @@ n1:
                 End If
             End If
         Next g
-        For g = 2 To ScheduleData.RoomInfo.Count
+        For g = 2 To ScheduleData.Week.Count
             If ScheduleData.FindGroupIndex(g) = ScheduleData.FindGroupIndex(g - 1) Then
-                If ScheduleData.LessonDays(ksubeno).Marks(g - 1) = True Then
-                    If ScheduleData.LessonDays(ksubeno).Keys(g - 1) = 1 Then
-                        If ScheduleData.LessonDays(ksubeno).Locks(g - 1) = False Then
+                If ScheduleData.Branches(ksubeno).Marks(g - 1) = True Then
+                    If ScheduleData.Branches(ksubeno).Keys(g - 1) = 1 Then
+                        If ScheduleData.Branches(ksubeno).Locks(g - 1) = False Then
                             If IsSlotAvailable(g, g, ksubeno, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_frt", kogretmeno) Then
                                 If CheckTeacherConflict(g - 1, g, kogretmeno, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_trtt") Then
-                                    yerlestirilenler_gunu = ScheduleData.LessonDays(ksubeno).Weights(g - 1)
-                                    yerlestirilenler_dersim = ScheduleData.LessonDays(ksubeno).Steps(g - 1)
-                                    For g2 = 0 To ScheduleData.RoomInfo.Count - 1
+                                    yerlestirilenler_gunu = ScheduleData.Branches(ksubeno).Weights(g - 1)
+                                    yerlestirilenler_dersim = ScheduleData.Branches(ksubeno).Steps(g - 1)
+                                    For g2 = 0 To ScheduleData.Week.Count - 1
                                         If Not g2 = g Then
                                             If IsSlotAvailable(g2, g2, ksubeno, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_ssddf", yerlestirilenler_gunu) Then
                                                 If CheckTeacherConflict(g2, g2, yerlestirilenler_gunu, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_rfvb") Then

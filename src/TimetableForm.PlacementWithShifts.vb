@@ -11,12 +11,12 @@ Partial Friend Class TimetableForm
     Public Function TryPlaceLessonWithShifts(ByVal subeno As Integer, ByVal altgun As Integer, ByVal fonk_no As Integer) As Boolean
         TryPlaceLessonWithShifts = False
         Dim iki_sonraki_ogretmen_indis, sonraki_ogrt_indis, kontrol_ogretmen As Integer
-        For iki_sonraki_ogretmen_indis = 0 To ScheduleData.RoomInfo.Count - 1
+        For iki_sonraki_ogretmen_indis = 0 To ScheduleData.Week.Count - 1
             ' Both hours of the double lesson must lie in one day group. At a day boundary, i is
             ' skipped.
             If ScheduleData.FindGroupIndex(iki_sonraki_ogretmen_indis) = ScheduleData.FindGroupIndex(iki_sonraki_ogretmen_indis + 1) Then
-                If ScheduleData.LessonDays(subeno).Marks(iki_sonraki_ogretmen_indis) Then
-                    If ScheduleData.LessonDays(subeno).Keys(iki_sonraki_ogretmen_indis) = 1 Then
+                If ScheduleData.Branches(subeno).Marks(iki_sonraki_ogretmen_indis) Then
+                    If ScheduleData.Branches(subeno).Keys(iki_sonraki_ogretmen_indis) = 1 Then
 
                         ' Slot i+1 is tested against altgun's course because altgun will take it.
                         ' Slot i only needs to be vacated.
@@ -24,20 +24,20 @@ Partial Friend Class TimetableForm
                             ' These values are read before any AppState call, because slot i is
                             ' overwritten with altgun and the values go with the lesson to its new
                             ' hour.
-                            sonraki_ogrt_indis = ScheduleData.LessonDays(subeno).Weights(iki_sonraki_ogretmen_indis)
-                            kontrol_ogretmen = ScheduleData.LessonDays(subeno).Steps(iki_sonraki_ogretmen_indis)
+                            sonraki_ogrt_indis = ScheduleData.Branches(subeno).Weights(iki_sonraki_ogretmen_indis)
+                            kontrol_ogretmen = ScheduleData.Branches(subeno).Steps(iki_sonraki_ogretmen_indis)
                             ' First search looks for a one-hour lesson at j whose next hour j+1 is
                             ' free. Example: i=3 holds A, 4 is free, j=7 holds B and 8 is free.
                             ' Then altgun gets 3 and 4, A goes to 7 and B to 8. The bound
                             ' Count-2 keeps j+1 inside the grid.
-                            For sonraki_sube_indis = 0 To ScheduleData.RoomInfo.Count - 2
+                            For sonraki_sube_indis = 0 To ScheduleData.Week.Count - 2
                                 ' If j were equal to i, j+1 would be i+1, the hour altgun takes.
                                 If sonraki_sube_indis <> iki_sonraki_ogretmen_indis Then
-                                    If ScheduleData.LessonDays(subeno).Marks(sonraki_sube_indis) Then
-                                        If ScheduleData.LessonDays(subeno).Keys(sonraki_sube_indis) = 1 Then
+                                    If ScheduleData.Branches(subeno).Marks(sonraki_sube_indis) Then
+                                        If ScheduleData.Branches(subeno).Keys(sonraki_sube_indis) = 1 Then
 
-                                            Dim sonraki_ogretmen As Integer = ScheduleData.LessonDays(subeno).Weights(sonraki_sube_indis)
-                                            Dim kontrol_ogretmen2 As Integer = ScheduleData.LessonDays(subeno).Steps(sonraki_sube_indis)
+                                            Dim sonraki_ogretmen As Integer = ScheduleData.Branches(subeno).Weights(sonraki_sube_indis)
+                                            Dim kontrol_ogretmen2 As Integer = ScheduleData.Branches(subeno).Steps(sonraki_sube_indis)
                                             ' The free hour j+1 is tested against the course of
                                             ' teacher sonraki_ogretmen, who moves there.
                                             If IsSlotAvailable(sonraki_sube_indis + 1, sonraki_sube_indis + 1, subeno, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_dfrt", sonraki_ogretmen) Then
@@ -54,18 +54,18 @@ Partial Friend Class TimetableForm
                                                             ResetSlot(iki_sonraki_ogretmen_indis, subeno, sonraki_ogrt_indis, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_1sa", False)
                                                             ResetSlot(sonraki_sube_indis, subeno, sonraki_ogretmen, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_1sb", False)
 
-                                                            AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis), _
+                                                            AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.Branches(subeno).Aliases(iki_sonraki_ogretmen_indis), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_333333333", fonk_no)
                                                             ' The first hour of the double is written with True
                                                             ' and the second with False. Both carry block length
                                                             ' 2 and fonk_no.
-                                                            AppState(iki_sonraki_ogretmen_indis + 1, subeno, altgun, 2, False, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis + 1), _
+                                                            AppState(iki_sonraki_ogretmen_indis + 1, subeno, altgun, 2, False, ScheduleData.Branches(subeno).Aliases(iki_sonraki_ogretmen_indis + 1), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_444444444444", fonk_no)
                                                             ' The moved lesson keeps its own SourceFunction
                                                             ' value, kontrol_ogretmen, instead of fonk_no.
-                                                            AppState(sonraki_sube_indis, subeno, sonraki_ogrt_indis, 1, True, ScheduleData.LessonDays(subeno).Aliases(sonraki_sube_indis), _
+                                                            AppState(sonraki_sube_indis, subeno, sonraki_ogrt_indis, 1, True, ScheduleData.Branches(subeno).Aliases(sonraki_sube_indis), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_55555555555555", kontrol_ogretmen)
-                                                            AppState(sonraki_sube_indis + 1, subeno, sonraki_ogretmen, 1, True, ScheduleData.LessonDays(subeno).Aliases(sonraki_sube_indis + 1), _
+                                                            AppState(sonraki_sube_indis + 1, subeno, sonraki_ogretmen, 1, True, ScheduleData.Branches(subeno).Aliases(sonraki_sube_indis + 1), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_66666666", kontrol_ogretmen2)
                                                             TryPlaceLessonWithShifts = True
                                                             Exit Function
@@ -84,14 +84,14 @@ Partial Friend Class TimetableForm
                             ' Second search, mirrored: a one-hour lesson at j+1 with a free hour j
                             ' before it. Example: i=3 holds A, j+1=7 holds B and 6 is free, so B
                             ' goes to 6 and A goes to 7.
-                            For sonraki_sube_indis = 0 To ScheduleData.RoomInfo.Count - 2
+                            For sonraki_sube_indis = 0 To ScheduleData.Week.Count - 2
                                 ' Here j is the free hour, so it must not be i+1.
                                 If sonraki_sube_indis <> iki_sonraki_ogretmen_indis + 1 Then
-                                    If ScheduleData.LessonDays(subeno).Marks(sonraki_sube_indis + 1) Then
-                                        If ScheduleData.LessonDays(subeno).Keys(sonraki_sube_indis + 1) = 1 Then
+                                    If ScheduleData.Branches(subeno).Marks(sonraki_sube_indis + 1) Then
+                                        If ScheduleData.Branches(subeno).Keys(sonraki_sube_indis + 1) = 1 Then
 
-                                            Dim sonraki_ogretmen As Integer = ScheduleData.LessonDays(subeno).Weights(sonraki_sube_indis + 1)
-                                            Dim kontrol_ogretmen2 As Integer = ScheduleData.LessonDays(subeno).Steps(sonraki_sube_indis + 1)
+                                            Dim sonraki_ogretmen As Integer = ScheduleData.Branches(subeno).Weights(sonraki_sube_indis + 1)
+                                            Dim kontrol_ogretmen2 As Integer = ScheduleData.Branches(subeno).Steps(sonraki_sube_indis + 1)
                                             ' The free hour j is tested against the course of the
                                             ' teacher at j+1, who moves there.
                                             If IsSlotAvailable(sonraki_sube_indis, sonraki_sube_indis, subeno, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_44fg", sonraki_ogretmen) Then
@@ -105,15 +105,15 @@ Partial Friend Class TimetableForm
                                                             ResetSlot(iki_sonraki_ogretmen_indis, subeno, sonraki_ogrt_indis, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_2sa", False)
                                                             ResetSlot(sonraki_sube_indis + 1, subeno, sonraki_ogretmen, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_2sb", False)
 
-                                                            AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis), _
+                                                            AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.Branches(subeno).Aliases(iki_sonraki_ogretmen_indis), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_we34", fonk_no)
-                                                            AppState(iki_sonraki_ogretmen_indis + 1, subeno, altgun, 2, False, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis + 1), _
+                                                            AppState(iki_sonraki_ogretmen_indis + 1, subeno, altgun, 2, False, ScheduleData.Branches(subeno).Aliases(iki_sonraki_ogretmen_indis + 1), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_dfop", fonk_no)
 
 
-                                                            AppState(sonraki_sube_indis + 1, subeno, sonraki_ogrt_indis, 1, True, ScheduleData.LessonDays(subeno).Aliases(sonraki_sube_indis + 1), _
+                                                            AppState(sonraki_sube_indis + 1, subeno, sonraki_ogrt_indis, 1, True, ScheduleData.Branches(subeno).Aliases(sonraki_sube_indis + 1), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_27uı", kontrol_ogretmen)
-                                                            AppState(sonraki_sube_indis, subeno, sonraki_ogretmen, 1, True, ScheduleData.LessonDays(subeno).Aliases(sonraki_sube_indis), _
+                                                            AppState(sonraki_sube_indis, subeno, sonraki_ogretmen, 1, True, ScheduleData.Branches(subeno).Aliases(sonraki_sube_indis), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_bbb67", kontrol_ogretmen2)
                                                             TryPlaceLessonWithShifts = True
                                                             Exit Function
@@ -131,7 +131,7 @@ Partial Friend Class TimetableForm
                             Next
 
                             'burada 2 sonrakini kontrol ediyoruz.ama sonraki de iki saat coktan kontrol edildi.
-                            For sonraki_sube_indis = 0 To ScheduleData.RoomInfo.Count - 3
+                            For sonraki_sube_indis = 0 To ScheduleData.Week.Count - 3
                                 ' Third search looks for a slot j where a double lesson starts and a
                                 ' free hour j+2. A takes j, the first hour of the double moves to
                                 ' j+2, and j+1 is left as it is, so the double then stands at j+1
@@ -139,11 +139,11 @@ Partial Friend Class TimetableForm
                                 ' stands at 10 and 11 and 12 is free, so A goes to 10 and the
                                 ' double to 11 and 12.
                                 If sonraki_sube_indis + 2 <> iki_sonraki_ogretmen_indis + 1 Then 'EGER 2Sonraki zaten kontrol edilmis o tanecik ise bu islemi yapma
-                                    If ScheduleData.LessonDays(subeno).Marks(sonraki_sube_indis) Then
-                                        If ScheduleData.LessonDays(subeno).Keys(sonraki_sube_indis) = 2 And ScheduleData.LessonDays(subeno).BlockStarts(sonraki_sube_indis) Then
+                                    If ScheduleData.Branches(subeno).Marks(sonraki_sube_indis) Then
+                                        If ScheduleData.Branches(subeno).Keys(sonraki_sube_indis) = 2 And ScheduleData.Branches(subeno).BlockStarts(sonraki_sube_indis) Then
 
-                                            Dim sonraki_ogretmen As Integer = ScheduleData.LessonDays(subeno).Weights(sonraki_sube_indis)
-                                            Dim kontrol_ogretmen2 As Integer = ScheduleData.LessonDays(subeno).Steps(sonraki_sube_indis)
+                                            Dim sonraki_ogretmen As Integer = ScheduleData.Branches(subeno).Weights(sonraki_sube_indis)
+                                            Dim kontrol_ogretmen2 As Integer = ScheduleData.Branches(subeno).Steps(sonraki_sube_indis)
                                             If IsSlotAvailable(sonraki_sube_indis + 2, sonraki_sube_indis + 2, subeno, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_gh77", sonraki_ogretmen) Then
                                                 If CheckTeacherConflict(sonraki_sube_indis, sonraki_sube_indis, sonraki_ogrt_indis, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_ssklş") Then ' ilk iki iki saati kontrol ediyor
                                                     If CheckTeacherConflict(iki_sonraki_ogretmen_indis, iki_sonraki_ogretmen_indis + 1, altgun, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_dfrty") Then
@@ -155,25 +155,25 @@ Partial Friend Class TimetableForm
                                                             ResetSlot(iki_sonraki_ogretmen_indis, subeno, sonraki_ogrt_indis, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_3sa", False)
                                                             ResetSlot(sonraki_sube_indis, subeno, sonraki_ogretmen, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_3sb", False)
 
-                                                            AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis), _
+                                                            AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.Branches(subeno).Aliases(iki_sonraki_ogretmen_indis), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_ffvbn", fonk_no)
-                                                            AppState(iki_sonraki_ogretmen_indis + 1, subeno, altgun, 2, False, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis + 1), _
+                                                            AppState(iki_sonraki_ogretmen_indis + 1, subeno, altgun, 2, False, ScheduleData.Branches(subeno).Aliases(iki_sonraki_ogretmen_indis + 1), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_16yhn", fonk_no)
-                                                            AppState(sonraki_sube_indis, subeno, sonraki_ogrt_indis, 1, True, ScheduleData.LessonDays(subeno).Aliases(sonraki_sube_indis), _
+                                                            AppState(sonraki_sube_indis, subeno, sonraki_ogrt_indis, 1, True, ScheduleData.Branches(subeno).Aliases(sonraki_sube_indis), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_17ujm", kontrol_ogretmen)
 
 
-                                                            AppState(sonraki_sube_indis + 2, subeno, sonraki_ogretmen, 1, True, ScheduleData.LessonDays(subeno).Aliases(sonraki_sube_indis + 2), _
+                                                            AppState(sonraki_sube_indis + 2, subeno, sonraki_ogretmen, 1, True, ScheduleData.Branches(subeno).Aliases(sonraki_sube_indis + 2), _
                                                                      "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_18erty", kontrol_ogretmen2)
                                                             ' The shifted double is tagged as one again: it
                                                             ' starts at j+1 and ends at j+2.
-                                                            ScheduleData.LessonDays(subeno).Keys(sonraki_sube_indis + 2) = 2
-                                                            ScheduleData.LessonDays(subeno).BlockStarts(sonraki_sube_indis + 1) = True
-                                                            ScheduleData.LessonDays(subeno).BlockStarts(sonraki_sube_indis + 2) = False
+                                                            ScheduleData.Branches(subeno).Keys(sonraki_sube_indis + 2) = 2
+                                                            ScheduleData.Branches(subeno).BlockStarts(sonraki_sube_indis + 1) = True
+                                                            ScheduleData.Branches(subeno).BlockStarts(sonraki_sube_indis + 2) = False
                                                             ' Slot j+1 keeps its lesson and is flagged
                                                             ' Visible (shifted). The fourth search does not move a
                                                             ' lesson out of a flagged slot.
-                                                            ScheduleData.LessonDays(subeno).Visible(sonraki_sube_indis + 1) = True
+                                                            ScheduleData.Branches(subeno).Visible(sonraki_sube_indis + 1) = True
                                                             TryPlaceLessonWithShifts = True
                                                             Exit Function
                                                         End If
@@ -189,20 +189,20 @@ Partial Friend Class TimetableForm
                             Next
 
                             'burada 2 arkadan bakiyoruz.ikinci dah 1 kontrolu yapildi zaten bu nedenle bir onu almiyoruz.
-                            For sonraki_sube_indis = 0 To ScheduleData.RoomInfo.Count - 3
+                            For sonraki_sube_indis = 0 To ScheduleData.Week.Count - 3
                                 ' Fourth search, mirrored: the second hour of a double at j+1 and
                                 ' j+2 moves back to the free hour j, so the double then stands at j
                                 ' and j+1, and A takes j+2. The free hour j must not be i+1.
                                 If sonraki_sube_indis <> iki_sonraki_ogretmen_indis + 1 Then
-                                    If ScheduleData.LessonDays(subeno).Marks(sonraki_sube_indis + 2) Then
+                                    If ScheduleData.Branches(subeno).Marks(sonraki_sube_indis + 2) Then
                                         ' A slot flagged Visible is never used as the source
                                         ' here. ResetSlot clears the flag when the slot is
                                         ' emptied.
-                                        If Not ScheduleData.LessonDays(subeno).Visible(sonraki_sube_indis + 2) Then
-                                            If ScheduleData.LessonDays(subeno).Keys(sonraki_sube_indis + 2) = 2 And Not ScheduleData.LessonDays(subeno).BlockStarts(sonraki_sube_indis + 2) Then
+                                        If Not ScheduleData.Branches(subeno).Visible(sonraki_sube_indis + 2) Then
+                                            If ScheduleData.Branches(subeno).Keys(sonraki_sube_indis + 2) = 2 And Not ScheduleData.Branches(subeno).BlockStarts(sonraki_sube_indis + 2) Then
 
-                                                Dim sonraki_ogretmen As Integer = ScheduleData.LessonDays(subeno).Weights(sonraki_sube_indis + 2)
-                                                Dim kontrol_ogretmen2 As Integer = ScheduleData.LessonDays(subeno).Steps(sonraki_sube_indis + 2)
+                                                Dim sonraki_ogretmen As Integer = ScheduleData.Branches(subeno).Weights(sonraki_sube_indis + 2)
+                                                Dim kontrol_ogretmen2 As Integer = ScheduleData.Branches(subeno).Steps(sonraki_sube_indis + 2)
                                                 If IsSlotAvailable(sonraki_sube_indis, sonraki_sube_indis, subeno, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_55bb", sonraki_ogretmen) Then
                                                     If CheckTeacherConflict(sonraki_sube_indis + 2, sonraki_sube_indis + 2, sonraki_ogrt_indis, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_19www") Then ' ilk iki iki saati kontrol ediyor
                                                         If CheckTeacherConflict(iki_sonraki_ogretmen_indis, iki_sonraki_ogretmen_indis + 1, altgun, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_20") Then
@@ -214,25 +214,25 @@ Partial Friend Class TimetableForm
                                                                 ResetSlot(iki_sonraki_ogretmen_indis, subeno, sonraki_ogrt_indis, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_4sa", False)
                                                                 ResetSlot(sonraki_sube_indis + 2, subeno, sonraki_ogretmen, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_4sb", False)
 
-                                                                AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis), _
+                                                                AppState(iki_sonraki_ogretmen_indis, subeno, altgun, 2, True, ScheduleData.Branches(subeno).Aliases(iki_sonraki_ogretmen_indis), _
                                                                          "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_21zas", fonk_no)
-                                                                AppState(iki_sonraki_ogretmen_indis + 1, subeno, altgun, 2, False, ScheduleData.LessonDays(subeno).Aliases(iki_sonraki_ogretmen_indis + 1), _
+                                                                AppState(iki_sonraki_ogretmen_indis + 1, subeno, altgun, 2, False, ScheduleData.Branches(subeno).Aliases(iki_sonraki_ogretmen_indis + 1), _
                                                                          "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_22efgh", fonk_no)
 
 
-                                                                AppState(sonraki_sube_indis + 2, subeno, sonraki_ogrt_indis, 1, True, ScheduleData.LessonDays(subeno).Aliases(sonraki_sube_indis + 2), _
+                                                                AppState(sonraki_sube_indis + 2, subeno, sonraki_ogrt_indis, 1, True, ScheduleData.Branches(subeno).Aliases(sonraki_sube_indis + 2), _
                                                                          "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_23jkd", kontrol_ogretmen)
-                                                                AppState(sonraki_sube_indis, subeno, sonraki_ogretmen, 1, True, ScheduleData.LessonDays(subeno).Aliases(sonraki_sube_indis), _
+                                                                AppState(sonraki_sube_indis, subeno, sonraki_ogretmen, 1, True, ScheduleData.Branches(subeno).Aliases(sonraki_sube_indis), _
                                                                          "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap_kaldırdığını_bosa_aktar_gerekirse_kaydır_24whk", kontrol_ogretmen2)
                                                                 ' The shifted double is tagged as one again: it
                                                                 ' starts at j and ends at j+1.
-                                                                ScheduleData.LessonDays(subeno).Keys(sonraki_sube_indis) = 2
-                                                                ScheduleData.LessonDays(subeno).BlockStarts(sonraki_sube_indis) = True
-                                                                ScheduleData.LessonDays(subeno).BlockStarts(sonraki_sube_indis + 1) = False
+                                                                ScheduleData.Branches(subeno).Keys(sonraki_sube_indis) = 2
+                                                                ScheduleData.Branches(subeno).BlockStarts(sonraki_sube_indis) = True
+                                                                ScheduleData.Branches(subeno).BlockStarts(sonraki_sube_indis + 1) = False
                                                                 ' Here the hour that received the moved lesson is
                                                                 ' flagged, while the third search flags the hour
                                                                 ' left behind.
-                                                                ScheduleData.LessonDays(subeno).Visible(sonraki_sube_indis) = True
+                                                                ScheduleData.Branches(subeno).Visible(sonraki_sube_indis) = True
                                                                 TryPlaceLessonWithShifts = True
                                                                 Exit Function
                                                             End If
@@ -278,14 +278,14 @@ Partial Friend Class TimetableForm
                     ' CByte throws OverflowException when Grade - Version is below 0 or above
                     ' 255. Example: Grade 7 with Version 2 gives 5, which matches in the first
                     ' pass.
-                    If CByte(ScheduleData.LessonDays(ogrt_no).Kind - ScheduleData.Plan.Version) = saat Then
+                    If CByte(ScheduleData.Branches(ogrt_no).Kind - ScheduleData.Plan.Version) = saat Then
                         ' Only a count strictly above the limit fails; a count equal to the limit
                         ' passes. The course name is converted to Integer on its way into
                         ' CountMatchingSlots.
-                        If CountMatchingSlots(ogrt_no, ScheduleData.DayGroups(ogr_i).Subject) > ScheduleData.DayGroups(ogr_i).Starts(saat) Then
+                        If CountMatchingSlots(ogrt_no, ScheduleData.Courses(ogr_i).Subject) > ScheduleData.Courses(ogr_i).Starts(saat) Then
                             ValidateLessonCounts = False
                             ScheduleData.RenderGrid(2, "ytrnhlk")  'fn ===22
-                            MsgBox("boşlukları_doldur_case1 fazlalık   " & ScheduleData.LessonDays(ogrt_no).Title & " " & ScheduleData.DayGroups(ogr_i).Subject & bop & "  " & ScheduleData.LessonDays(sube_indis).Title & "  " & bop)
+                            MsgBox("boşlukları_doldur_case1 fazlalık   " & ScheduleData.Branches(ogrt_no).Title & " " & ScheduleData.Courses(ogr_i).Subject & bop & "  " & ScheduleData.Branches(sube_indis).Title & "  " & bop)
                             ' Nothing in this method clears LessonLimitExceeded, so it stays True after the
                             ' first exceeded limit.
                             LessonLimitExceeded = True
@@ -303,10 +303,10 @@ Partial Friend Class TimetableForm
     Public Function CountMatchingSlots(ByVal sube_no As Integer, ByVal ogr_no As Integer) As Integer
         Dim i As Integer
         Dim ort As Short = 0
-        For i = 0 To ScheduleData.RoomInfo.Count - 1
+        For i = 0 To ScheduleData.Week.Count - 1
             ' CDbl throws InvalidCastException on text that is not a number, including the empty
             ' string that ResetSlot writes. Every slot checked here must hold a numeric value.
-            If CDbl(ScheduleData.LessonDays(sube_no).Names(i)) = ogr_no Then
+            If CDbl(ScheduleData.Branches(sube_no).Names(i)) = ogr_no Then
                 ort += 1
             End If
         Next
@@ -321,39 +321,39 @@ Partial Friend Class TimetableForm
 
         ' Pass -1 for an hour with no teacher; then only the section's own slot is cleared.
         If ogrt_no <> -1 Then
-            ScheduleData.CellStyles(ogrt_no).Locks(saat) = False
-            ScheduleData.CellStyles(ogrt_no).Sizes(saat) = -1
+            ScheduleData.Assignments(ogrt_no).Locks(saat) = False
+            ScheduleData.Assignments(ogrt_no).Sizes(saat) = -1
             ' This is decremented on every call, so calling twice for one assignment undercounts
             ' the teacher's hours.
-            ScheduleData.CellStyles(ogrt_no).Span -= 1
+            ScheduleData.Assignments(ogrt_no).Span -= 1
 
             ' The room is found through the teacher's RoomIndex, so it must be released together
             ' with the teacher.
-            ScheduleData.RoomGrids(ScheduleData.CellStyles(ogrt_no).Hours).Marks(saat) = False
-            ScheduleData.RoomGrids(ScheduleData.CellStyles(ogrt_no).Hours).Counts(saat) = -1
+            ScheduleData.Teachers(ScheduleData.Assignments(ogrt_no).Hours).Marks(saat) = False
+            ScheduleData.Teachers(ScheduleData.Assignments(ogrt_no).Hours).Counts(saat) = -1
 
         End If
 
-        ScheduleData.LessonDays(sube_no).Marks(saat) = False
-        ScheduleData.LessonDays(sube_no).Offsets(saat) = -1 'BU ÇOK ÖNEMLİ
+        ScheduleData.Branches(sube_no).Marks(saat) = False
+        ScheduleData.Branches(sube_no).Offsets(saat) = -1 'BU ÇOK ÖNEMLİ
         ' The fourth search in TryPlaceLessonWithShifts refuses slots flagged Visible, so a
         ' stale flag left on an emptied slot would block it.
-        ScheduleData.LessonDays(sube_no).Visible(saat) = False 'BU DA ÖNEMLİ
+        ScheduleData.Branches(sube_no).Visible(saat) = False 'BU DA ÖNEMLİ
 
 
-        ScheduleData.LessonDays(sube_no).Keys(saat) = 0
-        ScheduleData.LessonDays(sube_no).Counts(saat) = -1
-        ScheduleData.LessonDays(sube_no).Weights(saat) = -1
-        ScheduleData.LessonDays(sube_no).Names(saat) = ""
-        ScheduleData.LessonDays(sube_no).Codes(saat) = ""
-        ScheduleData.LessonDays(sube_no).Texts(saat) = ""
-        ScheduleData.LessonDays(sube_no).Labels(saat) = ""
+        ScheduleData.Branches(sube_no).Keys(saat) = 0
+        ScheduleData.Branches(sube_no).Counts(saat) = -1
+        ScheduleData.Branches(sube_no).Weights(saat) = -1
+        ScheduleData.Branches(sube_no).Names(saat) = ""
+        ScheduleData.Branches(sube_no).Codes(saat) = ""
+        ScheduleData.Branches(sube_no).Texts(saat) = ""
+        ScheduleData.Branches(sube_no).Labels(saat) = ""
 
         ' History accumulates every action on this hour, while LastAction holds only the latest.
-        ScheduleData.LessonDays(sube_no).Aliases(saat) = ScheduleData.LessonDays(sube_no).Aliases(saat) & "  " & eyleme_gore
-        ScheduleData.LessonDays(sube_no).Tags(saat) = eyleme_gore
-        ScheduleData.LessonDays(sube_no).Offsets(saat) = -1
-        ScheduleData.LessonDays(sube_no).Steps(saat) = -1
+        ScheduleData.Branches(sube_no).Aliases(saat) = ScheduleData.Branches(sube_no).Aliases(saat) & "  " & eyleme_gore
+        ScheduleData.Branches(sube_no).Tags(saat) = eyleme_gore
+        ScheduleData.Branches(sube_no).Offsets(saat) = -1
+        ScheduleData.Branches(sube_no).Steps(saat) = -1
         If silerken_sube_max_sifirla_ogr_max_sifirla = True Then
             ' This runs after all fields are cleared, so the check sees this hour as empty.
             CheckNextSlotFree(sube_no, saat, eyleme_gore)
@@ -362,7 +362,7 @@ Partial Friend Class TimetableForm
     End Sub
     ''' <summary>
     ''' Tells whether hours baslangic_saati to bitis_saati of section sube_no can take the course of
-    ''' CellStyles(bunu_al). On failure, neden_musait_degil gets the reason from the first failed
+    ''' Assignments(bunu_al). On failure, neden_musait_degil gets the reason from the first failed
     ''' check. On success, it is left unchanged.
     ''' </summary>
     Public Function IsSlotAvailable(ByVal baslangic_saati As Integer, ByVal bitis_saati As Integer, ByVal sube_no As Integer, ByVal fn_no As String, ByVal bunu_al As Integer, Optional ByRef neden_musait_degil As String = "Şubenin bu saati uygun değil.") As Boolean
@@ -373,26 +373,26 @@ Partial Friend Class TimetableForm
         ' searched. Only the starting hour's day is searched.
         If OneCoursePerDay Then
             For x = 0 To 9
-                If ScheduleData.LessonDays(sube_no).Names(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = ScheduleData.DayGroups(ScheduleData.CellStyles(bunu_al).Row).Subject Then
+                If ScheduleData.Branches(sube_no).Names(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = ScheduleData.Courses(ScheduleData.Assignments(bunu_al).Row).Subject Then
                     IsSlotAvailable = False
-                    neden_musait_degil = ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(baslangic_saati)) & " günü " & ScheduleData.DayGroups(ScheduleData.CellStyles(bunu_al).Row).Subject & " dersi zaten mevcut!"
+                    neden_musait_degil = ScheduleData.Week.Names(ScheduleData.FindGroupIndex(baslangic_saati)) & " günü " & ScheduleData.Courses(ScheduleData.Assignments(bunu_al).Row).Subject & " dersi zaten mevcut!"
                     Exit Function
                 End If
             Next
         End If
         Dim saat As Integer
         For saat = baslangic_saati To bitis_saati
-            If ScheduleData.LessonDays(sube_no).Marks(saat) = True Then
+            If ScheduleData.Branches(sube_no).Marks(saat) = True Then
                 IsSlotAvailable = False
                 neden_musait_degil = "Bu saat dolu!"
                 Exit Function
             End If
-            If ScheduleData.LessonDays(sube_no).Locks(saat) Then
+            If ScheduleData.Branches(sube_no).Locks(saat) Then
                 IsSlotAvailable = False
                 neden_musait_degil = "Bu saat program başlamadan atanmış!"
                 Exit Function
             End If
-            If Not ScheduleData.LessonDays(sube_no).Active(saat) Then
+            If Not ScheduleData.Branches(sube_no).Active(saat) Then
                 IsSlotAvailable = False
                 neden_musait_degil = "Şubenin bu saati açık değil!"
                 Exit Function
@@ -406,7 +406,7 @@ Partial Friend Class TimetableForm
             Dim sonsaatgun As Short = ScheduleData.FindGroupIndex(bitis_saati)
             If ilkgun <> sonsaatgun Then
                 IsSlotAvailable = False
-                neden_musait_degil = "Atamak istediğiniz dersin ikinci saati " & ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(bitis_saati)) & " gününe sarkmaktadır."
+                neden_musait_degil = "Atamak istediğiniz dersin ikinci saati " & ScheduleData.Week.Names(ScheduleData.FindGroupIndex(bitis_saati)) & " gününe sarkmaktadır."
                 Exit Function
             End If
 
@@ -428,17 +428,17 @@ Partial Friend Class TimetableForm
         ' Only the first slot of the day holding the same course decides the result. Every
         ' exception jumps to further and skips the rest of the day.
         For x = 0 To 9
-            eklenen_eylem = ScheduleData.LessonDays(sube_no).Names(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x)
+            eklenen_eylem = ScheduleData.Branches(sube_no).Names(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x)
 
             ' The reason is set before the exceptions run, so it can hold text even when the
             ' result is True. Read it only on False.
-            If ScheduleData.LessonDays(sube_no).Names(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = ScheduleData.DayGroups(ScheduleData.CellStyles(bunu_al).Row).Subject Then
+            If ScheduleData.Branches(sube_no).Names(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = ScheduleData.Courses(ScheduleData.Assignments(bunu_al).Row).Subject Then
                 CanAssignLesson = False
-                neden_musait_degil = ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(baslangic_saati)) & " günü " & ScheduleData.DayGroups(ScheduleData.CellStyles(bunu_al).Row).Subject & " dersi zaten mevcut!"
+                neden_musait_degil = ScheduleData.Week.Names(ScheduleData.FindGroupIndex(baslangic_saati)) & " günü " & ScheduleData.Courses(ScheduleData.Assignments(bunu_al).Row).Subject & " dersi zaten mevcut!"
                 ' One-hour assignment: a block-length-2 match is accepted at baslangic_saati - 1
                 ' or at baslangic_saati, or anywhere when OneCoursePerDay is off.
                 If hangi_iki_saat_atanacak = 1 Then 'eger icinde bu eylem olan bir saat bulunursa izin ver kontrollere o zaman istek al kontrolel goz ardi et.
-                    If ScheduleData.LessonDays(sube_no).Keys(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = 2 Then
+                    If ScheduleData.Branches(sube_no).Keys(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = 2 Then
                         If ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x = baslangic_saati - 1 Then
                             CanAssignLesson = True 'kopyalama yaparken
                             GoTo further
@@ -454,7 +454,7 @@ Partial Friend Class TimetableForm
                     End If
                     ' A same-day one-hour match is accepted anywhere except at baslangic_saati
                     ' itself, and this does not depend on OneCoursePerDay.
-                    If ScheduleData.LessonDays(sube_no).Keys(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = 1 Then
+                    If ScheduleData.Branches(sube_no).Keys(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = 1 Then
 
                         CanAssignLesson = True
                         If ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x = baslangic_saati Then
@@ -470,7 +470,7 @@ Partial Friend Class TimetableForm
                 ' or + 1, and a one-hour match at baslangic_saati or + 1. Either is accepted
                 ' anywhere when OneCoursePerDay is off.
                 If hangi_iki_saat_atanacak = 2 Then 'eger icinde bu eylem olan bir saat bulunursa izin ver kontrollere o zaman istek al kontrolel goz ardi et.
-                    If ScheduleData.LessonDays(sube_no).Keys(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = 2 Then
+                    If ScheduleData.Branches(sube_no).Keys(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = 2 Then
                         If ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x = baslangic_saati - 1 Then
                             CanAssignLesson = True 'kopyalama yaparken
                             GoTo further
@@ -480,7 +480,7 @@ Partial Friend Class TimetableForm
                             GoTo further
                         End If
                     End If
-                    If ScheduleData.LessonDays(sube_no).Keys(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = 1 Then
+                    If ScheduleData.Branches(sube_no).Keys(ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x) = 1 Then
 
                         If ScheduleData.FindGroupIndex(baslangic_saati) * 10 + x = baslangic_saati Then
                             CanAssignLesson = True
@@ -505,12 +505,12 @@ Partial Friend Class TimetableForm
 ' Only preset and closed hours are refused here; IsFilled is not checked.
 further:
         For saat = baslangic_saati To bitis_saati
-            If ScheduleData.LessonDays(sube_no).Locks(saat) Then
+            If ScheduleData.Branches(sube_no).Locks(saat) Then
                 CanAssignLesson = False
                 neden_musait_degil = "Bu saat program başlamadan atanmış!"
                 Exit Function
             End If
-            If Not ScheduleData.LessonDays(sube_no).Active(saat) Then
+            If Not ScheduleData.Branches(sube_no).Active(saat) Then
                 CanAssignLesson = False
                 neden_musait_degil = "Şubenin bu saati açık değil!"
                 Exit Function
@@ -522,7 +522,7 @@ further:
             Dim sonsaatgun As Short = ScheduleData.FindGroupIndex(bitis_saati)
             If ilkgun <> sonsaatgun Then
                 CanAssignLesson = False
-                neden_musait_degil = "Atamak istediğiniz dersin ikinci saati " & ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(bitis_saati)) & " gününe sarkmaktadır."
+                neden_musait_degil = "Atamak istediğiniz dersin ikinci saati " & ScheduleData.Week.Names(ScheduleData.FindGroupIndex(bitis_saati)) & " gününe sarkmaktadır."
                 Exit Function
             End If
 
@@ -539,7 +539,7 @@ further:
         IsRangeFree = True
         Dim saat As Integer
         For saat = baslangic_saati To bitis_saati
-            If ScheduleData.CellStyles(ogretmen_no).Locks(saat) Then
+            If ScheduleData.Assignments(ogretmen_no).Locks(saat) Then
                 IsRangeFree = False
                 Exit For
             End If
@@ -557,16 +557,16 @@ further:
         FindScheduleConflicts = False
         Dim sube_i, saat, j As Integer
         For sube_i = 0 To ScheduleData.Plan.BranchCount - 1
-            For saat = 0 To ScheduleData.RoomInfo.Count - 1  'bu saat
+            For saat = 0 To ScheduleData.Week.Count - 1  'bu saat
                 ' -1 marks an empty hour, so it is never reported as a clash.
-                If ScheduleData.LessonDays(sube_i).Weights(saat) <> -1 Then
+                If ScheduleData.Branches(sube_i).Weights(saat) <> -1 Then
                     For j = 0 To ScheduleData.Plan.BranchCount - 1
                         If sube_i <> j Then
-                            If ScheduleData.LessonDays(sube_i).Weights(saat) = ScheduleData.LessonDays(j).Weights(saat) Then
+                            If ScheduleData.Branches(sube_i).Weights(saat) = ScheduleData.Branches(j).Weights(saat) Then
                                 FindScheduleConflicts = True
                                 ' saat is the zero-based slot index, so the first hour of the grid
                                 ' prints as 0.
-                                MsgBox(ScheduleData.LessonDays(sube_i).Title & " şuesinin " & saat & ". dersi ile " & ScheduleData.LessonDays(j).Title & " şubesinin " & saat & ". dersi çakışıyor")
+                                MsgBox(ScheduleData.Branches(sube_i).Title & " şuesinin " & saat & ". dersi ile " & ScheduleData.Branches(j).Title & " şubesinin " & saat & ". dersi çakışıyor")
                                 Exit Function
                             End If
                         End If

@@ -16,13 +16,13 @@ Partial Friend Class TimetableForm
         Dim other As Integer
         Dim mode As Integer
         TryPlaceScenarioThree = False
-        Dim courseName As String = ScheduleData.RoomGrids(ScheduleData.CellStyles(course).Hours).Subject
-        For slot = 0 To ScheduleData.RoomInfo.Count - 1
+        Dim courseName As String = ScheduleData.Teachers(ScheduleData.Assignments(course).Hours).Subject
+        For slot = 0 To ScheduleData.Week.Count - 1
             ' Both hours of the pair must have the same FindGroupIndex, so a two-hour block never
             ' crosses a group boundary.
             If ScheduleData.FindGroupIndex(slot) = ScheduleData.FindGroupIndex(slot + 1) Then
                 If IsSlotAvailable(slot, slot + 1, branch, "case1_senaryo3_aaa", teacher, "Şubenin bu saati uygun değil.") Then
-                    For other = 0 To ScheduleData.RoomInfo.Count - 1
+                    For other = 0 To ScheduleData.Week.Count - 1
                         found = False
                         mode = 0
                         If CheckTeacherConflict(other, other, course, "case1_senaryo3_bbb", "Öğretmenin bu saati uygun değil.") Then
@@ -30,11 +30,11 @@ Partial Friend Class TimetableForm
                             ' block's first hour, so the block is other and other + 1 (mode 1).
                             ' Otherwise it is the second hour, so the block is other - 1 and other
                             ' (mode 2).
-                            If ScheduleData.LessonDays(branch).Keys(other) = 2 Then
-                                If ScheduleData.LessonDays(branch).BlockStarts(other) Then
+                            If ScheduleData.Branches(branch).Keys(other) = 2 Then
+                                If ScheduleData.Branches(branch).BlockStarts(other) Then
                                     mode = 1
-                                    teacher = ScheduleData.LessonDays(branch).Weights(other)
-                                    teacherPriority = ScheduleData.LessonDays(branch).Steps(other)
+                                    teacher = ScheduleData.Branches(branch).Weights(other)
+                                    teacherPriority = ScheduleData.Branches(branch).Steps(other)
                                     found = True
                                 End If
                             End If
@@ -42,12 +42,12 @@ Partial Friend Class TimetableForm
                         ' BlockStarts cannot be both set and clear, so at most one of these two checks
                         ' sets mode and found.
                         If CheckTeacherConflict(other, other, course, "case1_senaryo3_ccc", "Öğretmenin bu saati uygun değil.") Then
-                            If ScheduleData.LessonDays(branch).Keys(other) = 2 Then
-                                If Not ScheduleData.LessonDays(branch).BlockStarts(other) Then
+                            If ScheduleData.Branches(branch).Keys(other) = 2 Then
+                                If Not ScheduleData.Branches(branch).BlockStarts(other) Then
                                     mode = 2
                                     found = True
-                                    teacher = ScheduleData.LessonDays(branch).Weights(other)
-                                    teacherPriority = ScheduleData.LessonDays(branch).Steps(other)
+                                    teacher = ScheduleData.Branches(branch).Weights(other)
+                                    teacherPriority = ScheduleData.Branches(branch).Steps(other)
                                 End If
                             End If
                         End If
@@ -67,11 +67,11 @@ Partial Friend Class TimetableForm
                                     ResetSlot(other - 1, branch, teacher, "case1_senaryo3_ghdcvw", False)
                                     ResetSlot(other, branch, teacher, "case1_senaryo3_tyuwev", True)
                                 End If
-                                AppState(slot, branch, teacher, 2, True, CStr(ScheduleData.LessonDays(branch).Locks(slot)), "case1_senaryo3_yuh", teacherPriority)
-                                AppState(slot + 1, branch, teacher, 2, False, CStr(ScheduleData.LessonDays(branch).Locks(slot + 1)), "case1_senaryo3_ddh", teacherPriority)
+                                AppState(slot, branch, teacher, 2, True, CStr(ScheduleData.Branches(branch).Locks(slot)), "case1_senaryo3_yuh", teacherPriority)
+                                AppState(slot + 1, branch, teacher, 2, False, CStr(ScheduleData.Branches(branch).Locks(slot + 1)), "case1_senaryo3_ddh", teacherPriority)
                                 ' course takes the hour at other. In mode 2 that is the block's
                                 ' second hour, and the freed first hour other - 1 stays empty.
-                                AppState(other, branch, course, 1, True, CStr(ScheduleData.LessonDays(branch).Locks(other)), "case1_senaryo3_bej", priority)
+                                AppState(other, branch, course, 1, True, CStr(ScheduleData.Branches(branch).Locks(other)), "case1_senaryo3_bej", priority)
                                 TryPlaceScenarioThree = True
                                 Exit Function
                             End If
@@ -84,7 +84,7 @@ Partial Friend Class TimetableForm
 
     ''' <summary>
     ''' Places a one-hour course at a slot free for branch. Another branch may already hold a lesson
-    ''' at that slot with the same CellStyles e as course. That lesson is swapped with one of a
+    ''' at that slot with the same Assignments e as course. That lesson is swapped with one of a
     ''' different e in the same branch, so slot no longer holds that e there. Returns False with
     ''' nothing changed when no swap passes.
     ''' </summary>
@@ -97,21 +97,21 @@ Partial Friend Class TimetableForm
         Dim otherTeacher As Integer
         Dim otherPriority As Integer
         TryPlaceScenarioFour = False
-        For slot = 0 To ScheduleData.RoomInfo.Count - 1
+        For slot = 0 To ScheduleData.Week.Count - 1
             If IsSlotAvailable(slot, slot, branch, "case1_senaryo4_cdkj", course, "Şubenin bu saati uygun değil.") Then
                 For otherBranch = 0 To ScheduleData.Plan.BranchCount - 1
-                    If ScheduleData.LessonDays(otherBranch).Keys(slot) = 1 Then
+                    If ScheduleData.Branches(otherBranch).Keys(slot) = 1 Then
                         ' Only lessons whose s flag is clear are moved.
-                        If Not ScheduleData.LessonDays(otherBranch).Locks(slot) Then
-                            If ScheduleData.CellStyles(ScheduleData.LessonDays(otherBranch).Weights(slot)).Hours = ScheduleData.CellStyles(course).Hours Then
-                                teacher = ScheduleData.LessonDays(otherBranch).Weights(slot)
-                                teacherPriority = ScheduleData.LessonDays(otherBranch).Steps(slot)
-                                For otherSlot = 0 To ScheduleData.RoomInfo.Count - 1
-                                    If ScheduleData.LessonDays(otherBranch).Keys(otherSlot) = 1 Then
-                                        If Not ScheduleData.LessonDays(otherBranch).Locks(otherSlot) Then
-                                            If ScheduleData.CellStyles(ScheduleData.LessonDays(otherBranch).Weights(otherSlot)).Hours <> ScheduleData.CellStyles(course).Hours Then
-                                                otherTeacher = ScheduleData.LessonDays(otherBranch).Weights(otherSlot)
-                                                otherPriority = ScheduleData.LessonDays(otherBranch).Steps(otherSlot)
+                        If Not ScheduleData.Branches(otherBranch).Locks(slot) Then
+                            If ScheduleData.Assignments(ScheduleData.Branches(otherBranch).Weights(slot)).Hours = ScheduleData.Assignments(course).Hours Then
+                                teacher = ScheduleData.Branches(otherBranch).Weights(slot)
+                                teacherPriority = ScheduleData.Branches(otherBranch).Steps(slot)
+                                For otherSlot = 0 To ScheduleData.Week.Count - 1
+                                    If ScheduleData.Branches(otherBranch).Keys(otherSlot) = 1 Then
+                                        If Not ScheduleData.Branches(otherBranch).Locks(otherSlot) Then
+                                            If ScheduleData.Assignments(ScheduleData.Branches(otherBranch).Weights(otherSlot)).Hours <> ScheduleData.Assignments(course).Hours Then
+                                                otherTeacher = ScheduleData.Branches(otherBranch).Weights(otherSlot)
+                                                otherPriority = ScheduleData.Branches(otherBranch).Steps(otherSlot)
                                                 ' Three checks must all pass before any reset: the
                                                 ' first lesson is free at otherSlot, the second
                                                 ' lesson at slot, and course at slot.
@@ -122,9 +122,9 @@ Partial Friend Class TimetableForm
                                                             ' because each goes into the hour the other left.
                                                             ResetSlot(slot, otherBranch, teacher, "case1_senaryo4_jkqs", True)
                                                             ResetSlot(otherSlot, otherBranch, otherTeacher, "case1_senaryo4_hjzs", True)
-                                                            AppState(otherSlot, otherBranch, teacher, 1, True, CStr(ScheduleData.LessonDays(otherBranch).Locks(otherSlot)), "case1_senaryo4_gopğ", teacherPriority)
-                                                            AppState(slot, otherBranch, otherTeacher, 1, True, CStr(ScheduleData.LessonDays(otherBranch).Locks(slot)), "case1_senaryo4_posr", otherPriority)
-                                                            AppState(slot, branch, course, 1, True, CStr(ScheduleData.LessonDays(otherBranch).Locks(otherSlot)), "case1_senaryo4_hkty", priority)
+                                                            AppState(otherSlot, otherBranch, teacher, 1, True, CStr(ScheduleData.Branches(otherBranch).Locks(otherSlot)), "case1_senaryo4_gopğ", teacherPriority)
+                                                            AppState(slot, otherBranch, otherTeacher, 1, True, CStr(ScheduleData.Branches(otherBranch).Locks(slot)), "case1_senaryo4_posr", otherPriority)
+                                                            AppState(slot, branch, course, 1, True, CStr(ScheduleData.Branches(otherBranch).Locks(otherSlot)), "case1_senaryo4_hkty", priority)
                                                             TryPlaceScenarioFour = True
                                                             Exit Function
                                                         End If
@@ -157,33 +157,33 @@ Partial Friend Class TimetableForm
         Dim other As Integer
         Dim teacher As Integer
         Dim teacherPriority As Integer
-        Dim courseName As String = ScheduleData.RoomGrids(ScheduleData.CellStyles(course).Hours).Subject
+        Dim courseName As String = ScheduleData.Teachers(ScheduleData.Assignments(course).Hours).Subject
         TryPlaceScenarioFive = False
-        For slot = 0 To ScheduleData.RoomInfo.Count - 1
+        For slot = 0 To ScheduleData.Week.Count - 1
             mode = 0
             If CheckTeacherConflict(slot, slot, course, "case1_senaryo5_aaa", "Öğretmenin bu saati uygun değil.") Then
-                If ScheduleData.LessonDays(branch).Marks(slot) Then
-                    If ScheduleData.LessonDays(branch).Keys(slot) = 2 Then
-                        courseGroup = ScheduleData.CellStyles(ScheduleData.LessonDays(branch).Weights(slot)).Hours
-                        teacher = ScheduleData.LessonDays(branch).Weights(slot)
-                        teacherPriority = ScheduleData.LessonDays(branch).Steps(slot)
-                        If ScheduleData.LessonDays(branch).BlockStarts(slot) Then
+                If ScheduleData.Branches(branch).Marks(slot) Then
+                    If ScheduleData.Branches(branch).Keys(slot) = 2 Then
+                        courseGroup = ScheduleData.Assignments(ScheduleData.Branches(branch).Weights(slot)).Hours
+                        teacher = ScheduleData.Branches(branch).Weights(slot)
+                        teacherPriority = ScheduleData.Branches(branch).Steps(slot)
+                        If ScheduleData.Branches(branch).BlockStarts(slot) Then
                             ' mode 1: slot is the block's first hour, so the block is slot, slot +
                             ' 1. mode 2: slot is its second hour, so the block is slot - 1, slot.
                             mode = 1
                         Else
                             mode = 2
                         End If
-                        For other = 0 To ScheduleData.RoomInfo.Count - 1
+                        For other = 0 To ScheduleData.Week.Count - 1
                             If ScheduleData.FindGroupIndex(other) = ScheduleData.FindGroupIndex(other + 1) Then
-                                If ScheduleData.LessonDays(branch).Marks(other) Then
-                                    If ScheduleData.LessonDays(branch).Keys(other) = 1 Then
+                                If ScheduleData.Branches(branch).Marks(other) Then
+                                    If ScheduleData.Branches(branch).Keys(other) = 1 Then
                                         ' The single lesson stays at other, so only other + 1 must
                                         ' be free for branch before the block can cover both.
                                         If IsSlotAvailable(other + 1, other + 1, branch, "case1_senaryo5_fgfh", teacher, "Şubenin bu saati uygun değil.") Then
-                                            If ScheduleData.CellStyles(ScheduleData.LessonDays(branch).Weights(other)).Hours = courseGroup Then
-                                                otherTeacher = ScheduleData.LessonDays(branch).Weights(other)
-                                                otherPriority = ScheduleData.LessonDays(branch).Steps(other)
+                                            If ScheduleData.Assignments(ScheduleData.Branches(branch).Weights(other)).Hours = courseGroup Then
+                                                otherTeacher = ScheduleData.Branches(branch).Weights(other)
+                                                otherPriority = ScheduleData.Branches(branch).Steps(other)
                                                 If mode = 1 Then
                                                     If CheckTeacherConflict(other + 1, other + 1, teacher, "case1_senaryo5_rtr", "Öğretmenin bu saati uygun değil.") Then
                                                         ' All three hours are cleared before any placement,
@@ -192,12 +192,12 @@ Partial Friend Class TimetableForm
                                                         ResetSlot(other, branch, otherTeacher, "case1_senaryo5_şsd", True)
                                                         ResetSlot(slot, branch, teacher, "case1_senaryo5_şlk", False)
                                                         ResetSlot(slot + 1, branch, teacher, "case1_senaryo5_slo", True)
-                                                        AppState(other, branch, teacher, 2, True, CStr(ScheduleData.LessonDays(branch).Locks(other)), "case1_senaryo5_cfg", teacherPriority)
-                                                        AppState(other + 1, branch, teacher, 2, False, CStr(ScheduleData.LessonDays(branch).Locks(other + 1)), "case1_senaryo5_zxcw", teacherPriority)
+                                                        AppState(other, branch, teacher, 2, True, CStr(ScheduleData.Branches(branch).Locks(other)), "case1_senaryo5_cfg", teacherPriority)
+                                                        AppState(other + 1, branch, teacher, 2, False, CStr(ScheduleData.Branches(branch).Locks(other + 1)), "case1_senaryo5_zxcw", teacherPriority)
                                                         ' The single lesson fills the block's hour that
                                                         ' course does not take, so the branch loses no hour.
-                                                        AppState(slot + 1, branch, otherTeacher, 1, True, CStr(ScheduleData.LessonDays(branch).Locks(slot + 1)), "case1_senaryo5_jhğ", otherPriority)
-                                                        AppState(slot, branch, course, 1, True, CStr(ScheduleData.LessonDays(branch).Locks(slot)), "case1_senaryo5_hjk", priority)
+                                                        AppState(slot + 1, branch, otherTeacher, 1, True, CStr(ScheduleData.Branches(branch).Locks(slot + 1)), "case1_senaryo5_jhğ", otherPriority)
+                                                        AppState(slot, branch, course, 1, True, CStr(ScheduleData.Branches(branch).Locks(slot)), "case1_senaryo5_hjk", priority)
                                                         TryPlaceScenarioFive = True
                                                         Exit Function
                                                     End If
@@ -207,10 +207,10 @@ Partial Friend Class TimetableForm
                                                         ResetSlot(other, branch, otherTeacher, "case1_senaryo5_lllğ", True)
                                                         ResetSlot(slot - 1, branch, teacher, "case1_senaryo5_dddp", False)
                                                         ResetSlot(slot, branch, teacher, "case1_senaryo5_eeeö", True)
-                                                        AppState(other, branch, teacher, 2, True, CStr(ScheduleData.LessonDays(branch).Locks(other)), "case1_senaryo5_rrrö", teacherPriority)
-                                                        AppState(other + 1, branch, teacher, 2, False, CStr(ScheduleData.LessonDays(branch).Locks(other + 1)), "case1_senaryo5_qqqv", teacherPriority)
-                                                        AppState(slot - 1, branch, otherTeacher, 1, True, CStr(ScheduleData.LessonDays(branch).Locks(other)), "case1_senaryo5_sdsa", otherPriority)
-                                                        AppState(slot, branch, course, 1, True, CStr(ScheduleData.LessonDays(branch).Locks(other + 1)), "case1_senaryo5_sdko", priority)
+                                                        AppState(other, branch, teacher, 2, True, CStr(ScheduleData.Branches(branch).Locks(other)), "case1_senaryo5_rrrö", teacherPriority)
+                                                        AppState(other + 1, branch, teacher, 2, False, CStr(ScheduleData.Branches(branch).Locks(other + 1)), "case1_senaryo5_qqqv", teacherPriority)
+                                                        AppState(slot - 1, branch, otherTeacher, 1, True, CStr(ScheduleData.Branches(branch).Locks(other)), "case1_senaryo5_sdsa", otherPriority)
+                                                        AppState(slot, branch, course, 1, True, CStr(ScheduleData.Branches(branch).Locks(other + 1)), "case1_senaryo5_sdko", priority)
                                                         TryPlaceScenarioFive = True
                                                         Exit Function
                                                     End If
@@ -226,39 +226,39 @@ Partial Friend Class TimetableForm
             End If
         Next
         ' Second pass: same swap, but the single lesson sits at other + 1 and other must be free.
-        For slot = 0 To ScheduleData.RoomInfo.Count - 1
+        For slot = 0 To ScheduleData.Week.Count - 1
             mode = 0
             If CheckTeacherConflict(slot, slot, course, "case1_senaryo5_qwwqq", "Öğretmenin bu saati uygun değil.") Then
-                If ScheduleData.LessonDays(branch).Marks(slot) Then
-                    If ScheduleData.LessonDays(branch).Keys(slot) = 2 Then
-                        courseGroup = ScheduleData.CellStyles(ScheduleData.LessonDays(branch).Weights(slot)).Hours
-                        teacher = ScheduleData.LessonDays(branch).Weights(slot)
-                        teacherPriority = ScheduleData.LessonDays(branch).Steps(slot)
-                        If ScheduleData.LessonDays(branch).BlockStarts(slot) Then
+                If ScheduleData.Branches(branch).Marks(slot) Then
+                    If ScheduleData.Branches(branch).Keys(slot) = 2 Then
+                        courseGroup = ScheduleData.Assignments(ScheduleData.Branches(branch).Weights(slot)).Hours
+                        teacher = ScheduleData.Branches(branch).Weights(slot)
+                        teacherPriority = ScheduleData.Branches(branch).Steps(slot)
+                        If ScheduleData.Branches(branch).BlockStarts(slot) Then
                             mode = 1
                         Else
                             mode = 2
                         End If
-                        For other = 0 To ScheduleData.RoomInfo.Count - 1
+                        For other = 0 To ScheduleData.Week.Count - 1
                             If ScheduleData.FindGroupIndex(other) = ScheduleData.FindGroupIndex(other + 1) Then
-                                If ScheduleData.LessonDays(branch).Marks(other + 1) Then
-                                    If ScheduleData.LessonDays(branch).Keys(other + 1) = 1 Then
+                                If ScheduleData.Branches(branch).Marks(other + 1) Then
+                                    If ScheduleData.Branches(branch).Keys(other + 1) = 1 Then
                                         ' Unlike the first pass, this pass also requires the
                                         ' single lesson's s flag to be clear.
-                                        If Not ScheduleData.LessonDays(branch).Locks(other + 1) Then
+                                        If Not ScheduleData.Branches(branch).Locks(other + 1) Then
                                             If IsSlotAvailable(other, other, branch, "case1_senaryo5_hklk", teacher, "Şubenin bu saati uygun değil.") Then
-                                                If ScheduleData.CellStyles(ScheduleData.LessonDays(branch).Weights(other + 1)).Hours = courseGroup Then
-                                                    otherTeacher = ScheduleData.LessonDays(branch).Weights(other + 1)
-                                                    otherPriority = ScheduleData.LessonDays(branch).Steps(other + 1)
+                                                If ScheduleData.Assignments(ScheduleData.Branches(branch).Weights(other + 1)).Hours = courseGroup Then
+                                                    otherTeacher = ScheduleData.Branches(branch).Weights(other + 1)
+                                                    otherPriority = ScheduleData.Branches(branch).Steps(other + 1)
                                                     If mode = 1 Then
                                                         If CheckTeacherConflict(other, other, teacher, "case1_senaryo5_rtmn", "Öğretmenin bu saati uygun değil.") Then
                                                             ResetSlot(other + 1, branch, otherTeacher, "case1_senaryo5_dfdfw", True)
                                                             ResetSlot(slot, branch, teacher, "case1_senaryo5_khaz", False)
                                                             ResetSlot(slot + 1, branch, teacher, "case1_senaryo5_fgfii", True)
-                                                            AppState(other, branch, teacher, 2, True, CStr(ScheduleData.LessonDays(branch).Locks(other)), "case1_senaryo5_wewewew", teacherPriority)
-                                                            AppState(other + 1, branch, teacher, 2, False, CStr(ScheduleData.LessonDays(branch).Locks(other + 1)), "case1_senaryo5_ghcx", teacherPriority)
-                                                            AppState(slot + 1, branch, otherTeacher, 1, True, CStr(ScheduleData.LessonDays(branch).Locks(slot + 1)), "case1_senaryo5_ddşğ", otherPriority)
-                                                            AppState(slot, branch, course, 1, True, CStr(ScheduleData.LessonDays(branch).Locks(slot)), "case1_senaryo5_qqwvb", priority)
+                                                            AppState(other, branch, teacher, 2, True, CStr(ScheduleData.Branches(branch).Locks(other)), "case1_senaryo5_wewewew", teacherPriority)
+                                                            AppState(other + 1, branch, teacher, 2, False, CStr(ScheduleData.Branches(branch).Locks(other + 1)), "case1_senaryo5_ghcx", teacherPriority)
+                                                            AppState(slot + 1, branch, otherTeacher, 1, True, CStr(ScheduleData.Branches(branch).Locks(slot + 1)), "case1_senaryo5_ddşğ", otherPriority)
+                                                            AppState(slot, branch, course, 1, True, CStr(ScheduleData.Branches(branch).Locks(slot)), "case1_senaryo5_qqwvb", priority)
                                                             TryPlaceScenarioFive = True
                                                             Exit Function
                                                         End If
@@ -268,10 +268,10 @@ Partial Friend Class TimetableForm
                                                             ResetSlot(other + 1, branch, otherTeacher, "case1_senaryo5-cvğğ", True)
                                                             ResetSlot(slot - 1, branch, teacher, "case1_senaryo5_kjaz", False)
                                                             ResetSlot(slot, branch, teacher, "case1_senaryo5_,,,,", True)
-                                                            AppState(other, branch, teacher, 2, True, CStr(ScheduleData.LessonDays(branch).Locks(other)), "case1_senaryo5_ookz", teacherPriority)
-                                                            AppState(other + 1, branch, teacher, 2, False, CStr(ScheduleData.LessonDays(branch).Locks(other + 1)), "case1_senaryo5_hgds", teacherPriority)
-                                                            AppState(slot - 1, branch, otherTeacher, 1, True, CStr(ScheduleData.LessonDays(branch).Locks(other)), "case1_senaryo5_ğzes", otherPriority)
-                                                            AppState(slot, branch, course, 1, True, CStr(ScheduleData.LessonDays(branch).Locks(other + 1)), "case1_senaryo5_erer", priority)
+                                                            AppState(other, branch, teacher, 2, True, CStr(ScheduleData.Branches(branch).Locks(other)), "case1_senaryo5_ookz", teacherPriority)
+                                                            AppState(other + 1, branch, teacher, 2, False, CStr(ScheduleData.Branches(branch).Locks(other + 1)), "case1_senaryo5_hgds", teacherPriority)
+                                                            AppState(slot - 1, branch, otherTeacher, 1, True, CStr(ScheduleData.Branches(branch).Locks(other)), "case1_senaryo5_ğzes", otherPriority)
+                                                            AppState(slot, branch, course, 1, True, CStr(ScheduleData.Branches(branch).Locks(other + 1)), "case1_senaryo5_erer", priority)
                                                             TryPlaceScenarioFive = True
                                                             Exit Function
                                                         End If
@@ -297,10 +297,10 @@ Partial Friend Class TimetableForm
         Dim count As Integer = 0
         Dim j As Integer
         For day = 0 To ScheduleData.Plan.CourseCount - 1
-            ' The DayGroups row is the branch's e offset by Plan.Version. With e = 12 and r = 10, row 2
+            ' The Courses row is the branch's e offset by Plan.Version. With e = 12 and r = 10, row 2
             ' is read.
-            For j = 0 To ScheduleData.DayGroups(day).Ends(ScheduleData.LessonDays(branch).Kind - ScheduleData.Plan.Version) - 1
-                If ScheduleData.DayGroups(day).Days(ScheduleData.LessonDays(branch).Kind - ScheduleData.Plan.Version).Flags(j) = 2 Then
+            For j = 0 To ScheduleData.Courses(day).Ends(ScheduleData.Branches(branch).Kind - ScheduleData.Plan.Version) - 1
+                If ScheduleData.Courses(day).Days(ScheduleData.Branches(branch).Kind - ScheduleData.Plan.Version).Flags(j) = 2 Then
                     count = count + 1
                 End If
             Next
@@ -317,8 +317,8 @@ Partial Friend Class TimetableForm
         Dim count As Integer = 0
         For i = 0 To 49
             If ScheduleData.FindGroupIndex(i) = ScheduleData.FindGroupIndex(i + 1) Then
-                If ScheduleData.LessonDays(branch).Active(i) Then
-                    If ScheduleData.LessonDays(branch).Active(i + 1) Then
+                If ScheduleData.Branches(branch).Active(i) Then
+                    If ScheduleData.Branches(branch).Active(i + 1) Then
                         count = count + 1
                         ' Skipping the pair's second hour stops it from also starting the next
                         ' pair.
@@ -331,15 +331,15 @@ Partial Friend Class TimetableForm
     End Function
 
     ''' <summary>
-    ''' Same pair count as CountAdjacentSlots, read from the n flags of a RoomGrids entry.
+    ''' Same pair count as CountAdjacentSlots, read from the n flags of a Teachers entry.
     ''' </summary>
     Public Function CountAdjacentBranchSlots(ByVal grid As Integer) As Integer
         Dim i As Integer
         Dim count As Integer = 0
         For i = 0 To 49
             If ScheduleData.FindGroupIndex(i) = ScheduleData.FindGroupIndex(i + 1) Then
-                If ScheduleData.RoomGrids(grid).Flags(i) Then
-                    If ScheduleData.RoomGrids(grid).Flags(i + 1) Then
+                If ScheduleData.Teachers(grid).Flags(i) Then
+                    If ScheduleData.Teachers(grid).Flags(i + 1) Then
                         count = count + 1
                         i = i + 1
                     End If
@@ -380,7 +380,7 @@ Partial Friend Class TimetableForm
         TeacherLoadWeight = start
         Counter30 = start
         DoubleBlockWeight = start
-        ' Counter31 starts at Plan.BranchCount, the LessonDays count the branch loops use, not at start.
+        ' Counter31 starts at Plan.BranchCount, the Branches count the branch loops use, not at start.
         Counter31 = ScheduleData.Plan.BranchCount
         CourseHoursWeight = start
         Counter32 = start
@@ -404,16 +404,16 @@ Partial Friend Class TimetableForm
     ''' matches sb's, and -1 otherwise.
     ''' </summary>
     Public Function CheckSameCourseAt(ByVal sb As Integer, ByVal ö As Integer, ByVal hrs As Integer, ByVal v As Integer) As Integer
-        ' q = -1 marks an empty hour. It is checked first so CellStyles is never indexed with -1.
-        If ScheduleData.LessonDays(ö).Weights(hrs) = -1 Then
+        ' q = -1 marks an empty hour. It is checked first so Assignments is never indexed with -1.
+        If ScheduleData.Branches(ö).Weights(hrs) = -1 Then
             CheckSameCourseAt = -1
             Exit Function
         End If
-        ' Courses are matched by their RoomGrids name, so different e entries with the same name
+        ' Courses are matched by their Teachers name, so different e entries with the same name
         ' count as the same course.
-        If ScheduleData.RoomGrids(ScheduleData.CellStyles(sb).Hours).Subject = ScheduleData.RoomGrids(ScheduleData.CellStyles(ScheduleData.LessonDays(ö).Weights(hrs)).Hours).Subject Then
-            If ScheduleData.LessonDays(ö).Keys(hrs) = v Then
-                If ScheduleData.LessonDays(ö).BlockStarts(hrs) = True Then
+        If ScheduleData.Teachers(ScheduleData.Assignments(sb).Hours).Subject = ScheduleData.Teachers(ScheduleData.Assignments(ScheduleData.Branches(ö).Weights(hrs)).Hours).Subject Then
+            If ScheduleData.Branches(ö).Keys(hrs) = v Then
+                If ScheduleData.Branches(ö).BlockStarts(hrs) = True Then
                     CheckSameCourseAt = 0 'Fazla ders konabilir.
                     Exit Function
                 End If
@@ -428,14 +428,14 @@ Partial Friend Class TimetableForm
     Public Function FindDoubleBlockConflict() As Integer
         For p As Integer = 0 To ScheduleData.Plan.BranchCount - 1
             For s As Integer = 0 To 49
-                If ScheduleData.LessonDays(p).Keys(s) = 2 Then
-                    If ScheduleData.LessonDays(p).Keys(s + 1) = 2 Then
-                        If ScheduleData.LessonDays(p).BlockStarts(s) = False Then
-                            If ScheduleData.LessonDays(p).BlockStarts(s + 1) = False Then
+                If ScheduleData.Branches(p).Keys(s) = 2 Then
+                    If ScheduleData.Branches(p).Keys(s + 1) = 2 Then
+                        If ScheduleData.Branches(p).BlockStarts(s) = False Then
+                            If ScheduleData.Branches(p).BlockStarts(s + 1) = False Then
                                 Dim kk As Integer = 2
                                 Dim deg7 As String = "bvzbxvbxbm"
                                 ScheduleData.RenderGrid(kk, deg7)
-                                MsgBox(ScheduleData.LessonDays(p).Title + "    " + CStr(s))
+                                MsgBox(ScheduleData.Branches(p).Title + "    " + CStr(s))
                                 Exit Function
                             End If
                         End If
@@ -456,8 +456,8 @@ Partial Friend Class TimetableForm
         If içerik2 = 49 Then
             Exit Sub
         End If
-        If ScheduleData.LessonDays(icerik1).Keys(içerik2 + 1) = 2 Then
-            If ScheduleData.LessonDays(icerik1).BlockStarts(içerik2 + 1) = True Then
+        If ScheduleData.Branches(icerik1).Keys(içerik2 + 1) = 2 Then
+            If ScheduleData.Branches(icerik1).BlockStarts(içerik2 + 1) = True Then
                 Exit Sub
             End If
             ScheduleData.RenderGrid(kk, deg7)
@@ -498,8 +498,8 @@ Partial Friend Class TimetableForm
         Dim j As Integer
         Dim Ul_degs10 As Byte
         For i = 0 To ScheduleData.Plan.CourseCount - 1
-            For j = 0 To ScheduleData.DayGroups(i).Ends(ScheduleData.LessonDays(sb).Kind - ScheduleData.Plan.Version) - 1
-                If ScheduleData.DayGroups(i).Days(ScheduleData.LessonDays(sb).Kind - ScheduleData.Plan.Version).Flags(j) = 2 Then
+            For j = 0 To ScheduleData.Courses(i).Ends(ScheduleData.Branches(sb).Kind - ScheduleData.Plan.Version) - 1
+                If ScheduleData.Courses(i).Days(ScheduleData.Branches(sb).Kind - ScheduleData.Plan.Version).Flags(j) = 2 Then
                     Ul_degs10 = Ul_degs10 + 1
                 End If
             Next
@@ -525,7 +525,7 @@ Partial Friend Class TimetableForm
         End If
     End Sub
     ''' <summary>
-    ''' Counts the m-marked hours over every CellStyles entry whose e equals s_turu.
+    ''' Counts the m-marked hours over every Assignments entry whose e equals s_turu.
     ''' </summary>
     Public Function CountMarkedSlots(s_turu As Int16) As Int32
         Dim i As Int32
@@ -533,20 +533,20 @@ Partial Friend Class TimetableForm
         Dim toplamAralk As Int32 = 0
         Dim Ul_degs10 As String
         For i = 0 To ScheduleData.Plan.AssignmentCount - 1
-            If ScheduleData.CellStyles(i).Hours = s_turu Then
+            If ScheduleData.Assignments(i).Hours = s_turu Then
                 For j = 0 To 49
-                    If ScheduleData.CellStyles(i).Locks(j) = True Then
+                    If ScheduleData.Assignments(i).Locks(j) = True Then
                         toplamAralk = toplamAralk + 1
                     End If
                 Next
 
             End If
         Next
-        Ul_degs10 = ScheduleData.RoomGrids(s_turu).Subject
+        Ul_degs10 = ScheduleData.Teachers(s_turu).Subject
         CountMarkedSlots = toplamAralk
     End Function
     ''' <summary>
-    ''' Only the first RoomGrids entry with b equal to s_turu is counted. If none matches, the
+    ''' Only the first Teachers entry with b equal to s_turu is counted. If none matches, the
     ''' function returns 0.
     ''' </summary>
     Public Function CountFreeSlotsForBranch(s_turu As Int16) As Int32
@@ -555,13 +555,13 @@ Partial Friend Class TimetableForm
         Dim toplamAralk As Int32 = 0
         Dim Ul_degs10 As String
         For i = 0 To ScheduleData.Plan.TeacherCount - 1
-            If ScheduleData.RoomGrids(i).Index = s_turu Then
+            If ScheduleData.Teachers(i).Index = s_turu Then
                 For j = 0 To 49
-                    If ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Flags(j) = False Then
+                    If ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Flags(j) = False Then
                         toplamAralk = toplamAralk + 1
                     End If
                 Next
-                Ul_degs10 = ScheduleData.RoomGrids(s_turu).Subject
+                Ul_degs10 = ScheduleData.Teachers(s_turu).Subject
                 CountFreeSlotsForBranch = toplamAralk
                 Exit For
             End If
@@ -569,7 +569,7 @@ Partial Friend Class TimetableForm
     End Function
     ''' <summary>
     ''' Counts the open hours (Flags) of the teacher whose Index is s_turu. Only the first
-    ''' RoomGrids entry with b equal to s_turu is counted. If none matches, the function returns 0.
+    ''' Teachers entry with b equal to s_turu is counted. If none matches, the function returns 0.
     ''' </summary>
     Public Function CountOpenHoursOfTeacher(ByVal s_turu As Int16) As Int32
         Dim i As Int32
@@ -577,13 +577,13 @@ Partial Friend Class TimetableForm
         Dim toplamAralk As Int32 = 0
         Dim Ul_degs10 As String
         For i = 0 To ScheduleData.Plan.TeacherCount - 1
-            If ScheduleData.RoomGrids(i).Index = s_turu Then
+            If ScheduleData.Teachers(i).Index = s_turu Then
                 For j = 0 To 49
-                    If ScheduleData.RoomGrids(i).Flags(j) = True Then
+                    If ScheduleData.Teachers(i).Flags(j) = True Then
                         toplamAralk = toplamAralk + 1
                     End If
                 Next
-                Ul_degs10 = ScheduleData.RoomGrids(s_turu).Subject
+                Ul_degs10 = ScheduleData.Teachers(s_turu).Subject
                 CountOpenHoursOfTeacher = toplamAralk
                 Exit For
             End If
@@ -601,7 +601,7 @@ Partial Friend Class TimetableForm
         j = ScheduleData.FindGroupIndex(s_gn) * 10
         For k = j To j + 6
 
-            If ScheduleData.LessonDays(sbgr).Keys(k) = 1 Then
+            If ScheduleData.Branches(sbgr).Keys(k) = 1 Then
                 Counter12 = Counter12 + 1
             End If
 
@@ -612,8 +612,8 @@ Partial Friend Class TimetableForm
         Dim i As Int32
         Dim j As Int32
         For i = 0 To ScheduleData.Plan.CourseCount - 1
-            For j = 0 To ScheduleData.DayGroups(i).Ends(ScheduleData.LessonDays(sbgr).Kind - ScheduleData.Plan.Version) - 1
-                If ScheduleData.DayGroups(i).Days(ScheduleData.LessonDays(sbgr).Kind - ScheduleData.Plan.Version).Flags(j) = 1 Then
+            For j = 0 To ScheduleData.Courses(i).Ends(ScheduleData.Branches(sbgr).Kind - ScheduleData.Plan.Version) - 1
+                If ScheduleData.Courses(i).Days(ScheduleData.Branches(sbgr).Kind - ScheduleData.Plan.Version).Flags(j) = 1 Then
                     Counter12 = Counter12 + 1
                 End If
             Next
@@ -627,27 +627,27 @@ Partial Friend Class TimetableForm
         Dim Ul_j As Int32
         Dim Ul_IscByt As Int32 = 0
         For Ul_j = 0 To 49
-            ScheduleData.LessonDays(sbgr).Enabled(Ul_j) = False
-            ScheduleData.LessonDays(sbgr).Limits(Ul_j) = -1
+            ScheduleData.Branches(sbgr).Enabled(Ul_j) = False
+            ScheduleData.Branches(sbgr).Limits(Ul_j) = -1
         Next
         For Ul_i = 0 To 49
             Ul_IscByt = 0
             For Ul_j = 0 To 49
-                If ScheduleData.LessonDays(sbgr).Enabled(Ul_j) = False Then
-                    If ScheduleData.LessonDays(sbgr).Steps(Ul_j) > Ul_IscByt Then
+                If ScheduleData.Branches(sbgr).Enabled(Ul_j) = False Then
+                    If ScheduleData.Branches(sbgr).Steps(Ul_j) > Ul_IscByt Then
                         Ul_IscByt = Ul_j
                     End If
                 End If
             Next
             If Ul_IscByt <> -1 Then
-                ScheduleData.LessonDays(sbgr).Limits(Ul_IscByt) = Ul_i
-                ScheduleData.LessonDays(sbgr).Enabled(Ul_IscByt) = True
+                ScheduleData.Branches(sbgr).Limits(Ul_IscByt) = Ul_i
+                ScheduleData.Branches(sbgr).Enabled(Ul_IscByt) = True
                 ' When the ranked hour starts a two-hour block, its second hour gets the same rank
                 ' and is marked done.
-                If ScheduleData.LessonDays(sbgr).Keys(Ul_IscByt) = 2 Then
-                    If ScheduleData.LessonDays(sbgr).BlockStarts(Ul_IscByt) = True Then
-                        ScheduleData.LessonDays(sbgr).Limits(Ul_IscByt + 1) = Ul_i
-                        ScheduleData.LessonDays(sbgr).Enabled(Ul_IscByt + 1) = True
+                If ScheduleData.Branches(sbgr).Keys(Ul_IscByt) = 2 Then
+                    If ScheduleData.Branches(sbgr).BlockStarts(Ul_IscByt) = True Then
+                        ScheduleData.Branches(sbgr).Limits(Ul_IscByt + 1) = Ul_i
+                        ScheduleData.Branches(sbgr).Enabled(Ul_IscByt + 1) = True
                     End If
                 End If
             End If
@@ -659,9 +659,9 @@ Partial Friend Class TimetableForm
         For Ul_j = 0 To 49
             ScheduleGrid.Row = Ul_j + 1
             ScheduleGrid.RowSel = 1
-            If ScheduleData.LessonDays(sbgr).Limits(Ul_j) <> -1 Then
+            If ScheduleData.Branches(sbgr).Limits(Ul_j) <> -1 Then
                 ' Rank 10 gives RGB(60, 195, 0). Lower ranks are greener.
-                ScheduleGrid.CellBackColor = System.Drawing.ColorTranslator.FromOle(RGB(ScheduleData.LessonDays(sbgr).Limits(Ul_j) * 6, 255 - ScheduleData.LessonDays(sbgr).Limits(Ul_j) * 6, 0))
+                ScheduleGrid.CellBackColor = System.Drawing.ColorTranslator.FromOle(RGB(ScheduleData.Branches(sbgr).Limits(Ul_j) * 6, 255 - ScheduleData.Branches(sbgr).Limits(Ul_j) * 6, 0))
             End If
         Next
     End Sub
@@ -684,9 +684,9 @@ Partial Friend Class TimetableForm
 
         ul_degs25.Initialize()
         For Ul_j = 0 To 49
-            ScheduleData.LessonDays(Ul_sbgr).Enabled(Ul_j) = False
+            ScheduleData.Branches(Ul_sbgr).Enabled(Ul_j) = False
             ' -31941 marks an hour with no rank, and those cells keep their colour.
-            ScheduleData.LessonDays(Ul_sbgr).Limits(Ul_j) = -31941
+            ScheduleData.Branches(Ul_sbgr).Limits(Ul_j) = -31941
         Next
         For Ul_i = 0 To 49
             For Ul_j = 0 To 49
@@ -718,8 +718,8 @@ Partial Friend Class TimetableForm
                         ' UlayakKisiti is ByRef, so the b flags set here stay set in the caller's
                         ' batch and those entries are skipped in later rounds.
                         UlayakKisiti.Entries(Ul_j).IsBusy = True
-                        ScheduleData.LessonDays(Ul_sbgr).Limits(Ul_j) = Ul_i
-                        ScheduleData.LessonDays(Ul_sbgr).Enabled(Ul_j) = True
+                        ScheduleData.Branches(Ul_sbgr).Limits(Ul_j) = Ul_i
+                        ScheduleData.Branches(Ul_sbgr).Enabled(Ul_j) = True
                     End If
                 Next
             End If
@@ -731,10 +731,10 @@ Partial Friend Class TimetableForm
         For Ul_j = 0 To 49
             ScheduleGrid.Row = Ul_j + 1
             ScheduleGrid.RowSel = 1
-            If ScheduleData.LessonDays(Ul_sbgr).Limits(Ul_j) <> -31941 Then
+            If ScheduleData.Branches(Ul_sbgr).Limits(Ul_j) <> -31941 Then
                 ' ts scales the colour from green toward red. With ts = 5, rank 10 gives RGB(50,
                 ' 205, 0).
-                ScheduleGrid.CellBackColor = System.Drawing.ColorTranslator.FromOle(RGB(ScheduleData.LessonDays(Ul_sbgr).Limits(Ul_j) * ts, 255 - ScheduleData.LessonDays(Ul_sbgr).Limits(Ul_j) * ts, 0))
+                ScheduleGrid.CellBackColor = System.Drawing.ColorTranslator.FromOle(RGB(ScheduleData.Branches(Ul_sbgr).Limits(Ul_j) * ts, 255 - ScheduleData.Branches(Ul_sbgr).Limits(Ul_j) * ts, 0))
             End If
         Next
         TimetableForm.Instance.ScheduleGrid.Redraw = True

@@ -73,11 +73,11 @@ Partial Friend Class TimetableForm
         For rowDay = 0 To 4
             For rowHour = 0 To ScheduleData.Plan.MaxLoad - 1
                 ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 1, CStr(rowHour + 1) & ". Saat")
-                ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 0, ScheduleData.RoomInfo.Names(rowDay))
+                ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 0, ScheduleData.Week.Names(rowDay))
             Next
         Next
         For headerIndex = 0 To ScheduleData.Plan.TeacherCount - 1
-            ScheduleGrid.set_TextMatrix(0, 2 + headerIndex, ScheduleData.RoomGrids(headerIndex).Teacher)
+            ScheduleGrid.set_TextMatrix(0, 2 + headerIndex, ScheduleData.Teachers(headerIndex).Teacher)
         Next
         If FilterCombo.SelectedIndex = 0 Then
             If Instance.IncludeTeachersCheckBox.Checked And Not Instance.BranchesCheckBox.Checked Then
@@ -85,13 +85,13 @@ Partial Friend Class TimetableForm
                     For dayIndex = 0 To 4
                         For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
                             cellText = ""
-                            cellText = ScheduleData.RoomGrids(teacherIndex).Texts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
-                            If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then
+                            cellText = ScheduleData.Teachers(teacherIndex).Texts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
+                            If ScheduleData.Teachers(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then
                                 Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1, teacherIndex + 2, cellText)
                                 If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                     Instance.ScheduleGrid.Col = teacherIndex + 2
                                     Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1
-                                    If Not ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
+                                    If Not ScheduleData.Teachers(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.Courses(ScheduleData.Branches(ScheduleData.Teachers(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
                                 End If
                             End If
                         Next
@@ -103,13 +103,13 @@ Partial Friend Class TimetableForm
                     For dayIndex = 0 To 4
                         For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
                             cellText = ""
-                            cellText &= ScheduleData.RoomGrids(teacherIndex).Codes(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
-                            If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then
+                            cellText &= ScheduleData.Teachers(teacherIndex).Codes(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
+                            If ScheduleData.Teachers(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then
                                 Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1, teacherIndex + 2, cellText)
                                 If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                     Instance.ScheduleGrid.Col = teacherIndex + 2
                                     Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1
-                                    If Not ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
+                                    If Not ScheduleData.Teachers(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.Branches(ScheduleData.Teachers(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
                                 End If
                             End If
                         Next
@@ -120,15 +120,15 @@ Partial Friend Class TimetableForm
                 For teacherIndex = 0 To ScheduleData.Plan.TeacherCount - 1
                     For dayIndex = 0 To 4
                         For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
-                            If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then
+                            If ScheduleData.Teachers(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then
                                 cellText = ""
-                                cellText &= ScheduleData.RoomGrids(teacherIndex).Codes(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
+                                cellText &= ScheduleData.Teachers(teacherIndex).Codes(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
                                 cellText &= "-"
-                                cellText &= ScheduleData.RoomGrids(teacherIndex).Texts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
+                                cellText &= ScheduleData.Teachers(teacherIndex).Texts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
                                 Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1, teacherIndex + 2, cellText)
                                 Instance.ScheduleGrid.Col = teacherIndex + 2
                                 Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1
-                                If Not ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Weights(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
+                                If Not ScheduleData.Teachers(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.Assignments(ScheduleData.Branches(ScheduleData.Teachers(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Weights(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
                             End If
                         Next
                     Next
@@ -137,17 +137,17 @@ Partial Friend Class TimetableForm
         Else
             If Instance.IncludeTeachersCheckBox.Checked And Not Instance.BranchesCheckBox.Checked Then
                 For teacherIndex = 0 To ScheduleData.Plan.TeacherCount - 1
-                    If ScheduleData.RoomGrids(teacherIndex).Subject = Instance.FilterCombo.SelectedItem Then
+                    If ScheduleData.Teachers(teacherIndex).Subject = Instance.FilterCombo.SelectedItem Then
                         For dayIndex = 0 To 4
                             For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
                                 cellText = ""
-                                cellText = ScheduleData.RoomGrids(teacherIndex).Texts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
-                                If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then
+                                cellText = ScheduleData.Teachers(teacherIndex).Texts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
+                                If ScheduleData.Teachers(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then
                                     Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1, teacherIndex + 2, cellText)
                                     If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                         Instance.ScheduleGrid.Col = teacherIndex + 2
                                         Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1
-                                        If Not ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.DayGroups(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
+                                        If Not ScheduleData.Teachers(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.Courses(ScheduleData.Branches(ScheduleData.Teachers(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
                                     End If
                                 End If
                             Next
@@ -157,17 +157,17 @@ Partial Friend Class TimetableForm
             End If
             If Not Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
                 For teacherIndex = 0 To ScheduleData.Plan.TeacherCount - 1
-                    If ScheduleData.RoomGrids(teacherIndex).Subject = Instance.FilterCombo.SelectedItem Then
+                    If ScheduleData.Teachers(teacherIndex).Subject = Instance.FilterCombo.SelectedItem Then
                         For dayIndex = 0 To 4
                             For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
                                 cellText = ""
-                                cellText &= ScheduleData.RoomGrids(teacherIndex).Codes(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
-                                If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then
+                                cellText &= ScheduleData.Teachers(teacherIndex).Codes(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
+                                If ScheduleData.Teachers(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then
                                     Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1, teacherIndex + 2, cellText)
                                     If Instance.IncludeTeachersCheckBox.Checked Or Instance.BranchesCheckBox.Checked Then
                                         Instance.ScheduleGrid.Col = teacherIndex + 2
                                         Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1
-                                        If Not ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
+                                        If Not ScheduleData.Teachers(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.Branches(ScheduleData.Teachers(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
                                     End If
                                 End If
                             Next
@@ -177,18 +177,18 @@ Partial Friend Class TimetableForm
             End If
             If Instance.IncludeTeachersCheckBox.Checked And Instance.BranchesCheckBox.Checked Then
                 For teacherIndex = 0 To ScheduleData.Plan.TeacherCount - 1
-                    If ScheduleData.RoomGrids(teacherIndex).Subject = Instance.FilterCombo.SelectedItem Then
+                    If ScheduleData.Teachers(teacherIndex).Subject = Instance.FilterCombo.SelectedItem Then
                         For dayIndex = 0 To 4
                             For hourIndex = 0 To ScheduleData.Plan.MaxLoad - 1
-                                If ScheduleData.RoomGrids(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then
+                                If ScheduleData.Teachers(teacherIndex).Marks(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) Then
                                     cellText = ""
-                                    cellText &= ScheduleData.RoomGrids(teacherIndex).Codes(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
+                                    cellText &= ScheduleData.Teachers(teacherIndex).Codes(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
                                     cellText &= "-"
-                                    cellText &= ScheduleData.RoomGrids(teacherIndex).Texts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
+                                    cellText &= ScheduleData.Teachers(teacherIndex).Texts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)
                                     Instance.ScheduleGrid.set_TextMatrix(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1, teacherIndex + 2, cellText)
                                     Instance.ScheduleGrid.Col = teacherIndex + 2
                                     Instance.ScheduleGrid.Row = dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + 1
-                                    If Not ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.CellStyles(ScheduleData.LessonDays(ScheduleData.RoomGrids(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Weights(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
+                                    If Not ScheduleData.Teachers(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex) = -1 Then Instance.ScheduleGrid.CellBackColor = ScheduleData.Assignments(ScheduleData.Branches(ScheduleData.Teachers(teacherIndex).Counts(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Weights(dayIndex * ScheduleData.Plan.MaxLoad + hourIndex + (10 - ScheduleData.Plan.MaxLoad) * dayIndex)).Tint
                                 End If
                             Next
                         Next
@@ -231,18 +231,18 @@ Partial Friend Class TimetableForm
         For rowDay = 0 To 4
             For rowHour = 0 To ScheduleData.Plan.MaxLoad - 1
                 ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 1, CStr(rowHour + 1) & ". Saat")
-                ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 0, ScheduleData.RoomInfo.Names(rowDay))
+                ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 0, ScheduleData.Week.Names(rowDay))
             Next
         Next
         ScheduleGrid.set_MergeCol(0, True)
         If BranchColumnRadio.Checked Then
             For columnIndex = 0 To ScheduleData.Plan.BranchCount - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + columnIndex, ScheduleData.LessonDays(columnIndex).Subject)
+                ScheduleGrid.set_TextMatrix(0, 2 + columnIndex, ScheduleData.Branches(columnIndex).Subject)
             Next
         End If
         If ByTeacherRadio.Checked Then
             For columnIndex = 0 To ScheduleData.Plan.TeacherCount - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + columnIndex, ScheduleData.RoomGrids(columnIndex).Teacher)
+                ScheduleGrid.set_TextMatrix(0, 2 + columnIndex, ScheduleData.Teachers(columnIndex).Teacher)
             Next
         End If
         ScheduleData.RenderGrid(1, "htr_bga")
@@ -298,27 +298,27 @@ Partial Friend Class TimetableForm
             For rowDay = 0 To 4
                 For rowHour = 0 To ScheduleData.Plan.MaxLoad - 1
                     ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 1, CStr(rowHour + 1) & ". Saat")
-                    ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 0, ScheduleData.RoomInfo.Names(rowDay))
+                    ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 0, ScheduleData.Week.Names(rowDay))
                 Next
             Next
             ScheduleGrid.set_MergeCol(0, True)
         End If
         If BranchColumnRadio.Checked Then
             For index = 0 To ScheduleData.Plan.BranchCount - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + index, ScheduleData.LessonDays(index).Subject)
+                ScheduleGrid.set_TextMatrix(0, 2 + index, ScheduleData.Branches(index).Subject)
             Next
         End If
         If ByTeacherRadio.Checked Then
             For index = 0 To ScheduleData.Plan.TeacherCount - 1
-                ScheduleGrid.set_TextMatrix(0, 2 + index, ScheduleData.RoomGrids(index).Teacher)
+                ScheduleGrid.set_TextMatrix(0, 2 + index, ScheduleData.Teachers(index).Teacher)
             Next
         End If
         If Not OverrideCheckBox.Checked Then
             For teacherIndex = 0 To ScheduleData.Plan.BranchCount - 1
                 For index = 0 To 49
                     If dayIndex = 3 Then
-                        If ScheduleData.LessonDays(index).Locks(dayIndex) Then
-                            Instance.ScheduleGrid.set_TextMatrix(hourIndex + 1, teacherIndex + 2, CStr(ScheduleData.LessonDays(teacherIndex).Marks(hourIndex)))
+                        If ScheduleData.Branches(index).Locks(dayIndex) Then
+                            Instance.ScheduleGrid.set_TextMatrix(hourIndex + 1, teacherIndex + 2, CStr(ScheduleData.Branches(teacherIndex).Marks(hourIndex)))
                         End If
                     End If
                 Next
@@ -368,23 +368,23 @@ Partial Friend Class TimetableForm
         For rowDay = 0 To 4
             For rowHour = 0 To ScheduleData.Plan.MaxLoad - 1
                 ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 1, CStr(rowHour + 1) & ". Saat")
-                ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 0, ScheduleData.RoomInfo.Names(rowDay))
+                ScheduleGrid.set_TextMatrix(rowDay * ScheduleData.Plan.MaxLoad + rowHour + 1, 0, ScheduleData.Week.Names(rowDay))
             Next
         Next
         For headerIndex = 0 To ScheduleData.Plan.BranchCount - 1
-            ScheduleGrid.set_TextMatrix(0, 2 + headerIndex, ScheduleData.LessonDays(headerIndex).Title)
+            ScheduleGrid.set_TextMatrix(0, 2 + headerIndex, ScheduleData.Branches(headerIndex).Title)
         Next
         If FilterCombo.SelectedIndex = 0 Then
             For branchIndex = 0 To ScheduleData.Plan.BranchCount - 1
-                For slotIndex = 0 To ScheduleData.RoomInfo.Count - 1
-                    ScheduleGrid.set_TextMatrix(slotIndex + 1, branchIndex + 2, ScheduleData.LessonDays(branchIndex).Labels(slotIndex))
+                For slotIndex = 0 To ScheduleData.Week.Count - 1
+                    ScheduleGrid.set_TextMatrix(slotIndex + 1, branchIndex + 2, ScheduleData.Branches(branchIndex).Labels(slotIndex))
                 Next
             Next
         Else
             For branchIndex = 0 To ScheduleData.Plan.BranchCount - 1
-                For slotIndex = 0 To ScheduleData.RoomInfo.Count - 1
-                    If ScheduleData.LessonDays(branchIndex).Texts(slotIndex) = FilterCombo.SelectedItem Then
-                        ScheduleGrid.set_TextMatrix(slotIndex + 1, branchIndex + 2, ScheduleData.LessonDays(branchIndex).Labels(slotIndex))
+                For slotIndex = 0 To ScheduleData.Week.Count - 1
+                    If ScheduleData.Branches(branchIndex).Texts(slotIndex) = FilterCombo.SelectedItem Then
+                        ScheduleGrid.set_TextMatrix(slotIndex + 1, branchIndex + 2, ScheduleData.Branches(branchIndex).Labels(slotIndex))
                     End If
                 Next
             Next
@@ -409,8 +409,8 @@ Partial Friend Class TimetableForm
                             FileOpen(1, ScheduleData.FilePath, OpenMode.Random, OpenAccess.Default, OpenShare.Default, 5000)
                             FileGet(1, ScheduleData.CodeList, 1)
                             ScheduleData.Plan.TeacherCount = CByte(ScheduleData.CodeList.Names(0))
-                            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.TeacherCount - 1)
-                            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.TeacherCount - 1)
+                            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.Teachers(ScheduleData.Plan.TeacherCount - 1)
+                            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.Teachers(ScheduleData.Plan.TeacherCount - 1)
                             FilterCombo.Items.Add("Tümü")
                             recordIndex = 1
                             Do Until EOF(1)

@@ -32,13 +32,13 @@ Partial Friend Class TimetableForm
                     Randomize(DateAndTime.Timer)
                     ' Int(Rnd() * (d - 3)) gives hours 0 to d - 4. With d = 10, random hours are
                     ' 0..6, while the sequential scans below reach 8.
-                    sh = CInt(0 + (Int(Rnd() * (ScheduleData.RoomInfo.Count - 3))))
+                    sh = CInt(0 + (Int(Rnd() * (ScheduleData.Week.Count - 3))))
                     'simdi oturduğu yerde başka öğretmen varmı diyoruz
                     ii = ii + 1
                     If ii > MaxRandomTries Then Exit Do
                     ' And, unlike AndAlso, evaluates both checks for every drawn hour, even when
                     ' the first already fails.
-                    If AreBothNeighborsSet(sectionIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_aaa") And HasFlagBothSides(lessonIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_aaa") Then
+                    If AreBothNeighborsSet(sectionIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_aaa") And HasFlagBothSides(lessonIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_aaa") Then
                         GoTo tekrar
                     End If
                 Loop
@@ -51,9 +51,9 @@ Partial Friend Class TimetableForm
             If nnormal_case1bbb <> 0 Then
                 ' The scan resumes at say, one past the last hour handed to tekrar, so a rejected
                 ' hour is not proposed again.
-                For i = say To ScheduleData.RoomInfo.Count - 2
+                For i = say To ScheduleData.Week.Count - 2
                     sh = i
-                    If AreBothNeighborsSet(sectionIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_lkjh") And HasFlagBothSides(lessonIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_dfiz") Then
+                    If AreBothNeighborsSet(sectionIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_lkjh") And HasFlagBothSides(lessonIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_dfiz") Then
                         say = i + 1
                         GoTo tekrar               '  bu satır altındaki koda atlar
                     End If
@@ -64,11 +64,11 @@ Partial Friend Class TimetableForm
             If aaa <> 0 Then
                 Do
                     Randomize(DateAndTime.Timer)
-                    sh = CInt(0 + (Int(Rnd() * (ScheduleData.RoomInfo.Count - 3))))
+                    sh = CInt(0 + (Int(Rnd() * (ScheduleData.Week.Count - 3))))
                     'simdi oturduğu yerde başka öğretmen varmı diyoruz
                     ii = ii + 1
                     If ii > MaxRandomTries Then Exit Do
-                    If AreBothNeighborsSet(sectionIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ccc") And HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_aaa") Then
+                    If AreBothNeighborsSet(sectionIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ccc") And HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_aaa") Then
                         GoTo tekrar
                     End If
                 Loop
@@ -77,9 +77,9 @@ Partial Friend Class TimetableForm
             End If
 
             If eee Then
-                For i = say To ScheduleData.RoomInfo.Count - 2
+                For i = say To ScheduleData.Week.Count - 2
                     sh = i
-                    If AreBothNeighborsSet(sectionIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_www") And HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ghçz") Then
+                    If AreBothNeighborsSet(sectionIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_www") And HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ghçz") Then
                         'uygun saati bulduk
                         say = i + 1
                         GoTo tekrar               '  bu satır altındaki koda atlar
@@ -91,11 +91,11 @@ Partial Friend Class TimetableForm
             If kkk <> 0 Then
                 Do
                     Randomize(DateAndTime.Timer)
-                    sh = CInt(0 + (Int(Rnd() * (ScheduleData.RoomInfo.Count - 3))))
+                    sh = CInt(0 + (Int(Rnd() * (ScheduleData.Week.Count - 3))))
                     'simdi oturduğu yerde başka öğretmen varmı diyoruz
                     ii = ii + 1
                     If ii > MaxRandomTries Then Exit Do
-                    If IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_aaa") And HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ccc") Then
+                    If IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_aaa") And HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ccc") Then
                         GoTo tekrar
                     End If
                 Loop
@@ -104,9 +104,9 @@ Partial Friend Class TimetableForm
             End If
 
             If jjj <> 0 Then
-                For i = say To ScheduleData.RoomInfo.Count - 2
+                For i = say To ScheduleData.Week.Count - 2
                     sh = i
-                    If IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_sdüz") And HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ddd") Then
+                    If IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_sdüz") And HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ddd") Then
                         'uygun saati bulduk
                         say = i + 1
                         GoTo tekrar               '  bu satır altındaki koda atlar
@@ -118,11 +118,11 @@ Partial Friend Class TimetableForm
             If ccc <> 0 Then
                 Do
                     Randomize(DateAndTime.Timer)
-                    sh = CInt(0 + (Int(Rnd() * (ScheduleData.RoomInfo.Count - 3))))
+                    sh = CInt(0 + (Int(Rnd() * (ScheduleData.Week.Count - 3))))
                     'simdi oturduğu yerde başka öğretmen varmı diyoruz
                     ii = ii + 1
                     If ii > MaxRandomTries Then Exit Do
-                    If HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_eee") And IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ccc") Then
+                    If HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_eee") And IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ccc") Then
                         GoTo tekrar
                     End If
                 Loop
@@ -130,9 +130,9 @@ Partial Friend Class TimetableForm
             End If
 
             If ddd <> 0 Then
-                For i = say To ScheduleData.RoomInfo.Count - 2
+                For i = say To ScheduleData.Week.Count - 2
                     sh = i
-                    If HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_dfnb") And IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ddd") Then
+                    If HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_dfnb") And IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ddd") Then
                         'uygun saati bulduk
                         say = i + 1
                         GoTo tekrar               '  bu satır altındaki koda atlar
@@ -145,11 +145,11 @@ Partial Friend Class TimetableForm
             If begenme11 <> 0 Then
                 Do
                     Randomize(DateAndTime.Timer)
-                    sh = CInt(0 + (Int(Rnd() * (ScheduleData.RoomInfo.Count - 3))))
+                    sh = CInt(0 + (Int(Rnd() * (ScheduleData.Week.Count - 3))))
                     ii = ii + 1
                     If ii > MaxRandomTries Then Exit Do
 
-                    If HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ggg") Then
+                    If HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ggg") Then
                         'uygun saati bulduk
                         GoTo tekrar               '  bu satır altındaki koda atlar
                     End If
@@ -158,9 +158,9 @@ Partial Friend Class TimetableForm
             End If
 
             If begenme22 <> 0 Then
-                For i = say To ScheduleData.RoomInfo.Count - 2
+                For i = say To ScheduleData.Week.Count - 2
                     sh = i
-                    If HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_jjj") Then
+                    If HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_jjj") Then
                         say = i + 1
                         GoTo tekrar               '  bu satır altındaki koda atlar
                     End If
@@ -171,11 +171,11 @@ Partial Friend Class TimetableForm
             If hhh_sonra Then
                 Do
                     Randomize(DateAndTime.Timer)
-                    sh = CInt(0 + (Int(Rnd() * (ScheduleData.RoomInfo.Count - 3))))
+                    sh = CInt(0 + (Int(Rnd() * (ScheduleData.Week.Count - 3))))
                     'simdi oturduğu yerde başka öğretmen varmı diyoruz
                     ii = ii + 1
                     If ii > MaxRandomTries Then Exit Do
-                    If IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_eee") Then
+                    If IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_eee") Then
                         GoTo tekrar
                     End If
                 Loop
@@ -184,9 +184,9 @@ Partial Friend Class TimetableForm
             End If
 
             If begenme3a <> 0 Then
-                For i = say To ScheduleData.RoomInfo.Count - 2
+                For i = say To ScheduleData.Week.Count - 2
                     sh = i
-                    If IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_fgsm") Then
+                    If IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_fgsm") Then
                         'uygun saati bulduk
                         say = i + 1
                         GoTo tekrar               '  bu satır altındaki koda atlar
@@ -198,11 +198,11 @@ Partial Friend Class TimetableForm
             If begenme3b <> 0 Then
                 Do
                     Randomize(DateAndTime.Timer)
-                    sh = CInt(0 + (Int(Rnd() * (ScheduleData.RoomInfo.Count - 3))))
+                    sh = CInt(0 + (Int(Rnd() * (ScheduleData.Week.Count - 3))))
                     ii = ii + 1
                     If ii > MaxRandomTries Then Exit Do
 
-                    If HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_hjüv") Then
+                    If HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_hjüv") Then
                         'uygun saati bulduk
                         GoTo tekrar               '  bu satır altındaki koda atlar
                     End If
@@ -213,9 +213,9 @@ Partial Friend Class TimetableForm
             End If
 
             If begenme33 <> 0 Then
-                For i = say To ScheduleData.RoomInfo.Count - 2
+                For i = say To ScheduleData.Week.Count - 2
                     sh = i
-                    If HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_iii") Then
+                    If HasFlagEitherSide(lessonIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_iii") Then
 
                         'uygun saati bulduk
                         say = i + 1
@@ -228,11 +228,11 @@ Partial Friend Class TimetableForm
             If begenme44 <> 0 Then
                 Do
                     Randomize(DateAndTime.Timer)
-                    sh = CInt(0 + (Int(Rnd() * (ScheduleData.RoomInfo.Count - 3))))
+                    sh = CInt(0 + (Int(Rnd() * (ScheduleData.Week.Count - 3))))
                     'simdi oturduğu yerde başka öğretmen varmı diyoruz
                     ii = ii + 1
                     If ii > MaxRandomTries Then Exit Do
-                    If IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ggg") Then
+                    If IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_ggg") Then
                         GoTo tekrar
                     End If
                 Loop
@@ -240,9 +240,9 @@ Partial Friend Class TimetableForm
             End If
 
             If begenme4a <> 0 Then
-                For i = say To ScheduleData.RoomInfo.Count - 2
+                For i = say To ScheduleData.Week.Count - 2
                     sh = i
-                    If IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.DayGroups(ScheduleData.CellStyles(lessonIndex).Row).Ends(ScheduleData.LessonDays(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_tyup") Then
+                    If IsEitherNeighborSet(sectionIndex, sh, atom, ScheduleData.Courses(ScheduleData.Assignments(lessonIndex).Row).Ends(ScheduleData.Branches(sectionIndex).Kind - ScheduleData.Plan.Version), "nnormal_case1_tyup") Then
                         'uygun saati bulduk
                         say = i + 1
                         GoTo tekrar               '  bu satır altındaki koda atlar
@@ -255,7 +255,7 @@ Partial Friend Class TimetableForm
             ' with no neighbour or flag check, so this phase offers up to MaxRandomTries random hours.
             If begenme4b <> 0 Then
                 Randomize(DateAndTime.Timer)
-                sh = CInt(0 + (Int(Rnd() * (ScheduleData.RoomInfo.Count - 3))))
+                sh = CInt(0 + (Int(Rnd() * (ScheduleData.Week.Count - 3))))
                 'simdi oturduğu yerde başka öğretmen varmı diyoruz
                 ii = ii + 1
                 If ii <= MaxRandomTries Then
@@ -267,7 +267,7 @@ Partial Friend Class TimetableForm
             ' Last resort: every hour from say to d - 1 goes straight to tekrar in order, one hour
             ' further than the other scans. When say passes d - 1, the method returns False.
             If ggg <> 0 Then
-                For i = say To ScheduleData.RoomInfo.Count - 1
+                For i = say To ScheduleData.Week.Count - 1
                     sh = i
                     say = i + 1
                     GoTo tekrar
@@ -280,14 +280,14 @@ tekrar:
             ' that proposed sh.
             If CheckTeacherConflict(sh, sh, lessonIndex, "command12111111111111", "Öğretmenin bu saati uygun değil.") Then
                 If IsSlotAvailable(sh, sh, sectionIndex, "nnormal", lessonIndex, "Şubenin bu saati uygun değil.") Then
-                    Call AppState(sh, sectionIndex, lessonIndex, 1, True, ScheduleData.LessonDays(sectionIndex).Aliases(sh), "command12_normal11111_aaaaaaaaaaaa", placementKind)
+                    Call AppState(sh, sectionIndex, lessonIndex, 1, True, ScheduleData.Branches(sectionIndex).Aliases(sh), "command12_normal11111_aaaaaaaaaaaa", placementKind)
 
                     ' FindGroupIndex must return 0 to 6 here, or the write into arr throws.
                     arr(ScheduleData.FindGroupIndex(sh)) = True
                     ' Until the user answers Yes once, every successful placement stops for a
                     ' Yes/No box showing the lesson's counts.
                     If HidePlacementPrompts = False Then
-                        msgResult = MsgBox(" dolan ders sayısı  " & ScheduleData.CellStyles(lessonIndex).Span & "    dersin adı:   " & ScheduleData.CellStyles(lessonIndex).Room + "ders sayısı: " & ScheduleData.CellStyles(lessonIndex).Column, vbYesNo)
+                        msgResult = MsgBox(" dolan ders sayısı  " & ScheduleData.Assignments(lessonIndex).Span & "    dersin adı:   " & ScheduleData.Assignments(lessonIndex).Room + "ders sayısı: " & ScheduleData.Assignments(lessonIndex).Column, vbYesNo)
                     End If
                     If msgResult = vbYes Then HidePlacementPrompts = True
                     Return True
@@ -298,7 +298,7 @@ tekrar:
     End Function
 
     ''' <summary>
-    ''' Repeats the same test Plan.TeacherCount times, always on CellStyles(1); the loop index is not used. If
+    ''' Repeats the same test Plan.TeacherCount times, always on Assignments(1); the loop index is not used. If
     ''' h is below i, value is shown and End stops the whole application at once. Otherwise callers
     ''' always get 0.
     ''' </summary>
@@ -306,7 +306,7 @@ tekrar:
 
         Dim sh As Integer
         For sh = 0 To ScheduleData.Plan.TeacherCount - 1
-            If ScheduleData.CellStyles(1).Column < ScheduleData.CellStyles(1).Span Then
+            If ScheduleData.Assignments(1).Column < ScheduleData.Assignments(1).Span Then
                 MsgBox(value)
                 End
             End If
@@ -325,11 +325,11 @@ tekrar:
         Dim hak As Boolean = True, i As Short
 
         For i = 0 To ScheduleData.Plan.CourseCount - 1
-            ' atom - Plan.Version must be a valid index into every DayGroups(i).Starts.
-            If CountMatchingSlots(sectionIndex, lessonIndex) > ScheduleData.DayGroups(i).Starts(atom - ScheduleData.Plan.Version) Then
+            ' atom - Plan.Version must be a valid index into every Courses(i).Starts.
+            If CountMatchingSlots(sectionIndex, lessonIndex) > ScheduleData.Courses(i).Starts(atom - ScheduleData.Plan.Version) Then
                 hak = False
                 Call ScheduleData.RenderGrid(2, "qwqhgfgf")
-                MsgBox("boşlukları_doldur_case1 fazlalık   " + ScheduleData.LessonDays(sectionIndex).Title + " " + ScheduleData.DayGroups(i).Subject)
+                MsgBox("boşlukları_doldur_case1 fazlalık   " + ScheduleData.Branches(sectionIndex).Title + " " + ScheduleData.Courses(i).Subject)
             End If
         Next
 
@@ -371,7 +371,7 @@ tekrar:
             ChainLogId = (Int(Rnd() * 1000)) + 1
             If IsTraceLogEnabled Then
                 LogLine = "Atom=" + CStr(atom) + " Girildi_Case2 " + Str(ChainLogId) + " " + Str(ChainLength) + " " &
-                               ScheduleData.RoomGrids(ScheduleData.CellStyles(lessonIndex).Hours).Subject + " " + ScheduleData.LessonDays(sectionIndex).Title + "_şubesi 0_sırası  Case=2"
+                               ScheduleData.Teachers(ScheduleData.Assignments(lessonIndex).Hours).Subject + " " + ScheduleData.Branches(sectionIndex).Title + "_şubesi 0_sırası  Case=2"
                 ' File number 1 must be open whenever IsTraceLogEnabled is set.
                 WriteLine(1, TAB(), LogLine)
             End If
@@ -464,7 +464,7 @@ si:
         ' Nothing in this code clears ShowStepDialogs. Once set, the message appears for every later call
         ' with this source.
         If source = "cosmos_case2_senaryo122" And ShowStepDialogs Then
-            MsgBox(ScheduleData.RoomGrids(ScheduleData.CellStyles(lessonIndex).Hours).Subject + " öğretmeni " + ScheduleData.LessonDays(sectionIndex).Title + " şubesine yerleştirildi... ghzpnh" + CStr(atom) + " numaralı atom")
+            MsgBox(ScheduleData.Teachers(ScheduleData.Assignments(lessonIndex).Hours).Subject + " öğretmeni " + ScheduleData.Branches(sectionIndex).Title + " şubesine yerleştirildi... ghzpnh" + CStr(atom) + " numaralı atom")
         End If
         ' Every exit of the owning call passes through here, including the early jumps to si, so
         ' the next outermost call starts a fresh chain with zeroed counters.

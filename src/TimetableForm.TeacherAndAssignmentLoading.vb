@@ -27,8 +27,8 @@ Partial Friend Class TimetableForm
             ' 0–255 and throws on non-numeric text.
             ScheduleData.Plan.TeacherCount = CByte(ScheduleData.CodeList.Names(0))
 
-            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.TeacherCount - 1)
-            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.TeacherCount - 1)
+            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.Teachers(ScheduleData.Plan.TeacherCount - 1)
+            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.Teachers(ScheduleData.Plan.TeacherCount - 1)
 
             FilterCombo.Items.Add("Tüm Öğretmenler")
 
@@ -46,8 +46,8 @@ Partial Friend Class TimetableForm
                 If ScheduleData.CodeList.Names(41) = "Öğretmen" And ScheduleData.CodeList.Names(42) = "True" Then
 
                     ' count is 1-based for the row label. count - 1 keeps the list row, the
-                    ' RoomGrids entry and the tint in step. More matching records than the header
-                    ' count overruns RoomGrids and GridColors.
+                    ' Teachers entry and the tint in step. More matching records than the header
+                    ' count overruns Teachers and GridColors.
                     count = count + 1
                     ResultsListView.Items.Add(CStr(count))
                     ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.CodeList.Names(0))
@@ -55,24 +55,24 @@ Partial Friend Class TimetableForm
                     ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.CodeList.Names(2))
                     ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.CodeList.Names(3))
 
-                    ScheduleData.RoomGrids(count - 1).Subject = ScheduleData.CodeList.Names(0)
-                    ScheduleData.RoomGrids(count - 1).Teacher = ScheduleData.CodeList.Names(1)
-                    ScheduleData.RoomGrids(count - 1).Location = ScheduleData.CodeList.Names(2)
-                    ScheduleData.RoomGrids(count - 1).Remark = ScheduleData.CodeList.Names(2)
-                    ScheduleData.RoomGrids(count - 1).Capacity = CShort(ScheduleData.CodeList.Names(3))
+                    ScheduleData.Teachers(count - 1).Subject = ScheduleData.CodeList.Names(0)
+                    ScheduleData.Teachers(count - 1).Teacher = ScheduleData.CodeList.Names(1)
+                    ScheduleData.Teachers(count - 1).Location = ScheduleData.CodeList.Names(2)
+                    ScheduleData.Teachers(count - 1).Remark = ScheduleData.CodeList.Names(2)
+                    ScheduleData.Teachers(count - 1).Capacity = CShort(ScheduleData.CodeList.Names(3))
 
-                    ScheduleData.RoomGrids(count - 1).Tint = ScheduleData.Plan.GridColors(count - 1).Tint
+                    ScheduleData.Teachers(count - 1).Tint = ScheduleData.Plan.GridColors(count - 1).Tint
 
                     ClassComboBox.Items.Add(ScheduleData.CodeList.Names(0))
                     TeacherComboBox.Items.Add(ScheduleData.CodeList.Names(0))
                     FilterCombo.Items.Add(ScheduleData.CodeList.Names(0))
 
-                    ScheduleData.RoomGrids(count - 1).Initialize()
+                    ScheduleData.Teachers(count - 1).Initialize()
 
-                    ScheduleData.RoomGrids(count - 1).Index = CByte(count - 1)
+                    ScheduleData.Teachers(count - 1).Index = CByte(count - 1)
 
                     ' Toplam atanan saat sayısı
-                    lessons = CountLessons(ScheduleData.RoomGrids(count - 1).Index, groupLessons)
+                    lessons = CountLessons(ScheduleData.Teachers(count - 1).Index, groupLessons)
                     lessonSum = lessonSum + lessons
                     ResultsListView.Items(count - 1).SubItems.Add(CStr(lessons))
 
@@ -86,40 +86,40 @@ Partial Friend Class TimetableForm
                     ' a flag.
                     For flag = 0 To 49
                         If ScheduleData.CodeList.Names(50 + flag) = "True" Then
-                            ScheduleData.RoomGrids(count - 1).Flags(flag) = True
+                            ScheduleData.Teachers(count - 1).Flags(flag) = True
                         Else
-                            ScheduleData.RoomGrids(count - 1).Flags(flag) = False
+                            ScheduleData.Teachers(count - 1).Flags(flag) = False
                         End If
                     Next
-                    ScheduleData.RoomGrids(count - 1).Title = "AAA"
+                    ScheduleData.Teachers(count - 1).Title = "AAA"
 
-                    For slot = 0 To ScheduleData.RoomInfo.Count - 1
-                        ScheduleData.RoomGrids(count - 1).Names(slot) = ""
-                        ScheduleData.RoomGrids(count - 1).Counts(slot) = -1
+                    For slot = 0 To ScheduleData.Week.Count - 1
+                        ScheduleData.Teachers(count - 1).Names(slot) = ""
+                        ScheduleData.Teachers(count - 1).Counts(slot) = -1
                     Next
                     ' Columns are read in blocks of 50 per slot field: 100 names, 150 codes, 200
                     ' labels, 250 texts, 300 marks, 350 selections and 400 counts. Count must
                     ' stay at 50 or less, or one block runs into the next. For example, slot 50 of
                     ' Names reads column 150, which is the codes column for slot 0.
-                    For slot = 0 To ScheduleData.RoomInfo.Count - 1
+                    For slot = 0 To ScheduleData.Week.Count - 1
                         If ScheduleData.CodeList.Names(300 + slot) = "True" Then
-                            ScheduleData.RoomGrids(count - 1).Marks(slot) = True
+                            ScheduleData.Teachers(count - 1).Marks(slot) = True
                         Else
-                            ScheduleData.RoomGrids(count - 1).Marks(slot) = False
+                            ScheduleData.Teachers(count - 1).Marks(slot) = False
                         End If
 
-                        ScheduleData.RoomGrids(count - 1).Names(slot) = ScheduleData.CodeList.Names(100 + slot)
-                        ScheduleData.RoomGrids(count - 1).Codes(slot) = ScheduleData.CodeList.Names(150 + slot)
-                        ScheduleData.RoomGrids(count - 1).Labels(slot) = ScheduleData.CodeList.Names(200 + slot)
-                        ScheduleData.RoomGrids(count - 1).Texts(slot) = ScheduleData.CodeList.Names(250 + slot)
+                        ScheduleData.Teachers(count - 1).Names(slot) = ScheduleData.CodeList.Names(100 + slot)
+                        ScheduleData.Teachers(count - 1).Codes(slot) = ScheduleData.CodeList.Names(150 + slot)
+                        ScheduleData.Teachers(count - 1).Labels(slot) = ScheduleData.CodeList.Names(200 + slot)
+                        ScheduleData.Teachers(count - 1).Texts(slot) = ScheduleData.CodeList.Names(250 + slot)
                         If ScheduleData.CodeList.Names(350 + slot) = "True" Then
-                            ScheduleData.RoomGrids(count - 1).Selected(slot) = True
+                            ScheduleData.Teachers(count - 1).Selected(slot) = True
                         Else
-                            ScheduleData.RoomGrids(count - 1).Selected(slot) = False
+                            ScheduleData.Teachers(count - 1).Selected(slot) = False
                         End If
                         ' Val turns blank or non-numeric text into 0, so such a slot ends with 0,
                         ' not the -1 set above. CShort throws above 32767.
-                        ScheduleData.RoomGrids(count - 1).Counts(slot) = CShort(Val(ScheduleData.CodeList.Names(400 + slot)))
+                        ScheduleData.Teachers(count - 1).Counts(slot) = CShort(Val(ScheduleData.CodeList.Names(400 + slot)))
                     Next slot
                 End If
 
@@ -156,10 +156,10 @@ Partial Friend Class TimetableForm
         If ScheduleData.IsLoaded = True Then
             ItemList.Items.Clear()
 
-            ' Relies on RoomGrids and ResultsListView already holding TeacherCount entries from
+            ' Relies on Teachers and ResultsListView already holding TeacherCount entries from
             ' LoadTeachers. The file is not read.
             For teacher = 1 To ScheduleData.Plan.TeacherCount
-                lessons = CountLessons(ScheduleData.RoomGrids(teacher - 1).Index, groupLessons)
+                lessons = CountLessons(ScheduleData.Teachers(teacher - 1).Index, groupLessons)
                 lessonSum = lessonSum + lessons
                 ResultsListView.Items(teacher - 1).SubItems.Add(CStr(lessons))
 
@@ -197,8 +197,8 @@ Partial Friend Class TimetableForm
             FileGet(1, ScheduleData.CodeList, 1)
             ScheduleData.Plan.TeacherCount = CByte(ScheduleData.CodeList.Names(0))
 
-            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.TeacherCount - 1)
-            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.RoomGrids(ScheduleData.Plan.TeacherCount - 1)
+            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.Teachers(ScheduleData.Plan.TeacherCount - 1)
+            If ScheduleData.Plan.TeacherCount <> 0 Then ReDim ScheduleData.Teachers(ScheduleData.Plan.TeacherCount - 1)
 
             FilterCombo.Items.Add("Tümü")
 
@@ -218,29 +218,29 @@ Partial Friend Class TimetableForm
                     ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.CodeList.Names(2))
                     ResultsListView.Items(count - 1).SubItems.Add(ScheduleData.CodeList.Names(3))
 
-                    ScheduleData.RoomGrids(count - 1).Subject = ScheduleData.CodeList.Names(0)
-                    ScheduleData.RoomGrids(count - 1).Location = ScheduleData.CodeList.Names(1)
-                    ScheduleData.RoomGrids(count - 1).Remark = ScheduleData.CodeList.Names(2)
-                    ScheduleData.RoomGrids(count - 1).Capacity = CShort(ScheduleData.CodeList.Names(3))
+                    ScheduleData.Teachers(count - 1).Subject = ScheduleData.CodeList.Names(0)
+                    ScheduleData.Teachers(count - 1).Location = ScheduleData.CodeList.Names(1)
+                    ScheduleData.Teachers(count - 1).Remark = ScheduleData.CodeList.Names(2)
+                    ScheduleData.Teachers(count - 1).Capacity = CShort(ScheduleData.CodeList.Names(3))
 
                     ' Only ClassComboBox is refilled. TeacherComboBox is cleared above and left
                     ' empty.
                     ClassComboBox.Items.Add(ScheduleData.CodeList.Names(0))
 
-                    ScheduleData.RoomGrids(count - 1).Initialize()
+                    ScheduleData.Teachers(count - 1).Initialize()
 
-                    ScheduleData.RoomGrids(count - 1).Index = CByte(count - 1)
+                    ScheduleData.Teachers(count - 1).Index = CByte(count - 1)
 
                     ' The two empty columns keep the row layout the same as LoadTeachers, where
                     ' the lesson and group counts go.
                     ResultsListView.Items(count - 1).SubItems.Add("")
                     ResultsListView.Items(count - 1).SubItems.Add("")
 
-                    ScheduleData.RoomGrids(count - 1).Title = "AAA"
+                    ScheduleData.Teachers(count - 1).Title = "AAA"
 
-                    For slot = 0 To ScheduleData.RoomInfo.Count - 1
-                        ScheduleData.RoomGrids(count - 1).Names(slot) = ""
-                        ScheduleData.RoomGrids(count - 1).Counts(slot) = -1
+                    For slot = 0 To ScheduleData.Week.Count - 1
+                        ScheduleData.Teachers(count - 1).Names(slot) = ""
+                        ScheduleData.Teachers(count - 1).Counts(slot) = -1
                     Next slot
 
                 End If
@@ -270,7 +270,7 @@ Partial Friend Class TimetableForm
             ' In the header, column 3 holds the assignment count. CByte limits it to 0–255.
             ScheduleData.Plan.AssignmentCount = CByte(ScheduleData.CodeList.Names(3))
 
-            If ScheduleData.Plan.AssignmentCount <> 0 Then ReDim ScheduleData.CellStyles(ScheduleData.Plan.AssignmentCount - 1)
+            If ScheduleData.Plan.AssignmentCount <> 0 Then ReDim ScheduleData.Assignments(ScheduleData.Plan.AssignmentCount - 1)
 
             rowNo = 1
             count = 0
@@ -287,228 +287,228 @@ Partial Friend Class TimetableForm
 
                     count = count + 1
 
-                    ScheduleData.CellStyles(count - 1).Initialize()
-                    teacherName = ScheduleData.RoomGrids(CInt(ScheduleData.CodeList.Names(1))).Subject
+                    ScheduleData.Assignments(count - 1).Initialize()
+                    teacherName = ScheduleData.Teachers(CInt(ScheduleData.CodeList.Names(1))).Subject
 
                     AssignmentList.Items.Add(CStr(count))
                     AssignmentList.Items(count - 1).Tag = ScheduleData.CodeList.Names(0)
 
-                    AssignmentList.Items(count - 1).SubItems.Add(ScheduleData.RoomGrids(CInt(Val(ScheduleData.CodeList.Names(1)))).Subject)
+                    AssignmentList.Items(count - 1).SubItems.Add(ScheduleData.Teachers(CInt(Val(ScheduleData.CodeList.Names(1)))).Subject)
                     dayIndex = CInt(Val(ScheduleData.CodeList.Names(2)))
-                    AssignmentList.Items(count - 1).SubItems.Add(ScheduleData.DayGroups(CInt(ScheduleData.CodeList.Names(2))).Subject)
+                    AssignmentList.Items(count - 1).SubItems.Add(ScheduleData.Courses(CInt(ScheduleData.CodeList.Names(2))).Subject)
                     AssignmentList.Items(count - 1).SubItems.Add(ScheduleData.CodeList.Names(3))
                     AssignmentList.Items(count - 1).SubItems.Add(ScheduleData.CodeList.Names(0))
 
-                    ScheduleData.CellStyles(count - 1).Kind = 0
-                    ScheduleData.CellStyles(count - 1).Index = CShort(count - 1)
-                    ScheduleData.CellStyles(count - 1).Title = ScheduleData.CodeList.Names(0)
+                    ScheduleData.Assignments(count - 1).Kind = 0
+                    ScheduleData.Assignments(count - 1).Index = CShort(count - 1)
+                    ScheduleData.Assignments(count - 1).Title = ScheduleData.CodeList.Names(0)
 
-                    ScheduleData.CellStyles(count - 1).Subject = ScheduleData.RoomGrids(CInt(ScheduleData.CodeList.Names(1))).Title
+                    ScheduleData.Assignments(count - 1).Subject = ScheduleData.Teachers(CInt(ScheduleData.CodeList.Names(1))).Title
                     ' Hours takes the teacher index from column 1, not an hour figure.
                     ' SwapTeacherSlots and the per-assignment counts below use it as an index into
-                    ' RoomGrids.
-                    ScheduleData.CellStyles(count - 1).Hours = CShort(ScheduleData.CodeList.Names(1))
+                    ' Teachers.
+                    ScheduleData.Assignments(count - 1).Hours = CShort(ScheduleData.CodeList.Names(1))
 
-                    ScheduleData.CellStyles(count - 1).Room = ScheduleData.DayGroups(CInt(ScheduleData.CodeList.Names(2))).Subject
+                    ScheduleData.Assignments(count - 1).Room = ScheduleData.Courses(CInt(ScheduleData.CodeList.Names(2))).Subject
                     ' Row keeps the day-group index from column 2, which is the same index used
                     ' for the Room name.
-                    ScheduleData.CellStyles(count - 1).Row = CShort(ScheduleData.CodeList.Names(2))
+                    ScheduleData.Assignments(count - 1).Row = CShort(ScheduleData.CodeList.Names(2))
 
-                    ScheduleData.CellStyles(count - 1).Column = CShort(ScheduleData.CodeList.Names(3))
-                    ScheduleData.CellStyles(count - 1).Tint = ScheduleData.Plan.PaletteColors(count - 1).Tint
+                    ScheduleData.Assignments(count - 1).Column = CShort(ScheduleData.CodeList.Names(3))
+                    ScheduleData.Assignments(count - 1).Tint = ScheduleData.Plan.PaletteColors(count - 1).Tint
 
-                    For slot = 0 To ScheduleData.RoomInfo.Count - 1
+                    For slot = 0 To ScheduleData.Week.Count - 1
                         If ScheduleData.CodeList.Names(300 + slot) = "True" Then
-                            ScheduleData.CellStyles(count - 1).Sizes(slot) = -1
+                            ScheduleData.Assignments(count - 1).Sizes(slot) = -1
                         Else
-                            ScheduleData.CellStyles(count - 1).Sizes(slot) = 0
+                            ScheduleData.Assignments(count - 1).Sizes(slot) = 0
                         End If
                     Next slot
 
                     ' Only the exact texts "True" and "False" change Marks and Locks, and they
                     ' always change together. Any other text leaves both unchanged.
-                    For slot = 0 To ScheduleData.RoomInfo.Count - 1
+                    For slot = 0 To ScheduleData.Week.Count - 1
                         If ScheduleData.CodeList.Names(100 + slot) = "True" Then
-                            ScheduleData.CellStyles(count - 1).Marks(slot) = True
-                            ScheduleData.CellStyles(count - 1).Locks(slot) = True
+                            ScheduleData.Assignments(count - 1).Marks(slot) = True
+                            ScheduleData.Assignments(count - 1).Locks(slot) = True
                         End If
                         If ScheduleData.CodeList.Names(100 + slot) = "False" Then
-                            ScheduleData.CellStyles(count - 1).Marks(slot) = False
-                            ScheduleData.CellStyles(count - 1).Locks(slot) = False
+                            ScheduleData.Assignments(count - 1).Marks(slot) = False
+                            ScheduleData.Assignments(count - 1).Locks(slot) = False
                         End If
                     Next slot
 
                     ' The Kind of 0 set above is replaced by column 201, and Span copies it. CByte
                     ' throws outside 0–255.
-                    ScheduleData.CellStyles(count - 1).Kind = CByte(ScheduleData.CodeList.Names(201))
-                    ScheduleData.CellStyles(count - 1).Span = ScheduleData.CellStyles(count - 1).Kind
+                    ScheduleData.Assignments(count - 1).Kind = CByte(ScheduleData.CodeList.Names(201))
+                    ScheduleData.Assignments(count - 1).Span = ScheduleData.Assignments(count - 1).Kind
 
                     ' Columns 5 to 36 map to Hides(0) to Hides(31), so Hides(i) reads column 5 +
                     ' i. CBool throws on empty or non-boolean text, so all of these columns must
                     ' be filled.
                     If CBool(ScheduleData.CodeList.Names(5)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(0) = True
+                        ScheduleData.Assignments(count - 1).Hides(0) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(0) = False
+                        ScheduleData.Assignments(count - 1).Hides(0) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(6)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(1) = True
+                        ScheduleData.Assignments(count - 1).Hides(1) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(1) = False
+                        ScheduleData.Assignments(count - 1).Hides(1) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(7)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(2) = True
+                        ScheduleData.Assignments(count - 1).Hides(2) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(2) = False
+                        ScheduleData.Assignments(count - 1).Hides(2) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(8)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(3) = True
+                        ScheduleData.Assignments(count - 1).Hides(3) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(3) = False
+                        ScheduleData.Assignments(count - 1).Hides(3) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(9)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(4) = True
+                        ScheduleData.Assignments(count - 1).Hides(4) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(4) = False
+                        ScheduleData.Assignments(count - 1).Hides(4) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(10)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(5) = True
+                        ScheduleData.Assignments(count - 1).Hides(5) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(5) = False
+                        ScheduleData.Assignments(count - 1).Hides(5) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(11)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(6) = True
+                        ScheduleData.Assignments(count - 1).Hides(6) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(6) = False
+                        ScheduleData.Assignments(count - 1).Hides(6) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(12)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(7) = True
+                        ScheduleData.Assignments(count - 1).Hides(7) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(7) = False
+                        ScheduleData.Assignments(count - 1).Hides(7) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(13)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(8) = True
+                        ScheduleData.Assignments(count - 1).Hides(8) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(8) = False
+                        ScheduleData.Assignments(count - 1).Hides(8) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(14)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(9) = True
+                        ScheduleData.Assignments(count - 1).Hides(9) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(9) = False
+                        ScheduleData.Assignments(count - 1).Hides(9) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(15)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(10) = True
+                        ScheduleData.Assignments(count - 1).Hides(10) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(10) = False
+                        ScheduleData.Assignments(count - 1).Hides(10) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(16)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(11) = True
+                        ScheduleData.Assignments(count - 1).Hides(11) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(11) = False
+                        ScheduleData.Assignments(count - 1).Hides(11) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(17)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(12) = True
+                        ScheduleData.Assignments(count - 1).Hides(12) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(12) = False
+                        ScheduleData.Assignments(count - 1).Hides(12) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(18)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(13) = True
+                        ScheduleData.Assignments(count - 1).Hides(13) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(13) = False
+                        ScheduleData.Assignments(count - 1).Hides(13) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(19)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(14) = True
+                        ScheduleData.Assignments(count - 1).Hides(14) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(14) = False
+                        ScheduleData.Assignments(count - 1).Hides(14) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(20)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(15) = True
+                        ScheduleData.Assignments(count - 1).Hides(15) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(15) = False
+                        ScheduleData.Assignments(count - 1).Hides(15) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(21)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(16) = True
+                        ScheduleData.Assignments(count - 1).Hides(16) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(16) = False
+                        ScheduleData.Assignments(count - 1).Hides(16) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(22)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(17) = True
+                        ScheduleData.Assignments(count - 1).Hides(17) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(17) = False
+                        ScheduleData.Assignments(count - 1).Hides(17) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(23)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(18) = True
+                        ScheduleData.Assignments(count - 1).Hides(18) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(18) = False
+                        ScheduleData.Assignments(count - 1).Hides(18) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(24)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(19) = True
+                        ScheduleData.Assignments(count - 1).Hides(19) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(19) = False
+                        ScheduleData.Assignments(count - 1).Hides(19) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(25)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(20) = True
+                        ScheduleData.Assignments(count - 1).Hides(20) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(20) = False
+                        ScheduleData.Assignments(count - 1).Hides(20) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(26)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(21) = True
+                        ScheduleData.Assignments(count - 1).Hides(21) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(21) = False
+                        ScheduleData.Assignments(count - 1).Hides(21) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(27)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(22) = True
+                        ScheduleData.Assignments(count - 1).Hides(22) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(22) = False
+                        ScheduleData.Assignments(count - 1).Hides(22) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(28)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(23) = True
+                        ScheduleData.Assignments(count - 1).Hides(23) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(23) = False
+                        ScheduleData.Assignments(count - 1).Hides(23) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(29)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(24) = True
+                        ScheduleData.Assignments(count - 1).Hides(24) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(24) = False
+                        ScheduleData.Assignments(count - 1).Hides(24) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(30)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(25) = True
+                        ScheduleData.Assignments(count - 1).Hides(25) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(25) = False
+                        ScheduleData.Assignments(count - 1).Hides(25) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(31)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(26) = True
+                        ScheduleData.Assignments(count - 1).Hides(26) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(26) = False
+                        ScheduleData.Assignments(count - 1).Hides(26) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(32)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(27) = True
+                        ScheduleData.Assignments(count - 1).Hides(27) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(27) = False
+                        ScheduleData.Assignments(count - 1).Hides(27) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(33)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(28) = True
+                        ScheduleData.Assignments(count - 1).Hides(28) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(28) = False
+                        ScheduleData.Assignments(count - 1).Hides(28) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(34)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(29) = True
+                        ScheduleData.Assignments(count - 1).Hides(29) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(29) = False
+                        ScheduleData.Assignments(count - 1).Hides(29) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(35)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(30) = True
+                        ScheduleData.Assignments(count - 1).Hides(30) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(30) = False
+                        ScheduleData.Assignments(count - 1).Hides(30) = False
                     End If
                     If CBool(ScheduleData.CodeList.Names(36)) Then
-                        ScheduleData.CellStyles(count - 1).Hides(31) = True
+                        ScheduleData.Assignments(count - 1).Hides(31) = True
                     Else
-                        ScheduleData.CellStyles(count - 1).Hides(31) = False
+                        ScheduleData.Assignments(count - 1).Hides(31) = False
                     End If
 
                     ' Every loaded assignment starts hidden.
-                    ScheduleData.CellStyles(count - 1).Visible = False
+                    ScheduleData.Assignments(count - 1).Visible = False
 
                 End If
 
@@ -526,8 +526,8 @@ Partial Friend Class TimetableForm
 
             ' Atamaların ders yükü ve ikili öbek yükü hesaplanır.
             For slot = 0 To ScheduleData.Plan.AssignmentCount - 1
-                AssignmentList.Items(slot).SubItems.Add(CStr(CountLessons(ScheduleData.CellStyles(slot).Hours, groupLessons)))
-                AssignmentList.Items(slot).SubItems.Add(CStr(CountOverlappingSlots(ScheduleData.CellStyles(slot).Hours)))
+                AssignmentList.Items(slot).SubItems.Add(CStr(CountLessons(ScheduleData.Assignments(slot).Hours, groupLessons)))
+                AssignmentList.Items(slot).SubItems.Add(CStr(CountOverlappingSlots(ScheduleData.Assignments(slot).Hours)))
             Next
         End If
     End Sub
@@ -543,8 +543,8 @@ Partial Friend Class TimetableForm
     Public Function SwapTeacherSlots(ByVal a As Integer, ByVal b As Integer, ByVal c As Integer) As Boolean
         Dim E3 As Integer
         Dim E4 As Integer
-        E3 = CInt(ScheduleData.RoomGrids(ScheduleData.CellStyles(a).Hours).Subject)
-        E4 = CInt(ScheduleData.LessonDays(b).Title) ' değiştirilecek dersin bulunduğu şube
+        E3 = CInt(ScheduleData.Teachers(ScheduleData.Assignments(a).Hours).Subject)
+        E4 = CInt(ScheduleData.Branches(b).Title) ' değiştirilecek dersin bulunduğu şube
 
         SwapTeacherSlots = False
 
@@ -553,27 +553,27 @@ Partial Friend Class TimetableForm
 
         ' The loops do not stop after a trade, so one call can make several trades, and later
         ' checks see the states changed by earlier ones.
-        For z = 0 To ScheduleData.RoomInfo.Count - 1
+        For z = 0 To ScheduleData.Week.Count - 1
 
             ' Öğretmenin bu saatinin derse uygun olup olmadığı kontrol ediliyor.
             If CheckTeacherConflict(z, z, a, "yer_değiştir_case1", "Öğretmenin bu saati uygun değil.") Then
                 For t = 0 To ScheduleData.Plan.BranchCount - 1
-                    If ScheduleData.LessonDays(t).Active(z) Then
+                    If ScheduleData.Branches(t).Active(z) Then
                         ' Only slots in state 1 are considered, both for section t at z and for
                         ' section t at d.
-                        If ScheduleData.LessonDays(t).Keys(z) = 1 Then
+                        If ScheduleData.Branches(t).Keys(z) = 1 Then
 
                             ' E40: yeri değişecek dersin öğretmeni
-                            E40 = ScheduleData.LessonDays(b).Weights(z)
+                            E40 = ScheduleData.Branches(b).Weights(z)
 
-                            For d = 0 To ScheduleData.RoomInfo.Count - 1
-                                If ScheduleData.LessonDays(t).Weights(d) = E40 Then
-                                    If ScheduleData.LessonDays(t).Keys(d) = 1 Then
+                            For d = 0 To ScheduleData.Week.Count - 1
+                                If ScheduleData.Branches(t).Weights(d) = E40 Then
+                                    If ScheduleData.Branches(t).Keys(d) = 1 Then
 
                                         If IsSlotAvailable(d, d, t, "yer_değiştir_case1", E40, "Şubenin bu saati uygun değil.") Then
 
                                             Dim d99 As String
-                                            d99 = "Yer Değiştir   " & ScheduleData.LessonDays(t).Title & "  şubesinin " & CStr(d) & " te bulunan dersi " & CStr(z) & "  alınacak"
+                                            d99 = "Yer Değiştir   " & ScheduleData.Branches(t).Title & "  şubesinin " & CStr(d) & " te bulunan dersi " & CStr(z) & "  alınacak"
 
                                             ' Each trade shows a message box and waits for it to
                                             ' close before any state changes.
@@ -585,11 +585,11 @@ Partial Friend Class TimetableForm
                                             ' moment of that call.
                                             ResetSlot(d, t, E40, "yer_değiştir_case1", True)
 
-                                            AppState(z, t, E40, 1, True, ScheduleData.LessonDays(t).Aliases(z), "yer_değiştir_case1", c)
+                                            AppState(z, t, E40, 1, True, ScheduleData.Branches(t).Aliases(z), "yer_değiştir_case1", c)
 
-                                            AppState(d, b, E40, 1, True, ScheduleData.LessonDays(b).Aliases(d), "yer_değiştir_case1", c)
+                                            AppState(d, b, E40, 1, True, ScheduleData.Branches(b).Aliases(d), "yer_değiştir_case1", c)
 
-                                            AppState(z, b, a, 1, True, ScheduleData.LessonDays(b).Aliases(z), "yer_değiştir_case1", c)
+                                            AppState(z, b, a, 1, True, ScheduleData.Branches(b).Aliases(z), "yer_değiştir_case1", c)
 
                                             SwapTeacherSlots = True
                                         End If

@@ -58,7 +58,7 @@ Partial Class TimetableForm
                 Plan.TeacherCount = CodeList.Names(0)
 
                 If Plan.TeacherCount <> 0 Then
-                    ReDim Preserve RoomGrids(Plan.TeacherCount - 1)
+                    ReDim Preserve Teachers(Plan.TeacherCount - 1)
                 End If
 
                 FilterCombo.Items.Add("Tümü")
@@ -163,7 +163,7 @@ Partial Class TimetableForm
                 xPos = 8600 - 2100
                 yPos = yPos + 800
             End If
-            SlotList.Items.Add(LessonDays(index).Title)
+            SlotList.Items.Add(Branches(index).Title)
         Next
 
     End Sub
@@ -194,11 +194,11 @@ Partial Class TimetableForm
                             Plan.TeacherCount = CodeList.Names(0)
 
                             If Plan.TeacherCount <> 0 Then
-                                ReDim RoomGrids(Plan.TeacherCount - 1)
+                                ReDim Teachers(Plan.TeacherCount - 1)
                             End If
 
                             If Plan.TeacherCount <> 0 Then
-                                ReDim RoomGrids(Plan.TeacherCount - 1)
+                                ReDim Teachers(Plan.TeacherCount - 1)
                             End If
 
 

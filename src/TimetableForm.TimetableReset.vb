@@ -41,9 +41,9 @@ Partial Friend Class TimetableForm
             For slot = 0 To 9
                 If ScheduleData.FindGroupIndex(slotIndex) * 8 + slot <> slotIndex Then
                     If used(slot) = False Then
-                        If ScheduleData.LessonDays(dayIndex).Marks(ScheduleData.FindGroupIndex(slotIndex) * 8 + slot) = True Then
-                            If ScheduleData.LessonDays(dayIndex).Bytes(ScheduleData.FindGroupIndex(slotIndex) * 8 + slot) < lowest Then
-                                lowest = ScheduleData.LessonDays(dayIndex).Bytes(ScheduleData.FindGroupIndex(slotIndex) * 8 + slot)
+                        If ScheduleData.Branches(dayIndex).Marks(ScheduleData.FindGroupIndex(slotIndex) * 8 + slot) = True Then
+                            If ScheduleData.Branches(dayIndex).Bytes(ScheduleData.FindGroupIndex(slotIndex) * 8 + slot) < lowest Then
+                                lowest = ScheduleData.Branches(dayIndex).Bytes(ScheduleData.FindGroupIndex(slotIndex) * 8 + slot)
                                 best = slot
                                 used(slot) = True
                             End If
@@ -52,7 +52,7 @@ Partial Friend Class TimetableForm
                 End If
             Next
             If lowest <> 9 Then
-                ScheduleData.LessonDays(dayIndex).Bytes(ScheduleData.FindGroupIndex(slotIndex) * 8 + best) = pass
+                ScheduleData.Branches(dayIndex).Bytes(ScheduleData.FindGroupIndex(slotIndex) * 8 + best) = pass
                 If pass > highest Then highest = pass
             End If
         Next pass
@@ -64,49 +64,49 @@ Partial Friend Class TimetableForm
         Dim index As Short
         Dim filled As Short
         For index = 0 To ScheduleData.Plan.AssignmentCount - 1
-            If ScheduleData.CellStyles(index).Visible = True Then
+            If ScheduleData.Assignments(index).Visible = True Then
                 filled = 0
-                For slot = 0 To ScheduleData.RoomInfo.Count - 1
-                    If ScheduleData.CellStyles(index).Locks(slot) = True Then
+                For slot = 0 To ScheduleData.Week.Count - 1
+                    If ScheduleData.Assignments(index).Locks(slot) = True Then
                         filled = filled + 1
                     End If
                 Next slot
-                If filled < ScheduleData.CellStyles(index).Column Then
-                    MsgBox(prefix & "   " & ScheduleData.RoomGrids(ScheduleData.CellStyles(index).Hours).Subject & " altprogramında bir sorun var gibi görünüyor.")
+                If filled < ScheduleData.Assignments(index).Column Then
+                    MsgBox(prefix & "   " & ScheduleData.Teachers(ScheduleData.Assignments(index).Hours).Subject & " altprogramında bir sorun var gibi görünüyor.")
                 End If
             End If
         Next
     End Sub
 
     Public Sub AppState(ByVal slot As Integer, ByVal dayIndex As Integer, ByVal styleIndex As Integer, ByVal length As Integer, ByVal isFixed As Boolean, ByVal caption As String, ByVal assignment As String, ByVal groupNo As Integer)
-        ScheduleData.LessonDays(dayIndex).Marks(slot) = True
-        ScheduleData.LessonDays(dayIndex).Offsets(slot) = groupNo
-        ScheduleData.LessonDays(dayIndex).BlockStarts(slot) = isFixed
-        ScheduleData.LessonDays(dayIndex).Keys(slot) = length
-        ScheduleData.LessonDays(dayIndex).Hours(slot) = ScheduleData.CellStyles(styleIndex).Hours
-        ScheduleData.LessonDays(dayIndex).Counts(slot) = ScheduleData.CellStyles(styleIndex).Row
-        ScheduleData.LessonDays(dayIndex).Weights(slot) = styleIndex
-        ScheduleData.LessonDays(dayIndex).Names(slot) = ScheduleData.CellStyles(styleIndex).Room
-        ScheduleData.LessonDays(dayIndex).Labels(slot) = ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Subject
-        ScheduleData.LessonDays(dayIndex).Texts(slot) = ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Teacher
-        ScheduleData.LessonDays(dayIndex).Aliases(slot) = "," & assignment
-        ScheduleData.LessonDays(dayIndex).Bytes(slot) = ComputeMinimalColor(dayIndex, slot)
-        ScheduleData.LessonDays(dayIndex).Steps(slot) = groupNo
-        ScheduleData.LessonDays(dayIndex).Codes(slot) = ScheduleData.DayGroups(ScheduleData.CellStyles(styleIndex).Row).Teacher
-        ScheduleData.CellStyles(styleIndex).Locks(slot) = True
-        ScheduleData.CellStyles(styleIndex).Sizes(slot) = ScheduleData.LessonDays(dayIndex).Index
-        ScheduleData.CellStyles(styleIndex).Span = ScheduleData.CellStyles(styleIndex).Span + 1
-        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Marks(slot) = True
-        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Counts(slot) = dayIndex
-        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Names(slot) = ScheduleData.LessonDays(ScheduleData.CellStyles(styleIndex).Sizes(slot)).Title
-        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Labels(slot) = ScheduleData.DayGroups(ScheduleData.CellStyles(styleIndex).Row).Subject
-        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Texts(slot) = ScheduleData.DayGroups(ScheduleData.CellStyles(styleIndex).Row).Teacher
-        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Names(slot) = ScheduleData.LessonDays(ScheduleData.CellStyles(styleIndex).Sizes(slot)).Title
-        ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Codes(slot) = ScheduleData.LessonDays(ScheduleData.CellStyles(styleIndex).Sizes(slot)).Subject
+        ScheduleData.Branches(dayIndex).Marks(slot) = True
+        ScheduleData.Branches(dayIndex).Offsets(slot) = groupNo
+        ScheduleData.Branches(dayIndex).BlockStarts(slot) = isFixed
+        ScheduleData.Branches(dayIndex).Keys(slot) = length
+        ScheduleData.Branches(dayIndex).Hours(slot) = ScheduleData.Assignments(styleIndex).Hours
+        ScheduleData.Branches(dayIndex).Counts(slot) = ScheduleData.Assignments(styleIndex).Row
+        ScheduleData.Branches(dayIndex).Weights(slot) = styleIndex
+        ScheduleData.Branches(dayIndex).Names(slot) = ScheduleData.Assignments(styleIndex).Room
+        ScheduleData.Branches(dayIndex).Labels(slot) = ScheduleData.Teachers(ScheduleData.Assignments(styleIndex).Hours).Subject
+        ScheduleData.Branches(dayIndex).Texts(slot) = ScheduleData.Teachers(ScheduleData.Assignments(styleIndex).Hours).Teacher
+        ScheduleData.Branches(dayIndex).Aliases(slot) = "," & assignment
+        ScheduleData.Branches(dayIndex).Bytes(slot) = ComputeMinimalColor(dayIndex, slot)
+        ScheduleData.Branches(dayIndex).Steps(slot) = groupNo
+        ScheduleData.Branches(dayIndex).Codes(slot) = ScheduleData.Courses(ScheduleData.Assignments(styleIndex).Row).Teacher
+        ScheduleData.Assignments(styleIndex).Locks(slot) = True
+        ScheduleData.Assignments(styleIndex).Sizes(slot) = ScheduleData.Branches(dayIndex).Index
+        ScheduleData.Assignments(styleIndex).Span = ScheduleData.Assignments(styleIndex).Span + 1
+        ScheduleData.Teachers(ScheduleData.Assignments(styleIndex).Hours).Marks(slot) = True
+        ScheduleData.Teachers(ScheduleData.Assignments(styleIndex).Hours).Counts(slot) = dayIndex
+        ScheduleData.Teachers(ScheduleData.Assignments(styleIndex).Hours).Names(slot) = ScheduleData.Branches(ScheduleData.Assignments(styleIndex).Sizes(slot)).Title
+        ScheduleData.Teachers(ScheduleData.Assignments(styleIndex).Hours).Labels(slot) = ScheduleData.Courses(ScheduleData.Assignments(styleIndex).Row).Subject
+        ScheduleData.Teachers(ScheduleData.Assignments(styleIndex).Hours).Texts(slot) = ScheduleData.Courses(ScheduleData.Assignments(styleIndex).Row).Teacher
+        ScheduleData.Teachers(ScheduleData.Assignments(styleIndex).Hours).Names(slot) = ScheduleData.Branches(ScheduleData.Assignments(styleIndex).Sizes(slot)).Title
+        ScheduleData.Teachers(ScheduleData.Assignments(styleIndex).Hours).Codes(slot) = ScheduleData.Branches(ScheduleData.Assignments(styleIndex).Sizes(slot)).Subject
         If OverrideCheckBox.CheckState = CheckState.Checked Then ScheduleData.RenderGrid(2, "şubeye_ve_öğretmene_atama_yap")
         If ScheduleData.IsEditing = True Then
-            DetectAndReportConflicts(assignment, ScheduleData.RoomGrids(ScheduleData.CellStyles(styleIndex).Hours).Subject, ScheduleData.CellStyles(styleIndex).Room)
-            ValidateLessonCounts(assignment, dayIndex, ScheduleData.CellStyles(styleIndex).Column, styleIndex, slot)
+            DetectAndReportConflicts(assignment, ScheduleData.Teachers(ScheduleData.Assignments(styleIndex).Hours).Subject, ScheduleData.Assignments(styleIndex).Room)
+            ValidateLessonCounts(assignment, dayIndex, ScheduleData.Assignments(styleIndex).Column, styleIndex, slot)
             If HasPendingRestrictions(assignment) = True Then
                 If OverrideCheckBox.CheckState = CheckState.Checked Then ScheduleData.RenderGrid(2, "şubeye_ve_öğretmene_atama_yap")
             End If
@@ -128,96 +128,96 @@ Partial Friend Class TimetableForm
                 For hour As Integer = 0 To ScheduleData.Plan.MaxLoad - 1
                     ScheduleGrid.set_TextMatrix(dayNo * ScheduleData.Plan.MaxLoad + hour + 1, 1, CStr(hour + 1) & ". Saat")
                     ScheduleGrid.set_MergeRow(hour + 1, True)
-                    ScheduleGrid.set_TextMatrix(dayNo * ScheduleData.Plan.MaxLoad + hour + 1, 0, ScheduleData.RoomInfo.Names(dayNo))
+                    ScheduleGrid.set_TextMatrix(dayNo * ScheduleData.Plan.MaxLoad + hour + 1, 0, ScheduleData.Week.Names(dayNo))
                 Next
             Next
         End If
         For dayIdx As Integer = 0 To ScheduleData.Plan.BranchCount - 1
-            For slotIdx As Short = 0 To ScheduleData.RoomInfo.Count - 1
-                If ScheduleData.LessonDays(dayIdx).Locks(slotIdx) = False Then
-                    ScheduleData.LessonDays(dayIdx).Steps(slotIdx) = -1
+            For slotIdx As Short = 0 To ScheduleData.Week.Count - 1
+                If ScheduleData.Branches(dayIdx).Locks(slotIdx) = False Then
+                    ScheduleData.Branches(dayIdx).Steps(slotIdx) = -1
                     ResetSlot(slotIdx, dayIdx, -1, " + sıfırla_asdf", False)
-                    ScheduleData.LessonDays(dayIdx).Keys(slotIdx) = 0
-                    ScheduleData.LessonDays(dayIdx).Marks(slotIdx) = False
-                    ScheduleData.LessonDays(dayIdx).Hours(slotIdx) = -1
-                    ScheduleData.LessonDays(dayIdx).Counts(slotIdx) = -1
-                    ScheduleData.LessonDays(dayIdx).Weights(slotIdx) = -1
-                    ScheduleData.LessonDays(dayIdx).Names(slotIdx) = ""
-                    ScheduleData.LessonDays(dayIdx).Codes(slotIdx) = ""
-                    ScheduleData.LessonDays(dayIdx).Labels(slotIdx) = ""
-                    ScheduleData.LessonDays(dayIdx).Texts(slotIdx) = ""
-                    ScheduleData.LessonDays(dayIdx).Locks(slotIdx) = False
+                    ScheduleData.Branches(dayIdx).Keys(slotIdx) = 0
+                    ScheduleData.Branches(dayIdx).Marks(slotIdx) = False
+                    ScheduleData.Branches(dayIdx).Hours(slotIdx) = -1
+                    ScheduleData.Branches(dayIdx).Counts(slotIdx) = -1
+                    ScheduleData.Branches(dayIdx).Weights(slotIdx) = -1
+                    ScheduleData.Branches(dayIdx).Names(slotIdx) = ""
+                    ScheduleData.Branches(dayIdx).Codes(slotIdx) = ""
+                    ScheduleData.Branches(dayIdx).Labels(slotIdx) = ""
+                    ScheduleData.Branches(dayIdx).Texts(slotIdx) = ""
+                    ScheduleData.Branches(dayIdx).Locks(slotIdx) = False
                 Else
                     If resetFixed = True Then
                         ResetSlot(slotIdx, dayIdx, 0, " + sıfırla_ghjk", False)
-                        ScheduleData.LessonDays(dayIdx).Keys(slotIdx) = 0
-                        ScheduleData.LessonDays(dayIdx).Marks(slotIdx) = False
-                        ScheduleData.LessonDays(dayIdx).Hours(slotIdx) = -1
-                        ScheduleData.LessonDays(dayIdx).Counts(slotIdx) = -1
-                        ScheduleData.LessonDays(dayIdx).Weights(slotIdx) = -1
-                        ScheduleData.LessonDays(dayIdx).Names(slotIdx) = ""
-                        ScheduleData.LessonDays(dayIdx).Codes(slotIdx) = ""
-                        ScheduleData.LessonDays(dayIdx).Labels(slotIdx) = ""
-                        ScheduleData.LessonDays(dayIdx).Texts(slotIdx) = ""
-                        ScheduleData.LessonDays(dayIdx).Locks(slotIdx) = False
+                        ScheduleData.Branches(dayIdx).Keys(slotIdx) = 0
+                        ScheduleData.Branches(dayIdx).Marks(slotIdx) = False
+                        ScheduleData.Branches(dayIdx).Hours(slotIdx) = -1
+                        ScheduleData.Branches(dayIdx).Counts(slotIdx) = -1
+                        ScheduleData.Branches(dayIdx).Weights(slotIdx) = -1
+                        ScheduleData.Branches(dayIdx).Names(slotIdx) = ""
+                        ScheduleData.Branches(dayIdx).Codes(slotIdx) = ""
+                        ScheduleData.Branches(dayIdx).Labels(slotIdx) = ""
+                        ScheduleData.Branches(dayIdx).Texts(slotIdx) = ""
+                        ScheduleData.Branches(dayIdx).Locks(slotIdx) = False
                     End If
                 End If
             Next
         Next
         If resetFixed = True Then
             For itemIdx As Integer = 0 To ScheduleData.Plan.AssignmentCount - 1
-                For slotIdx As Short = 0 To ScheduleData.RoomInfo.Count - 1
-                    ScheduleData.CellStyles(itemIdx).Sizes(slotIdx) = -1
-                    ScheduleData.CellStyles(itemIdx).Locks(slotIdx) = False
-                    ScheduleData.CellStyles(itemIdx).Marks(slotIdx) = False
+                For slotIdx As Short = 0 To ScheduleData.Week.Count - 1
+                    ScheduleData.Assignments(itemIdx).Sizes(slotIdx) = -1
+                    ScheduleData.Assignments(itemIdx).Locks(slotIdx) = False
+                    ScheduleData.Assignments(itemIdx).Marks(slotIdx) = False
                 Next
-                ScheduleData.CellStyles(itemIdx).Span = 0
-                ScheduleData.CellStyles(itemIdx).Kind = 0
-                ScheduleData.CellStyles(itemIdx).Visible = False
+                ScheduleData.Assignments(itemIdx).Span = 0
+                ScheduleData.Assignments(itemIdx).Kind = 0
+                ScheduleData.Assignments(itemIdx).Visible = False
             Next
         Else
             For itemIdx As Integer = 0 To ScheduleData.Plan.AssignmentCount - 1
-                For slotIdx As Short = 0 To ScheduleData.RoomInfo.Count - 1
-                    If ScheduleData.CellStyles(itemIdx).Marks(slotIdx) = True Then
-                        ScheduleData.CellStyles(itemIdx).Sizes(slotIdx) = -1
+                For slotIdx As Short = 0 To ScheduleData.Week.Count - 1
+                    If ScheduleData.Assignments(itemIdx).Marks(slotIdx) = True Then
+                        ScheduleData.Assignments(itemIdx).Sizes(slotIdx) = -1
                     Else
-                        ScheduleData.CellStyles(itemIdx).Sizes(slotIdx) = -1
-                        ScheduleData.CellStyles(itemIdx).Locks(slotIdx) = False
-                        ScheduleData.CellStyles(itemIdx).Marks(slotIdx) = False
+                        ScheduleData.Assignments(itemIdx).Sizes(slotIdx) = -1
+                        ScheduleData.Assignments(itemIdx).Locks(slotIdx) = False
+                        ScheduleData.Assignments(itemIdx).Marks(slotIdx) = False
                     End If
                 Next
-                ScheduleData.CellStyles(itemIdx).Visible = False
-                ScheduleData.CellStyles(itemIdx).Span = ScheduleData.CellStyles(itemIdx).Kind
+                ScheduleData.Assignments(itemIdx).Visible = False
+                ScheduleData.Assignments(itemIdx).Span = ScheduleData.Assignments(itemIdx).Kind
             Next
         End If
         If resetFixed = True Then
             For itemIdx As Integer = 0 To ScheduleData.Plan.TeacherCount - 1
-                For slotIdx As Short = 0 To ScheduleData.RoomInfo.Count - 1
-                    ScheduleData.RoomGrids(itemIdx).Names(slotIdx) = ""
-                    ScheduleData.RoomGrids(itemIdx).Codes(slotIdx) = ""
-                    ScheduleData.RoomGrids(itemIdx).Labels(slotIdx) = ""
-                    ScheduleData.RoomGrids(itemIdx).Texts(slotIdx) = ""
-                    ScheduleData.RoomGrids(itemIdx).Marks(slotIdx) = False
-                    ScheduleData.RoomGrids(itemIdx).Counts(slotIdx) = -1
-                    ScheduleData.RoomGrids(itemIdx).Selected(slotIdx) = False
+                For slotIdx As Short = 0 To ScheduleData.Week.Count - 1
+                    ScheduleData.Teachers(itemIdx).Names(slotIdx) = ""
+                    ScheduleData.Teachers(itemIdx).Codes(slotIdx) = ""
+                    ScheduleData.Teachers(itemIdx).Labels(slotIdx) = ""
+                    ScheduleData.Teachers(itemIdx).Texts(slotIdx) = ""
+                    ScheduleData.Teachers(itemIdx).Marks(slotIdx) = False
+                    ScheduleData.Teachers(itemIdx).Counts(slotIdx) = -1
+                    ScheduleData.Teachers(itemIdx).Selected(slotIdx) = False
                 Next
             Next
         Else
             For itemIdx As Integer = 0 To ScheduleData.Plan.TeacherCount - 1
-                For slotIdx As Short = 0 To ScheduleData.RoomInfo.Count - 1
-                    If ScheduleData.RoomGrids(itemIdx).Selected(slotIdx) = False Then
-                        ScheduleData.RoomGrids(itemIdx).Names(slotIdx) = ""
-                        ScheduleData.RoomGrids(itemIdx).Codes(slotIdx) = ""
-                        ScheduleData.RoomGrids(itemIdx).Labels(slotIdx) = ""
-                        ScheduleData.RoomGrids(itemIdx).Texts(slotIdx) = ""
-                        ScheduleData.RoomGrids(itemIdx).Marks(slotIdx) = False
-                        ScheduleData.RoomGrids(itemIdx).Counts(slotIdx) = -1
-                        ScheduleData.RoomGrids(itemIdx).Selected(slotIdx) = False
+                For slotIdx As Short = 0 To ScheduleData.Week.Count - 1
+                    If ScheduleData.Teachers(itemIdx).Selected(slotIdx) = False Then
+                        ScheduleData.Teachers(itemIdx).Names(slotIdx) = ""
+                        ScheduleData.Teachers(itemIdx).Codes(slotIdx) = ""
+                        ScheduleData.Teachers(itemIdx).Labels(slotIdx) = ""
+                        ScheduleData.Teachers(itemIdx).Texts(slotIdx) = ""
+                        ScheduleData.Teachers(itemIdx).Marks(slotIdx) = False
+                        ScheduleData.Teachers(itemIdx).Counts(slotIdx) = -1
+                        ScheduleData.Teachers(itemIdx).Selected(slotIdx) = False
                     End If
                 Next
             Next
         End If
-        For buttonIdx As Integer = 0 To ScheduleData.RoomInfo.Count - 1
+        For buttonIdx As Integer = 0 To ScheduleData.Week.Count - 1
             SlotButtons(buttonIdx + 1).Text = ""
             ButtonGroup(buttonIdx + 1).Text = ""
         Next
@@ -226,18 +226,18 @@ Partial Friend Class TimetableForm
             slot = 0
             Do
                 If mode = 2 Then
-                    If ScheduleData.LessonDays(dayIdx).Locks(slot) = True Then
-                        Instance.ScheduleGrid.set_TextMatrix(slot + 1, dayIdx + 2, ScheduleData.LessonDays(dayIdx).Texts(slot))
+                    If ScheduleData.Branches(dayIdx).Locks(slot) = True Then
+                        Instance.ScheduleGrid.set_TextMatrix(slot + 1, dayIdx + 2, ScheduleData.Branches(dayIdx).Texts(slot))
                     End If
                 End If
                 If mode = 1 Then
-                    If ScheduleData.LessonDays(dayIdx).Locks(slot) = True Then
-                        Instance.ScheduleGrid.set_TextMatrix(slot + 1, dayIdx + 2, ScheduleData.LessonDays(dayIdx).Names(slot))
+                    If ScheduleData.Branches(dayIdx).Locks(slot) = True Then
+                        Instance.ScheduleGrid.set_TextMatrix(slot + 1, dayIdx + 2, ScheduleData.Branches(dayIdx).Names(slot))
                     End If
                 End If
                 If mode = 3 Then
-                    If ScheduleData.LessonDays(dayIdx).Locks(slot) = True Then
-                        Instance.ScheduleGrid.set_TextMatrix(slot + 1, dayIdx + 2, CStr(ScheduleData.LessonDays(dayIdx).Marks(slot)))
+                    If ScheduleData.Branches(dayIdx).Locks(slot) = True Then
+                        Instance.ScheduleGrid.set_TextMatrix(slot + 1, dayIdx + 2, CStr(ScheduleData.Branches(dayIdx).Marks(slot)))
                     End If
                 End If
                 slot = slot + 1
@@ -262,60 +262,60 @@ Partial Friend Class TimetableForm
 
         If ScheduleData.IsPrinting Then
             For index = 0 To ScheduleData.Plan.BranchCount - 1
-                For slot = 0 To ScheduleData.RoomInfo.Count - 1
-                    If ScheduleData.LessonDays(index).Marks(slot) = True Then
-                        ScheduleData.LessonDays(index).Aliases(slot) = ",Atama Yok"
-                        ScheduleData.LessonDays(index).Tags(slot) = ",Iptal Yok"
-                        ScheduleData.LessonDays(index).Bytes(slot) = 0
-                        ScheduleData.LessonDays(index).BlockStarts(slot) = False
-                        ScheduleData.LessonDays(index).Keys(slot) = 0
+                For slot = 0 To ScheduleData.Week.Count - 1
+                    If ScheduleData.Branches(index).Marks(slot) = True Then
+                        ScheduleData.Branches(index).Aliases(slot) = ",Atama Yok"
+                        ScheduleData.Branches(index).Tags(slot) = ",Iptal Yok"
+                        ScheduleData.Branches(index).Bytes(slot) = 0
+                        ScheduleData.Branches(index).BlockStarts(slot) = False
+                        ScheduleData.Branches(index).Keys(slot) = 0
                     Else
-                        ScheduleData.LessonDays(index).Aliases(slot) = ",Atama Yok"
-                        ScheduleData.LessonDays(index).Tags(slot) = ",Iptal Yok"
-                        ScheduleData.LessonDays(index).Bytes(slot) = 0
-                        ScheduleData.LessonDays(index).Marks(slot) = False
-                        ScheduleData.LessonDays(index).BlockStarts(slot) = False
-                        ScheduleData.LessonDays(index).Weights(slot) = -1
-                        ScheduleData.LessonDays(index).Keys(slot) = 0
-                        ScheduleData.LessonDays(index).Labels(slot) = ""
-                        ScheduleData.LessonDays(index).Names(slot) = ""
-                        ScheduleData.LessonDays(index).Hours(slot) = -1
-                        ScheduleData.LessonDays(index).Counts(slot) = -1
+                        ScheduleData.Branches(index).Aliases(slot) = ",Atama Yok"
+                        ScheduleData.Branches(index).Tags(slot) = ",Iptal Yok"
+                        ScheduleData.Branches(index).Bytes(slot) = 0
+                        ScheduleData.Branches(index).Marks(slot) = False
+                        ScheduleData.Branches(index).BlockStarts(slot) = False
+                        ScheduleData.Branches(index).Weights(slot) = -1
+                        ScheduleData.Branches(index).Keys(slot) = 0
+                        ScheduleData.Branches(index).Labels(slot) = ""
+                        ScheduleData.Branches(index).Names(slot) = ""
+                        ScheduleData.Branches(index).Hours(slot) = -1
+                        ScheduleData.Branches(index).Counts(slot) = -1
                     End If
-                    If ScheduleData.LessonDays(index).Marks(slot) = False Then
+                    If ScheduleData.Branches(index).Marks(slot) = False Then
                         ResetSlot(slot, index, -1, "ilk_sıfırla_kjazp", False)
                     End If
                 Next slot
             Next index
         Else
             For index = 0 To ScheduleData.Plan.BranchCount - 1
-                For slot = 0 To ScheduleData.RoomInfo.Count - 1
-                    If ScheduleData.LessonDays(index).Locks(slot) = True Then
-                        ScheduleData.LessonDays(index).Aliases(slot) = ",Atama Yok"
-                        ScheduleData.LessonDays(index).Tags(slot) = ",Iptal Yok"
-                        ScheduleData.LessonDays(index).Bytes(slot) = 0
-                        ScheduleData.LessonDays(index).BlockStarts(slot) = False
-                        ScheduleData.LessonDays(index).Keys(slot) = 0
-                        ScheduleData.LessonDays(index).Hours(slot) = -1
-                        ScheduleData.LessonDays(index).Counts(slot) = -1
-                        ScheduleData.LessonDays(index).Keys(slot) = 0
+                For slot = 0 To ScheduleData.Week.Count - 1
+                    If ScheduleData.Branches(index).Locks(slot) = True Then
+                        ScheduleData.Branches(index).Aliases(slot) = ",Atama Yok"
+                        ScheduleData.Branches(index).Tags(slot) = ",Iptal Yok"
+                        ScheduleData.Branches(index).Bytes(slot) = 0
+                        ScheduleData.Branches(index).BlockStarts(slot) = False
+                        ScheduleData.Branches(index).Keys(slot) = 0
+                        ScheduleData.Branches(index).Hours(slot) = -1
+                        ScheduleData.Branches(index).Counts(slot) = -1
+                        ScheduleData.Branches(index).Keys(slot) = 0
                     Else
-                        ScheduleData.LessonDays(index).Aliases(slot) = ",Atama Yok"
-                        ScheduleData.LessonDays(index).Tags(slot) = ",Iptal Yok"
-                        ScheduleData.LessonDays(index).Bytes(slot) = 0
-                        ScheduleData.LessonDays(index).Marks(slot) = False
-                        ScheduleData.LessonDays(index).BlockStarts(slot) = False
-                        ScheduleData.LessonDays(index).Weights(slot) = -1
-                        ScheduleData.LessonDays(index).Keys(slot) = 0
-                        ScheduleData.LessonDays(index).Labels(slot) = ""
-                        ScheduleData.LessonDays(index).Names(slot) = ""
-                        ScheduleData.LessonDays(index).Hours(slot) = -1
-                        ScheduleData.LessonDays(index).Counts(slot) = -1
-                        ScheduleData.LessonDays(index).Aliases(slot) = ",Atama Yok"
-                        ScheduleData.LessonDays(index).Tags(slot) = ",Iptal Yok"
-                        ScheduleData.LessonDays(index).Marks(slot) = False
-                        ScheduleData.LessonDays(index).Keys(slot) = 0
-                        ScheduleData.LessonDays(index).Locks(slot) = False
+                        ScheduleData.Branches(index).Aliases(slot) = ",Atama Yok"
+                        ScheduleData.Branches(index).Tags(slot) = ",Iptal Yok"
+                        ScheduleData.Branches(index).Bytes(slot) = 0
+                        ScheduleData.Branches(index).Marks(slot) = False
+                        ScheduleData.Branches(index).BlockStarts(slot) = False
+                        ScheduleData.Branches(index).Weights(slot) = -1
+                        ScheduleData.Branches(index).Keys(slot) = 0
+                        ScheduleData.Branches(index).Labels(slot) = ""
+                        ScheduleData.Branches(index).Names(slot) = ""
+                        ScheduleData.Branches(index).Hours(slot) = -1
+                        ScheduleData.Branches(index).Counts(slot) = -1
+                        ScheduleData.Branches(index).Aliases(slot) = ",Atama Yok"
+                        ScheduleData.Branches(index).Tags(slot) = ",Iptal Yok"
+                        ScheduleData.Branches(index).Marks(slot) = False
+                        ScheduleData.Branches(index).Keys(slot) = 0
+                        ScheduleData.Branches(index).Locks(slot) = False
                         ResetSlot(slot, index, -1, "ilk_sıfırla_hhggaq", False)
                     End If
                 Next slot
@@ -323,34 +323,34 @@ Partial Friend Class TimetableForm
         End If
 
         For index = 0 To ScheduleData.Plan.AssignmentCount - 1
-            ScheduleData.CellStyles(index).Visible = False
-            ScheduleData.CellStyles(index).Span = 0
+            ScheduleData.Assignments(index).Visible = False
+            ScheduleData.Assignments(index).Span = 0
         Next index
 
         If ScheduleData.IsPrinting Then
             For index = 0 To ScheduleData.Plan.TeacherCount - 1
-                For slot = 0 To ScheduleData.RoomInfo.Count - 1
-                    If ScheduleData.RoomGrids(index).Marks(slot) = False Then
-                        ScheduleData.RoomGrids(index).Names(slot) = ""
-                        ScheduleData.RoomGrids(index).Marks(slot) = False
-                        ScheduleData.RoomGrids(index).Counts(slot) = -1
-                        ScheduleData.RoomGrids(index).Selected(slot) = False
+                For slot = 0 To ScheduleData.Week.Count - 1
+                    If ScheduleData.Teachers(index).Marks(slot) = False Then
+                        ScheduleData.Teachers(index).Names(slot) = ""
+                        ScheduleData.Teachers(index).Marks(slot) = False
+                        ScheduleData.Teachers(index).Counts(slot) = -1
+                        ScheduleData.Teachers(index).Selected(slot) = False
                     End If
                 Next slot
             Next index
         Else
             For index = 0 To ScheduleData.Plan.TeacherCount - 1
-                For slot = 0 To ScheduleData.RoomInfo.Count - 1
-                    If ScheduleData.RoomGrids(index).Selected(slot) = True Then
-                        ScheduleData.RoomGrids(index).Counts(slot) = -1
+                For slot = 0 To ScheduleData.Week.Count - 1
+                    If ScheduleData.Teachers(index).Selected(slot) = True Then
+                        ScheduleData.Teachers(index).Counts(slot) = -1
                     Else
-                        ScheduleData.RoomGrids(index).Names(slot) = ""
-                        ScheduleData.RoomGrids(index).Codes(slot) = ""
-                        ScheduleData.RoomGrids(index).Labels(slot) = ""
-                        ScheduleData.RoomGrids(index).Texts(slot) = ""
-                        ScheduleData.RoomGrids(index).Marks(slot) = False
-                        ScheduleData.RoomGrids(index).Counts(slot) = -1
-                        ScheduleData.RoomGrids(index).Selected(slot) = False
+                        ScheduleData.Teachers(index).Names(slot) = ""
+                        ScheduleData.Teachers(index).Codes(slot) = ""
+                        ScheduleData.Teachers(index).Labels(slot) = ""
+                        ScheduleData.Teachers(index).Texts(slot) = ""
+                        ScheduleData.Teachers(index).Marks(slot) = False
+                        ScheduleData.Teachers(index).Counts(slot) = -1
+                        ScheduleData.Teachers(index).Selected(slot) = False
                     End If
                 Next slot
             Next index
@@ -376,33 +376,33 @@ Partial Friend Class TimetableForm
 
         counter = 0
 
-        For i As Integer = 0 To ScheduleData.RoomInfo.Count - 1
+        For i As Integer = 0 To ScheduleData.Week.Count - 1
             ButtonGroup(i + 1).Text = ""
         Next
 
         teacherIndex = TeacherComboBox.SelectedIndex
 
-        For sst As Integer = 0 To ScheduleData.RoomInfo.Count - 1
+        For sst As Integer = 0 To ScheduleData.Week.Count - 1
 
-            If ScheduleData.RoomGrids(teacherIndex).Marks(sst) = True Then
+            If ScheduleData.Teachers(teacherIndex).Marks(sst) = True Then
 
                 counter = counter + 1
 
                 If OptionCheckBox1.Checked = True And OptionCheckBox2.Checked = True Then
-                    ButtonGroup(sst + 1).Text = ScheduleData.RoomGrids(teacherIndex).Names(sst) & vbCrLf & ScheduleData.RoomGrids(teacherIndex).Labels(sst)
+                    ButtonGroup(sst + 1).Text = ScheduleData.Teachers(teacherIndex).Names(sst) & vbCrLf & ScheduleData.Teachers(teacherIndex).Labels(sst)
                 End If
 
                 If OptionCheckBox1.Checked = True And OptionCheckBox2.Checked = False Then
-                    ButtonGroup(sst + 1).Text = ScheduleData.RoomGrids(teacherIndex).Labels(sst)
+                    ButtonGroup(sst + 1).Text = ScheduleData.Teachers(teacherIndex).Labels(sst)
                 End If
 
                 If OptionCheckBox1.Checked = False And OptionCheckBox2.Checked = True Then
-                    ButtonGroup(sst + 1).Text = ScheduleData.RoomGrids(teacherIndex).Names(sst)
+                    ButtonGroup(sst + 1).Text = ScheduleData.Teachers(teacherIndex).Names(sst)
                 End If
 
             End If
 
-            If ScheduleData.RoomGrids(teacherIndex).Flags(sst) = True Then
+            If ScheduleData.Teachers(teacherIndex).Flags(sst) = True Then
                 ButtonGroup(sst + 1).BackColor = ColorTranslator.FromOle(QBColor(14))
             Else
                 ButtonGroup(sst + 1).BackColor = ColorTranslator.FromOle(QBColor(1))
@@ -425,22 +425,22 @@ Partial Friend Class TimetableForm
     Private Sub OnSectionSelected(eventSender As Object, eventArgs As EventArgs) Handles BranchComboBox2.SelectedIndexChanged
         Dim hour As Int16
 
-        For hour = 0 To ScheduleData.RoomInfo.Count - 1
+        For hour = 0 To ScheduleData.Week.Count - 1
 
             SlotButtons(hour + 1).Text = ""
 
-            If ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Marks(hour) = True Then
+            If ScheduleData.Branches(BranchComboBox2.SelectedIndex).Marks(hour) = True Then
                 If OptionCheckBox4.Checked = True And OptionCheckBox3.Checked = True Then
-                    SlotButtons(hour + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Names(hour) & vbCrLf & ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Labels(hour)
+                    SlotButtons(hour + 1).Text = ScheduleData.Branches(BranchComboBox2.SelectedIndex).Names(hour) & vbCrLf & ScheduleData.Branches(BranchComboBox2.SelectedIndex).Labels(hour)
                 End If
                 If OptionCheckBox4.Checked = True And OptionCheckBox3.Checked = False Then
-                    SlotButtons(hour + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Names(hour)
+                    SlotButtons(hour + 1).Text = ScheduleData.Branches(BranchComboBox2.SelectedIndex).Names(hour)
                 End If
                 If OptionCheckBox4.Checked = False And OptionCheckBox3.Checked = True Then
-                    SlotButtons(hour + 1).Text = ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Labels(hour)
+                    SlotButtons(hour + 1).Text = ScheduleData.Branches(BranchComboBox2.SelectedIndex).Labels(hour)
                 End If
             End If
-            If ScheduleData.LessonDays(BranchComboBox2.SelectedIndex).Active(hour) = True Then
+            If ScheduleData.Branches(BranchComboBox2.SelectedIndex).Active(hour) = True Then
                 SlotButtons(hour + 1).BackColor = ColorTranslator.FromOle(QBColor(14))
             Else
                 SlotButtons(hour + 1).BackColor = ColorTranslator.FromOle(QBColor(1))
@@ -460,11 +460,11 @@ Partial Friend Class TimetableForm
 
         For hour As Short = 0 To totalHours - usedHours
 
-            If hour > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).Capacity Then
+            If hour > ScheduleData.Teachers(ClassComboBox.SelectedIndex).Capacity Then
                 Exit For
             End If
 
-            If hour + lessonCount > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).Capacity Then
+            If hour + lessonCount > ScheduleData.Teachers(ClassComboBox.SelectedIndex).Capacity Then
                 Exit For
             End If
 
@@ -487,11 +487,11 @@ Partial Friend Class TimetableForm
 
         For hour As Short = 0 To totalHours - usedHours
 
-            If hour > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).Capacity Then
+            If hour > ScheduleData.Teachers(ClassComboBox.SelectedIndex).Capacity Then
                 Exit For
             End If
 
-            If hour + lessonCount > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).Capacity Then
+            If hour + lessonCount > ScheduleData.Teachers(ClassComboBox.SelectedIndex).Capacity Then
                 Exit For
             End If
 
@@ -511,15 +511,15 @@ Partial Friend Class TimetableForm
         ComboBox2.Items.Clear()
 
         For styleIdx As Integer = 0 To ScheduleData.Plan.AssignmentCount - 1
-            If ScheduleData.CellStyles(styleIdx).Room = CourseComboBox.SelectedItem Then
-                usedHours = usedHours + ScheduleData.CellStyles(styleIdx).Column
+            If ScheduleData.Assignments(styleIdx).Room = CourseComboBox.SelectedItem Then
+                usedHours = usedHours + ScheduleData.Assignments(styleIdx).Column
             End If
         Next
 
         For groupIdx As Integer = 0 To ScheduleData.Plan.CourseCount - 1
             For dayIdx As Int16 = 0 To ScheduleData.Plan.BranchCount - 1
-                If ScheduleData.DayGroups(groupIdx).Subject = CourseComboBox.SelectedItem Then
-                    availableHours = availableHours + ScheduleData.DayGroups(groupIdx).Starts(CByte(ScheduleData.LessonDays(dayIdx).Kind - ScheduleData.Plan.Version))
+                If ScheduleData.Courses(groupIdx).Subject = CourseComboBox.SelectedItem Then
+                    availableHours = availableHours + ScheduleData.Courses(groupIdx).Starts(CByte(ScheduleData.Branches(dayIdx).Kind - ScheduleData.Plan.Version))
                 End If
             Next
         Next
@@ -529,11 +529,11 @@ Partial Friend Class TimetableForm
 
         For hour As Integer = 0 To availableHours - usedHours
 
-            If hour > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).Capacity Then
+            If hour > ScheduleData.Teachers(ClassComboBox.SelectedIndex).Capacity Then
                 Exit For
             End If
 
-            If hour + lessonCount > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).Capacity Then
+            If hour + lessonCount > ScheduleData.Teachers(ClassComboBox.SelectedIndex).Capacity Then
                 Exit For
             End If
 
@@ -553,15 +553,15 @@ Partial Friend Class TimetableForm
         Dim usedHours As Int32
 
         For styleIdx As Integer = 0 To ScheduleData.Plan.AssignmentCount - 1
-            If ScheduleData.CellStyles(styleIdx).Room = CourseComboBox.SelectedItem Then
-                usedHours = usedHours + ScheduleData.CellStyles(styleIdx).Column
+            If ScheduleData.Assignments(styleIdx).Room = CourseComboBox.SelectedItem Then
+                usedHours = usedHours + ScheduleData.Assignments(styleIdx).Column
             End If
         Next
 
         For groupIdx As Integer = 0 To ScheduleData.Plan.CourseCount - 1
             For dayIdx As Int16 = 0 To ScheduleData.Plan.BranchCount - 1
-                If ScheduleData.DayGroups(groupIdx).Subject = CourseComboBox.SelectedItem Then
-                    availableHours = availableHours + ScheduleData.DayGroups(groupIdx).Starts(CByte(ScheduleData.LessonDays(dayIdx).Kind - ScheduleData.Plan.Version))
+                If ScheduleData.Courses(groupIdx).Subject = CourseComboBox.SelectedItem Then
+                    availableHours = availableHours + ScheduleData.Courses(groupIdx).Starts(CByte(ScheduleData.Branches(dayIdx).Kind - ScheduleData.Plan.Version))
                 End If
             Next
         Next
@@ -571,11 +571,11 @@ Partial Friend Class TimetableForm
 
         For hour As Integer = 0 To availableHours - usedHours
 
-            If hour > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).Capacity Then
+            If hour > ScheduleData.Teachers(ClassComboBox.SelectedIndex).Capacity Then
                 Exit For
             End If
 
-            If hour + selectedLessonCount > ScheduleData.RoomGrids(ClassComboBox.SelectedIndex).Capacity Then
+            If hour + selectedLessonCount > ScheduleData.Teachers(ClassComboBox.SelectedIndex).Capacity Then
                 Exit For
             End If
 

@@ -46,9 +46,9 @@ Partial Friend Class ders_ata
 
         LessonBox.Items.Clear()
 
-        ' Teacher item n was loaded from CellStyles(n), so this keeps the two lists aligned;
+        ' Teacher item n was loaded from Assignments(n), so this keeps the two lists aligned;
         ' the load order must not change.
-        LessonBox.Items.Add(ScheduleData.CellStyles(TeacherBox.SelectedIndex).Room)
+        LessonBox.Items.Add(ScheduleData.Assignments(TeacherBox.SelectedIndex).Room)
 
         ' The list always holds exactly one lesson, so index 0 selects the chosen teacher's
         ' lesson.
@@ -59,7 +59,7 @@ Partial Friend Class ders_ata
 
         LessonBox.Items.Clear()
 
-        LessonBox.Items.Add(ScheduleData.CellStyles(TeacherBox.SelectedIndex).Room)
+        LessonBox.Items.Add(ScheduleData.Assignments(TeacherBox.SelectedIndex).Room)
 
         LessonBox.SelectedIndex = 0
 
@@ -69,12 +69,12 @@ Partial Friend Class ders_ata
 
         'Öğretmenleri TeacherBox'a doldur.
         For i = 0 To ScheduleData.Plan.AssignmentCount - 1
-            ' Teachers are added in CellStyles order from 0, which the lesson lookup relies on.
-            TeacherBox.Items.Add(ScheduleData.RoomGrids(ScheduleData.CellStyles(i).Hours).Subject)
+            ' Teachers are added in Assignments order from 0, which the lesson lookup relies on.
+            TeacherBox.Items.Add(ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Subject)
         Next i
         'Gün listesini DayBox'a doldurur
-        For i = 0 To ScheduleData.RoomInfo.Kind - 1
-            DayBox.Items.Add(ScheduleData.RoomInfo.Names(i))
+        For i = 0 To ScheduleData.Week.Kind - 1
+            DayBox.Items.Add(ScheduleData.Week.Names(i))
         Next i
 
     End Sub

@@ -13,15 +13,15 @@ Public Class form_export
 		' Clear first so the sample names set in the designer are not left ahead of the real
 		' entries.
 		BranchListBox.Items.Clear()
-		' Items are added in index order, so list position i matches LessonDays(i); a count of
+		' Items are added in index order, so list position i matches Branches(i); a count of
 		' zero leaves the list empty.
 		For i As Int16 = 0 To ScheduleData.Plan.BranchCount - 1
-			BranchListBox.Items.Add(ScheduleData.LessonDays(i).Title)
+			BranchListBox.Items.Add(ScheduleData.Branches(i).Title)
 		Next
 
 		TeacherListBox.Items.Clear()
 		For i As Int16 = 0 To ScheduleData.Plan.TeacherCount - 1
-			TeacherListBox.Items.Add(ScheduleData.RoomGrids(i).Subject)
+			TeacherListBox.Items.Add(ScheduleData.Teachers(i).Subject)
 		Next
 
 	End Sub

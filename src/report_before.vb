@@ -14,7 +14,7 @@ Public Class report_before
             If TimetableForm.CountDoubleHours(CInt(p)) > TimetableForm.CountAdjacentSlots(CInt(p)) Then
                 sor_say = sor_say + 1
                 ResultList.Items.Add(sor_say)
-                ResultList.Items(sor_say - 1).SubItems.Add(ScheduleData.LessonDays(CInt(p)).Title & " şubesinin ikili ders öbekleri alanlarında daralma bulunmakta. Bu şubenin açık-kapalı saatlerini kontrol ediniz")
+                ResultList.Items(sor_say - 1).SubItems.Add(ScheduleData.Branches(CInt(p)).Title & " şubesinin ikili ders öbekleri alanlarında daralma bulunmakta. Bu şubenin açık-kapalı saatlerini kontrol ediniz")
             End If
         Next
         For j = 0 To ScheduleData.Plan.BranchCount - 1
@@ -22,18 +22,18 @@ Public Class report_before
             For m = 0 To ScheduleData.Plan.CourseCount - 1
                 ' Lesson hours are indexed by the branch's LessonKey offset by Version, summed
                 ' over all groups.
-                iDersToplam = iDersToplam + ScheduleData.DayGroups(m).Starts(ScheduleData.LessonDays(j).Kind - ScheduleData.Plan.Version)
+                iDersToplam = iDersToplam + ScheduleData.Courses(m).Starts(ScheduleData.Branches(j).Kind - ScheduleData.Plan.Version)
             Next
             iAcilAkş = 0
-            For m = 0 To ScheduleData.RoomInfo.Count - 1
-                If ScheduleData.LessonDays(j).Active(m) Then
+            For m = 0 To ScheduleData.Week.Count - 1
+                If ScheduleData.Branches(j).Active(m) Then
                     iAcilAkş = iAcilAkş + 1
                 End If
             Next
             If iDersToplam > iAcilAkş Then
                 sor_say = sor_say + 1
                 ResultList.Items.Add(sor_say)
-                ResultList.Items(sor_say - 1).SubItems.Add(ScheduleData.LessonDays(j).Title & "  şubesine açık saat sayısından daha fazla ders atanmış.")
+                ResultList.Items(sor_say - 1).SubItems.Add(ScheduleData.Branches(j).Title & "  şubesine açık saat sayısından daha fazla ders atanmış.")
             End If
         Next
 
@@ -45,22 +45,22 @@ Public Class report_before
             If iDersToplam > iAcilAkş Then
                 sor_say = sor_say + 1
                 ResultList.Items.Add(sor_say)
-                ResultList.Items(sor_say - 1).SubItems.Add(ScheduleData.RoomGrids(j).Subject & "  öğretmenine açık saat sayısından daha fazla ders atanmış.")
+                ResultList.Items(sor_say - 1).SubItems.Add(ScheduleData.Teachers(j).Subject & "  öğretmenine açık saat sayısından daha fazla ders atanmış.")
             End If
         Next
         For ogt = 0 To ScheduleData.Plan.TeacherCount - 1
-            For gn = 0 To ScheduleData.RoomInfo.Count - 1 'gunluk
+            For gn = 0 To ScheduleData.Week.Count - 1 'gunluk
                 For mt = ScheduleData.Plan.MaxLoad To 9 'max derse gore
 
                     ' The slot index Mod 10 is taken as the hour within a day. With
                     ' MaxLoad 7, gn 18 gives 8, reported as hour 9. Each gn matches at
                     ' most one mt.
                     If gn Mod 10 = mt Then 'gunde mt kadar max ders varmis gibi.Max dersler duzgun tabakalastigi icin baktim.
-                        If ScheduleData.RoomGrids(ogt).Flags(gn) Then
+                        If ScheduleData.Teachers(ogt).Flags(gn) Then
 
                             sor_say = sor_say + 1
                             ResultList.Items.Add(sor_say)
-                            ResultList.Items(sor_say - 1).SubItems.Add("Günlük ders sayısı " & CInt(ScheduleData.Plan.MaxLoad) & " olmasına rağmen " & ScheduleData.RoomGrids(ogt).Subject & " öğretmenin " & ScheduleData.RoomInfo.Names(ScheduleData.FindGroupIndex(gn)) & " günü " & mt + 1 & ". saati açık görünüyor.")
+                            ResultList.Items(sor_say - 1).SubItems.Add("Günlük ders sayısı " & CInt(ScheduleData.Plan.MaxLoad) & " olmasına rağmen " & ScheduleData.Teachers(ogt).Subject & " öğretmenin " & ScheduleData.Week.Names(ScheduleData.FindGroupIndex(gn)) & " günü " & mt + 1 & ". saati açık görünüyor.")
 
                         End If
                     End If

@@ -123,7 +123,7 @@ Public Class DistributionTests
 
     ''' <summary>Cells of branch b holding a lesson: (slot, assignment).</summary>
     Private Shared Function Lessons(b As Integer) As (Slot As Integer, Assignment As Integer)()
-        Dim branch = ScheduleData.LessonDays(b)
+        Dim branch = ScheduleData.Branches(b)
         Return Enumerable.Range(0, 50).Where(Function(s) branch.Marks(s)).Select(Function(s) (s, CInt(branch.Weights(s)))).ToArray()
     End Function
 
@@ -139,21 +139,21 @@ Public Class DistributionTests
         Dim taken As New HashSet(Of (Integer, Integer))
         For b = 0 To ScheduleData.Plan.BranchCount - 1
             For Each lesson In Lessons(b)
-                Dim teacher = ScheduleData.CellStyles(lesson.Assignment).Hours
+                Dim teacher = ScheduleData.Assignments(lesson.Assignment).Hours
                 Assert.True(taken.Add((teacher, lesson.Slot)), $"teacher {teacher} twice at hour {lesson.Slot}")
-                Assert.True(ScheduleData.LessonDays(b).Active(lesson.Slot), $"branch {b} closed at hour {lesson.Slot}")
-                Assert.True(ScheduleData.RoomGrids(teacher).Marks(lesson.Slot), $"teacher {teacher} free at {lesson.Slot}")
+                Assert.True(ScheduleData.Branches(b).Active(lesson.Slot), $"branch {b} closed at hour {lesson.Slot}")
+                Assert.True(ScheduleData.Teachers(teacher).Marks(lesson.Slot), $"teacher {teacher} free at {lesson.Slot}")
             Next
         Next
         For t = 0 To ScheduleData.Plan.TeacherCount - 1
             Dim teacher = t
-            Assert.Equal(taken.Where(Function(x) x.Item1 = teacher).Count(), Enumerable.Range(0, 50).Count(Function(s) ScheduleData.RoomGrids(teacher).Marks(s)))
+            Assert.Equal(taken.Where(Function(x) x.Item1 = teacher).Count(), Enumerable.Range(0, 50).Count(Function(s) ScheduleData.Teachers(teacher).Marks(s)))
         Next
         For a = 0 To ScheduleData.Plan.AssignmentCount - 1
-            Dim style = ScheduleData.CellStyles(a)
+            Dim style = ScheduleData.Assignments(a)
             For b = 0 To ScheduleData.Plan.BranchCount - 1
                 Dim assignment = a
-                Dim wanted = If(style.Hides(b), ScheduleData.DayGroups(style.Row).Starts(ScheduleData.LessonDays(b).Kind - ScheduleData.Plan.Version), 0)
+                Dim wanted = If(style.Hides(b), ScheduleData.Courses(style.Row).Starts(ScheduleData.Branches(b).Kind - ScheduleData.Plan.Version), 0)
                 Assert.Equal(wanted, Lessons(b).Count(Function(x) x.Assignment = assignment))
             Next
         Next
@@ -176,13 +176,13 @@ Public Class DistributionTests
                          Assert.Equal("5 B Salı 2. saat: Ayşe Yılmaz (Matematik), Mehmet Demir (Türkçe), Zeynep Kaya (Fen Bilimleri), Zeynep Kaya (İngilizce)", shown)
                          Assert.Empty(UiThread.Messages)
                          Assert.Equal({(11, 0), (12, 0)}, Lessons(1))
-                         Assert.True(ScheduleData.LessonDays(1).Locks(11) And ScheduleData.LessonDays(1).Locks(12))
+                         Assert.True(ScheduleData.Branches(1).Locks(11) And ScheduleData.Branches(1).Locks(12))
                          Assert.Equal("MAT-AYŞ", main.ScheduleGrid.TextMatrix(9, 3))
                          Assert.Equal("MAT-AYŞ", main.ScheduleGrid.TextMatrix(10, 3))
                          main.LoadDataFile(ScheduleData.FilePath, False, True)
                          Assert.Equal({(11, 0), (12, 0)}, Lessons(1))
                          Assert.Empty(Lessons(0))
-                         Assert.True(ScheduleData.RoomGrids(0).Marks(11) And ScheduleData.RoomGrids(0).Selected(12))
+                         Assert.True(ScheduleData.Teachers(0).Marks(11) And ScheduleData.Teachers(0).Selected(12))
                          ' A teacher added then leaves the lesson where the branch view shows it.
                          EditingTests.AddTeachers(main, "Can Arslan")
                          Assert.Equal("MAT-AYŞ", main.ScheduleGrid.TextMatrix(9, 3))
@@ -229,7 +229,7 @@ Public Class DistributionTests
                          Assert.Equal("", main.ScheduleGrid.TextMatrix(1, 2))
                          main.LoadDataFile(ScheduleData.FilePath, False, True)
                          Assert.Empty(Lessons(0))
-                         Assert.Equal(0, ScheduleData.CellStyles(2).Span)
+                         Assert.Equal(0, ScheduleData.Assignments(2).Span)
                      End Sub)
     End Sub
 
@@ -255,7 +255,7 @@ Public Class DistributionTests
                          Assert.Equal(Enumerable.Range(0, 2).SelectMany(Function(b) Lessons(b).Select(Function(x) (rowOf(x.Slot), b + 2))).OrderBy(Function(cell) cell), FilledCells(main))
                          main.MainTabs.SelectedTab = PageOf(main.ScheduleGrid)
                          main.ByTeacherRadio.PerformClick()
-                         Assert.Equal(placed.Select(Function(x) (rowOf(x.Slot), ScheduleData.CellStyles(x.Assignment).Hours + 2)).OrderBy(Function(cell) cell), FilledCells(main))
+                         Assert.Equal(placed.Select(Function(x) (rowOf(x.Slot), ScheduleData.Assignments(x.Assignment).Hours + 2)).OrderBy(Function(cell) cell), FilledCells(main))
                          main.BranchColumnRadio.PerformClick()
                          main.LoadDataFile(ScheduleData.FilePath, False, True)
                          Assert.True(ScheduleData.IsPrinting)

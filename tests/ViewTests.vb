@@ -258,14 +258,14 @@ Public Class ViewTests
                          Assert.Equal({"Ali Yılmaz", "Ayşe Kaya"}, teachers.Take(2))
                          Assert.Equal(4, teachers.Where(Function(t) t = "5-A  Matematik").Count())
                          Assert.Equal(4, teachers.Where(Function(t) t = "5-B  Matematik").Count())
-                         Assert.Equal(slots.Select(Function(s) ScheduleData.RoomGrids(0).Names(s) & "  " & ScheduleData.RoomGrids(0).Labels(s)), teachers.Skip(2))
-                         Assert.Equal(slots.Select(Function(s) ScheduleData.LessonDays(0).Codes(s) & "---" & ScheduleData.LessonDays(0).Texts(s)), seen("Şubeler-Genel Ders Programı").Skip(2))
+                         Assert.Equal(slots.Select(Function(s) ScheduleData.Teachers(0).Names(s) & "  " & ScheduleData.Teachers(0).Labels(s)), teachers.Skip(2))
+                         Assert.Equal(slots.Select(Function(s) ScheduleData.Branches(0).Codes(s) & "---" & ScheduleData.Branches(0).Texts(s)), seen("Şubeler-Genel Ders Programı").Skip(2))
                          Assert.Equal({"5-A", "5-B"}, seen("Şubeler-Genel Ders Programı").Take(2))
                          Assert.Equal({"MAT---AY", "TRK---AK"}, seen("Şubeler-Genel Ders Programı").Skip(2).Where(Function(t) t <> "---").Distinct().OrderBy(Function(t) t))
 
                          ' One branch's week: the lesson of slot day * 10 + period sits in the day's column, row period + 1.
                          Dim cells As New Dictionary(Of String, String)
-                         Dim placed = Enumerable.Range(0, 50).Where(Function(s) ScheduleData.LessonDays(1).Marks(s)).ToList()
+                         Dim placed = Enumerable.Range(0, 50).Where(Function(s) ScheduleData.Branches(1).Marks(s)).ToList()
                          For Each branch In {-1, 1}
                              main.BranchComboBox2.SelectedIndex = branch
                              WhenShown(Of ReportView)(Sub(report)
@@ -276,7 +276,7 @@ Public Class ViewTests
                              Check()
                          Next
                          Assert.True(cells.ContainsKey("Şube seçilmedi."))
-                         Assert.Equal(String.Join("|", placed.Select(Function(s) ScheduleData.LessonDays(1).Names(s) & vbCrLf & ScheduleData.LessonDays(1).Labels(s))), cells("5-B Şubesi Ders Programı"))
+                         Assert.Equal(String.Join("|", placed.Select(Function(s) ScheduleData.Branches(1).Names(s) & vbCrLf & ScheduleData.Branches(1).Labels(s))), cells("5-B Şubesi Ders Programı"))
 
                          main.TeacherListMenuItem.PerformClick()
                          Dim list = Views.TeacherList
