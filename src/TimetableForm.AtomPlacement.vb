@@ -463,8 +463,8 @@ Partial Friend Class TimetableForm
                                             For sayx = 0 To 3
                                                 puan(sayx) = 0
                                                 If yz(m).Weeks(sayx).IsHidden = True Then
-                                                    ciftSayisi = CountAdjacentBranchSlots(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Hours)
-                                                    bolen = CountOverlappingSlots(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Hours)
+                                                    ciftSayisi = CountAdjacentTeacherSlots(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Hours)
+                                                    bolen = CountDoubleBlocksOfTeacher(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Hours)
                                                     ' Dividing by zero would give Infinity and CInt
                                                     ' would raise OverflowException, so a zero count
                                                     ' divides by 1 instead.
@@ -482,7 +482,7 @@ Partial Friend Class TimetableForm
 
                                                     puan(sayx) = puan(sayx) + CourseHoursWeight * ScheduleData.Courses(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Row).Starts(ScheduleData.Branches(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version)
 
-                                                    puan(sayx) = puan(sayx) + Counter32 * CountOverlappingSlots(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Hours)
+                                                    puan(sayx) = puan(sayx) + Counter32 * CountDoubleBlocksOfTeacher(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Hours)
 
                                                     ' GetTotalHours must not be 0 here: the division
                                                     ' would yield Infinity or NaN and CInt then raises

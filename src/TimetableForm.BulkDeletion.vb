@@ -165,11 +165,11 @@ Partial Class TimetableForm
 
     End Sub
 
-    Private Sub OnDeleteCoursesRequested(a As Object, b As EventArgs) Handles NameTextBox2.TextChanged
+    Private Sub OnNewPasswordChanged(a As Object, b As EventArgs) Handles NameTextBox2.TextChanged
         ValidatePassword()
     End Sub
 
-    Private Sub OnDeleteBranchesRequested(a As Object, b As EventArgs) Handles CodeTextBox.TextChanged
+    Private Sub OnPasswordRepeatChanged(a As Object, b As EventArgs) Handles CodeTextBox.TextChanged
         ValidatePassword()
     End Sub
 

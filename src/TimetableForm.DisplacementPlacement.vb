@@ -185,8 +185,8 @@ Partial Class TimetableForm
                                     If df1(lf1).Pairs(lf2).IsHidden = True Then
 
                                         Dim zz11, zz22 As Integer
-                                        zz11 = CountAdjacentBranchSlots(Assignments(df1(lf1).Pairs(lf2).StartColumn).Hours)
-                                        zz22 = CountOverlappingSlots(Assignments(df1(lf1).Pairs(lf2).StartColumn).Hours)
+                                        zz11 = CountAdjacentTeacherSlots(Assignments(df1(lf1).Pairs(lf2).StartColumn).Hours)
+                                        zz22 = CountDoubleBlocksOfTeacher(Assignments(df1(lf1).Pairs(lf2).StartColumn).Hours)
                                         If zz22 = 0 Then
                                             ' A zero overlap count would divide by zero, so the
                                             ' term falls back to dividing by 1.
@@ -202,7 +202,7 @@ Partial Class TimetableForm
 
 
                                         df1(lf1).Pairs(lf2).Id += CourseHoursWeight * Courses(Assignments(df1(lf1).Pairs(lf2).StartColumn).Row).Starts(Branches(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version)
-                                        df1(lf1).Pairs(lf2).Id += Counter32 * CountOverlappingSlots(Assignments(df1(lf1).Pairs(lf2).StartColumn).Hours)
+                                        df1(lf1).Pairs(lf2).Id += Counter32 * CountDoubleBlocksOfTeacher(Assignments(df1(lf1).Pairs(lf2).StartColumn).Hours)
 
 
                                         Dim yyy As Single

@@ -347,8 +347,8 @@ kk1:
 
                                                                             m2 = 0
 
-                                                                            x4 = CountAdjacentBranchSlots(ScheduleData.Assignments(k).Hours)
-                                                                            x3 = CountOverlappingSlots(ScheduleData.Assignments(k).Hours)
+                                                                            x4 = CountAdjacentTeacherSlots(ScheduleData.Assignments(k).Hours)
+                                                                            x3 = CountDoubleBlocksOfTeacher(ScheduleData.Assignments(k).Hours)
                                                                             If x3 = 0 Then
                                                                                 m2 = m2 - Counter30 * x4 / 1 - Counter30
                                                                             Else
@@ -370,7 +370,7 @@ kk1:
 
                                                                             m2 = m2 + DoubleBlockWeight * ScheduleData.Courses(ScheduleData.Assignments(k).Row).Starts(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version) / ScheduleData.Courses(ScheduleData.Assignments(k).Row).Ends(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version)
                                                                             m2 = m2 + CourseHoursWeight * ScheduleData.Courses(ScheduleData.Assignments(k).Row).Starts(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version)
-                                                                            m2 = m2 + Counter32 * CountOverlappingSlots(ScheduleData.Assignments(k).Hours)
+                                                                            m2 = m2 + Counter32 * CountDoubleBlocksOfTeacher(ScheduleData.Assignments(k).Hours)
 
                                                                             z9 = 0
                                                                             For yw = 0 To ScheduleData.Week.Count - 1

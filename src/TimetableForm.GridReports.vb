@@ -262,7 +262,7 @@ Partial Friend Class TimetableForm
                     MsgBox("Bu öğretmen için daha fazla saat kapatılamaz!")
                 Else
                     ''ikili ders alanı daralıyor
-                    If CountOverlappingSlots(k) > CountAdjacentBranchSlots(k) Then
+                    If CountDoubleBlocksOfTeacher(k) > CountAdjacentTeacherSlots(k) Then
                         ' This check runs only after the hour-count check has passed, and it can
                         ' still refuse the same closure.
                         ScheduleData.Teachers(k).Flags(index) = True

@@ -91,7 +91,7 @@ Partial Friend Class TimetableForm
         ' The label reads asama after this call. It stays 0 unless CountLessons sets it through a
         ' ByRef parameter.
         dz = CountLessons(ScheduleData.Assignments(AssignmentList.SelectedItems(0).Index).Hours, asama)
-        Label18.Text = ScheduleData.Teachers(ScheduleData.Assignments(AssignmentList.SelectedItems(0).Index).Hours).Subject & "'a  " & asama & "  dersten toplam  " & dz & " saat atandı. İkili ders öbek sayısı  " & CountOverlappingSlots(ScheduleData.Assignments(AssignmentList.SelectedItems(0).Index).Hours)
+        Label18.Text = ScheduleData.Teachers(ScheduleData.Assignments(AssignmentList.SelectedItems(0).Index).Hours).Subject & "'a  " & asama & "  dersten toplam  " & dz & " saat atandı. İkili ders öbek sayısı  " & CountDoubleBlocksOfTeacher(ScheduleData.Assignments(AssignmentList.SelectedItems(0).Index).Hours)
     End Sub
 
     Private Sub ShowTeacherDetails(sender As Object, e As EventArgs) Handles ResultsListView.ItemActivate

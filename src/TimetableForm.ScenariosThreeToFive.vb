@@ -331,9 +331,9 @@ Partial Friend Class TimetableForm
     End Function
 
     ''' <summary>
-    ''' Same pair count as CountAdjacentSlots, read from the n flags of a Teachers entry.
+    ''' Same pair count as CountAdjacentSlots, read from a teacher's open hours (Flags).
     ''' </summary>
-    Public Function CountAdjacentBranchSlots(ByVal grid As Integer) As Integer
+    Public Function CountAdjacentTeacherSlots(ByVal grid As Integer) As Integer
         Dim i As Integer
         Dim count As Integer = 0
         For i = 0 To 49
@@ -346,7 +346,7 @@ Partial Friend Class TimetableForm
                 End If
             End If
         Next
-        CountAdjacentBranchSlots = count
+        CountAdjacentTeacherSlots = count
     End Function
 
     ''' <summary>

@@ -387,9 +387,9 @@ Partial Class TimetableForm
     ''' section row that marks it. For example, two marked periods in one section and one in another
     ''' give 3.
     ''' </summary>
-    Public Function CountOverlappingSlots(ByVal teacherId As Integer) As Integer
+    Public Function CountDoubleBlocksOfTeacher(ByVal teacherId As Integer) As Integer
         Dim sectionIdx, courseIdx, groupIndex, periodIdx As Integer
-        CountOverlappingSlots = 0
+        CountDoubleBlocksOfTeacher = 0
         ' Plan.AssignmentCount bounds the course list and Plan.BranchCount the section list. The other methods use the
         ' same bounds.
         For courseIdx = 0 To ScheduleData.Plan.AssignmentCount - 1
@@ -403,7 +403,7 @@ Partial Class TimetableForm
                             ' Only periods 0 to 9 are read, whatever Week.Count holds.
                             For periodIdx = 0 To 9
                                 If ScheduleData.Courses(groupIndex).Days(ScheduleData.Branches(sectionIdx).Kind - ScheduleData.Plan.Version).Flags(periodIdx) = 2 Then
-                                    CountOverlappingSlots += 1
+                                    CountDoubleBlocksOfTeacher += 1
                                 End If
                             Next
                         End If

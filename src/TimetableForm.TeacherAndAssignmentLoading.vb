@@ -77,7 +77,7 @@ Partial Friend Class TimetableForm
                     ResultsListView.Items(count - 1).SubItems.Add(CStr(lessons))
 
                     ' Grup ve diğer ikili öbeklere paralel ders yükü
-                    groups = CShort(CountOverlappingSlots(count - 1))
+                    groups = CShort(CountDoubleBlocksOfTeacher(count - 1))
                     groupSum = groupSum + groups
                     ResultsListView.Items(count - 1).SubItems.Add(CStr(groups))
 
@@ -164,7 +164,7 @@ Partial Friend Class TimetableForm
                 ResultsListView.Items(teacher - 1).SubItems.Add(CStr(lessons))
 
                 ' Group counts feed only the average here and are not added to the list.
-                groups = CShort(CountOverlappingSlots(teacher - 1))
+                groups = CShort(CountDoubleBlocksOfTeacher(teacher - 1))
                 groupSum = groupSum + groups
             Next
 
@@ -527,7 +527,7 @@ Partial Friend Class TimetableForm
             ' Atamaların ders yükü ve ikili öbek yükü hesaplanır.
             For slot = 0 To ScheduleData.Plan.AssignmentCount - 1
                 AssignmentList.Items(slot).SubItems.Add(CStr(CountLessons(ScheduleData.Assignments(slot).Hours, groupLessons)))
-                AssignmentList.Items(slot).SubItems.Add(CStr(CountOverlappingSlots(ScheduleData.Assignments(slot).Hours)))
+                AssignmentList.Items(slot).SubItems.Add(CStr(CountDoubleBlocksOfTeacher(ScheduleData.Assignments(slot).Hours)))
             Next
         End If
     End Sub
