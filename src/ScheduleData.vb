@@ -5,10 +5,10 @@ Module ScheduleData
     Public CurrentDayIndex As Byte
     Public IsReadOnly As Boolean
     Public CurrentPeriodIndex As Byte
-    Public ShowNotes As Boolean
+    Public KeepSearching As Boolean
     Public DefaultSpan As Short
     Public IsEditing As Boolean
-    Public IsPrinting As Boolean
+    Public IsDistributed As Boolean
     Public CurrentSemester As String
     Public CodeList As NameList
     Public LastLog As LogEntry
@@ -623,7 +623,7 @@ Module ScheduleData
         Public MaxLoad As Short
         Public Lines() As String
         Public AltLines() As String
-        Public IsPrinted As Boolean
+        Public HasSavedDistribution As Boolean
 
         ''' <summary>
         ''' All four palettes receive the same 100 colours in the same order, so a stored index

@@ -18,7 +18,7 @@ Partial Friend Class TimetableForm
                             MsgBox("0 ders sayısı seçilemez!")
                         Else
 
-                            If ScheduleData.IsPrinting Then
+                            If ScheduleData.IsDistributed Then
                                 Dim sonuc_msgbxkyt As MsgBoxResult = MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel)
                                 If sonuc_msgbxkyt = MsgBoxResult.Cancel Then
                                     Exit Sub
@@ -123,7 +123,7 @@ Partial Friend Class TimetableForm
                             Dim ds As Integer = MsgBox(AssignmentList2.SelectedItems(0).SubItems(1).Text & "  dersini silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
 
                             If ds = MsgBoxResult.Yes Then
-                                If ScheduleData.IsPrinting Then
+                                If ScheduleData.IsDistributed Then
                                     Dim sonuc_msgbxkyt As MsgBoxResult = MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel)
                                     If sonuc_msgbxkyt = MsgBoxResult.Cancel Then
                                         Exit Sub
@@ -243,7 +243,7 @@ Partial Friend Class TimetableForm
 
                         If ds = MsgBoxResult.Yes Then
 
-                            If ScheduleData.IsPrinting Then
+                            If ScheduleData.IsDistributed Then
                                 Dim sonuc_msgbxkyt As MsgBoxResult = MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel)
                                 If sonuc_msgbxkyt = MsgBoxResult.Cancel Then
                                     Exit Sub

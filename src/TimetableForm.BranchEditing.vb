@@ -43,7 +43,7 @@ Partial Friend Class TimetableForm
                     BranchComboBox.Focus()
                     Exit Sub
                 End If
-                If ScheduleData.IsPrinting = True Then
+                If ScheduleData.IsDistributed = True Then
                     If MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
                     CancelDeployment(0, "", False, False)
                 End If
@@ -142,7 +142,7 @@ Partial Friend Class TimetableForm
                         MsgBox("Basamak seçiniz!")
                         Exit Sub
                     End If
-                    If ScheduleData.IsPrinting = True Then
+                    If ScheduleData.IsDistributed = True Then
                         If MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
                         CancelDeployment(0, "", False, False)
                     End If
@@ -216,7 +216,7 @@ Partial Friend Class TimetableForm
                     Dim b As Boolean
                     a = MsgBox(BranchListView.SelectedItems(0).SubItems(1).Text & " şubesini silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
                     If a = 6 Then
-                        If ScheduleData.IsPrinting = True Then
+                        If ScheduleData.IsDistributed = True Then
                             If MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
                             CancelDeployment(0, "", False, False)
                         End If

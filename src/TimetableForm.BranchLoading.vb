@@ -548,7 +548,7 @@ Partial Friend Class TimetableForm
         End If
         OverrideCheckBox.Checked = False
         ElapsedSeconds = 0
-        IsPrinting = False
+        IsDistributed = False
         CurrentSemester = "Dağıtılıyor..."
         DistributionTimer.Start()
         ActionButton.Enabled = True

@@ -12,11 +12,11 @@ Partial Class TimetableForm
                         Dim secim As Integer
                         secim = MsgBox("Kayıtlı bütün dersleri silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
                         If secim = 6 Then
-                            If IsPrinting Then
+                            If IsDistributed Then
                                 If MsgBox(SlotLabels(3), MsgBoxStyle.OkCancel) = 2 Then
                                     Exit Sub
                                 Else
-                                    Plan.IsPrinted = False
+                                    Plan.HasSavedDistribution = False
                                     CancelDeployment(0, "", False, False)
                                 End If
                             End If
@@ -105,11 +105,11 @@ Partial Class TimetableForm
                         Dim secim As Short
                         secim = MsgBox(" Kayıtlı bütün şubeleri silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
                         If secim = 6 Then
-                            If IsPrinting Then
+                            If IsDistributed Then
                                 If MsgBox(SlotLabels(3), MsgBoxStyle.OkCancel) = 2 Then
                                     Exit Sub
                                 Else
-                                    Plan.IsPrinted = False
+                                    Plan.HasSavedDistribution = False
                                     CancelDeployment(0, "", False, False)
                                 End If
                             End If

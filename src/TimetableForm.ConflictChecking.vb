@@ -32,11 +32,11 @@ Partial Class TimetableForm
     InfoLabel1.Refresh()
     ScheduleData.CurrentSemester = "Dağıtım işlemi tamamlandı."
     AssignmentProgress.Value = AssignmentProgress.Maximum
-    ScheduleData.IsPrinting = True
+    ScheduleData.IsDistributed = True
     FileClose(3)
-    ScheduleData.Plan.IsPrinted = True
+    ScheduleData.Plan.HasSavedDistribution = True
     If arabildigince = False Then SaveDataFile(False, arabildigince, "dağıtım_gerçekleşti_bitsin_jjhhgg", rakam, "True")
-    If ScheduleData.ShowNotes = False Then OverrideCheckBox.Checked = True
+    If ScheduleData.KeepSearching = False Then OverrideCheckBox.Checked = True
   End Sub
   Public Sub ResumeDeployment(ByVal arabildigince As Boolean)
     If ScheduleData.HasChanges Then WriteLine(112, "dağıtım_gerçekleşti_bitsin_ama_tekrar_donecek " & ChainLength)
@@ -78,7 +78,7 @@ Partial Class TimetableForm
     AttemptsLabel.Text = "Deneme Sayısı"
     InfoLabel1.Text = "Ders dağıtımı başlamadı."
     ScheduleData.CurrentSemester = "Ders dağıtımı başlamadı."
-    ScheduleData.IsPrinting = False
+    ScheduleData.IsDistributed = False
     FileClose(3)
     If arabildigince = False Then ResetTimetable(False, "")
     For i As Short = 1 To 10
@@ -86,7 +86,7 @@ Partial Class TimetableForm
     Next
     If acilsin = False And arabildigince = False Then
       FileClose(1)
-      If ScheduleData.Plan.IsPrinted = True Then
+      If ScheduleData.Plan.HasSavedDistribution = True Then
         SaveDataFile(False, arabildigince, "dağıtım_bitsin_jkhgfc", ScheduleData.DefaultSpan, "True")
       Else
         SaveDataFile(True, arabildigince, "dağıtım_bitsin_jkhwerv", 10000, "False")
@@ -121,7 +121,7 @@ Partial Class TimetableForm
     AttemptsLabel.Text = "Deneme Sayısı"
     InfoLabel1.Text = "Ders dağıtımı başlamadı."
     ScheduleData.CurrentSemester = "Ders dağıtımı başlamadı."
-    ScheduleData.IsPrinting = False
+    ScheduleData.IsDistributed = False
     FileClose(3)
     If arabildigince = False Then ResetTimetable(False, "")
     For i As Short = 1 To 10
@@ -129,7 +129,7 @@ Partial Class TimetableForm
     Next
     If acilsin = False And arabildigince = False Then
       FileClose(1)
-      If ScheduleData.Plan.IsPrinted = True Then
+      If ScheduleData.Plan.HasSavedDistribution = True Then
         SaveDataFile(True, arabildigince, "dağıtım_bitsin_jyuwe", ScheduleData.DefaultSpan, "True")
       Else
         SaveDataFile(True, arabildigince, "dağıtım_bitsin_erczq", 10000, "False")

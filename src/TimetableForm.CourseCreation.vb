@@ -66,7 +66,7 @@ Partial Friend Class TimetableForm
                     CourseBox.Focus()
                     Exit Sub
                 End If
-                If ScheduleData.IsPrinting Then
+                If ScheduleData.IsDistributed Then
                     If MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
                     CancelDeployment(0, "", False, False)
                 End If
@@ -183,7 +183,7 @@ Partial Friend Class TimetableForm
                         If ClassComboBox.Text = "" Then MsgBox("Öğretmen girilmedi") : Exit Sub
                         If CourseComboBox.Text = "" Then MsgBox("Ders girilmedi") : Exit Sub
                         If ComboBox2.Text = "" Then MsgBox("Ders Sayısı girilmedi") : Exit Sub
-                        If ScheduleData.IsPrinting Then
+                        If ScheduleData.IsDistributed Then
                             If MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
                             CancelDeployment(0, "", False, False)
                         End If

@@ -8,7 +8,7 @@ Partial Friend Class TimetableForm
                     If AssignmentList2.Items.Count <> 0 Then
                         Dim banz, dihi As Integer
                         Dim mekan As Boolean = False
-                        If ScheduleData.IsPrinting = True Then
+                        If ScheduleData.IsDistributed = True Then
                             Dim msgg = MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel)
                             If msgg = MsgBoxResult.Cancel Then
                                 Exit Sub

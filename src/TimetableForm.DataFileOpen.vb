@@ -96,12 +96,12 @@ Partial Friend Class TimetableForm
         Try
         FileGet(1, ScheduleData.CodeList, 1)
 
-        If ScheduleData.CodeList.Names(6) = "False" Then ScheduleData.Plan.IsPrinted = False
-        If ScheduleData.CodeList.Names(6) = "True" Then ScheduleData.Plan.IsPrinted = True
+        If ScheduleData.CodeList.Names(6) = "False" Then ScheduleData.Plan.HasSavedDistribution = False
+        If ScheduleData.CodeList.Names(6) = "True" Then ScheduleData.Plan.HasSavedDistribution = True
         If ScheduleData.CodeList.Names(4) = "OK" Then
-            ScheduleData.IsPrinting = True
+            ScheduleData.IsDistributed = True
         Else
-            ScheduleData.IsPrinting = False
+            ScheduleData.IsDistributed = False
             CancelDeployment(0, "", confirm, notify)
         End If
         If ScheduleData.CodeList.Names(5) = "False" Or ScheduleData.CodeList.Names(5) = "True" Then
@@ -221,7 +221,7 @@ Partial Friend Class TimetableForm
                   & vbCrLf & vbCrLf & "* Öğretmen ve şubelerdeki açık-kapalı saatleri tekrar gözden geçiriniz." _
                   & vbCrLf & "* Haftalık ders sayısı varsayılan 7 olarak ayarlandı." _
                   & vbCrLf & "* Daha önce dağıtılan program silindi.")
-            ScheduleData.IsPrinting = False
+            ScheduleData.IsDistributed = False
             MigrateFrom1976()
         End If
 
@@ -231,7 +231,7 @@ Partial Friend Class TimetableForm
                   & vbCrLf & vbCrLf & "* Öğretmen ve şubelerdeki açık-kapalı saatleri tekrar gözden geçiriniz." _
                   & vbCrLf & "* Haftalık ders sayısı varsayılan 7 olarak ayarlandı." _
                   & vbCrLf & "* Daha önce dağıtılan program silindi.")
-            ScheduleData.IsPrinting = False
+            ScheduleData.IsDistributed = False
             MigrateFrom2123()
         End If
 

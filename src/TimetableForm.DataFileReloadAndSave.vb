@@ -11,18 +11,18 @@ Partial Friend Class TimetableForm
         FileGet(1, CodeList, 1)
 
         If CodeList.Names(6) = "False" Then
-            Plan.IsPrinted = False
+            Plan.HasSavedDistribution = False
         End If
 
         If CodeList.Names(6) = "True" Then
-            Plan.IsPrinted = True
+            Plan.HasSavedDistribution = True
         End If
 
         'ögretmenden aktar 4 geçici değişken tutucu
         If CodeList.Names(4) = "OK" Then
-            IsPrinting = True
+            IsDistributed = True
         Else
-            IsPrinting = False
+            IsDistributed = False
             Call CancelDeployment(0, "", tümünden, ögretmenden)
         End If
 

@@ -68,7 +68,7 @@ Partial Friend Class TimetableForm
             ScheduleData.IsDirty = OptionCheckBox5.Checked
 
             If ScheduleData.Plan.AssignmentCount Then
-                If Not (ScheduleData.IsPrinting = False Or a = False) Then
+                If Not (ScheduleData.IsDistributed = False Or a = False) Then
                     GoTo kk8
                 End If
 kk3:
@@ -509,7 +509,7 @@ kk1:
                                                         IsStopRequested = False
                                                         If ActionButton.Text = "Durdur" Then
                                                             ActionButton.Text = "Durduruluyor..."
-                                                            If ScheduleData.Plan.IsPrinted Then
+                                                            If ScheduleData.Plan.HasSavedDistribution Then
                                                                 LoadDataFile(False, False)
                                                                 FinishDeployment(False, ScheduleData.DefaultSpan)
                                                                 ShowMessage("Başarılı en son dağıtım geri yüklendi.")
@@ -517,7 +517,7 @@ kk1:
                                                                     CheckConflicts(True)
                                                                     ScheduleData.IsReadOnly = False
                                                                 End If
-                                                                If ScheduleData.ShowNotes = False Then GoTo kk4
+                                                                If ScheduleData.KeepSearching = False Then GoTo kk4
                                                                 ResumeDeployment(False)
                                                                 IsAborted = False
                                                                 brt = 0
@@ -529,7 +529,7 @@ kk1:
                                                                 CancelDeployment(0, "Button2_Click_ghfgas", False, False)
                                                             End If
                                                         End If
-                                                        If ScheduleData.ShowNotes = False Then
+                                                        If ScheduleData.KeepSearching = False Then
                                                             IsAborted = True
                                                             GoTo kk4
                                                         End If
@@ -588,7 +588,7 @@ kk1:
 
                                                     If brq = False Then
 
-                                                        If ScheduleData.ShowNotes = False Then GoTo kk4
+                                                        If ScheduleData.KeepSearching = False Then GoTo kk4
 
                                                         ResumeDeployment(False)
 

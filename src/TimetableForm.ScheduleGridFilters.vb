@@ -292,7 +292,7 @@ Partial Friend Class TimetableForm
         Dim index, dayIndex As Short
         Dim teacherIndex, rowDay, rowHour As Integer
         Dim hourIndex As Short
-        If Not ScheduleData.IsPrinting Then
+        If Not ScheduleData.IsDistributed Then
             ScheduleGrid.Clear()
             ScheduleGrid.set_TextMatrix(0, 0, "      ALNENOR")
             For rowDay = 0 To 4
@@ -336,14 +336,14 @@ Partial Friend Class TimetableForm
                 InfoLabel1.Text = "Lütfen bekleyiniz..."
                 InfoLabel1.Refresh()
                 ResetTimetable(True, "")
-                ScheduleData.Plan.IsPrinted = False
+                ScheduleData.Plan.HasSavedDistribution = False
                 AppendLog("Program sıfırlandı...")
                 StopDeployment(0, "Button2_Click", False, False)
                 ScheduleData.RenderGrid(2, "oppopoassh")
             End If
         Else
             IsStopRequested = True
-            ScheduleData.ShowNotes = False
+            ScheduleData.KeepSearching = False
         End If
     End Sub
 
@@ -401,9 +401,9 @@ Partial Friend Class TimetableForm
                         Dim recordIndex As Integer
                         Dim answer As Short = MsgBox("Kayıtlı bütün öğretmenleri silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
                         If answer = MsgBoxResult.Yes Then
-                            If ScheduleData.IsPrinting Then
+                            If ScheduleData.IsDistributed Then
                                 If MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
-                                ScheduleData.Plan.IsPrinted = False
+                                ScheduleData.Plan.HasSavedDistribution = False
                                 CancelDeployment(0, "", False, False)
                             End If
                             FileOpen(1, ScheduleData.FilePath, OpenMode.Random, OpenAccess.Default, OpenShare.Default, 5000)

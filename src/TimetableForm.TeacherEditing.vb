@@ -42,7 +42,7 @@ Partial Class TimetableForm
                     Exit Sub
                 End If
 
-                If IsPrinting = True Then
+                If IsDistributed = True Then
                     If MsgBox(SlotLabels(3), MsgBoxStyle.OkCancel) = vbCancel Then
                         Exit Sub
                     Else
@@ -178,7 +178,7 @@ Partial Class TimetableForm
             If CurrentSemester <> "Hazırlanılıyor..." And CurrentSemester <> "Dağıtılıyor..." Then
                 If Plan.TeacherCount > 0 Then 'başlığın altı boş ise kayıt bulunmamıştır uyarısı yap
                     If ResultsListView.SelectedItems.Count <> 0 Then
-                        If IsPrinting = True Then
+                        If IsDistributed = True Then
                             If MsgBox(SlotLabels(3), MsgBoxStyle.OkCancel) = vbCancel Then
                                 Exit Sub
                             Else
@@ -297,7 +297,7 @@ Partial Class TimetableForm
                         Exit Sub
                     End If
 
-                    If IsPrinting = True Then
+                    If IsDistributed = True Then
                         If MsgBox(SlotLabels(3), MsgBoxStyle.OkCancel) = vbCancel Then
                             Exit Sub
                         Else

@@ -260,7 +260,7 @@ Partial Friend Class TimetableForm
             ScheduleGrid.set_MergeCol(column, True)
         Next
 
-        If ScheduleData.IsPrinting Then
+        If ScheduleData.IsDistributed Then
             For index = 0 To ScheduleData.Plan.BranchCount - 1
                 For slot = 0 To ScheduleData.Week.Count - 1
                     If ScheduleData.Branches(index).Marks(slot) = True Then
@@ -327,7 +327,7 @@ Partial Friend Class TimetableForm
             ScheduleData.Assignments(index).Span = 0
         Next index
 
-        If ScheduleData.IsPrinting Then
+        If ScheduleData.IsDistributed Then
             For index = 0 To ScheduleData.Plan.TeacherCount - 1
                 For slot = 0 To ScheduleData.Week.Count - 1
                     If ScheduleData.Teachers(index).Marks(slot) = False Then
@@ -356,7 +356,7 @@ Partial Friend Class TimetableForm
             Next index
         End If
 
-        If ScheduleData.IsPrinting Then
+        If ScheduleData.IsDistributed Then
             FinishDeployment(True, deployedCount)
         Else
             CancelDeployment(0, "", False, True)

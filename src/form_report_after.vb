@@ -23,7 +23,7 @@ Public Class form_report_after
     End Sub
 
     Private Sub CloseButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseButton.Click
-        ScheduleData.ShowNotes = False
+        ScheduleData.KeepSearching = False
 
         'Kapatıyor
         Me.Close()
@@ -119,13 +119,13 @@ Public Class form_report_after
     End Sub
 
     Private Sub FindBetterButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FindBetterButton.Click
-        If ScheduleData.IsPrinting Then
-            ' ShowNotes is set to True here, whereas the close button sets it to False.
-            ScheduleData.ShowNotes = True
+        If ScheduleData.IsDistributed Then
+            ' KeepSearching is set to True here, whereas the close button sets it to False.
+            ScheduleData.KeepSearching = True
 
             Me.Close()
         Else
-            ScheduleData.ShowNotes = True
+            ScheduleData.KeepSearching = True
 
             Me.Close()
         End If

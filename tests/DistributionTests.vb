@@ -258,7 +258,7 @@ Public Class DistributionTests
                          Assert.Equal(placed.Select(Function(x) (rowOf(x.Slot), ScheduleData.Assignments(x.Assignment).Hours + 2)).OrderBy(Function(cell) cell), FilledCells(main))
                          main.BranchColumnRadio.PerformClick()
                          main.LoadDataFile(ScheduleData.FilePath, False, True)
-                         Assert.True(ScheduleData.IsPrinting)
+                         Assert.True(ScheduleData.IsDistributed)
                          Assert.Equal(placed, Lessons(0).Concat(Lessons(1)).ToArray())
                          AssertTimetableHolds()
                      End Sub)
@@ -445,13 +445,13 @@ Public Class DistributionTests
         ' The second run searches for a better program, as the report's "Daha İyi Bir Program Ara"
         ' leaves it; Durdur ends that run too. A run still searching after 10 s is let end, so that
         ' the test fails instead of hanging.
-        ScheduleData.ShowNotes = True
+        ScheduleData.KeepSearching = True
         Dim searchedOn = False
         Dim guard As New Timer With {.Interval = 10000}
         AddHandler guard.Tick, Sub()
                                    guard.Stop()
-                                   searchedOn = ScheduleData.ShowNotes
-                                   ScheduleData.ShowNotes = False
+                                   searchedOn = ScheduleData.KeepSearching
+                                   ScheduleData.KeepSearching = False
                                End Sub
         UiThread.Run(Sub()
                          stopper.Start()
@@ -486,7 +486,7 @@ Public Class DistributionTests
                          Assert.Equal("", main.ScheduleGrid.TextMatrix(1, 2))
                          Assert.Equal("Ders dağıtımı başlamadı.", main.InfoLabel1.Text)
                          main.LoadDataFile(ScheduleData.FilePath, False, True)
-                         Assert.False(ScheduleData.IsPrinting)
+                         Assert.False(ScheduleData.IsDistributed)
                          Assert.Empty(Lessons(0))
                      End Sub, DialogResult.Yes)
     End Sub

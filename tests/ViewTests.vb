@@ -181,8 +181,8 @@ Public Class ViewTests
                          Try
                              main.MenuItem04.PerformClick()
                          Finally
-                             searchOn = ScheduleData.ShowNotes
-                             ScheduleData.ShowNotes = False      ' no later distribution searches on
+                             searchOn = ScheduleData.KeepSearching
+                             ScheduleData.KeepSearching = False      ' no later distribution searches on
                          End Try
                          Check()
                          Assert.Equal({"5-A şubesinin Pazartesi günü 4 saat MAT dersi yerleşti. dersi bulunmakta."}, branchRows)
@@ -199,7 +199,7 @@ Public Class ViewTests
     Public Sub ReportAfterOnAFileWithoutPileUpsCallsTheProgramIdealAndCloseStopsTheSearch()
         UiThread.Run(Sub()
                          Dim main = DataFiles.OpenBlankCopy()
-                         ScheduleData.ShowNotes = True
+                         ScheduleData.KeepSearching = True
                          Dim searchOn As Boolean = True
                          WhenShown(Of form_report_after)(Sub(report)
                                                               searchOn = report.FindBetterButton.Enabled
@@ -210,7 +210,7 @@ Public Class ViewTests
                          Check()
                          Assert.Equal({"İdeal bir program oluşturuldu!"}, UiThread.Messages)
                          Assert.False(searchOn)
-                         Assert.False(ScheduleData.ShowNotes)
+                         Assert.False(ScheduleData.KeepSearching)
                      End Sub)
     End Sub
 
