@@ -159,7 +159,7 @@ Public Class DistributionTests
         Next
     End Sub
 
-    ' ---- job 20: fix one lesson at a branch and hour ----
+    ' ---- fixing one lesson at a branch and hour ----
 
     <Fact>
     Public Sub EnterOnAFreeCellFixesTheChosenLessonThere()
@@ -214,7 +214,7 @@ Public Class DistributionTests
                      End Sub)
     End Sub
 
-    ' ---- job 21: delete all fixed lessons ----
+    ' ---- deleting all fixed lessons ----
 
     <Fact>
     Public Sub DeletingAllFixedLessonsEmptiesTheGridAndTheFile()
@@ -233,7 +233,7 @@ Public Class DistributionTests
                      End Sub)
     End Sub
 
-    ' ---- job 22: automatic distribution ----
+    ' ---- automatic distribution ----
 
     <Fact>
     Public Sub StartDistributesTheWholeTimetableAndStoresIt()
@@ -265,9 +265,8 @@ Public Class DistributionTests
     End Sub
 
     ''' <summary>A school as full as a real one: six branches with 33 of their 35 hours taught, in
-    ''' single and double lessons, by eight teachers of 24 hours (the second 30). Runs on it used to
-    ''' leave a teacher busy at an hour that holds another teacher's lesson, or stop with an
-    ''' IndexOutOfRangeException.</summary>
+    ''' single and double lessons, by eight teachers of 24 hours (the second 30). A run must end with no teacher busy at an hour that holds another teacher's
+    ''' lesson.</summary>
     <Fact>
     Public Sub RunsInAFullSchoolEndWithEveryLessonInPlace()
         Dim main As TimetableForm = Nothing
@@ -371,7 +370,7 @@ Public Class DistributionTests
                      End Sub, DialogResult.No)
     End Sub
 
-    ' ---- jobs 23-25: stop, reset, watch ----
+    ' ---- stop, reset, watch ----
 
     ''' <summary>Two teachers open on Monday only who both teach 5 A four hours: the checks let it
     ''' through, but no attempt can place it, so the run goes on until it is stopped.</summary>

@@ -4,7 +4,7 @@ Imports ALNENOR
 Public Class MainWindowTests
 
     <Fact>
-    Public Sub MainWindowHoldsItsPagesAndTheControlsTheJobsUse()
+    Public Sub MainWindowHoldsItsPagesAndTheirControls()
         UiThread.Run(Sub()
                          Dim main = TimetableForm.Instance
                          main.Show()
@@ -18,7 +18,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub ADataJobBeforeAnyFileIsOpenAnswersThatNoFileIsOpen()
+    Public Sub SavingATeacherBeforeAnyFileIsOpenAnswersThatNoFileIsOpen()
         UiThread.Run(Sub()
                          Dim main = TimetableForm.Instance
                          main.Show()
