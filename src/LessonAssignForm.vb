@@ -98,7 +98,7 @@ Friend Class LessonAssignForm
 						' Only slot values "1" and "2" have cases; any other value places nothing
 						' and shows no message.
 						Select Case SlotComboBox.SelectedItem
-							Case CStr(1)
+							Case "1"
 								'1 saatlik olduğu için dilimi uygun mu diye bakılmıyor
 								If ScheduleData.Assignments(gun).Locks(saat) = False Then
 									If TimetableForm.Instance.IsSlotAvailable(saat, saat, sbs, "", gun, kont_hata) = True Then
@@ -133,7 +133,7 @@ Friend Class LessonAssignForm
 									MsgBox(ScheduleData.Teachers(ScheduleData.Assignments(gun).Hours).Subject & "'ın bu dersi dolu!")
 								End If
 								'2 SAAT
-							Case CStr(2)
+							Case "2"
 								If ScheduleData.CheckQuota(toplam, verilen, sbs, ScheduleData.Assignments(gun).Row, 2, dv_h) = False Then
 									Call ScheduleData.CheckQuota(toplam, verilen, sbs, ScheduleData.Assignments(gun).Row, 2, dv_h)
 									' Example: with toplam 4 and verilen 3, 3 + 2 = 5 exceeds 4,
@@ -280,7 +280,7 @@ Friend Class LessonAssignForm
 						ScheduleData.CodeList.Names(100 + saat) = "False"
 					Next
 					' Resets the stored count that SaveAssignment writes from j.
-					ScheduleData.CodeList.Names(201) = CStr(0)
+					ScheduleData.CodeList.Names(201) = "0"
 					FilePut(1, ScheduleData.CodeList, kayit)
 				End If
 				kayit = kayit + 1

@@ -349,7 +349,7 @@ Partial Friend Class TimetableForm
                 If (ScheduleData.ToCellIndex(ScheduleGrid.Row - 1) + 1) Mod 10 <> 0 Then
                     LessonAssignForm.Instance.SecondTextBox.Text = CStr((ScheduleData.ToCellIndex(ScheduleGrid.Row - 1) + 1) Mod 10) & ". saat"
                 Else
-                    LessonAssignForm.Instance.SecondTextBox.Text = CStr(10) & ". saat"
+                    LessonAssignForm.Instance.SecondTextBox.Text = "10. saat"
                 End If
 
                 LessonAssignForm.Instance.SecondTextBox.Tag = ScheduleData.ToCellIndex(ScheduleGrid.Row - 1)

@@ -62,7 +62,7 @@ Partial Friend Class TimetableForm
 
     Private Sub MigrateFrom1976()
         ScheduleData.CodeList.Names(40) = Application.ProductVersion
-        ScheduleData.CodeList.Names(42) = CStr(7)
+        ScheduleData.CodeList.Names(42) = "7"
         ScheduleData.Plan.MaxLoad = 7
         SelectMatchingItem(SelectionBox, "7")
         FilePut(1, ScheduleData.CodeList, 2)
@@ -72,7 +72,7 @@ Partial Friend Class TimetableForm
         Dim flags As FlagTable
         flags.Initialize()
         ScheduleData.CodeList.Names(40) = Application.ProductVersion
-        ScheduleData.CodeList.Names(42) = CStr(7)
+        ScheduleData.CodeList.Names(42) = "7"
         ScheduleData.Plan.MaxLoad = 7
         SelectMatchingItem(SelectionBox, "7")
         FilePut(1, ScheduleData.CodeList, 2)

@@ -15,11 +15,10 @@ Partial Friend Class TimetableForm
             End If
             Dim VTFilePath As String
             VTFilePath = SaveDialog.FileName
-            VTFilePath = SaveDialog.FileName
             ' Only the bare file name is kept here; it is passed to the upload together with the
             ' full path.
             ScheduleData.Plan.Teacher = System.IO.Path.GetFileName(SaveDialog.FileName)
-            Dim i As Int16 = 7
+            Dim i As Int16
 
             ' i is the number of lesson hours per day. Every row count, row offset and slot index
             ' below depends on it.
