@@ -41,18 +41,18 @@ Module ScheduleData
 
     ''' <summary>
     ''' Returns False when the named course already sits in another cell of the same group on
-    ''' Branches(day), which allows one course per group per entry. slot must be in the same 0-49
+    ''' Branches(branch), which allows one course per group per entry. slot must be in the same 0-49
     ''' cell index space as Names, because both are passed to FindGroupIndex. Until IsInitialized is
     ''' set, the answer is always True.
     ''' </summary>
-    Public Function IsCourseAvailable(ByRef slot As Byte, ByRef day As Byte, ByRef name As String, ByRef hour As Byte) As Boolean
+    Public Function IsCourseAvailable(ByRef slot As Byte, ByRef branch As Byte, ByRef name As String, ByRef lessonIndex As Byte) As Boolean
         Dim available As Boolean = True
         If IsInitialized Then
             Dim index As Short
             For index = 0 To 49
                 ' VB string = treats Nothing and "" as equal, so an empty name matches every
                 ' unfilled cell of the group.
-                If Branches(day).Names(index) = name Then
+                If Branches(branch).Names(index) = name Then
                     ' The cell being tested is not skipped. Re-checking a course at a slot it
                     ' already occupies therefore reports it unavailable.
                     If FindGroupIndex(index) = FindGroupIndex(slot) Then
