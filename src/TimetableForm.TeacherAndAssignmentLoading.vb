@@ -21,6 +21,7 @@ Partial Friend Class TimetableForm
 
             ' Öğretmen isimleri listeye atılır.
             FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
+            Try
 
             FileGet(1, ScheduleData.CodeList, 1)
             ' Record 1 is the header, and its column 0 holds the teacher count. CByte limits it to
@@ -131,7 +132,9 @@ Partial Friend Class TimetableForm
             ItemList.Items.Add("Ortalama Ders Sayısı: " & CStr(Math.Round(lessonSum / ScheduleData.Plan.TeacherCount, 2)))
             ItemList.Items.Add("Ortalama İkili Öbek Sayısı: " & CStr(Math.Round(groupSum / ScheduleData.Plan.TeacherCount, 2)))
 
-            FileClose(1)
+            Finally
+                FileClose(1)
+            End Try
             ' The filter shows every teacher again, as after opening a file. Its handler stays out of it: it
             ' draws the teacher columns, in the branch view too.
             RemoveHandler FilterCombo.SelectedIndexChanged, AddressOf RebuildScheduleGrid
@@ -193,6 +196,7 @@ Partial Friend Class TimetableForm
             FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
 
             Dim rowNo, count, slot As Integer
+            Try
 
             FileGet(1, ScheduleData.CodeList, 1)
             ScheduleData.Plan.TeacherCount = CByte(ScheduleData.CodeList.Names(0))
@@ -247,7 +251,9 @@ Partial Friend Class TimetableForm
 
                 rowNo = rowNo + 1
             Loop
-            FileClose(1)
+            Finally
+                FileClose(1)
+            End Try
         End If
 
         CountLabel.Text = "Kayıtlı " & CStr(ScheduleData.Plan.TeacherCount) & "  öğretmen bulunmaktadır."
@@ -265,6 +271,7 @@ Partial Friend Class TimetableForm
 
             Dim rowNo, count As Short
             Dim total As Integer
+            Try
 
             FileGet(1, ScheduleData.CodeList, 1)
             ' In the header, column 3 holds the assignment count. CByte limits it to 0–255.
@@ -514,7 +521,9 @@ Partial Friend Class TimetableForm
 
                 rowNo = rowNo + 1
             Loop
-            FileClose(1)
+            Finally
+                FileClose(1)
+            End Try
 
             AssignmentTotalLabel.Text = "Toplam " & CStr(ScheduleData.Plan.AssignmentCount) & " atama bulunmaktadır."
 
