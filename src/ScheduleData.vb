@@ -7,7 +7,7 @@ Module ScheduleData
     Public CurrentPeriodIndex As Byte
     Public KeepSearching As Boolean
     Public DefaultSpan As Short
-    Public IsEditing As Boolean
+    Public IsCheckingConflicts As Boolean
     Public IsDistributed As Boolean
     Public CurrentSemester As String
     Public CodeList As NameList

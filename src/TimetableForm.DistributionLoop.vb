@@ -63,8 +63,8 @@ Partial Friend Class TimetableForm
             ShowStepDialogs = False
             ShowChainMessages = False
             IsInPlacementChain = False
-            OneCoursePerDay = AutoSaveCheckBox2.Checked
-            KeepBlocksWithinDay = CheckBox1.Checked
+            OneCoursePerDay = OneCoursePerDayCheckBox.Checked
+            KeepBlocksWithinDay = KeepBlocksWithinDayCheckBox.Checked
             ScheduleData.IsDirty = OptionCheckBox5.Checked
 
             If ScheduleData.Plan.AssignmentCount Then
@@ -128,12 +128,12 @@ kk3:
 
                 brq = False
 
-                ScheduleData.IsEditing = AutoSaveCheckBox.Checked
+                ScheduleData.IsCheckingConflicts = CheckConflictsCheckBox.Checked
                 UseCaseOneFallbacks = True
                 UseCaseTwoScenarios = True
                 UseExtraCaseOneFallbacks = False
                 UseShiftLessonPair = False
-                ScheduleData.IsEditing = False
+                ScheduleData.IsCheckingConflicts = False
 
                 Counter29 = 2 'ikili ders tutma önemli (her seferinde kazandıracak)
                 TeacherLoadWeight = 7 'kontrolde gerçek değeri göstermez 10 iken

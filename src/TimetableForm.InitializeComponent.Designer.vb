@@ -395,9 +395,9 @@ Partial Class TimetableForm
         Me.SubtitleLabel = New System.Windows.Forms.Label()
         Me.PendingCountLabel = New System.Windows.Forms.Label()
         Me.DetailLabel = New System.Windows.Forms.Label()
-        Me.AutoSaveCheckBox = New System.Windows.Forms.CheckBox()
-        Me.AutoSaveCheckBox2 = New System.Windows.Forms.CheckBox()
-        Me.CheckBox1 = New System.Windows.Forms.CheckBox()
+        Me.CheckConflictsCheckBox = New System.Windows.Forms.CheckBox()
+        Me.OneCoursePerDayCheckBox = New System.Windows.Forms.CheckBox()
+        Me.KeepBlocksWithinDayCheckBox = New System.Windows.Forms.CheckBox()
         Me.OptionCheckBox5 = New System.Windows.Forms.CheckBox()
         Me.InputTextBox1 = New System.Windows.Forms.TextBox()
         Me.InputTextBox2 = New System.Windows.Forms.TextBox()
@@ -766,9 +766,9 @@ Partial Class TimetableForm
         Me.TwelfthTab.Controls.Add(Me.ActionButton)
         Me.TwelfthTab.Controls.Add(Me.AssignmentProgress)
         Me.TwelfthTab.Controls.Add(Me.InfoPanel)
-        Me.TwelfthTab.Controls.Add(Me.AutoSaveCheckBox)
-        Me.TwelfthTab.Controls.Add(Me.AutoSaveCheckBox2)
-        Me.TwelfthTab.Controls.Add(Me.CheckBox1)
+        Me.TwelfthTab.Controls.Add(Me.CheckConflictsCheckBox)
+        Me.TwelfthTab.Controls.Add(Me.OneCoursePerDayCheckBox)
+        Me.TwelfthTab.Controls.Add(Me.KeepBlocksWithinDayCheckBox)
         Me.TwelfthTab.Controls.Add(Me.OptionCheckBox5)
         Me.TwelfthTab.Controls.Add(Me.InputTextBox1)
         Me.TwelfthTab.Controls.Add(Me.InputTextBox2)
@@ -2852,29 +2852,29 @@ Partial Class TimetableForm
         Me.DetailLabel.TabIndex = 6
         Me.DetailLabel.Text = "0"
         '
-        'AutoSaveCheckBox
+        'CheckConflictsCheckBox
         '
-        Me.AutoSaveCheckBox.Location = New System.Drawing.Point(500, 76)
-        Me.AutoSaveCheckBox.Name = "AutoSaveCheckBox"
-        Me.AutoSaveCheckBox.Size = New System.Drawing.Size(180, 24)
-        Me.AutoSaveCheckBox.Text = "Çakışmaları denetle"
-        Me.AutoSaveCheckBox.TabIndex = 4
+        Me.CheckConflictsCheckBox.Location = New System.Drawing.Point(500, 76)
+        Me.CheckConflictsCheckBox.Name = "CheckConflictsCheckBox"
+        Me.CheckConflictsCheckBox.Size = New System.Drawing.Size(180, 24)
+        Me.CheckConflictsCheckBox.Text = "Çakışmaları denetle"
+        Me.CheckConflictsCheckBox.TabIndex = 4
         '
-        'AutoSaveCheckBox2
+        'OneCoursePerDayCheckBox
         '
-        Me.AutoSaveCheckBox2.Location = New System.Drawing.Point(500, 104)
-        Me.AutoSaveCheckBox2.Name = "AutoSaveCheckBox2"
-        Me.AutoSaveCheckBox2.Size = New System.Drawing.Size(180, 24)
-        Me.AutoSaveCheckBox2.Text = "Aynı ders günde bir kez"
-        Me.AutoSaveCheckBox2.TabIndex = 5
+        Me.OneCoursePerDayCheckBox.Location = New System.Drawing.Point(500, 104)
+        Me.OneCoursePerDayCheckBox.Name = "OneCoursePerDayCheckBox"
+        Me.OneCoursePerDayCheckBox.Size = New System.Drawing.Size(180, 24)
+        Me.OneCoursePerDayCheckBox.Text = "Aynı ders günde bir kez"
+        Me.OneCoursePerDayCheckBox.TabIndex = 5
         '
-        'CheckBox1
+        'KeepBlocksWithinDayCheckBox
         '
-        Me.CheckBox1.Location = New System.Drawing.Point(500, 132)
-        Me.CheckBox1.Name = "CheckBox1"
-        Me.CheckBox1.Size = New System.Drawing.Size(180, 24)
-        Me.CheckBox1.Text = "Ertesi güne sarkmasın"
-        Me.CheckBox1.TabIndex = 6
+        Me.KeepBlocksWithinDayCheckBox.Location = New System.Drawing.Point(500, 132)
+        Me.KeepBlocksWithinDayCheckBox.Name = "KeepBlocksWithinDayCheckBox"
+        Me.KeepBlocksWithinDayCheckBox.Size = New System.Drawing.Size(180, 24)
+        Me.KeepBlocksWithinDayCheckBox.Text = "Ertesi güne sarkmasın"
+        Me.KeepBlocksWithinDayCheckBox.TabIndex = 6
         '
         'OptionCheckBox5
         '

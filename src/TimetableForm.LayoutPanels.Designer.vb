@@ -32,7 +32,7 @@ Partial Class TimetableForm
     Friend WithEvents HistoryNoteColumnHeader As ColumnHeader
     Friend WithEvents HeaderLayoutPanel As TableLayoutPanel
     Friend WithEvents FooterLayoutPanel As TableLayoutPanel
-    Friend WithEvents AutoSaveCheckBox2 As CheckBox
+    Friend WithEvents OneCoursePerDayCheckBox As CheckBox
     Friend WithEvents ButtonRowLayoutPanel As TableLayoutPanel
     Friend WithEvents LeftColumnLayoutPanel As TableLayoutPanel
     Friend WithEvents RightColumnLayoutPanel As TableLayoutPanel

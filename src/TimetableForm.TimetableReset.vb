@@ -9,7 +9,7 @@ Partial Friend Class TimetableForm
     Public WithEvents Label22 As System.Windows.Forms.Label
     Public WithEvents Label23 As System.Windows.Forms.Label
     Public WithEvents BranchComboBox2 As System.Windows.Forms.ComboBox
-    Public WithEvents AutoSaveCheckBox As System.Windows.Forms.CheckBox
+    Public WithEvents CheckConflictsCheckBox As System.Windows.Forms.CheckBox
 
     Public Shared Property Instance() As TimetableForm
         Get
@@ -104,7 +104,7 @@ Partial Friend Class TimetableForm
         ScheduleData.Teachers(ScheduleData.Assignments(styleIndex).Hours).Names(slot) = ScheduleData.Branches(ScheduleData.Assignments(styleIndex).Sizes(slot)).Title
         ScheduleData.Teachers(ScheduleData.Assignments(styleIndex).Hours).Codes(slot) = ScheduleData.Branches(ScheduleData.Assignments(styleIndex).Sizes(slot)).Subject
         If OverrideCheckBox.CheckState = CheckState.Checked Then ScheduleData.RenderGrid(2, "şubeye_ve_öğretmene_atama_yap")
-        If ScheduleData.IsEditing = True Then
+        If ScheduleData.IsCheckingConflicts = True Then
             DetectAndReportConflicts(assignment, ScheduleData.Teachers(ScheduleData.Assignments(styleIndex).Hours).Subject, ScheduleData.Assignments(styleIndex).Room)
             ValidateLessonCounts(assignment, dayIndex, ScheduleData.Assignments(styleIndex).Column, styleIndex, slot)
             If HasPendingRestrictions(assignment) = True Then
@@ -113,8 +113,8 @@ Partial Friend Class TimetableForm
         End If
     End Sub
 
-    Private Sub OnAutoSaveChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AutoSaveCheckBox.CheckStateChanged
-        ScheduleData.IsEditing = AutoSaveCheckBox.Checked
+    Private Sub OnCheckConflictsChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CheckConflictsCheckBox.CheckStateChanged
+        ScheduleData.IsCheckingConflicts = CheckConflictsCheckBox.Checked
     End Sub
 
     Public Sub ResetTimetable(ByVal resetFixed As Boolean, ByVal caller As String)
