@@ -469,20 +469,20 @@ Partial Friend Class TimetableForm
                                                     ' would raise OverflowException, so a zero count
                                                     ' divides by 1 instead.
                                                     If bolen = 0 Then
-                                                        puan(sayx) = CInt(puan(sayx) - Counter30 * ciftSayisi / 1)
+                                                        puan(sayx) = CInt(puan(sayx) - TeacherOpenHoursWeight * ciftSayisi / 1)
                                                     Else
-                                                        puan(sayx) = CInt(puan(sayx) - (Counter30 * ciftSayisi) / bolen)
+                                                        puan(sayx) = CInt(puan(sayx) - (TeacherOpenHoursWeight * ciftSayisi) / bolen)
                                                     End If
 
                                                     ' The index Level − Version must lie within
                                                     ' LessonCounts and the other per-level arrays, so
                                                     ' each branch's Level must be at least Version.
-                                                    puan(sayx) = puan(sayx) - Counter29 * ScheduleData.Courses(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Row).Ends(ScheduleData.Branches(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version)
+                                                    puan(sayx) = puan(sayx) - CourseBlocksWeight * ScheduleData.Courses(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Row).Ends(ScheduleData.Branches(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version)
                                                     puan(sayx) = puan(sayx) + TeacherLoadWeight * GetTotalHours(yz(m).Weeks(sayx).StartColumn)
 
                                                     puan(sayx) = puan(sayx) + CourseHoursWeight * ScheduleData.Courses(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Row).Starts(ScheduleData.Branches(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version)
 
-                                                    puan(sayx) = puan(sayx) + Counter32 * CountDoubleBlocksOfTeacher(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Hours)
+                                                    puan(sayx) = puan(sayx) + TeacherDoubleBlocksWeight * CountDoubleBlocksOfTeacher(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Hours)
 
                                                     ' GetTotalHours must not be 0 here: the division
                                                     ' would yield Infinity or NaN and CInt then raises
@@ -490,7 +490,7 @@ Partial Friend Class TimetableForm
                                                     ' LessonCounts divisor below and to the value of
                                                     ' CountLessons.
                                                     oran = CountOpenHoursOfTeacher(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Hours) / GetTotalHours(yz(m).Weeks(sayx).StartColumn)
-                                                    puan(sayx) = CInt(puan(sayx) - Counter30 * oran)
+                                                    puan(sayx) = CInt(puan(sayx) - TeacherOpenHoursWeight * oran)
 
                                                     For n = 0 To ScheduleData.Courses(ScheduleData.Assignments(yz(m).Weeks(sayx).StartColumn).Row).Ends(ScheduleData.Branches(yz(m).Weeks(sayx).StartRow).Kind - ScheduleData.Plan.Version) - 1
                                                     Next
@@ -527,14 +527,14 @@ Partial Friend Class TimetableForm
 
                                                     ' Open hours of the displaced lesson's branch lower
                                                     ' the score, and a double loses half as much. With
-                                                    ' 30 open hours and Counter34 = 2, a single loses 60
+                                                    ' 30 open hours and BranchOpenHoursWeight = 2, a single loses 60
                                                     ' and a double 30.
                                                     If yz(m).Weeks(sayx).Kind = 1 Then
-                                                        puan(sayx) = puan(sayx) - subeAcik * Counter34
+                                                        puan(sayx) = puan(sayx) - subeAcik * BranchOpenHoursWeight
                                                     End If
 
                                                     If yz(m).Weeks(sayx).Kind = 2 Then
-                                                        puan(sayx) = CInt(puan(sayx) - subeAcik * Counter34 / 2)
+                                                        puan(sayx) = CInt(puan(sayx) - subeAcik * BranchOpenHoursWeight / 2)
                                                     End If
                                                 End If
                                                 ' The slot score stays in Id and later orders the

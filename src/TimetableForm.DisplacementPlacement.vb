@@ -190,24 +190,24 @@ Partial Class TimetableForm
                                         If zz22 = 0 Then
                                             ' A zero overlap count would divide by zero, so the
                                             ' term falls back to dividing by 1.
-                                            df1(lf1).Pairs(lf2).Id -= Counter30 * zz11 / 1
+                                            df1(lf1).Pairs(lf2).Id -= TeacherOpenHoursWeight * zz11 / 1
                                         Else
-                                            df1(lf1).Pairs(lf2).Id -= Counter30 * zz11 / zz22
+                                            df1(lf1).Pairs(lf2).Id -= TeacherOpenHoursWeight * zz11 / zz22
                                         End If
                                         ' Level minus Plan.Version turns the section's level
                                         ' into a zero-based row of Courses, so a section level
                                         ' below Version indexes out of range.
-                                        df1(lf1).Pairs(lf2).Id -= Counter29 * Courses(Assignments(df1(lf1).Pairs(lf2).StartColumn).Row).Ends(Branches(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version)
+                                        df1(lf1).Pairs(lf2).Id -= CourseBlocksWeight * Courses(Assignments(df1(lf1).Pairs(lf2).StartColumn).Row).Ends(Branches(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version)
                                         df1(lf1).Pairs(lf2).Id += TeacherLoadWeight * GetTotalHours(df1(lf1).Pairs(lf2).StartColumn)
 
 
                                         df1(lf1).Pairs(lf2).Id += CourseHoursWeight * Courses(Assignments(df1(lf1).Pairs(lf2).StartColumn).Row).Starts(Branches(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version)
-                                        df1(lf1).Pairs(lf2).Id += Counter32 * CountDoubleBlocksOfTeacher(Assignments(df1(lf1).Pairs(lf2).StartColumn).Hours)
+                                        df1(lf1).Pairs(lf2).Id += TeacherDoubleBlocksWeight * CountDoubleBlocksOfTeacher(Assignments(df1(lf1).Pairs(lf2).StartColumn).Hours)
 
 
                                         Dim yyy As Single
                                         yyy = CountOpenHoursOfTeacher(Assignments(df1(lf1).Pairs(lf2).StartColumn).Hours) / GetTotalHours(df1(lf1).Pairs(lf2).StartColumn)
-                                        df1(lf1).Pairs(lf2).Id -= Counter30 * yyy
+                                        df1(lf1).Pairs(lf2).Id -= TeacherOpenHoursWeight * yyy
                                         Dim tt_z_ds As Short = 0
                                         For lf = 0 To Courses(Assignments(df1(lf1).Pairs(lf2).StartColumn).Row).Ends(Branches(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version) - 1
                                             If Courses(Assignments(df1(lf1).Pairs(lf2).StartColumn).Row).Days(Branches(df1(lf1).Pairs(lf2).StartRow).Kind - Plan.Version).Flags(lf) = 2 Then tt_z_ds += 1
@@ -233,11 +233,11 @@ Partial Class TimetableForm
                                         For lw = 0 To Week.Count - 1
                                             If Branches(df1(lf1).Pairs(lf2).StartRow).Active(lw) = True Then yyy1 += 1
                                         Next
-                                        If df1(lf1).Pairs(lf2).Kind = 1 Then df1(lf1).Pairs(lf2).Id -= yyy1 * Counter34
+                                        If df1(lf1).Pairs(lf2).Kind = 1 Then df1(lf1).Pairs(lf2).Id -= yyy1 * BranchOpenHoursWeight
                                         ' A double-hour lesson gets half the open-hour deduction.
-                                        ' With 10 open hours and Counter34 = 4, a single lesson
+                                        ' With 10 open hours and BranchOpenHoursWeight = 4, a single lesson
                                         ' loses 40 and a double loses 20.
-                                        If df1(lf1).Pairs(lf2).Kind = 2 Then df1(lf1).Pairs(lf2).Id -= (yyy1 * Counter34) / 2
+                                        If df1(lf1).Pairs(lf2).Kind = 2 Then df1(lf1).Pairs(lf2).Id -= (yyy1 * BranchOpenHoursWeight) / 2
 
 
                                     End If

@@ -135,27 +135,27 @@ kk3:
                 UseShiftLessonPair = False
                 ScheduleData.IsCheckingConflicts = False
 
-                Counter29 = 2 'ikili ders tutma önemli (her seferinde kazandıracak)
+                CourseBlocksWeight = 2 'ikili ders tutma önemli (her seferinde kazandıracak)
                 TeacherLoadWeight = 7 'kontrolde gerçek değeri göstermez 10 iken
-                Counter30 = 0
+                TeacherOpenHoursWeight = 0
                 DoubleBlockWeight = 12
                 CourseHoursWeight = 8
-                Counter32 = 12
-                AreaCombo.Text = Counter32
+                TeacherDoubleBlocksWeight = 12
+                AreaCombo.Text = TeacherDoubleBlocksWeight
                 ScoreDivisor = 1
                 Counter33 = 0
                 TeacherSlackWeight = 6
-                Counter34 = 9
+                BranchOpenHoursWeight = 9
                 BranchDoubleHoursWeight = 18
                 LessonHoursWeight = 3
 
-                InputTextBox1.Text = Counter29
+                InputTextBox1.Text = CourseBlocksWeight
                 InputTextBox2.Text = TeacherLoadWeight
-                InputTextBox3.Text = Counter30
+                InputTextBox3.Text = TeacherOpenHoursWeight
                 InputTextBox4.Text = DoubleBlockWeight
                 InputTextBox5.Text = Counter31
                 InputTextBox6.Text = CourseHoursWeight
-                InputTextBox7.Text = Counter32
+                InputTextBox7.Text = TeacherDoubleBlocksWeight
                 InputTextBox8.Text = BranchDoubleHoursWeight
 
                 For grp = 0 To ScheduleData.Plan.CourseCount - 1
@@ -172,29 +172,29 @@ kk3:
                     Next tmp1
                 Next grp
 
-                Counter35 = 0
-                Counter35 = Counter35 + Counter29 * 5
-                Counter35 = Counter35 + TeacherLoadWeight * 50
-                Counter35 = Counter35 - Counter30 * 1
-                Counter35 = Counter35 + DoubleBlockWeight * 2
-                Counter35 = Counter35 + CourseHoursWeight * 10
-                Counter35 = Counter35 + Counter32 * 15
-                Counter35 = Counter35 - TeacherSlackWeight * 1
-                Counter35 = Counter35 - 1 * Counter34
-                Counter35 = Counter35 + BranchDoubleHoursWeight * 15
-                Counter35 = Counter35 + LessonHoursWeight * 50
+                StartingScore = 0
+                StartingScore = StartingScore + CourseBlocksWeight * 5
+                StartingScore = StartingScore + TeacherLoadWeight * 50
+                StartingScore = StartingScore - TeacherOpenHoursWeight * 1
+                StartingScore = StartingScore + DoubleBlockWeight * 2
+                StartingScore = StartingScore + CourseHoursWeight * 10
+                StartingScore = StartingScore + TeacherDoubleBlocksWeight * 15
+                StartingScore = StartingScore - TeacherSlackWeight * 1
+                StartingScore = StartingScore - 1 * BranchOpenHoursWeight
+                StartingScore = StartingScore + BranchDoubleHoursWeight * 15
+                StartingScore = StartingScore + LessonHoursWeight * 50
                 'Öğretmenleri eşitlemek için yaptık
                 Counter21 = 0
-                Counter21 = Counter21 - Counter29 * 5
+                Counter21 = Counter21 - CourseBlocksWeight * 5
                 Counter21 = Counter21 + TeacherLoadWeight * 1
-                Counter21 = Counter21 + Counter30 * 1
+                Counter21 = Counter21 + TeacherOpenHoursWeight * 1
                 For sayac = 1 To 5
                     Counter21 = Counter21 + DoubleBlockWeight * 1
                 Next sayac
                 Counter21 = Counter21 + CourseHoursWeight * 1
-                Counter21 = Counter21 + Counter32 * 1
+                Counter21 = Counter21 + TeacherDoubleBlocksWeight * 1
                 Counter21 = Counter21 - 350
-                Counter21 = Counter21 - Counter34 * Counter34
+                Counter21 = Counter21 - BranchOpenHoursWeight * BranchOpenHoursWeight
                 Counter21 = Counter21 + BranchDoubleHoursWeight * 0
                 Counter21 = Int(Counter21 / ScoreDivisor)
 
@@ -243,7 +243,7 @@ kk3:
                                             ilkDers = 0
                                             ilkP = 3
                                             j = 0
-                                            m = Counter35
+                                            m = StartingScore
                                             i = 0
 
                                             Offset3 = Offset3 + 1
@@ -350,14 +350,14 @@ kk1:
                                                                             x4 = CountAdjacentTeacherSlots(ScheduleData.Assignments(k).Hours)
                                                                             x3 = CountDoubleBlocksOfTeacher(ScheduleData.Assignments(k).Hours)
                                                                             If x3 = 0 Then
-                                                                                m2 = m2 - Counter30 * x4 / 1 - Counter30
+                                                                                m2 = m2 - TeacherOpenHoursWeight * x4 / 1 - TeacherOpenHoursWeight
                                                                             Else
-                                                                                m2 = m2 - (Counter30 * x4) / x3
+                                                                                m2 = m2 - (TeacherOpenHoursWeight * x4) / x3
                                                                             End If
-                                                                            m2 = m2 + Counter29 * ScheduleData.Courses(ScheduleData.Assignments(k).Row).Ends(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version)
+                                                                            m2 = m2 + CourseBlocksWeight * ScheduleData.Courses(ScheduleData.Assignments(k).Row).Ends(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version)
                                                                             m2 = m2 + TeacherLoadWeight * GetTotalHours(k)
                                                                             oran = CountOpenHoursOfTeacher(ScheduleData.Assignments(k).Hours) / GetTotalHours(k)
-                                                                            m2 = m2 - Counter30 * oran
+                                                                            m2 = m2 - TeacherOpenHoursWeight * oran
 
                                                                             y4 = 0
                                                                             For yz = 0 To ScheduleData.Courses(ScheduleData.Assignments(k).Row).Ends(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version) - 1
@@ -370,7 +370,7 @@ kk1:
 
                                                                             m2 = m2 + DoubleBlockWeight * ScheduleData.Courses(ScheduleData.Assignments(k).Row).Starts(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version) / ScheduleData.Courses(ScheduleData.Assignments(k).Row).Ends(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version)
                                                                             m2 = m2 + CourseHoursWeight * ScheduleData.Courses(ScheduleData.Assignments(k).Row).Starts(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version)
-                                                                            m2 = m2 + Counter32 * CountDoubleBlocksOfTeacher(ScheduleData.Assignments(k).Hours)
+                                                                            m2 = m2 + TeacherDoubleBlocksWeight * CountDoubleBlocksOfTeacher(ScheduleData.Assignments(k).Hours)
 
                                                                             z9 = 0
                                                                             For yw = 0 To ScheduleData.Week.Count - 1
@@ -391,10 +391,10 @@ kk1:
                                                                             Next
 
                                                                             If ScheduleData.Courses(ScheduleData.Assignments(k).Row).Days(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version).Flags(o) = 1 Then
-                                                                                m2 = m2 - y3 * Counter34
+                                                                                m2 = m2 - y3 * BranchOpenHoursWeight
                                                                             End If
                                                                             If ScheduleData.Courses(ScheduleData.Assignments(k).Row).Days(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version).Flags(o) = 2 Then
-                                                                                m2 = m2 - (y3 * Counter34 / 2)
+                                                                                m2 = m2 - (y3 * BranchOpenHoursWeight / 2)
                                                                             End If
 
                                                                             If m2 = tmp And ScheduleData.Courses(ScheduleData.Assignments(k).Row).Days(ScheduleData.Branches(uc).Kind - ScheduleData.Plan.Version).Flags(o) = p Then

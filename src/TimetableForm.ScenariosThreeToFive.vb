@@ -378,12 +378,12 @@ Partial Friend Class TimetableForm
     End Sub
     Public Sub ResetCursor(ByVal start As Integer, ByVal value As Integer, ByVal target As Integer)
         TeacherLoadWeight = start
-        Counter30 = start
+        TeacherOpenHoursWeight = start
         DoubleBlockWeight = start
         ' Counter31 starts at Plan.BranchCount, the Branches count the branch loops use, not at start.
         Counter31 = ScheduleData.Plan.BranchCount
         CourseHoursWeight = start
-        Counter32 = start
+        TeacherDoubleBlocksWeight = start
         Counter33 = start
         TeacherSlackWeight = start
         BranchDoubleHoursWeight = start

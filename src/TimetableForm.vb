@@ -180,13 +180,13 @@ Partial Friend Class TimetableForm
     Private CourseHoursWeight As Integer
     Private DoubleBlockWeight As Integer
     Private TeacherLoadWeight As Integer
-    Private Counter29 As Integer
-    Private Counter30 As Integer
+    Private CourseBlocksWeight As Integer
+    Private TeacherOpenHoursWeight As Integer
     Private Counter31 As Integer
-    Private Counter32 As Integer
+    Private TeacherDoubleBlocksWeight As Integer
     Private Counter33 As Integer
-    Private Counter34 As Integer
-    Private Counter35 As Integer
+    Private BranchOpenHoursWeight As Integer
+    Private StartingScore As Integer
     Private Counter36 As Integer
     Private Counter37 As Integer
     Private Counter38 As Integer
