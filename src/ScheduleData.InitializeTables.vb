@@ -11,11 +11,11 @@ Partial Module ScheduleData
         Week.Names = New String() {"Pazartesi", "Salı", "Çarşamba", "Perşembe", "Cuma"}
         Week.Codes = New Byte() {10, 10, 10, 10, 10}
         Week.Count = 50
-        SlotLabels(0) = "Açık veri dosyası bulunmamaktadır. Lütfen önce bir veri dosyası açınız."
-        SlotLabels(2) = "Görüş ve Öneri"
-        SlotLabels(3) = "Dağıtılmış bir ders programı bulunmaktadır. Devam ederseniz dağıtılan program silinecektir."
-        SlotLabels(4) = "Ders dağıtımı sürerken bu işlem yapılamaz. Lütfen önce dağıtımı durdurunuz."
-        SlotLabels(6) = "Seçilmedi"
+        MessageTexts(0) = "Açık veri dosyası bulunmamaktadır. Lütfen önce bir veri dosyası açınız."
+        MessageTexts(2) = "Görüş ve Öneri"
+        MessageTexts(3) = "Dağıtılmış bir ders programı bulunmaktadır. Devam ederseniz dağıtılan program silinecektir."
+        MessageTexts(4) = "Ders dağıtımı sürerken bu işlem yapılamaz. Lütfen önce dağıtımı durdurunuz."
+        MessageTexts(6) = "Seçilmedi"
         For index As Short = 0 To 1120
             ClassRows(index).Initialize()
         Next

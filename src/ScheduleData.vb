@@ -1,20 +1,20 @@
 Module ScheduleData
     Public LastTickCount As Long
     Public IsLoaded As Boolean
-    Public IsDirty As Boolean
-    Public CurrentDayIndex As Byte
-    Public IsReadOnly As Boolean
-    Public CurrentPeriodIndex As Byte
+    Public PlaySoundOnFinish As Boolean
+    Public BranchConflictCount As Byte
+    Public ConflictReportPending As Boolean
+    Public TeacherConflictCount As Byte
     Public KeepSearching As Boolean
-    Public DefaultSpan As Short
+    Public BestConflictScore As Short
     Public IsCheckingConflicts As Boolean
     Public IsDistributed As Boolean
-    Public CurrentSemester As String
+    Public DistributionStatus As String
     Public CodeList As NameList
     Public LastLog As LogEntry
-    Public StatusText As String
+    Public LogText As String
     Public TitleText As String
-    Public HasChanges As Boolean
+    Public IsTraceFileEnabled As Boolean
     Public FilePath As String
     ''' <summary>
     ''' These arrays are empty until they are ReDim'd. The grid and quota code index them directly,
@@ -33,9 +33,9 @@ Module ScheduleData
     ''' These are fixed tables: 100 time slots, 100 labels and 1121 class rows. Each element is a
     ''' structure whose array fields stay Nothing until its Initialize runs.
     ''' </summary>
-    Public TimeSlots(99) As TimeSlot
-    Public TimeSlotCache(99) As TimeSlot
-    Public SlotLabels(99) As String
+    Public BranchConflicts(99) As TimeSlot
+    Public TeacherConflicts(99) As TimeSlot
+    Public MessageTexts(99) As String
     Public ClassRows(1120) As ClassRow
     Public Symbols(30) As Char
 

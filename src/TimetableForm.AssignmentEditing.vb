@@ -4,7 +4,7 @@ Partial Friend Class TimetableForm
     Private Sub AssignCourseClick(sender As Object, e As EventArgs) Handles agc.Click
 
         If ScheduleData.IsLoaded Then
-            If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
+            If ScheduleData.DistributionStatus <> "Hazırlanılıyor..." And ScheduleData.DistributionStatus <> "Dağıtılıyor..." Then
                 If ClassComboBox.SelectedIndex = -1 Then
                     MsgBox("Öğretmen seçiniz")
                 Else
@@ -19,7 +19,7 @@ Partial Friend Class TimetableForm
                         Else
 
                             If ScheduleData.IsDistributed Then
-                                Dim sonuc_msgbxkyt As MsgBoxResult = MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel)
+                                Dim sonuc_msgbxkyt As MsgBoxResult = MsgBox(ScheduleData.MessageTexts(3), MsgBoxStyle.OkCancel)
                                 If sonuc_msgbxkyt = MsgBoxResult.Cancel Then
                                     Exit Sub
                                 Else
@@ -88,10 +88,10 @@ Partial Friend Class TimetableForm
                     End If
                 End If
             Else
-                MsgBox(ScheduleData.SlotLabels(4))
+                MsgBox(ScheduleData.MessageTexts(4))
             End If
         Else
-            MsgBox(ScheduleData.SlotLabels(0))
+            MsgBox(ScheduleData.MessageTexts(0))
         End If
 
 
@@ -116,7 +116,7 @@ Partial Friend Class TimetableForm
             Else
 
 
-                If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
+                If ScheduleData.DistributionStatus <> "Hazırlanılıyor..." And ScheduleData.DistributionStatus <> "Dağıtılıyor..." Then
                     If ScheduleData.Plan.CourseCount > 0 Then
                         If AssignmentList2.SelectedItems.Count <> 0 Then
 
@@ -124,7 +124,7 @@ Partial Friend Class TimetableForm
 
                             If ds = MsgBoxResult.Yes Then
                                 If ScheduleData.IsDistributed Then
-                                    Dim sonuc_msgbxkyt As MsgBoxResult = MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel)
+                                    Dim sonuc_msgbxkyt As MsgBoxResult = MsgBox(ScheduleData.MessageTexts(3), MsgBoxStyle.OkCancel)
                                     If sonuc_msgbxkyt = MsgBoxResult.Cancel Then
                                         Exit Sub
                                     Else
@@ -223,11 +223,11 @@ Partial Friend Class TimetableForm
                     End If
 
                 Else
-                    MsgBox(ScheduleData.SlotLabels(4))
+                    MsgBox(ScheduleData.MessageTexts(4))
                 End If
             End If
         Else
-            MsgBox(ScheduleData.SlotLabels(0))
+            MsgBox(ScheduleData.MessageTexts(0))
         End If
 
 
@@ -236,7 +236,7 @@ Partial Friend Class TimetableForm
     Private Sub DeleteAssignmentClick(sender As Object, e As EventArgs) Handles agb.Click
 
         If ScheduleData.IsLoaded Then
-            If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
+            If ScheduleData.DistributionStatus <> "Hazırlanılıyor..." And ScheduleData.DistributionStatus <> "Dağıtılıyor..." Then
                 If AssignmentList.SelectedItems.Count <> 0 Then
                     If ScheduleData.Plan.AssignmentCount <> 0 Then
                         Dim ds As Short = MsgBox(AssignmentList.SelectedItems(0).SubItems(1).Text & "'i silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
@@ -244,7 +244,7 @@ Partial Friend Class TimetableForm
                         If ds = MsgBoxResult.Yes Then
 
                             If ScheduleData.IsDistributed Then
-                                Dim sonuc_msgbxkyt As MsgBoxResult = MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel)
+                                Dim sonuc_msgbxkyt As MsgBoxResult = MsgBox(ScheduleData.MessageTexts(3), MsgBoxStyle.OkCancel)
                                 If sonuc_msgbxkyt = MsgBoxResult.Cancel Then
                                     Exit Sub
 
@@ -305,10 +305,10 @@ Partial Friend Class TimetableForm
                 End If
 
             Else
-                MsgBox(ScheduleData.SlotLabels(4))
+                MsgBox(ScheduleData.MessageTexts(4))
             End If
         Else
-            MsgBox(ScheduleData.SlotLabels(0))
+            MsgBox(ScheduleData.MessageTexts(0))
         End If
 
     End Sub

@@ -102,7 +102,7 @@ Partial Friend Class TimetableForm
         End If
         ChainLength = ChainLength + 1
 
-        If ScheduleData.HasChanges Then WriteLine(112, "case2_senaryo122 " & ChainLength)
+        If ScheduleData.IsTraceFileEnabled Then WriteLine(112, "case2_senaryo122 " & ChainLength)
         ' In this method ChainLength rises once per call and falls only on full success. Once it
         ' passes MaxChainLength the attempt is abandoned, and the shared counters Counter5, ChainLength,
         ' Counter10 and Counter11 go back to 0 so the next call counts afresh.

@@ -14,7 +14,7 @@ Partial Friend Class TimetableForm
 
     Private Sub SaveBranch(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AddBranchButton.Click
         If ScheduleData.IsLoaded = True Then
-            If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
+            If ScheduleData.DistributionStatus <> "Hazırlanılıyor..." And ScheduleData.DistributionStatus <> "Dağıtılıyor..." Then
                 If ScheduleData.Plan.BranchCount = 32 Then
                     MsgBox("Tanımlanabilen maksimum şube sayısı 32 dir.")
                     Exit Sub
@@ -44,7 +44,7 @@ Partial Friend Class TimetableForm
                     Exit Sub
                 End If
                 If ScheduleData.IsDistributed = True Then
-                    If MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
+                    If MsgBox(ScheduleData.MessageTexts(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
                     CancelDeployment(0, "", False, False)
                 End If
                 FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
@@ -119,16 +119,16 @@ Partial Friend Class TimetableForm
                     b = False
                 Loop
             Else
-                MsgBox(ScheduleData.SlotLabels(4), MsgBoxStyle.OkOnly)
+                MsgBox(ScheduleData.MessageTexts(4), MsgBoxStyle.OkOnly)
             End If
         Else
-            MsgBox(ScheduleData.SlotLabels(0), MsgBoxStyle.OkOnly)
+            MsgBox(ScheduleData.MessageTexts(0), MsgBoxStyle.OkOnly)
         End If
     End Sub
 
     Private Sub UpdateBranch(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles UpdateBranchButton.Click
         If ScheduleData.IsLoaded = True Then
-            If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
+            If ScheduleData.DistributionStatus <> "Hazırlanılıyor..." And ScheduleData.DistributionStatus <> "Dağıtılıyor..." Then
                 If BranchListView.SelectedItems.Count <> 0 Then
                     Dim x As Short
                     Dim b As Boolean
@@ -143,7 +143,7 @@ Partial Friend Class TimetableForm
                         Exit Sub
                     End If
                     If ScheduleData.IsDistributed = True Then
-                        If MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
+                        If MsgBox(ScheduleData.MessageTexts(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
                         CancelDeployment(0, "", False, False)
                     End If
                     FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
@@ -198,10 +198,10 @@ Partial Friend Class TimetableForm
                     MsgBox("Şube seçiniz.")
                 End If
             Else
-                MsgBox(ScheduleData.SlotLabels(4), MsgBoxStyle.OkOnly)
+                MsgBox(ScheduleData.MessageTexts(4), MsgBoxStyle.OkOnly)
             End If
         Else
-            MsgBox(ScheduleData.SlotLabels(0), MsgBoxStyle.OkOnly)
+            MsgBox(ScheduleData.MessageTexts(0), MsgBoxStyle.OkOnly)
         End If
     End Sub
 
@@ -210,14 +210,14 @@ Partial Friend Class TimetableForm
             If ScheduleData.Plan.AssignmentCount > 0 Then
                 MsgBox("Ders Dağılımı sekmesinden bütün atamaları sildikten sonra bu işlemi gerçekleştirebilirsiniz.", MsgBoxStyle.Information) : Exit Sub
             End If
-            If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
+            If ScheduleData.DistributionStatus <> "Hazırlanılıyor..." And ScheduleData.DistributionStatus <> "Dağıtılıyor..." Then
                 If BranchListView.SelectedItems.Count <> 0 Then
                     Dim x As Integer, a As Short
                     Dim b As Boolean
                     a = MsgBox(BranchListView.SelectedItems(0).SubItems(1).Text & " şubesini silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
                     If a = 6 Then
                         If ScheduleData.IsDistributed = True Then
-                            If MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
+                            If MsgBox(ScheduleData.MessageTexts(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
                             CancelDeployment(0, "", False, False)
                         End If
                         FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
@@ -255,10 +255,10 @@ Partial Friend Class TimetableForm
                     MsgBox("Şube seçiniz!")
                 End If
             Else
-                MsgBox(ScheduleData.SlotLabels(4), MsgBoxStyle.OkOnly)
+                MsgBox(ScheduleData.MessageTexts(4), MsgBoxStyle.OkOnly)
             End If
         Else
-            MsgBox(ScheduleData.SlotLabels(0), MsgBoxStyle.OkOnly)
+            MsgBox(ScheduleData.MessageTexts(0), MsgBoxStyle.OkOnly)
         End If
     End Sub
 

@@ -549,7 +549,7 @@ Partial Friend Class TimetableForm
         OverrideCheckBox.Checked = False
         ElapsedSeconds = 0
         IsDistributed = False
-        CurrentSemester = "Dağıtılıyor..."
+        DistributionStatus = "Dağıtılıyor..."
         DistributionTimer.Start()
         ActionButton.Enabled = True
         ' While the timer runs, ActionButton acts as the stop button and StartButton stays

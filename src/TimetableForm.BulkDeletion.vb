@@ -7,13 +7,13 @@ Partial Class TimetableForm
             If Plan.AssignmentCount > 0 Then
                 MsgBox("Ders Dağılımı sekmesinden bütün atamaları sildikten sonra bu işlemi gerçekleştirebilirsiniz.", MsgBoxStyle.Information)
             Else
-                If CurrentSemester <> "Hazırlanılıyor..." And CurrentSemester <> "Dağıtılıyor..." Then
+                If DistributionStatus <> "Hazırlanılıyor..." And DistributionStatus <> "Dağıtılıyor..." Then
                     If Plan.CourseCount > 0 Then
                         Dim secim As Integer
                         secim = MsgBox("Kayıtlı bütün dersleri silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
                         If secim = 6 Then
                             If IsDistributed Then
-                                If MsgBox(SlotLabels(3), MsgBoxStyle.OkCancel) = 2 Then
+                                If MsgBox(MessageTexts(3), MsgBoxStyle.OkCancel) = 2 Then
                                     Exit Sub
                                 Else
                                     Plan.HasSavedDistribution = False
@@ -86,11 +86,11 @@ Partial Class TimetableForm
                         MsgBox("Kayıtlı Ders bulunmamaktadır!")
                     End If
                 Else
-                    MsgBox(SlotLabels(4))
+                    MsgBox(MessageTexts(4))
                 End If
             End If
         Else
-            MsgBox(SlotLabels(0))
+            MsgBox(MessageTexts(0))
         End If
 
     End Sub
@@ -100,13 +100,13 @@ Partial Class TimetableForm
             If Plan.AssignmentCount > 0 Then
                 MsgBox("Ders Dağılımı sekmesinden bütün atamaları sildikten sonra bu işlemi gerçekleştirebilirsiniz.", MsgBoxStyle.Information)
             Else
-                If CurrentSemester <> "Hazırlanılıyor..." And CurrentSemester <> "Dağıtılıyor..." Then
+                If DistributionStatus <> "Hazırlanılıyor..." And DistributionStatus <> "Dağıtılıyor..." Then
                     If BranchListView.Items.Count <> 0 Then
                         Dim secim As Short
                         secim = MsgBox(" Kayıtlı bütün şubeleri silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
                         If secim = 6 Then
                             If IsDistributed Then
-                                If MsgBox(SlotLabels(3), MsgBoxStyle.OkCancel) = 2 Then
+                                If MsgBox(MessageTexts(3), MsgBoxStyle.OkCancel) = 2 Then
                                     Exit Sub
                                 Else
                                     Plan.HasSavedDistribution = False
@@ -143,11 +143,11 @@ Partial Class TimetableForm
                         MsgBox("Kayıtlı Şube bulunmamaktadır.")
                     End If
                 Else
-                    MsgBox(SlotLabels(4))
+                    MsgBox(MessageTexts(4))
                 End If
             End If
         Else
-            MsgBox(SlotLabels(0))
+            MsgBox(MessageTexts(0))
         End If
 
     End Sub
@@ -303,7 +303,7 @@ Partial Class TimetableForm
     End Sub
 
     Private Sub ShowNotSelectedStatus(a As Object, b As EventArgs) Handles InputTextBox9.TextChanged
-        InputTextBox9.Text = SlotLabels(6)
+        InputTextBox9.Text = MessageTexts(6)
     End Sub
 
     Private Function StripPathWildcards(a As String) As String

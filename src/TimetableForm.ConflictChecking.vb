@@ -17,10 +17,10 @@ Partial Class TimetableForm
 
   Public Sub FinishDeployment(ByVal arabildigince As Boolean, ByVal rakam As Integer)
     Call ApplyMode(0)
-    If ScheduleData.HasChanges Then FileClose(112)
+    If ScheduleData.IsTraceFileEnabled Then FileClose(112)
     Flag29 = False
     DistributionTimer.Stop()
-    If arabildigince = False Then If ScheduleData.HasChanges Then WriteLine(112, "Dağıtım Gerçekleşti Bitsin " & ChainLength)
+    If arabildigince = False Then If ScheduleData.IsTraceFileEnabled Then WriteLine(112, "Dağıtım Gerçekleşti Bitsin " & ChainLength)
     ActionButton.Enabled = True
     ActionButton.Text = "Dağıtımı Sıfırla"
     StartButton.Enabled = True
@@ -30,7 +30,7 @@ Partial Class TimetableForm
     DetailLabel.Text = "0"
     InfoLabel1.Text = "Dağıtım işlemi tamamlandı."
     InfoLabel1.Refresh()
-    ScheduleData.CurrentSemester = "Dağıtım işlemi tamamlandı."
+    ScheduleData.DistributionStatus = "Dağıtım işlemi tamamlandı."
     AssignmentProgress.Value = AssignmentProgress.Maximum
     ScheduleData.IsDistributed = True
     FileClose(3)
@@ -39,7 +39,7 @@ Partial Class TimetableForm
     If ScheduleData.KeepSearching = False Then OverrideCheckBox.Checked = True
   End Sub
   Public Sub ResumeDeployment(ByVal arabildigince As Boolean)
-    If ScheduleData.HasChanges Then WriteLine(112, "dağıtım_gerçekleşti_bitsin_ama_tekrar_donecek " & ChainLength)
+    If ScheduleData.IsTraceFileEnabled Then WriteLine(112, "dağıtım_gerçekleşti_bitsin_ama_tekrar_donecek " & ChainLength)
     DistributionTimer.Start()
     StartButton.Enabled = False
     ActionButton.Text = "Durdur"
@@ -49,7 +49,7 @@ Partial Class TimetableForm
   End Sub
 
   Public Sub CancelDeployment(ByVal secim As Short, ByVal text As String, ByVal acilsin As Boolean, ByVal arabildigince As Boolean)
-    If arabildigince = False Then If ScheduleData.HasChanges Then WriteLine(112, "dağıtım_bitsin_jjdfsd" & ChainLength)
+    If arabildigince = False Then If ScheduleData.IsTraceFileEnabled Then WriteLine(112, "dağıtım_bitsin_jjdfsd" & ChainLength)
     OverrideCheckBox.Checked = True
     IncludeTeachersCheckBox.Checked = True
     BranchesCheckBox.Checked = True
@@ -60,8 +60,8 @@ Partial Class TimetableForm
     ElapsedTimeLabel.Text = FormatClock(ElapsedSeconds)
     ElapsedTimeLabel.Text = "00:00:00"
     Label18.Text = ""
-    ScheduleData.CurrentDayIndex = 0
-    ScheduleData.CurrentPeriodIndex = 0
+    ScheduleData.BranchConflictCount = 0
+    ScheduleData.TeacherConflictCount = 0
     AppendLog("Dağıtım gerçekleşmeden, işlem sonlandırıldı...")
     StartButton.Enabled = True
     AssignmentProgress.Value = 0
@@ -77,7 +77,7 @@ Partial Class TimetableForm
     End If
     AttemptsLabel.Text = "Deneme Sayısı"
     InfoLabel1.Text = "Ders dağıtımı başlamadı."
-    ScheduleData.CurrentSemester = "Ders dağıtımı başlamadı."
+    ScheduleData.DistributionStatus = "Ders dağıtımı başlamadı."
     ScheduleData.IsDistributed = False
     FileClose(3)
     If arabildigince = False Then ResetTimetable(False, "")
@@ -87,7 +87,7 @@ Partial Class TimetableForm
     If acilsin = False And arabildigince = False Then
       FileClose(1)
       If ScheduleData.Plan.HasSavedDistribution = True Then
-        SaveDataFile(False, arabildigince, "dağıtım_bitsin_jkhgfc", ScheduleData.DefaultSpan, "True")
+        SaveDataFile(False, arabildigince, "dağıtım_bitsin_jkhgfc", ScheduleData.BestConflictScore, "True")
       Else
         SaveDataFile(True, arabildigince, "dağıtım_bitsin_jkhwerv", 10000, "False")
       End If
@@ -95,7 +95,7 @@ Partial Class TimetableForm
     End If
   End Sub
   Public Sub StopDeployment(ByVal secim As Short, ByVal text As String, ByVal acilsin As Boolean, ByVal arabildigince As Boolean)
-    If arabildigince = False Then If ScheduleData.HasChanges Then WriteLine(112, "dağıtım_bitsin_jjdfsd" & ChainLength)
+    If arabildigince = False Then If ScheduleData.IsTraceFileEnabled Then WriteLine(112, "dağıtım_bitsin_jjdfsd" & ChainLength)
     FileClose(112)
     Flag29 = False
     DistributionTimer.Stop()
@@ -103,8 +103,8 @@ Partial Class TimetableForm
     ElapsedTimeLabel.Text = FormatClock(ElapsedSeconds)
     ElapsedTimeLabel.Text = "00:00:00"
     Label18.Text = ""
-    ScheduleData.CurrentDayIndex = 0
-    ScheduleData.CurrentPeriodIndex = 0
+    ScheduleData.BranchConflictCount = 0
+    ScheduleData.TeacherConflictCount = 0
     AppendLog("Dağıtım gerçekleşmeden, işlem sonlandırıldı...")
     StartButton.Enabled = True
     AssignmentProgress.Value = 0
@@ -120,7 +120,7 @@ Partial Class TimetableForm
     End If
     AttemptsLabel.Text = "Deneme Sayısı"
     InfoLabel1.Text = "Ders dağıtımı başlamadı."
-    ScheduleData.CurrentSemester = "Ders dağıtımı başlamadı."
+    ScheduleData.DistributionStatus = "Ders dağıtımı başlamadı."
     ScheduleData.IsDistributed = False
     FileClose(3)
     If arabildigince = False Then ResetTimetable(False, "")
@@ -130,7 +130,7 @@ Partial Class TimetableForm
     If acilsin = False And arabildigince = False Then
       FileClose(1)
       If ScheduleData.Plan.HasSavedDistribution = True Then
-        SaveDataFile(True, arabildigince, "dağıtım_bitsin_jyuwe", ScheduleData.DefaultSpan, "True")
+        SaveDataFile(True, arabildigince, "dağıtım_bitsin_jyuwe", ScheduleData.BestConflictScore, "True")
       Else
         SaveDataFile(True, arabildigince, "dağıtım_bitsin_erczq", 10000, "False")
       End If
@@ -158,8 +158,8 @@ Partial Class TimetableForm
     Dim slots(9) As Short
     Dim slot0, slot1, slot2, slot3, slot4, slot5, slot6, slot7, slot8, slot9 As Short
     Dim marks(9) As Boolean
-    ScheduleData.CurrentDayIndex = 0
-    ScheduleData.CurrentPeriodIndex = 0
+    ScheduleData.BranchConflictCount = 0
+    ScheduleData.TeacherConflictCount = 0
     My.Forms.form_report_after.BranchList.Items.Clear()
     Dim mark0, mark1, mark2, mark3, mark4, mark5, mark6, mark7, mark8, mark9 As Boolean
     Dim groupIdx, cellIdx, n, count, pos, code, teacherCode As Integer
@@ -308,20 +308,20 @@ Partial Class TimetableForm
         End If
       Next
     Next
-    For row = 0 To ScheduleData.CurrentDayIndex - 1
+    For row = 0 To ScheduleData.BranchConflictCount - 1
       My.Forms.form_report_after.BranchList.Items.Add(CStr(row + 1))
-      If ScheduleData.TimeSlots(row).Label = "sube" Then
-        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).Code & " şubesinin ")
-        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.Week.Names(ScheduleData.TimeSlots(row).EndHour) & " günü ")
-        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(CStr(ScheduleData.TimeSlots(row).StartMinute) & " saat ")
-        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).Name & " dersi yerleşti.")
+      If ScheduleData.BranchConflicts(row).Label = "sube" Then
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.BranchConflicts(row).Code & " şubesinin ")
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.Week.Names(ScheduleData.BranchConflicts(row).EndHour) & " günü ")
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(CStr(ScheduleData.BranchConflicts(row).StartMinute) & " saat ")
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.BranchConflicts(row).Name & " dersi yerleşti.")
         My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(" dersi bulunmakta.")
       End If
     Next
-    For row = 0 To ScheduleData.CurrentPeriodIndex - 1
-      If ScheduleData.TimeSlotCache(row).Label = "ogretmen" Then
+    For row = 0 To ScheduleData.TeacherConflictCount - 1
+      If ScheduleData.TeacherConflicts(row).Label = "ogretmen" Then
         My.Forms.form_report_after.TeacherList.Items.Add(CStr(row + 1))
-        My.Forms.form_report_after.TeacherList.Items(row).SubItems.Add(ScheduleData.TimeSlotCache(row).Code & " in " & ScheduleData.Branches(ScheduleData.TimeSlotCache(row).EndMinute).Title & " şubesinde 1 günde (" & ScheduleData.Week.Names(ScheduleData.TimeSlotCache(row).EndHour) & ") " & CStr(ScheduleData.TimeSlotCache(row).StartMinute) & " saat dersi bulunmakta.")
+        My.Forms.form_report_after.TeacherList.Items(row).SubItems.Add(ScheduleData.TeacherConflicts(row).Code & " in " & ScheduleData.Branches(ScheduleData.TeacherConflicts(row).EndMinute).Title & " şubesinde 1 günde (" & ScheduleData.Week.Names(ScheduleData.TeacherConflicts(row).EndHour) & ") " & CStr(ScheduleData.TeacherConflicts(row).StartMinute) & " saat dersi bulunmakta.")
       End If
     Next
     ' The form is kept between reports, so a report with pile-ups turns back on what an ideal
@@ -338,8 +338,8 @@ Partial Class TimetableForm
     If showReport Then
       VB6.Support.ShowForm(My.Forms.form_report_after, VB6.FormShowConstants.Modal, Nothing)
     Else
-      If total < ScheduleData.DefaultSpan Then
-        ScheduleData.DefaultSpan = CShort(total)
+      If total < ScheduleData.BestConflictScore Then
+        ScheduleData.BestConflictScore = CShort(total)
         changed = True
       End If
     End If
@@ -350,8 +350,8 @@ Partial Class TimetableForm
     Dim slots(9) As Short
     Dim slot0, slot1, slot2, slot3, slot4, slot5, slot6, slot7, slot8, slot9 As Short
     Dim marks(9) As Boolean
-    ScheduleData.CurrentDayIndex = 0
-    ScheduleData.CurrentPeriodIndex = 0
+    ScheduleData.BranchConflictCount = 0
+    ScheduleData.TeacherConflictCount = 0
     My.Forms.form_report_after.BranchList.Items.Clear()
     Dim mark0, mark1, mark2, mark3, mark4, mark5, mark6, mark7, mark8, mark9 As Boolean
     Dim groupIdx, cellIdx, n, count, pos, code, teacherCode As Integer
@@ -500,20 +500,20 @@ Partial Class TimetableForm
         End If
       Next
     Next
-    For row = 0 To ScheduleData.CurrentDayIndex - 1
+    For row = 0 To ScheduleData.BranchConflictCount - 1
       My.Forms.form_report_after.BranchList.Items.Add(CStr(row + 1))
-      If ScheduleData.TimeSlots(row).Label = "sube" Then
-        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).Code & " şubesinin ")
-        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.Week.Names(ScheduleData.TimeSlots(row).EndHour) & " günü ")
-        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(CStr(ScheduleData.TimeSlots(row).StartMinute) & " saat ")
-        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.TimeSlots(row).Name & " dersi yerleşti.")
+      If ScheduleData.BranchConflicts(row).Label = "sube" Then
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.BranchConflicts(row).Code & " şubesinin ")
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.Week.Names(ScheduleData.BranchConflicts(row).EndHour) & " günü ")
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(CStr(ScheduleData.BranchConflicts(row).StartMinute) & " saat ")
+        My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(ScheduleData.BranchConflicts(row).Name & " dersi yerleşti.")
         My.Forms.form_report_after.BranchList.Items(row).SubItems.Add(" dersi bulunmakta.")
       End If
     Next
-    For row = 0 To ScheduleData.CurrentPeriodIndex - 1
-      If ScheduleData.TimeSlotCache(row).Label = "ogretmen" Then
+    For row = 0 To ScheduleData.TeacherConflictCount - 1
+      If ScheduleData.TeacherConflicts(row).Label = "ogretmen" Then
         My.Forms.form_report_after.TeacherList.Items.Add(CStr(row + 1))
-        My.Forms.form_report_after.TeacherList.Items(row).SubItems.Add(ScheduleData.TimeSlotCache(row).Code & " in " & ScheduleData.Branches(ScheduleData.TimeSlotCache(row).EndMinute).Title & " şubesinde 1 günde (" & ScheduleData.Week.Names(ScheduleData.TimeSlotCache(row).EndHour) & ") " & CStr(ScheduleData.TimeSlotCache(row).StartMinute) & " saat dersi bulunmakta.")
+        My.Forms.form_report_after.TeacherList.Items(row).SubItems.Add(ScheduleData.TeacherConflicts(row).Code & " in " & ScheduleData.Branches(ScheduleData.TeacherConflicts(row).EndMinute).Title & " şubesinde 1 günde (" & ScheduleData.Week.Names(ScheduleData.TeacherConflicts(row).EndHour) & ") " & CStr(ScheduleData.TeacherConflicts(row).StartMinute) & " saat dersi bulunmakta.")
       End If
     Next
     If My.Forms.form_report_after.BranchList.Items.Count = 0 Then
@@ -523,21 +523,21 @@ Partial Class TimetableForm
       End If
     End If
     total = My.Forms.form_report_after.TeacherList.Items.Count * 3 + My.Forms.form_report_after.BranchList.Items.Count * 10
-    If total < ScheduleData.DefaultSpan Then
+    If total < ScheduleData.BestConflictScore Then
       Return total
     Else
-      Return ScheduleData.DefaultSpan
+      Return ScheduleData.BestConflictScore
     End If
   End Function
 
   Private Sub AddScheduleEntry(ByVal ownerCode As Integer, ByVal groupName As String, ByVal cell As Short, ByVal count As Short, ByVal lessonName As String, ByVal day As Short, ByVal cell0 As Short, ByVal cell1 As Short, ByVal cell2 As Short, ByVal cell3 As Short, ByVal cell4 As Short, ByVal cell5 As Short, ByVal cell6 As Short, ByVal cell7 As Short, ByVal cell8 As Short, ByVal cell9 As Short, ByVal mark0 As Boolean, ByVal mark1 As Boolean, ByVal mark2 As Boolean, ByVal mark3 As Boolean, ByVal mark4 As Boolean, ByVal mark5 As Boolean, ByVal mark6 As Boolean, ByVal mark7 As Boolean, ByVal mark8 As Boolean, ByVal mark9 As Boolean, ByVal kind As String)
     Dim i As Integer
     Dim found As Boolean = False
-    For i = 0 To ScheduleData.CurrentDayIndex - 1
+    For i = 0 To ScheduleData.BranchConflictCount - 1
       If kind = "sube" Then
-        If ScheduleData.TimeSlots(i).Code = groupName Then
-          If ScheduleData.TimeSlots(i).Name = lessonName Then
-            If ScheduleData.TimeSlots(i).EndHour = day Then
+        If ScheduleData.BranchConflicts(i).Code = groupName Then
+          If ScheduleData.BranchConflicts(i).Name = lessonName Then
+            If ScheduleData.BranchConflicts(i).EndHour = day Then
               found = True
               Return
             End If
@@ -545,44 +545,44 @@ Partial Class TimetableForm
         End If
       End If
       If kind = "ogretmen" Then
-        If ScheduleData.TimeSlots(i).Name = lessonName Then
-          If ScheduleData.TimeSlots(i).EndHour = day Then
+        If ScheduleData.BranchConflicts(i).Name = lessonName Then
+          If ScheduleData.BranchConflicts(i).EndHour = day Then
             found = True
             Return
           End If
         End If
       End If
     Next
-    ScheduleData.CurrentDayIndex = CByte(ScheduleData.CurrentDayIndex + 1)
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Initialize()
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Kind = CByte(ScheduleData.CurrentDayIndex - 1)
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Code = groupName
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).StartHour = cell
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).StartMinute = count
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Name = lessonName
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).EndHour = day
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).EndMinute = CShort(ownerCode)
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Label = kind
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(0) = cell0
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(1) = cell1
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(2) = cell2
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(3) = cell3
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(4) = cell4
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(5) = cell5
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(6) = cell6
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(7) = cell7
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(8) = cell8
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Weights(9) = cell9
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(0) = mark0
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(1) = mark1
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(2) = mark2
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(3) = mark3
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(4) = mark4
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(5) = mark5
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(6) = mark6
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(7) = mark7
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(8) = mark8
-    ScheduleData.TimeSlots(ScheduleData.CurrentDayIndex - 1).Flags(9) = mark9
+    ScheduleData.BranchConflictCount = CByte(ScheduleData.BranchConflictCount + 1)
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Initialize()
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Kind = CByte(ScheduleData.BranchConflictCount - 1)
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Code = groupName
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).StartHour = cell
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).StartMinute = count
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Name = lessonName
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).EndHour = day
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).EndMinute = CShort(ownerCode)
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Label = kind
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Weights(0) = cell0
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Weights(1) = cell1
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Weights(2) = cell2
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Weights(3) = cell3
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Weights(4) = cell4
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Weights(5) = cell5
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Weights(6) = cell6
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Weights(7) = cell7
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Weights(8) = cell8
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Weights(9) = cell9
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Flags(0) = mark0
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Flags(1) = mark1
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Flags(2) = mark2
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Flags(3) = mark3
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Flags(4) = mark4
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Flags(5) = mark5
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Flags(6) = mark6
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Flags(7) = mark7
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Flags(8) = mark8
+    ScheduleData.BranchConflicts(ScheduleData.BranchConflictCount - 1).Flags(9) = mark9
   End Sub
 
 End Class

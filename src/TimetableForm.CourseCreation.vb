@@ -6,7 +6,7 @@ Partial Friend Class TimetableForm
 
     Private Sub SaveCourse2(ByVal a As Object, ByVal b As EventArgs) Handles SaveCourseButton.Click
         If ScheduleData.IsLoaded Then
-            If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
+            If ScheduleData.DistributionStatus <> "Hazırlanılıyor..." And ScheduleData.DistributionStatus <> "Dağıtılıyor..." Then
                 Dim i As Integer, toplam As Integer, kayıtlı As Boolean
                 kayıtlı = False
                 toplam = 0
@@ -67,7 +67,7 @@ Partial Friend Class TimetableForm
                     Exit Sub
                 End If
                 If ScheduleData.IsDistributed Then
-                    If MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
+                    If MsgBox(ScheduleData.MessageTexts(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
                     CancelDeployment(0, "", False, False)
                 End If
                 FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
@@ -168,15 +168,15 @@ Partial Friend Class TimetableForm
                 Loop
                 FileClose(1)
                 OnSubjectCountChanged()
-            Else : MsgBox(ScheduleData.SlotLabels(4))
+            Else : MsgBox(ScheduleData.MessageTexts(4))
             End If
-        Else : MsgBox(ScheduleData.SlotLabels(0))
+        Else : MsgBox(ScheduleData.MessageTexts(0))
         End If
     End Sub
 
     Private Sub AssignTeacher(ByVal a As Object, ByVal b As EventArgs) Handles AssignTeacherButton.Click
         If ScheduleData.IsLoaded Then
-            If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
+            If ScheduleData.DistributionStatus <> "Hazırlanılıyor..." And ScheduleData.DistributionStatus <> "Dağıtılıyor..." Then
                 Dim isChecked As Boolean, dn, df As Short
                 If AssignmentList.SelectedItems.Count <> 0 Then
                     If ScheduleData.Plan.AssignmentCount <> 0 Then
@@ -184,7 +184,7 @@ Partial Friend Class TimetableForm
                         If CourseComboBox.Text = "" Then MsgBox("Ders girilmedi") : Exit Sub
                         If ComboBox2.Text = "" Then MsgBox("Ders Sayısı girilmedi") : Exit Sub
                         If ScheduleData.IsDistributed Then
-                            If MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
+                            If MsgBox(ScheduleData.MessageTexts(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
                             CancelDeployment(0, "", False, False)
                         End If
                         FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
@@ -213,9 +213,9 @@ Partial Friend Class TimetableForm
                     End If
                 Else : MsgBox("Ders Dağılımı seçiniz!")
                 End If
-                Else : MsgBox(ScheduleData.SlotLabels(4))
+                Else : MsgBox(ScheduleData.MessageTexts(4))
             End If
-        Else : MsgBox(ScheduleData.SlotLabels(0))
+        Else : MsgBox(ScheduleData.MessageTexts(0))
         End If
     End Sub
 

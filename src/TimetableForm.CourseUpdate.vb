@@ -3,13 +3,13 @@ Partial Friend Class TimetableForm
 
     Private Sub SaveCourse(ByVal a As System.Object, ByVal b As System.EventArgs) Handles SaveButton.Click
         If ScheduleData.IsLoaded = True Then
-            If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
+            If ScheduleData.DistributionStatus <> "Hazırlanılıyor..." And ScheduleData.DistributionStatus <> "Dağıtılıyor..." Then
                 If AssignmentList2.SelectedItems.Count <> 0 Then
                     If AssignmentList2.Items.Count <> 0 Then
                         Dim banz, dihi As Integer
                         Dim mekan As Boolean = False
                         If ScheduleData.IsDistributed = True Then
-                            Dim msgg = MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel)
+                            Dim msgg = MsgBox(ScheduleData.MessageTexts(3), MsgBoxStyle.OkCancel)
                             If msgg = MsgBoxResult.Cancel Then
                                 Exit Sub
                             Else
@@ -179,10 +179,10 @@ Partial Friend Class TimetableForm
                     MsgBox("Ders seciniz.")
                 End If
             Else
-                MsgBox(ScheduleData.SlotLabels(4))
+                MsgBox(ScheduleData.MessageTexts(4))
             End If
         Else
-            MsgBox(ScheduleData.SlotLabels(0))
+            MsgBox(ScheduleData.MessageTexts(0))
         End If
     End Sub
 End Class

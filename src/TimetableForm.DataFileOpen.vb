@@ -8,11 +8,11 @@ Partial Friend Class TimetableForm
                                   ByVal pts As Boolean, ByVal sl As Boolean, ByVal ctsi As Boolean, ByVal cmrt As Boolean, ByVal prsb As Boolean, ByVal cum As Boolean, ByVal cts As Boolean, ByVal pzr_sbh As Boolean, ByVal pts_sbh As Boolean, ByVal ekle_kntrl As String)
         Dim kntrl As Integer
         Dim k As Boolean = False
-        For kntrl = 0 To ScheduleData.CurrentPeriodIndex - 1
+        For kntrl = 0 To ScheduleData.TeacherConflictCount - 1
             If ekle_kntrl = "sube" Then
-                If ScheduleData.TimeSlotCache(kntrl).Code = dny Then
-                    If ScheduleData.TimeSlotCache(kntrl).Name = ogr Then
-                        If ScheduleData.TimeSlotCache(kntrl).EndHour = ogr_no Then
+                If ScheduleData.TeacherConflicts(kntrl).Code = dny Then
+                    If ScheduleData.TeacherConflicts(kntrl).Name = ogr Then
+                        If ScheduleData.TeacherConflicts(kntrl).EndHour = ogr_no Then
                             k = True
                             Exit Sub
                         End If
@@ -20,44 +20,44 @@ Partial Friend Class TimetableForm
                 End If
             End If
             If ekle_kntrl = "ogretmen" Then
-                If ScheduleData.TimeSlotCache(kntrl).Name = ogr Then
-                    If ScheduleData.TimeSlotCache(kntrl).EndHour = ogr_no Then
+                If ScheduleData.TeacherConflicts(kntrl).Name = ogr Then
+                    If ScheduleData.TeacherConflicts(kntrl).EndHour = ogr_no Then
                         k = True
                         Exit Sub
                     End If
                 End If
             End If
         Next kntrl
-        ScheduleData.CurrentPeriodIndex = ScheduleData.CurrentPeriodIndex + 1
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Initialize()
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Kind = ScheduleData.CurrentPeriodIndex - 1
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Code = dny
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).StartHour = brms
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).StartMinute = snf
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Name = ogr
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).EndHour = ogr_no
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).EndMinute = mdlk
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Label = ekle_kntrl
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Weights(0) = cktgkak
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Weights(1) = dh
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Weights(2) = ph
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Weights(3) = prh
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Weights(4) = sh
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Weights(5) = jh
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Weights(6) = cmh
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Weights(7) = pzh
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Weights(8) = cth
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Weights(9) = cah
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Flags(0) = pzr
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Flags(1) = pts
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Flags(2) = sl
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Flags(3) = ctsi
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Flags(4) = cmrt
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Flags(5) = prsb
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Flags(6) = cum
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Flags(7) = cts
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Flags(8) = pzr_sbh
-        ScheduleData.TimeSlotCache(ScheduleData.CurrentPeriodIndex - 1).Flags(9) = pts_sbh
+        ScheduleData.TeacherConflictCount = ScheduleData.TeacherConflictCount + 1
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Initialize()
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Kind = ScheduleData.TeacherConflictCount - 1
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Code = dny
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).StartHour = brms
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).StartMinute = snf
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Name = ogr
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).EndHour = ogr_no
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).EndMinute = mdlk
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Label = ekle_kntrl
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Weights(0) = cktgkak
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Weights(1) = dh
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Weights(2) = ph
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Weights(3) = prh
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Weights(4) = sh
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Weights(5) = jh
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Weights(6) = cmh
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Weights(7) = pzh
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Weights(8) = cth
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Weights(9) = cah
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Flags(0) = pzr
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Flags(1) = pts
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Flags(2) = sl
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Flags(3) = ctsi
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Flags(4) = cmrt
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Flags(5) = prsb
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Flags(6) = cum
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Flags(7) = cts
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Flags(8) = pzr_sbh
+        ScheduleData.TeacherConflicts(ScheduleData.TeacherConflictCount - 1).Flags(9) = pts_sbh
     End Sub
 
     Private Sub MigrateFrom1976()
@@ -105,10 +105,10 @@ Partial Friend Class TimetableForm
             CancelDeployment(0, "", confirm, notify)
         End If
         If ScheduleData.CodeList.Names(5) = "False" Or ScheduleData.CodeList.Names(5) = "True" Then
-            ScheduleData.DefaultSpan = 10000
+            ScheduleData.BestConflictScore = 10000
         Else
-            ScheduleData.DefaultSpan = CShort(Val(ScheduleData.CodeList.Names(5)))
-            If ScheduleData.DefaultSpan = 0 Then
+            ScheduleData.BestConflictScore = CShort(Val(ScheduleData.CodeList.Names(5)))
+            If ScheduleData.BestConflictScore = 0 Then
                 TimetableForm.Instance.SpanControl.Enabled = False
             Else
                 TimetableForm.Instance.SpanControl.Enabled = True

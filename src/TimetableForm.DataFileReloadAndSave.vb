@@ -27,10 +27,10 @@ Partial Friend Class TimetableForm
         End If
 
         If CodeList.Names(5) = "False" Or CodeList.Names(5) = "True" Then
-            DefaultSpan = 10000
+            BestConflictScore = 10000
         Else
-            DefaultSpan = Val(CodeList.Names(5))
-            If DefaultSpan = 0 Then
+            BestConflictScore = Val(CodeList.Names(5))
+            If BestConflictScore = 0 Then
                 TimetableForm.Instance.SpanControl.Enabled = False
             Else
                 TimetableForm.Instance.SpanControl.Enabled = True
@@ -498,7 +498,7 @@ Partial Friend Class TimetableForm
 
     Public Sub AppendLog(mesaj As String)
         LastLog.Message = vbCrLf & mesaj
-        StatusText += LastLog.Message
+        LogText += LastLog.Message
     End Sub
 
     Public Function GenerateUniqueCode(tür As Short) As String

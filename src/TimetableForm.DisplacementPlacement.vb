@@ -42,7 +42,7 @@ Partial Class TimetableForm
             If MsgBox("forever=" & ChainLength & "   " & Branches(atom_).Title & " şubesi " & Assignments(t).Room & "  " & Teachers(Assignments(t).Hours).Subject & " yerleştirilemedi. Case====111" & "atom= " & this_x, MsgBoxStyle.YesNoCancel) = MsgBoxResult.Yes Then ShowFixedWarning()
         End If
         ChainLength += 1
-        If HasChanges = True Then WriteLine(112, "case1_senaryo122 " & ChainLength)
+        If IsTraceFileEnabled = True Then WriteLine(112, "case1_senaryo122 " & ChainLength)
 
         ' ChainLength rises on every call and drops again only on success, so it bounds how long a
         ' chain of displacements may grow. Once it passes MaxChainLength the attempt is abandoned, the

@@ -35,11 +35,11 @@ Partial Friend Class TimetableForm
         Dim sonuc As Boolean
         Dim brs As Boolean
 
-        ScheduleData.HasChanges = False
+        ScheduleData.IsTraceFileEnabled = False
         ScheduleData.TitleText = GenerateRandomCode(1) & ".txt"
 
         ChainLength = 0
-        ScheduleData.IsReadOnly = False
+        ScheduleData.ConflictReportPending = False
 
         Counter10 = 0
         Counter11 = 0
@@ -65,7 +65,7 @@ Partial Friend Class TimetableForm
             IsInPlacementChain = False
             OneCoursePerDay = OneCoursePerDayCheckBox.Checked
             KeepBlocksWithinDay = KeepBlocksWithinDayCheckBox.Checked
-            ScheduleData.IsDirty = OptionCheckBox5.Checked
+            ScheduleData.PlaySoundOnFinish = OptionCheckBox5.Checked
 
             If ScheduleData.Plan.AssignmentCount Then
                 If Not (ScheduleData.IsDistributed = False Or a = False) Then
@@ -121,7 +121,7 @@ kk3:
                 sinir = 300000
 
                 If b = "main" Then
-                    ScheduleData.DefaultSpan = 10000
+                    ScheduleData.BestConflictScore = 10000
                     TimetableForm.Instance.dn.Enabled = True
                     TimetableForm.Instance.df.Enabled = True
                 End If
@@ -291,7 +291,7 @@ kk1:
                                             Counter1 = m
                                             If brv Then
                                                 tmp = m
-                                                ScheduleData.CurrentSemester = "Hazırlanılıyor..."
+                                                ScheduleData.DistributionStatus = "Hazırlanılıyor..."
                                                 InfoLabel1.Text = "Hazırlanılıyor..."
                                                 brv = False
                                             Else
@@ -403,7 +403,7 @@ kk1:
                                                                                 If brw = True Then
                                                                                     brw = False
 
-                                                                                    ScheduleData.CurrentSemester = "Dağıtılıyor..."
+                                                                                    ScheduleData.DistributionStatus = "Dağıtılıyor..."
                                                                                     InfoLabel1.Text = "Dağıtılıyor..."
                                                                                     brx = m2 + 1
                                                                                 End If
@@ -431,7 +431,7 @@ kk1:
                                                                                             Case 1
 
                                                                                                 If TryPlaceLesson(k, uc, brz, "Command12_Click") Then
-                                                                                                    If ScheduleData.HasChanges Then WriteLine(112, "JAM______1111111 " & ChainLength)
+                                                                                                    If ScheduleData.IsTraceFileEnabled Then WriteLine(112, "JAM______1111111 " & ChainLength)
                                                                                                 Else
                                                                                                     If IsAborted Then GoTo kk4
                                                                                                     If brz > sinir Then
@@ -448,7 +448,7 @@ kk1:
                                                                                                 _pendingMode = 2
 
                                                                                                 If ResolveCaseTwo(uc, k, brz, "#motor") Then
-                                                                                                    If ScheduleData.HasChanges Then WriteLine(112, "JAM______2222222 " & ChainLength)
+                                                                                                    If ScheduleData.IsTraceFileEnabled Then WriteLine(112, "JAM______2222222 " & ChainLength)
                                                                                                 Else
                                                                                                     If IsAborted Then GoTo kk4
                                                                                                     If brz > sinir Then
@@ -511,11 +511,11 @@ kk1:
                                                             ActionButton.Text = "Durduruluyor..."
                                                             If ScheduleData.Plan.HasSavedDistribution Then
                                                                 LoadDataFile(False, False)
-                                                                FinishDeployment(False, ScheduleData.DefaultSpan)
+                                                                FinishDeployment(False, ScheduleData.BestConflictScore)
                                                                 ShowMessage("Başarılı en son dağıtım geri yüklendi.")
-                                                                If ScheduleData.IsReadOnly Then
+                                                                If ScheduleData.ConflictReportPending Then
                                                                     CheckConflicts(True)
-                                                                    ScheduleData.IsReadOnly = False
+                                                                    ScheduleData.ConflictReportPending = False
                                                                 End If
                                                                 If ScheduleData.KeepSearching = False Then GoTo kk4
                                                                 ResumeDeployment(False)
@@ -545,7 +545,7 @@ kk1:
                                                     sonuc = CheckConflicts(False)
                                                     If sonuc = True Then
 
-                                                        If ScheduleData.IsDirty = True Then
+                                                        If ScheduleData.PlaySoundOnFinish = True Then
                                                             My.Computer.Audio.Play(Application.StartupPath & "\Sounds\zapsplat_multimedia_musical_tone_goodbye_logout_00.wav")
                                                         End If
 
@@ -581,9 +581,9 @@ kk1:
                                                         brz = 0
                                                     End If
 
-                                                    If ScheduleData.IsReadOnly = True Then
+                                                    If ScheduleData.ConflictReportPending = True Then
                                                         CheckConflicts(True)
-                                                        ScheduleData.IsReadOnly = False
+                                                        ScheduleData.ConflictReportPending = False
                                                     End If
 
                                                     If brq = False Then
@@ -620,7 +620,7 @@ kk9:
                 MsgBox("Ders ataması yapılmadı! Ders Dağılımı sekmesinden ders ataması yapabilirsiniz.")
             End If
         Else
-            MsgBox(ScheduleData.SlotLabels(0))
+            MsgBox(ScheduleData.MessageTexts(0))
         End If
 kk4:
 

@@ -220,7 +220,7 @@ cık2s:
         Dim sınıf_bes As Integer
         Dim dugumlere_bakildi_cikarsam As Integer
 
-        If ScheduleData.HasChanges Then WriteLine(112, "case1_senaryolar " + CStr(ChainLength))
+        If ScheduleData.IsTraceFileEnabled Then WriteLine(112, "case1_senaryolar " + CStr(ChainLength))
         ' When ChainLength is greater than MaxChainLength, every attempt below is skipped and only the
         ' exit handling runs.
         TryPlaceLesson = False
@@ -249,7 +249,7 @@ cık2s:
             'senaryo1 öncelikle kendi dögüsüne girmeli....
             If Me.TryPlaceLesson(se_sub_no, se_tch_no, 0, 0, se_day_no) = True Then
                 TryPlaceLesson = True
-                If ScheduleData.HasChanges Then WriteLine(112, "nnormal_case1 " + CStr(ChainLength))
+                If ScheduleData.IsTraceFileEnabled Then WriteLine(112, "nnormal_case1 " + CStr(ChainLength))
                 yard_mesaj = "sddfhzx"
             Else
                 ' Fallbacks run only with UseCaseOneFallbacks set, in this fixed order. The first one that
@@ -258,27 +258,27 @@ cık2s:
                 If UseCaseOneFallbacks = True Then
                     If TryMoveLessonToFreeSlot(se_tch_no, se_sub_no, se_day_no) Then
                         TryPlaceLesson = True
-                        If ScheduleData.HasChanges Then WriteLine(112, "boşlukları_doldur_case1 " + CStr(ChainLength))
+                        If ScheduleData.IsTraceFileEnabled Then WriteLine(112, "boşlukları_doldur_case1 " + CStr(ChainLength))
                         yard_mesaj = "pıgsl"
                         GoTo cıkk
                     ElseIf TrySwapSingleHour(se_tch_no, se_sub_no, se_day_no) <> 0 Then
                         TryPlaceLesson = True
-                        If ScheduleData.HasChanges Then WriteLine(112, "şubenin_başka_yerine_yerleştirelebildimi_case1 " + CStr(ChainLength))
+                        If ScheduleData.IsTraceFileEnabled Then WriteLine(112, "şubenin_başka_yerine_yerleştirelebildimi_case1 " + CStr(ChainLength))
                         yard_mesaj = "wefdgf"
                         GoTo cıkk
                     ElseIf TryReassignSlot(se_tch_no, se_sub_no, se_day_no) Then
                         TryPlaceLesson = True
-                        If ScheduleData.HasChanges Then WriteLine(112, "case1_senaryo1 " + CStr(ChainLength))
+                        If ScheduleData.IsTraceFileEnabled Then WriteLine(112, "case1_senaryo1 " + CStr(ChainLength))
                         yard_mesaj = "ngaoDS"
                         GoTo cıkk
                     ElseIf TryPlaceScenarioFour(se_tch_no, se_sub_no, se_day_no) Then
                         TryPlaceLesson = True
-                        If ScheduleData.HasChanges Then WriteLine(112, "case1_senaryo4 " + CStr(ChainLength))
+                        If ScheduleData.IsTraceFileEnabled Then WriteLine(112, "case1_senaryo4 " + CStr(ChainLength))
                         yard_mesaj = "IODKFG"
                         GoTo cıkk
                     ElseIf TryPlaceScenarioFive(se_tch_no, se_sub_no, se_day_no) Then
                         TryPlaceLesson = True
-                        If ScheduleData.HasChanges Then WriteLine(112, "case1_senaryo5 " + CStr(ChainLength))
+                        If ScheduleData.IsTraceFileEnabled Then WriteLine(112, "case1_senaryo5 " + CStr(ChainLength))
                         yard_mesaj = "WEWES"
                         GoTo cıkk
                     ElseIf UseExtraCaseOneFallbacks = True Then

@@ -103,7 +103,7 @@ Partial Friend Class TimetableForm
     End Sub
 
     Private Sub SetCommentSubject(sender As Object, e As EventArgs) Handles CommenterTitleBox.TextChanged
-        CommenterTitleBox.Text = ScheduleData.SlotLabels(2)
+        CommenterTitleBox.Text = ScheduleData.MessageTexts(2)
     End Sub
 
     Private Sub HandleUnusedClick(sender As Object, e As EventArgs)

@@ -882,9 +882,9 @@ Partial Friend Class TimetableForm
 
             End If
         Else
-            ' With no schedule loaded, nothing is written. The first entry of SlotLabels is shown
+            ' With no schedule loaded, nothing is written. The first entry of MessageTexts is shown
             ' as the message.
-            MsgBox(ScheduleData.SlotLabels(0))
+            MsgBox(ScheduleData.MessageTexts(0))
         End If
 
     End Sub

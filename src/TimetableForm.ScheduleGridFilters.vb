@@ -273,7 +273,7 @@ Partial Friend Class TimetableForm
     End Sub
 
     Private Sub ShowStatusMessage(ByVal sender As Object, ByVal e As EventArgs)
-        InfoLabel1.Text = ScheduleData.CurrentSemester
+        InfoLabel1.Text = ScheduleData.DistributionStatus
     End Sub
 
     Private Sub OnRefreshTick(ByVal sender As Object, ByVal e As EventArgs) Handles DistributionTimer.Tick
@@ -396,13 +396,13 @@ Partial Friend Class TimetableForm
             If ScheduleData.Plan.AssignmentCount > 0 Then
                 MsgBox("Ders Dağılımı sekmesinden bütün atamaları sildikten sonra bu işlemi gerçekleştirebilirsiniz.", MsgBoxStyle.Information)
             Else
-                If ScheduleData.CurrentSemester <> "Hazırlanılıyor..." And ScheduleData.CurrentSemester <> "Dağıtılıyor..." Then
+                If ScheduleData.DistributionStatus <> "Hazırlanılıyor..." And ScheduleData.DistributionStatus <> "Dağıtılıyor..." Then
                     If ScheduleData.Plan.TeacherCount > 0 Then
                         Dim recordIndex As Integer
                         Dim answer As Short = MsgBox("Kayıtlı bütün öğretmenleri silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
                         If answer = MsgBoxResult.Yes Then
                             If ScheduleData.IsDistributed Then
-                                If MsgBox(ScheduleData.SlotLabels(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
+                                If MsgBox(ScheduleData.MessageTexts(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
                                 ScheduleData.Plan.HasSavedDistribution = False
                                 CancelDeployment(0, "", False, False)
                             End If
@@ -441,11 +441,11 @@ Partial Friend Class TimetableForm
                         MsgBox("Kayıtlı öğretmen bulunmamaktadır.", MsgBoxStyle.OkOnly)
                     End If
                 Else
-                    MsgBox(ScheduleData.SlotLabels(4), MsgBoxStyle.OkOnly)
+                    MsgBox(ScheduleData.MessageTexts(4), MsgBoxStyle.OkOnly)
                 End If
             End If
         Else
-            MsgBox(ScheduleData.SlotLabels(0), MsgBoxStyle.OkOnly)
+            MsgBox(ScheduleData.MessageTexts(0), MsgBoxStyle.OkOnly)
         End If
     End Sub
 

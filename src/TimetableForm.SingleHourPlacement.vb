@@ -344,9 +344,9 @@ tekrar:
     Public Function ResolveCaseTwo(sectionIndex As Integer, lessonIndex As Integer, atom As Integer, source As String) As Boolean
         Dim ya As Integer, i As Integer, tt As Boolean = False, sil As Boolean = False
 
-        ' Lines go to file 112 only when HasChanges is set, and that file number must already be
+        ' Lines go to file 112 only when IsTraceFileEnabled is set, and that file number must already be
         ' open then.
-        If ScheduleData.HasChanges Then
+        If ScheduleData.IsTraceFileEnabled Then
             WriteLine(112, "case2_senaryolar " + CStr(ChainLength))
         End If
         ResolveCaseTwo = False
@@ -384,7 +384,7 @@ tekrar:
         End If
         If PlaceLesson(sectionIndex, lessonIndex, 0, 0, atom, source) Then
             ResolveCaseTwo = True
-            If ScheduleData.HasChanges Then
+            If ScheduleData.IsTraceFileEnabled Then
                 WriteLine(112, "nnormal_case2 " + CStr(ChainLength))
             End If
             GoTo si
@@ -394,42 +394,42 @@ tekrar:
         If UseCaseTwoScenarios = True Then
             If TryRelocateSectionCase2(sectionIndex, lessonIndex, atom) <> 0 Then
                 ResolveCaseTwo = True
-                If ScheduleData.HasChanges Then
+                If ScheduleData.IsTraceFileEnabled Then
                     WriteLine(112, "şubenin_başka_yerine_yerleştirelebildimi_case2 " + CStr(ChainLength))
                 End If
                 GoTo si
             End If
             If TryRearrangeAroundGap(sectionIndex, lessonIndex, atom) Then
                 ResolveCaseTwo = True
-                If ScheduleData.HasChanges Then
+                If ScheduleData.IsTraceFileEnabled Then
                     WriteLine(112, "tek_bosun_yanındaki_doluyu_kaldır_çift_boş_yap " + CStr(ChainLength))
                 End If
                 GoTo si
             End If
             If TryRelocateConflictingLesson(sectionIndex, lessonIndex, atom) Then
                 ResolveCaseTwo = True
-                If ScheduleData.HasChanges Then
+                If ScheduleData.IsTraceFileEnabled Then
                     WriteLine(112, "case2_senaryo04 " + CStr(ChainLength))
                 End If
                 GoTo si
             End If
             If TryPlaceSwappedLesson(sectionIndex, lessonIndex, atom) Then
                 ResolveCaseTwo = True
-                If ScheduleData.HasChanges Then
+                If ScheduleData.IsTraceFileEnabled Then
                     WriteLine(112, "case2_senaryo02 " + CStr(ChainLength))
                 End If
                 GoTo si
             End If
             If TryRescheduleScenarioEight(sectionIndex, lessonIndex, atom) Then
                 ResolveCaseTwo = True
-                If ScheduleData.HasChanges Then
+                If ScheduleData.IsTraceFileEnabled Then
                     WriteLine(112, "case2_senaryo08 " + CStr(ChainLength))
                 End If
                 GoTo si
             End If
             If TryResolveSwapConflicts(sectionIndex, lessonIndex, atom) Then
                 ResolveCaseTwo = True
-                If ScheduleData.HasChanges Then
+                If ScheduleData.IsTraceFileEnabled Then
                     WriteLine(112, "case2_senaryo01 " + CStr(ChainLength))
                 End If
                 GoTo si
@@ -440,7 +440,7 @@ tekrar:
             End If
             If TrySwapAdjacentLessons(sectionIndex, lessonIndex, atom) Then
                 ResolveCaseTwo = True
-                If ScheduleData.HasChanges Then
+                If ScheduleData.IsTraceFileEnabled Then
                     WriteLine(112, "case2_senaryo03 " + CStr(ChainLength))
                 End If
                 GoTo si

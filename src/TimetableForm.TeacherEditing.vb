@@ -5,7 +5,7 @@ Partial Class TimetableForm
 
     Private Sub SaveTeacher(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveTeacherButton.Click
         If IsLoaded = True Then
-            If CurrentSemester <> "Hazırlanılıyor..." And CurrentSemester <> "Dağıtılıyor..." Then
+            If DistributionStatus <> "Hazırlanılıyor..." And DistributionStatus <> "Dağıtılıyor..." Then
                 'seçilen öğretmen yeni öğretmen ise yeni kayıt atılacak
                 'eklenmeden önce kontrol yapılacak
                 Dim isDuplicate As Boolean = False
@@ -43,7 +43,7 @@ Partial Class TimetableForm
                 End If
 
                 If IsDistributed = True Then
-                    If MsgBox(SlotLabels(3), MsgBoxStyle.OkCancel) = vbCancel Then
+                    If MsgBox(MessageTexts(3), MsgBoxStyle.OkCancel) = vbCancel Then
                         Exit Sub
                     Else
                         'çakışanları sil
@@ -143,10 +143,10 @@ Partial Class TimetableForm
                 Exit Sub
 
             Else
-                MsgBox(SlotLabels(4))
+                MsgBox(MessageTexts(4))
             End If
         Else
-            MsgBox(SlotLabels(0))
+            MsgBox(MessageTexts(0))
         End If
 
     End Sub
@@ -175,11 +175,11 @@ Partial Class TimetableForm
                 Exit Sub
             End If
 
-            If CurrentSemester <> "Hazırlanılıyor..." And CurrentSemester <> "Dağıtılıyor..." Then
+            If DistributionStatus <> "Hazırlanılıyor..." And DistributionStatus <> "Dağıtılıyor..." Then
                 If Plan.TeacherCount > 0 Then 'başlığın altı boş ise kayıt bulunmamıştır uyarısı yap
                     If ResultsListView.SelectedItems.Count <> 0 Then
                         If IsDistributed = True Then
-                            If MsgBox(SlotLabels(3), MsgBoxStyle.OkCancel) = vbCancel Then
+                            If MsgBox(MessageTexts(3), MsgBoxStyle.OkCancel) = vbCancel Then
                                 Exit Sub
                             Else
                                 'çakışanları sil
@@ -248,10 +248,10 @@ Partial Class TimetableForm
                     MsgBox("Kayıtlı öğretmen bulunmamktadır.")
                 End If
             Else
-                MsgBox(SlotLabels(4))
+                MsgBox(MessageTexts(4))
             End If
         Else
-            MsgBox(SlotLabels(0))
+            MsgBox(MessageTexts(0))
         End If
     End Sub
 
@@ -262,7 +262,7 @@ Partial Class TimetableForm
 
     Private Sub UpdateTeacher(ByVal sender As Object, ByVal e As EventArgs) Handles UpdateTeacherButton.Click
         If IsLoaded = True Then
-            If CurrentSemester <> "Hazırlanılıyor..." And CurrentSemester <> "Dağıtılıyor..." Then
+            If DistributionStatus <> "Hazırlanılıyor..." And DistributionStatus <> "Dağıtılıyor..." Then
                 If ResultsListView.SelectedItems.Count <> 0 Then
                     Dim i As Short
 
@@ -298,7 +298,7 @@ Partial Class TimetableForm
                     End If
 
                     If IsDistributed = True Then
-                        If MsgBox(SlotLabels(3), MsgBoxStyle.OkCancel) = vbCancel Then
+                        If MsgBox(MessageTexts(3), MsgBoxStyle.OkCancel) = vbCancel Then
                             Exit Sub
                         Else
                             'çakışanları sil
@@ -356,10 +356,10 @@ Partial Class TimetableForm
                     MsgBox("Öğretmen seçiniz.")
                 End If
             Else
-                MsgBox(SlotLabels(4))
+                MsgBox(MessageTexts(4))
             End If
         Else
-            MsgBox(SlotLabels(0))
+            MsgBox(MessageTexts(0))
         End If
     End Sub
 End Class

@@ -33,18 +33,18 @@ Public Class form_report_after
     Private Sub BranchList_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BranchList.Click
         Dim s, q As Short
 
-        ' The selected row's index is used directly as an index into ScheduleData.TimeSlots, so
+        ' The selected row's index is used directly as an index into ScheduleData.BranchConflicts, so
         ' BranchList must be filled in the same order as that array. This assumes an item is
         ' selected.
         q = BranchList.SelectedItems.Item(0).Index
         ' Every slot up to MaxLoad is scanned, and only the hours flagged by Flags are
         ' painted.
         For s = 0 To ScheduleData.Plan.MaxLoad - 1
-            If ScheduleData.TimeSlots(q).Flags(s) Then
+            If ScheduleData.BranchConflicts(q).Flags(s) Then
                 ' Grid columns are offset by two from the owner index, so owner 0 paints column 2.
                 ' The row is the mapped hour plus one.
-                TimetableForm.Instance.ScheduleGrid.Col = ScheduleData.TimeSlots(q).EndMinute + 2
-                TimetableForm.Instance.ScheduleGrid.Row = ScheduleData.ToColumn(CByte(ScheduleData.TimeSlots(q).Weights(s))) + 1
+                TimetableForm.Instance.ScheduleGrid.Col = ScheduleData.BranchConflicts(q).EndMinute + 2
+                TimetableForm.Instance.ScheduleGrid.Row = ScheduleData.ToColumn(CByte(ScheduleData.BranchConflicts(q).Weights(s))) + 1
 
                 ' QBColor(4) is red in the VB palette. FromOle turns it into a .NET Color for the
                 ' grid.
@@ -61,23 +61,23 @@ Public Class form_report_after
             For r = 0 To BranchList.Items.Count - 1
                 c = Me.BranchList.Items(r).Index
                 For i = 0 To ScheduleData.Plan.MaxLoad - 1
-                    If ScheduleData.TimeSlots(c).Flags(i) = True Then
-                        TimetableForm.Instance.ScheduleGrid.Col = ScheduleData.TimeSlots(c).EndMinute + 2
-                        TimetableForm.Instance.ScheduleGrid.Row = ScheduleData.ToColumn(CByte(ScheduleData.TimeSlots(c).Weights(i))) + 1
+                    If ScheduleData.BranchConflicts(c).Flags(i) = True Then
+                        TimetableForm.Instance.ScheduleGrid.Col = ScheduleData.BranchConflicts(c).EndMinute + 2
+                        TimetableForm.Instance.ScheduleGrid.Row = ScheduleData.ToColumn(CByte(ScheduleData.BranchConflicts(c).Weights(i))) + 1
 
                         TimetableForm.Instance.ScheduleGrid.CellBackColor = ColorTranslator.FromOle(QBColor(4))
 
                     End If
                 Next
             Next
-            ' Teacher rows index TimeSlotCache, while branch rows index TimeSlots. The two lists
+            ' Teacher rows index TeacherConflicts, while branch rows index BranchConflicts. The two lists
             ' must not be swapped.
             For r = 0 To TeacherList.Items.Count - 1
                 c = Me.TeacherList.Items(r).Index
                 For i = 0 To ScheduleData.Plan.MaxLoad - 1
-                    If ScheduleData.TimeSlotCache(c).Flags(i) = True Then
-                        TimetableForm.Instance.ScheduleGrid.Col = ScheduleData.TimeSlotCache(c).EndMinute + 2
-                        TimetableForm.Instance.ScheduleGrid.Row = ScheduleData.ToColumn(CByte(ScheduleData.TimeSlotCache(c).Weights(i))) + 1
+                    If ScheduleData.TeacherConflicts(c).Flags(i) = True Then
+                        TimetableForm.Instance.ScheduleGrid.Col = ScheduleData.TeacherConflicts(c).EndMinute + 2
+                        TimetableForm.Instance.ScheduleGrid.Row = ScheduleData.ToColumn(CByte(ScheduleData.TeacherConflicts(c).Weights(i))) + 1
 
                         TimetableForm.Instance.ScheduleGrid.CellBackColor = ColorTranslator.FromOle(QBColor(4))
                     End If
@@ -96,12 +96,12 @@ Public Class form_report_after
         Dim i As Short
         Dim c As Short
 
-        ' Same index contract as the branch list, but against TimeSlotCache.
+        ' Same index contract as the branch list, but against TeacherConflicts.
         c = Me.TeacherList.SelectedItems.Item(0).Index
         For i = 0 To ScheduleData.Plan.MaxLoad - 1
-            If ScheduleData.TimeSlotCache(c).Flags(i) = True Then
-                TimetableForm.Instance.ScheduleGrid.Col = ScheduleData.TimeSlotCache(c).EndMinute + 2
-                TimetableForm.Instance.ScheduleGrid.Row = ScheduleData.ToColumn(CByte(ScheduleData.TimeSlotCache(c).Weights(i))) + 1
+            If ScheduleData.TeacherConflicts(c).Flags(i) = True Then
+                TimetableForm.Instance.ScheduleGrid.Col = ScheduleData.TeacherConflicts(c).EndMinute + 2
+                TimetableForm.Instance.ScheduleGrid.Row = ScheduleData.ToColumn(CByte(ScheduleData.TeacherConflicts(c).Weights(i))) + 1
 
                 TimetableForm.Instance.ScheduleGrid.CellBackColor = ColorTranslator.FromOle(QBColor(4))
             End If
