@@ -209,7 +209,6 @@ Partial Friend Class TimetableForm
 
         If ScheduleData.CodeList.Names(40) = "" Then
             MsgBox("Bu dosya eski versiyon tarafından oluşturulmuş.Bu versiyonda kullanılamaz.Veri Dosyanızı lütfen yeniden oluşturunuz...")
-            FileClose(1)
             Exit Sub
         End If
 
