@@ -118,7 +118,7 @@ Partial Friend Class TimetableForm
 
                 If ScheduleData.DistributionStatus <> "Hazırlanılıyor..." And ScheduleData.DistributionStatus <> "Dağıtılıyor..." Then
                     If ScheduleData.Plan.CourseCount > 0 Then
-                        If AssignmentList2.SelectedItems.Count <> 0 Then
+                        If AssignmentList2.SelectedItems.Count <> 0 AndAlso AssignmentList2.SelectedItems(0).SubItems.Count > 1 Then
 
                             Dim ds As Integer = MsgBox(AssignmentList2.SelectedItems(0).SubItems(1).Text & "  dersini silmek istediğinizden emin misiniz?", MsgBoxStyle.YesNo)
 
@@ -209,6 +209,7 @@ Partial Friend Class TimetableForm
 
                                     kayit_no = kayit_no + 1
                                 Loop
+                                FileClose(1)
 
                             Else
                                 Exit Sub

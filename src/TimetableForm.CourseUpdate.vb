@@ -4,7 +4,7 @@ Partial Friend Class TimetableForm
     Private Sub SaveCourse(ByVal a As System.Object, ByVal b As System.EventArgs) Handles SaveButton.Click
         If ScheduleData.IsLoaded = True Then
             If ScheduleData.DistributionStatus <> "Hazırlanılıyor..." And ScheduleData.DistributionStatus <> "Dağıtılıyor..." Then
-                If AssignmentList2.SelectedItems.Count <> 0 Then
+                If AssignmentList2.SelectedItems.Count <> 0 AndAlso AssignmentList2.SelectedItems(0).SubItems.Count > 1 Then
                     If AssignmentList2.Items.Count <> 0 Then
                         Dim banz, dihi As Integer
                         Dim mekan As Boolean = False
@@ -101,6 +101,7 @@ Partial Friend Class TimetableForm
                                             FileGet(1, ScheduleData.CodeList, yd)
                                             If ScheduleData.CodeList.Names(41) = "Ders" And ScheduleData.CodeList.Names(42) = "True" Then
                                                 If ScheduleData.CodeList.Names(1) = AssignmentList2.SelectedItems(0).SubItems(1).Text Then
+                                                    If CourseName.Text = "" Or CourseBox.Text = "" Then Exit Do
 
                                                     ScheduleData.CodeList.Names(0) = CourseCode.Text
                                                     ScheduleData.CodeList.Names(1) = CourseName.Text

@@ -164,7 +164,7 @@ Partial Friend Class TimetableForm
             For teacher = 1 To ScheduleData.Plan.TeacherCount
                 lessons = CountLessons(ScheduleData.Teachers(teacher - 1).Index, groupLessons)
                 lessonSum = lessonSum + lessons
-                ResultsListView.Items(teacher - 1).SubItems.Add(CStr(lessons))
+                ResultsListView.Items(teacher - 1).SubItems(5).Text = CStr(lessons)
 
                 ' Group counts feed only the average here and are not added to the list.
                 groups = CShort(CountDoubleBlocksOfTeacher(teacher - 1))
@@ -552,8 +552,8 @@ Partial Friend Class TimetableForm
     Public Function SwapTeacherSlots(ByVal a As Integer, ByVal b As Integer, ByVal c As Integer) As Boolean
         Dim E3 As Integer
         Dim E4 As Integer
-        E3 = CInt(ScheduleData.Teachers(ScheduleData.Assignments(a).Hours).Subject)
-        E4 = CInt(ScheduleData.Branches(b).Title) ' değiştirilecek dersin bulunduğu şube
+        E3 = CInt(ScheduleData.Teachers(ScheduleData.Assignments(a).Hours).Index)
+        E4 = CInt(ScheduleData.Branches(b).Index) ' değiştirilecek dersin bulunduğu şube
 
         SwapTeacherSlots = False
 

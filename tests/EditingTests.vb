@@ -403,8 +403,9 @@ Public Class EditingTests
 
     <Fact>
     Public Sub CourseEntriesAreRefusedWhenEmptyTakenOrBeyondTheWeek()
+        Dim main As TimetableForm = Nothing
         UiThread.Run(Sub()
-                         Dim main = OpenWithTeachers()
+                         main = OpenWithTeachers("Ayşe Kara")
                          AddCourse(main, "Matematik", "MAT", 2)
                          AddCourse(main, "", "TRK", 2)
                          AddCourse(main, "Matematik", "MT", 2)
@@ -412,8 +413,27 @@ Public Class EditingTests
                          main.ClassWeeklyHoursCombo.SelectedItem = "49"
                          Assert.Equal({"Ders adı girilmedi!", "Bu ders mevcut!", "Bu kısa ada sahip ders mevcut!", "Haftalık toplam ders sayısı aşıldı."}, UiThread.Messages)
                          Assert.Equal({"Matematik", "Toplam"}, Column(main.AssignmentList2, 1))
+                         Assert.Equal(7, main.ResultsListView.Items(0).SubItems.Count)
                          Activate(main.AssignmentList2, 0)
                          Assert.Equal("Matematik", main.CourseName.Text)
+                         main.CourseName.Text = ""
+                         main.SaveButton.PerformClick()
+                         Assert.Equal("Ders adı girilmedi'", UiThread.Messages.Last())
+                         Assert.Equal({"Matematik", "Toplam"}, Column(main.AssignmentList2, 1))
+                     End Sub)
+        UiThread.Run(Sub()
+                         main.AssignmentList2.SelectedItems.Clear()
+                         main.AssignmentList2.Items(1).Selected = True
+                         main.SaveButton.PerformClick()
+                         main.aeu.PerformClick()
+                         Assert.Equal({"Ders seciniz.", "Ders seçiniz."}, UiThread.Messages)
+                         main.AssignmentList2.SelectedItems.Clear()
+                         main.AssignmentList2.Items(2).Selected = True
+                     End Sub)
+        UiThread.Run(Sub() main.aeu.PerformClick(), DialogResult.Yes)
+        UiThread.Run(Sub()
+                         AddCourse(main, "Türkçe", "TRK", 2)
+                         Assert.Equal({"Matematik", "Türkçe", "Toplam"}, Column(main.AssignmentList2, 1))
                      End Sub)
     End Sub
 
