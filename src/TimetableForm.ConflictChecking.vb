@@ -17,10 +17,10 @@ Partial Class TimetableForm
 
   Public Sub FinishDeployment(ByVal arabildigince As Boolean, ByVal rakam As Integer)
     Call ApplyMode(0)
+    If arabildigince = False Then If ScheduleData.IsTraceFileEnabled Then WriteLine(112, "Dağıtım Gerçekleşti Bitsin " & ChainLength)
     If ScheduleData.IsTraceFileEnabled Then FileClose(112)
     Flag29 = False
     DistributionTimer.Stop()
-    If arabildigince = False Then If ScheduleData.IsTraceFileEnabled Then WriteLine(112, "Dağıtım Gerçekleşti Bitsin " & ChainLength)
     ActionButton.Enabled = True
     ActionButton.Text = "Dağıtımı Sıfırla"
     StartButton.Enabled = True

@@ -363,6 +363,7 @@ Partial Friend Class TimetableForm
 
         For i = 0 To Plan.TeacherCount - 1
             j = 1
+            Seek(1, 1)
             Do While Not EOF(1)
 
                 FileGet(1, CodeList, j)
@@ -389,6 +390,7 @@ Partial Friend Class TimetableForm
 
         For i = 0 To Plan.BranchCount - 1
             j = 1
+            Seek(1, 1)
             Do While Not EOF(1)
 
                 FileGet(1, CodeList, j)
@@ -416,6 +418,7 @@ Partial Friend Class TimetableForm
 
         For i = 0 To Plan.AssignmentCount - 1
             j = 1
+            Seek(1, 1)
             Do While Not EOF(1)
 
                 FileGet(1, CodeList, j)
