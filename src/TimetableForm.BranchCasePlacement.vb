@@ -206,7 +206,7 @@ Partial Friend Class TimetableForm
                                 If retvalue = 6 Then
                                     HideRelocationPrompts = True
                                 End If
-                                For orun11 = 0 To ScheduleData.Week.Count - 1
+                                For orun11 = 0 To ScheduleData.Week.Count - 2
                                     If CheckTeacherConflict(orun11, orun11 + 1, ScheduleData.Branches(sube).Weights(orun), "şubenin_başka_yerine_yerleştirelebildimi_case1_and_case2_hgAPOL", "Öğretmenin bu saati uygun değil.") Then
                                         If CheckTeacherConflict(orun, orun + 1, path, "şubenin_başka_yerine_yerleştirelebildimi_case1_and_case2_tream", "Öğretmenin bu saati uygun değil.") Then
                                             If IsSlotAvailable(orun11, orun11 + 1, sube, "şubenin_başka_yerine_yerleştirelebildimi_case1_and_case2_wttwm", ScheduleData.Branches(sube).Weights(orun), "Şubenin bu saati uygun değil.") Then

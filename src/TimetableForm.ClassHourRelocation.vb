@@ -510,6 +510,7 @@ lkj_128:
 
                                     AppState(freeSlot, sectionIndex, otherTeacher, 1, True, "boşlukları_doldur_case1_WWWWW_teachers", "boşlukları_doldur_case1_WWWWW_teachers", lessonId)
                                     AppState(slot, sectionIndex, teacherIndex, 1, True, "boşlukları_doldur_case1_WWWWW_teachers", "boşlukları_doldur_case1_WWWWW_teachers", lessonId)
+                                    TryResolveTeacherConflict = True
                                     GoTo ırpt
                                 End If
                             End If

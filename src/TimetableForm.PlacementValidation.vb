@@ -58,32 +58,32 @@ Partial Friend Class TimetableForm
                             Exit For
                         End If
                     End If
-                End If
-                ' mode 2 accepts x = 2 only at startSlot-1 or startSlot+1. It accepts x = 1 at
-                ' startSlot or startSlot+1, or anywhere in the group when OneCoursePerDay is False.
-                If mode = 2 Then
-                    If ScheduleData.Branches(ScheduleData.Teachers(ScheduleData.Assignments(cellIndex).Hours).Counts(startSlot)).Keys(ScheduleData.FindGroupIndex(startSlot) * 10 + i) = 2 Then
-                        If ScheduleData.FindGroupIndex(startSlot) * 10 + i = startSlot - 1 Then
-                            result = True
-                            Exit For
+                    ' mode 2 accepts x = 2 only at startSlot-1 or startSlot+1. It accepts x = 1 at
+                    ' startSlot or startSlot+1, or anywhere in the group when OneCoursePerDay is False.
+                    If mode = 2 Then
+                        If ScheduleData.Branches(ScheduleData.Teachers(ScheduleData.Assignments(cellIndex).Hours).Counts(startSlot)).Keys(ScheduleData.FindGroupIndex(startSlot) * 10 + i) = 2 Then
+                            If ScheduleData.FindGroupIndex(startSlot) * 10 + i = startSlot - 1 Then
+                                result = True
+                                Exit For
+                            End If
+                            If ScheduleData.FindGroupIndex(startSlot) * 10 + i = startSlot + 1 Then
+                                result = True
+                                Exit For
+                            End If
                         End If
-                        If ScheduleData.FindGroupIndex(startSlot) * 10 + i = startSlot + 1 Then
-                            result = True
-                            Exit For
-                        End If
-                    End If
-                    If ScheduleData.Branches(ScheduleData.Teachers(ScheduleData.Assignments(cellIndex).Hours).Counts(startSlot)).Keys(ScheduleData.FindGroupIndex(startSlot) * 10 + i) = 1 Then
-                        If ScheduleData.FindGroupIndex(startSlot) * 10 + i = startSlot Then
-                            result = True
-                            Exit For
-                        End If
-                        If ScheduleData.FindGroupIndex(startSlot) * 10 + i = startSlot + 1 Then
-                            result = True
-                            Exit For
-                        End If
-                        If Not OneCoursePerDay Then
-                            result = True
-                            Exit For
+                        If ScheduleData.Branches(ScheduleData.Teachers(ScheduleData.Assignments(cellIndex).Hours).Counts(startSlot)).Keys(ScheduleData.FindGroupIndex(startSlot) * 10 + i) = 1 Then
+                            If ScheduleData.FindGroupIndex(startSlot) * 10 + i = startSlot Then
+                                result = True
+                                Exit For
+                            End If
+                            If ScheduleData.FindGroupIndex(startSlot) * 10 + i = startSlot + 1 Then
+                                result = True
+                                Exit For
+                            End If
+                            If Not OneCoursePerDay Then
+                                result = True
+                                Exit For
+                            End If
                         End If
                     End If
                 End If

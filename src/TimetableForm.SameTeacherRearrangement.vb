@@ -358,7 +358,7 @@ Partial Friend Class TimetableForm
                     ' This is the second case: the lesson at i+1 gives way, and i must be free for
                     ' the section.
                     If ScheduleData.Branches(sube).Marks(i + 1) Then
-                        If ScheduleData.Branches(sube).Keys(i) = 1 Then
+                        If ScheduleData.Branches(sube).Keys(i + 1) = 1 Then
                             If IsSlotAvailable(i, i, sube, "yerini_al2_case2", ders, "Şubenin bu saati uygun değil.") Then
                                 hangisi = 2
                                 kayitno = ScheduleData.Branches(sube).Weights(i + 1)
@@ -537,7 +537,7 @@ Partial Friend Class TimetableForm
                         If IsSlotAvailable(j, j, sube, "case2_senaryo6", varmi_sube, "Şubenin bu saati uygun değil.") Then
                             For k = 0 To ScheduleData.Plan.BranchCount - 1
                                 If ScheduleData.Branches(k).Marks(j) Then
-                                    If ScheduleData.Branches(k).Keys(j) = 1 Then
+                                    If ScheduleData.Branches(k).Keys(j) = 1 AndAlso ScheduleData.Branches(k).Locks(j) = False Then
                                         If ScheduleData.Assignments(varmi_sube).Hours = ScheduleData.Assignments(ScheduleData.Branches(k).Weights(j)).Hours Then
                                             degis_ders = ScheduleData.Branches(k).Weights(j)
                                             degis_aktifas = ScheduleData.Branches(k).Steps(j)

@@ -557,7 +557,7 @@ Partial Friend Class TimetableForm
         For i = 0 To ScheduleData.Plan.TeacherCount - 1
             If ScheduleData.Teachers(i).Index = s_turu Then
                 For j = 0 To 49
-                    If ScheduleData.Teachers(ScheduleData.Assignments(i).Hours).Flags(j) = False Then
+                    If ScheduleData.Teachers(i).Flags(j) = False Then
                         toplamAralk = toplamAralk + 1
                     End If
                 Next
@@ -626,16 +626,19 @@ Partial Friend Class TimetableForm
         Dim Ul_i As Int32
         Dim Ul_j As Int32
         Dim Ul_IscByt As Int32 = 0
+        Dim Ul_m As Int32
         For Ul_j = 0 To 49
             ScheduleData.Branches(sbgr).Enabled(Ul_j) = False
             ScheduleData.Branches(sbgr).Limits(Ul_j) = -1
         Next
         For Ul_i = 0 To 49
-            Ul_IscByt = 0
+            Ul_IscByt = -1
+            Ul_m = 0
             For Ul_j = 0 To 49
                 If ScheduleData.Branches(sbgr).Enabled(Ul_j) = False Then
-                    If ScheduleData.Branches(sbgr).Steps(Ul_j) > Ul_IscByt Then
+                    If ScheduleData.Branches(sbgr).Steps(Ul_j) > Ul_m Then
                         Ul_IscByt = Ul_j
+                        Ul_m = ScheduleData.Branches(sbgr).Steps(Ul_j)
                     End If
                 End If
             Next
