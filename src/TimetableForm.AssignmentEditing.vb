@@ -248,8 +248,8 @@ Partial Friend Class TimetableForm
                                 Dim sonuc_msgbxkyt As MsgBoxResult = MsgBox(ScheduleData.MessageTexts(3), MsgBoxStyle.OkCancel)
                                 If sonuc_msgbxkyt = MsgBoxResult.Cancel Then
                                     Exit Sub
-
-
+                                Else
+                                    CancelDeployment(0, "", False, False)
                                 End If
 
                             End If
@@ -293,6 +293,7 @@ Partial Friend Class TimetableForm
                                 End If
                                 kayit_no = kayit_no + 1
                             Loop
+                            FileClose(1)
                             ResetAndRefresh()
                         Else
                             Exit Sub

@@ -152,7 +152,7 @@ Partial Friend Class TimetableForm
                         If EOF(1) Then Exit Do
                         FileGet(1, ScheduleData.CodeList, x)
                         If ScheduleData.CodeList.Names(41) = "Şube" And ScheduleData.CodeList.Names(42) = "True" Then
-                            If ScheduleData.CodeList.Names(0) = BranchCodeBox.Text Then
+                            If ScheduleData.CodeList.Names(0) = BranchCodeBox.Text And ScheduleData.CodeList.Names(0) <> BranchListView.SelectedItems(0).SubItems(1).Text Then
                                 MsgBox("Bu şube mevcut!") : FileClose(1) : Exit Sub
                             End If
                         End If
@@ -248,6 +248,7 @@ Partial Friend Class TimetableForm
                             x = x + 1
                             b = False
                         Loop
+                        FileClose(1)
                     Else
                         Exit Sub
                     End If

@@ -757,9 +757,9 @@ klmn:
 
                             ' Both cells are cleared before either is written, so the swap never
                             ' writes onto a cell that still holds the other lesson.
-                            ResetSlot(firstSlot, otherSection, secondTeacher, "re_organise_case1_cvb", True)
+                            ResetSlot(firstSlot, otherSection, firstTeacher, "re_organise_case1_cvb", True)
 
-                            ResetSlot(secondSlot, otherSection, firstTeacher, "re_organise_case1_asd", True)
+                            ResetSlot(secondSlot, otherSection, secondTeacher, "re_organise_case1_asd", True)
 
                             AppState(secondSlot, otherSection, firstTeacher, 1, True, ScheduleData.Branches(otherSection).Aliases(secondSlot), "re_organise_case1_zxc", firstCode)
 

@@ -461,7 +461,7 @@ Partial Friend Class TimetableForm
             Next
         Next
 
-        MsgBox("Bir sorun oluştu ve toplamda " & Sayıcı & " saat boş kaldı. Uygulamayı kapatıp, sıfırlama işlemi yaptıktan sonra dağıtımı baştan yapmanız önerilir.")
+        If HasEmptyHours Then MsgBox("Bir sorun oluştu ve toplamda " & Sayıcı & " saat boş kaldı. Uygulamayı kapatıp, sıfırlama işlemi yaptıktan sonra dağıtımı baştan yapmanız önerilir.")
 
         Return (HasEmptyHours)
 

@@ -595,7 +595,7 @@ Partial Friend Class TimetableForm
             For i = 0 To (ScheduleData.Plan.BranchCount - 1)
                 ' Class names start at column 2, because columns 0 and 1 hold the day and hour
                 ' labels. The grid needs BranchCount + 2 columns.
-                Me.ScheduleGrid.set_TextMatrix(1, i + 2, ScheduleData.Branches(i).Title)
+                Me.ScheduleGrid.set_TextMatrix(0, i + 2, ScheduleData.Branches(i).Title)
             Next
             Call ScheduleData.RenderGrid(3, "5653453rjkjk")
         End If

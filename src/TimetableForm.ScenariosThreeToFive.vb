@@ -611,6 +611,7 @@ Partial Friend Class TimetableForm
     Public Function AverageSingleSlots(sbgr As Int32) As Int32
         Dim i As Int32
         Dim j As Int32
+        Counter12 = 0
         For i = 0 To ScheduleData.Plan.CourseCount - 1
             For j = 0 To ScheduleData.Courses(i).Ends(ScheduleData.Branches(sbgr).Kind - ScheduleData.Plan.Version) - 1
                 If ScheduleData.Courses(i).Days(ScheduleData.Branches(sbgr).Kind - ScheduleData.Plan.Version).Flags(j) = 1 Then

@@ -233,6 +233,7 @@ Partial Class TimetableForm
                                 i = i + 1
                                 Dim isDuplicate As Boolean = False
                             Loop
+                            FileClose(1)
 
 
 
@@ -313,7 +314,7 @@ Partial Class TimetableForm
                     Do Until EOF(1)
                         FileGet(1, CodeList, i)
                         If CodeList.Names(41) = "Öğretmen" And CodeList.Names(42) = "True" Then
-                            If CodeList.Names(0) = FullNameBox.Text Then 'ad soyad
+                            If CodeList.Names(0) = FullNameBox.Text And CodeList.Names(0) <> ResultsListView.SelectedItems(0).SubItems(1).Text Then 'ad soyad
                                 MsgBox("Bu öğretmen mevcut!")
                                 FileClose(1)
                                 Exit Sub
@@ -349,7 +350,7 @@ Partial Class TimetableForm
                         recordNo = recordNo + 1
                         isDuplicate = False
                     Loop
-
+                    FileClose(1)
 
                     LoadTeachers()
                 Else

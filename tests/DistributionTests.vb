@@ -261,6 +261,15 @@ Public Class DistributionTests
                          Assert.True(ScheduleData.IsDistributed)
                          Assert.Equal(placed, Lessons(0).Concat(Lessons(1)).ToArray())
                          AssertTimetableHolds()
+                         main.MainTabs.SelectedTab = main.EighthTab
+                         main.AssignmentList.Items(3).Selected = True
+                     End Sub)
+        ' Deleting an assignment after the OK to the warning deletes the distributed timetable.
+        UiThread.Run(Sub() main.agb.PerformClick(), DialogResult.Yes, DialogResult.OK)
+        UiThread.Run(Sub()
+                         Assert.False(ScheduleData.IsDistributed)
+                         main.LoadDataFile(ScheduleData.FilePath, False, True)
+                         Assert.Empty(Lessons(0).Concat(Lessons(1)))
                      End Sub)
     End Sub
 

@@ -145,12 +145,16 @@ Public Class EditingTests
                          main.UpdateTeacherButton.PerformClick()
                          main.ApplyButton3.PerformClick()
                          Assert.Equal({"", "", "", ""}, {main.FullNameBox.Text, main.ClassNameBox.Text, main.AreaCombo.Text, main.MaxCourseCombo.Text})
+                         Activate(main.ResultsListView, 1)
+                         main.ClassNameBox.Text = "MDe"
+                         main.UpdateTeacherButton.PerformClick()
                          Activate(main.ResultsListView, 0)
                      End Sub)
         UiThread.Run(Sub() main.DeleteTeacherButton.PerformClick(), DialogResult.Yes)
         UiThread.Run(Sub()
                          main.LoadDataFile(ScheduleData.FilePath, False, True)
                          Assert.Equal({"Mehmet Demirci", "Zeynep Kaya"}, Column(main.ResultsListView, 1))
+                         Assert.Equal({"MDe", "Zey"}, Column(main.ResultsListView, 2))
                          Assert.Equal({"Matematik", "Matematik"}, Column(main.ResultsListView, 3))
                          Assert.Equal({"9", "6"}, Column(main.ResultsListView, 4))
                          Assert.Equal("Kayıtlı 2  öğretmen bulunmaktadır.", main.CountLabel.Text)
@@ -303,6 +307,10 @@ Public Class EditingTests
                          main.UpdateBranchButton.PerformClick()
                          Assert.Equal({"5-A", "6-A", "7-B"}, Column(main.BranchListView, 1))
                          Assert.Equal({"5-A", "6-A", "7-B"}, main.BranchComboBox2.Items.Cast(Of String))
+                         Activate(main.BranchListView, 2)
+                         main.BranchNameBox.Text = "7B2"
+                         main.UpdateBranchButton.PerformClick()
+                         Assert.Equal({"5A", "6A", "7B2"}, Column(main.BranchListView, 2))
                          main.MainTabs.SelectedTab = main.EighthTab
                          Activate(main.AssignmentList, 0)
                      End Sub)
