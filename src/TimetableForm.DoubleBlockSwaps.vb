@@ -141,6 +141,7 @@ ikici:
                     If IsSlotAvailable(i, i, ve_s_no_s, "case2_senaryo01_cvbnm", ve_ogr_no_s, yard_mesaj) = False Then GoTo cık2s
                     'BURASI KRİTİK ÇÜNKÜ ŞUBE BİR SONRAKİNDEKİ DERSİ ALIYOR
                     clx = ScheduleData.Branches(ve_s_no_s).Weights(i + 1)
+                    med_crq = ScheduleData.Branches(ve_s_no_s).Steps(i + 1)
                     If ScheduleData.Teachers(ScheduleData.Assignments(clx).Hours).Subject = ScheduleData.Teachers(ScheduleData.Assignments(ve_ogr_no_s).Hours).Subject Then
                         yard_mesaj = "Öğretmenin bu saati uygun değil."
                         If CheckTeacherConflict(i, i, ve_ogr_no_s, "case2_senaryo01_fgii", yard_mesaj) Then
@@ -174,6 +175,7 @@ ikici:
                                     If ScheduleData.Assignments(ScheduleData.Branches(cls).Weights(clu)).Hours = clr Then
                                         If ScheduleData.Branches(cls).Keys(clu) = 1 Then
                                             ogr_drs = ScheduleData.Branches(cls).Weights(clu)
+                                            med_ogr_drs = ScheduleData.Branches(cls).Steps(clu)
                                             ' bu durumda öğretmenin o saatine bakacağım...
                                             For clv = 0 To ScheduleData.Week.Count - 1
                                                 yard_mesaj = "Şubenin bu saati uygun değil."
