@@ -23,6 +23,7 @@ Partial Friend Class TimetableForm
                                 If sonuc_msgbxkyt = MsgBoxResult.Cancel Then
                                     Exit Sub
                                 Else
+                                    ScheduleData.Plan.HasSavedDistribution = False
                                     CancelDeployment(0, "atanan_ekle", False, False)
                                 End If
                             End If
@@ -68,6 +69,7 @@ Partial Friend Class TimetableForm
 
                                     FilePut(1, ScheduleData.CodeList, kayit_no)
 
+                                    FileGet(1, ScheduleData.CodeList, 1)
                                     ScheduleData.CodeList.Names(0) = ScheduleData.Plan.TeacherCount
                                     ScheduleData.CodeList.Names(1) = ScheduleData.Plan.CourseCount
                                     ScheduleData.CodeList.Names(2) = ScheduleData.Plan.BranchCount
@@ -128,6 +130,7 @@ Partial Friend Class TimetableForm
                                     If sonuc_msgbxkyt = MsgBoxResult.Cancel Then
                                         Exit Sub
                                     Else
+                                        ScheduleData.Plan.HasSavedDistribution = False
                                         CancelDeployment(0, "ders_sil", False, False)
                                     End If
                                 End If
@@ -249,6 +252,7 @@ Partial Friend Class TimetableForm
                                 If sonuc_msgbxkyt = MsgBoxResult.Cancel Then
                                     Exit Sub
                                 Else
+                                    ScheduleData.Plan.HasSavedDistribution = False
                                     CancelDeployment(0, "", False, False)
                                 End If
 
@@ -275,6 +279,7 @@ Partial Friend Class TimetableForm
 
                                         FilePut(1, ScheduleData.CodeList, kayit_no)
 
+                                        FileGet(1, ScheduleData.CodeList, 1)
                                         ScheduleData.CodeList.Names(0) = ScheduleData.Plan.TeacherCount
                                         ScheduleData.CodeList.Names(1) = ScheduleData.Plan.CourseCount
                                         ScheduleData.CodeList.Names(2) = ScheduleData.Plan.BranchCount

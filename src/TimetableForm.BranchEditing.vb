@@ -45,6 +45,7 @@ Partial Friend Class TimetableForm
                 End If
                 If ScheduleData.IsDistributed = True Then
                     If MsgBox(ScheduleData.MessageTexts(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
+                    ScheduleData.Plan.HasSavedDistribution = False
                     CancelDeployment(0, "", False, False)
                 End If
                 FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
@@ -144,6 +145,7 @@ Partial Friend Class TimetableForm
                     End If
                     If ScheduleData.IsDistributed = True Then
                         If MsgBox(ScheduleData.MessageTexts(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
+                        ScheduleData.Plan.HasSavedDistribution = False
                         CancelDeployment(0, "", False, False)
                     End If
                     FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
@@ -218,6 +220,7 @@ Partial Friend Class TimetableForm
                     If a = 6 Then
                         If ScheduleData.IsDistributed = True Then
                             If MsgBox(ScheduleData.MessageTexts(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
+                            ScheduleData.Plan.HasSavedDistribution = False
                             CancelDeployment(0, "", False, False)
                         End If
                         FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)

@@ -68,6 +68,7 @@ Partial Friend Class TimetableForm
                 End If
                 If ScheduleData.IsDistributed Then
                     If MsgBox(ScheduleData.MessageTexts(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
+                    ScheduleData.Plan.HasSavedDistribution = False
                     CancelDeployment(0, "", False, False)
                 End If
                 FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)
@@ -185,6 +186,7 @@ Partial Friend Class TimetableForm
                         If ComboBox2.Text = "" Then MsgBox("Ders Sayısı girilmedi") : Exit Sub
                         If ScheduleData.IsDistributed Then
                             If MsgBox(ScheduleData.MessageTexts(3), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
+                            ScheduleData.Plan.HasSavedDistribution = False
                             CancelDeployment(0, "", False, False)
                         End If
                         FileOpen(1, ScheduleData.FilePath, OpenMode.Random, , , 5000)

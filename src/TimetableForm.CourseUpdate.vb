@@ -13,6 +13,7 @@ Partial Friend Class TimetableForm
                             If msgg = MsgBoxResult.Cancel Then
                                 Exit Sub
                             Else
+                                ScheduleData.Plan.HasSavedDistribution = False
                                 CancelDeployment(0, "", False, False)
                             End If
                         End If

@@ -108,6 +108,7 @@ Partial Friend Class TimetableForm
         Next i
 
         Views.DefInstance.Width = VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(Views.DefInstance.ScheduleGrid.Width) + 1000)
+        Views.DefInstance.BranchLabel.Text = ""
         Views.DefInstance.TitleLabel.Text = "Şubeler-Genel Ders Programı"
         Views.DefInstance.HeaderLabel1.Left = VB6.TwipsToPixelsX((VB6.PixelsToTwipsX(Views.DefInstance.Width) - VB6.PixelsToTwipsX(Views.DefInstance.HeaderLabel1.Width)) / 2)
         Views.DefInstance.HeaderLabel2.Left = VB6.TwipsToPixelsX((VB6.PixelsToTwipsX(Views.DefInstance.Width) - VB6.PixelsToTwipsX(Views.DefInstance.HeaderLabel2.Width)) / 2)

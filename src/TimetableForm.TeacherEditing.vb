@@ -47,6 +47,7 @@ Partial Class TimetableForm
                         Exit Sub
                     Else
                         'çakışanları sil
+                        Plan.HasSavedDistribution = False
                         CancelDeployment(0, "", False, False)
                     End If
                 End If
@@ -183,6 +184,7 @@ Partial Class TimetableForm
                                 Exit Sub
                             Else
                                 'çakışanları sil
+                                Plan.HasSavedDistribution = False
                                 CancelDeployment(0, "", False, False)
                             End If
                         End If
@@ -303,6 +305,7 @@ Partial Class TimetableForm
                             Exit Sub
                         Else
                             'çakışanları sil
+                            Plan.HasSavedDistribution = False
                             CancelDeployment(0, "", False, False)
                         End If
                     End If

@@ -264,11 +264,14 @@ Public Class DistributionTests
                          main.MainTabs.SelectedTab = main.EighthTab
                          main.AssignmentList.Items(3).Selected = True
                      End Sub)
-        ' Deleting an assignment after the OK to the warning deletes the distributed timetable.
+        ' Deleting an assignment after the OK to the warning deletes the distributed timetable, and
+        ' the file keeps no distribution for Durdur to restore.
         UiThread.Run(Sub() main.agb.PerformClick(), DialogResult.Yes, DialogResult.OK)
         UiThread.Run(Sub()
                          Assert.False(ScheduleData.IsDistributed)
                          main.LoadDataFile(ScheduleData.FilePath, False, True)
+                         Assert.Equal("Ders dağıtımı başlamadı.", main.InfoLabel1.Text)
+                         Assert.False(ScheduleData.Plan.HasSavedDistribution)
                          Assert.Empty(Lessons(0).Concat(Lessons(1)))
                      End Sub)
     End Sub
@@ -381,12 +384,12 @@ Public Class DistributionTests
 
     ' ---- stop, reset, watch ----
 
-    ''' <summary>Two teachers open on Monday only who both teach 5 A four hours: the checks let it
-    ''' through, but no attempt can place it, so the run goes on until it is stopped.</summary>
+    ''' <summary>Two teachers open on Monday only who both teach 5 A four hours, Mehmet 5 B two more:
+    ''' the checks let it through, but no attempt can place it, so the run goes on until it is stopped.</summary>
     Private Shared Function OpenStuckSchool() As TimetableForm
-        Dim main = OpenSchool({"Ayşe Yılmaz", "Mehmet Demir"}, {"5 A"},
+        Dim main = OpenSchool({"Ayşe Yılmaz", "Mehmet Demir"}, {"5 A", "5 B"},
                               {("Matematik", {2}), ("Türkçe", {2}), ("Fen Bilimleri", {2}), ("Müzik", {2})},
-                              {(0, 0, {0}), (0, 2, {0}), (1, 1, {0}), (1, 3, {0})})
+                              {(0, 0, {0}), (0, 2, {0}), (1, 1, {0}), (1, 3, {0, 1})})
         main.MainTabs.SelectedTab = PageOf(main.apu)
         For teacher = 0 To 1
             main.TeacherComboBox.SelectedIndex = teacher

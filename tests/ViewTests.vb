@@ -277,6 +277,14 @@ Public Class ViewTests
                          Next
                          Assert.True(cells.ContainsKey("Şube seçilmedi."))
                          Assert.Equal(String.Join("|", placed.Select(Function(s) ScheduleData.Branches(1).Names(s) & vbCrLf & ScheduleData.Branches(1).Labels(s))), cells("5-B Şubesi Ders Programı"))
+                         ' The general report that follows carries no branch name over from it.
+                         WhenShown(Of ReportView)(Sub(report)
+                                                      cells(report.TitleLabel.Text) = report.BranchLabel.Text
+                                                      report.Close()
+                                                  End Sub)
+                         Click(main, main.BranchesReportButton)
+                         Check()
+                         Assert.Equal("", cells("Şubeler-Genel Ders Programı"))
 
                          main.TeacherListMenuItem.PerformClick()
                          Dim list = Views.TeacherList
