@@ -376,7 +376,7 @@ Partial Friend Class TimetableForm
 
         End With
     End Sub
-    Public Sub ResetCursor(ByVal start As Integer, ByVal value As Integer, ByVal target As Integer)
+    Public Sub ResetCursor(ByVal start As Integer, ByVal value As Integer, ByRef target As Integer)
         TeacherLoadWeight = start
         TeacherOpenHoursWeight = start
         DoubleBlockWeight = start
